@@ -1,0 +1,4 @@
+Partial Public Class FileSelector
+    Inherits System.Web.UI.UserControl
+
+End Class

@@ -1,0 +1,4 @@
+Partial Public Class UL_InPrincipal
+    Inherits System.Web.UI.Page
+
+End Class

@@ -1,0 +1,3 @@
+Partial Public Class UL_LON_Insurance
+
+End Class

@@ -1,0 +1,664 @@
+Option Strict On
+Option Explicit On
+
+
+Partial Public Class UL_SecuredLoan_Add
+    Inherits System.Web.UI.Page
+
+    '''<summary>
+    '''VLBLMemLName control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents VLBLMemLName As Global.System.Web.UI.WebControls.Label
+
+    '''<summary>
+    '''VTTCAppliedAmt control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents VTTCAppliedAmt As Global.System.Web.UI.WebControls.Label
+
+    '''<summary>
+    '''VTTCLnAmt control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents VTTCLnAmt As Global.System.Web.UI.WebControls.Label
+
+    '''<summary>
+    '''VTTCSanctionAmt control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents VTTCSanctionAmt As Global.System.Web.UI.WebControls.Label
+
+    '''<summary>
+    '''VTTCTotEligibleAmt control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents VTTCTotEligibleAmt As Global.System.Web.UI.WebControls.Label
+
+    '''<summary>
+    '''VTTDOpeningDt_TEXT control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents VTTDOpeningDt_TEXT As Global.System.Web.UI.WebControls.Label
+
+    '''<summary>
+    '''VTTDRepayStDt_TEXT control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents VTTDRepayStDt_TEXT As Global.System.Web.UI.WebControls.Label
+
+    '''<summary>
+    '''VTTDSanctionDt_TEXT control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents VTTDSanctionDt_TEXT As Global.System.Web.UI.WebControls.Label
+
+    '''<summary>
+    '''VTTDValueDt_TEXT control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents VTTDValueDt_TEXT As Global.System.Web.UI.WebControls.Label
+
+    '''<summary>
+    '''VTTNTenureDays control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents VTTNTenureDays As Global.System.Web.UI.WebControls.Label
+
+    '''<summary>
+    '''VTTNTenureMonths control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents VTTNTenureMonths As Global.System.Web.UI.WebControls.Label
+
+    '''<summary>
+    '''VTXTAcctID control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents VTXTAcctID As Global.System.Web.UI.WebControls.Label
+
+    '''<summary>
+    '''VTXTBrID control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents VTXTBrID As Global.System.Web.UI.WebControls.Label
+
+    '''<summary>
+    '''VTXTCusBrID control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents VTXTCusBrID As Global.System.Web.UI.WebControls.Label
+
+    '''<summary>
+    '''VTXTCusID control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents VTXTCusID As Global.System.Web.UI.WebControls.Label
+
+    '''<summary>
+    '''VTXTEmpDgnCd control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents VTXTEmpDgnCd As Global.System.Web.UI.WebControls.Label
+
+    '''<summary>
+    '''VTXTLSONO control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents VTXTLSONO As Global.System.Web.UI.WebControls.Label
+
+    '''<summary>
+    '''VTXTSanctionBy control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents VTXTSanctionBy As Global.System.Web.UI.WebControls.Label
+
+    '''<summary>
+    '''VTXTSectorCode control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents VTXTSectorCode As Global.System.Web.UI.WebControls.Label
+
+    '''<summary>
+    '''VTXTSubReg control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents VTXTSubReg As Global.System.Web.UI.WebControls.Label
+
+    '''<summary>
+    '''VTXTPincode control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents VTXTPincode As Global.System.Web.UI.WebControls.Label
+
+    '''<summary>
+    '''VTXTDistrict control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents VTXTDistrict As Global.System.Web.UI.WebControls.Label
+
+    '''<summary>
+    '''VTXTTaluka control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents VTXTTaluka As Global.System.Web.UI.WebControls.Label
+
+    '''<summary>
+    '''VTTDDODeedDt_TEXT control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents VTTDDODeedDt_TEXT As Global.System.Web.UI.WebControls.Label
+
+    '''<summary>
+    '''VTTDDOMDt_TEXT control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents VTTDDOMDt_TEXT As Global.System.Web.UI.WebControls.Label
+
+    '''<summary>
+    '''VTTDEcumFrmDt_TEXT control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents VTTDEcumFrmDt_TEXT As Global.System.Web.UI.WebControls.Label
+
+    '''<summary>
+    '''VTTDEcumToDt_TEXT control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents VTTDEcumToDt_TEXT As Global.System.Web.UI.WebControls.Label
+
+    '''<summary>
+    '''VTTDFurEcumFrmDt_TEXT control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents VTTDFurEcumFrmDt_TEXT As Global.System.Web.UI.WebControls.Label
+
+    '''<summary>
+    '''VTTDFurEcumToDt_TEXT control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents VTTDFurEcumToDt_TEXT As Global.System.Web.UI.WebControls.Label
+
+    '''<summary>
+    '''VTTDDOCDt_TEXT control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents VTTDDOCDt_TEXT As Global.System.Web.UI.WebControls.Label
+
+    '''<summary>
+    '''LTTDDODeedDt_TEXT control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents LTTDDODeedDt_TEXT As Global.System.Web.UI.WebControls.Label
+
+    '''<summary>
+    '''LTTDDOMDt_TEXT control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents LTTDDOMDt_TEXT As Global.System.Web.UI.WebControls.Label
+
+    '''<summary>
+    '''LTTDEcumFrmDt_TEXT control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents LTTDEcumFrmDt_TEXT As Global.System.Web.UI.WebControls.Label
+
+    '''<summary>
+    '''LTTDEcumToDt_TEXT control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents LTTDEcumToDt_TEXT As Global.System.Web.UI.WebControls.Label
+
+    '''<summary>
+    '''LTTDFurEcumFrmDt_TEXT control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents LTTDFurEcumFrmDt_TEXT As Global.System.Web.UI.WebControls.Label
+
+    '''<summary>
+    '''LTTDFurEcumToDt_TEXT control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents LTTDFurEcumToDt_TEXT As Global.System.Web.UI.WebControls.Label
+
+    '''<summary>
+    '''LTTDDOCDt_TEXT control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents LTTDDOCDt_TEXT As Global.System.Web.UI.WebControls.Label
+
+    '''<summary>
+    '''LTXTPGCaption control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents LTXTPGCaption As Global.System.Web.UI.WebControls.Label
+
+    '''<summary>
+    '''LCBOMortBy control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents LCBOMortBy As Global.System.Web.UI.WebControls.Label
+
+    '''<summary>
+    '''VCBOMortBy control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents VCBOMortBy As Global.System.Web.UI.WebControls.Label
+
+    '''<summary>
+    '''LTXTDocType control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents LTXTDocType As Global.System.Web.UI.WebControls.Label
+
+    '''<summary>
+    '''LTXTSF_Information control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents LTXTSF_Information As Global.System.Web.UI.WebControls.Label
+
+    '''<summary>
+    '''LTTSFSFDDT_TEXT control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents LTTSFSFDDT_TEXT As Global.System.Web.UI.WebControls.Label
+
+    '''<summary>
+    '''VTTSFSFDDT_TEXT control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents VTTSFSFDDT_TEXT As Global.System.Web.UI.WebControls.Label
+
+    '''<summary>
+    '''TTSFSFDDT control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents TTSFSFDDT As Global.TTDateWeb.TTControl.TTDateWeb
+
+    '''<summary>
+    '''lttsfplintamt control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents lttsfplintamt As Global.System.Web.UI.WebControls.Label
+
+    '''<summary>
+    '''Vttsfplintamt control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents Vttsfplintamt As Global.System.Web.UI.WebControls.Label
+
+    '''<summary>
+    '''ttsfplintamt control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents ttsfplintamt As Global.TTtext.FRW.TTtext
+
+    '''<summary>
+    '''LCBOFSARFAESIINITD control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents LCBOFSARFAESIINITD As Global.System.Web.UI.WebControls.Label
+
+    '''<summary>
+    '''VCBOFSARFAESIINITD control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents VCBOFSARFAESIINITD As Global.System.Web.UI.WebControls.Label
+
+    '''<summary>
+    '''CBOFSARFAESIINITD control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents CBOFSARFAESIINITD As Global.System.Web.UI.WebControls.DropDownList
+
+    '''<summary>
+    '''LTTDAOFPOSSIONDT_TEXT control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents LTTDAOFPOSSIONDT_TEXT As Global.System.Web.UI.WebControls.Label
+
+    '''<summary>
+    '''VTTDAOFPOSSIONDT_TEXT control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents VTTDAOFPOSSIONDT_TEXT As Global.System.Web.UI.WebControls.Label
+
+    '''<summary>
+    '''TTDAOFPOSSIONDT control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents TTDAOFPOSSIONDT As Global.TTDateWeb.TTControl.TTDateWeb
+
+    '''<summary>
+    '''LTTDAOFNOTICEISSEDT_TEXT control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents LTTDAOFNOTICEISSEDT_TEXT As Global.System.Web.UI.WebControls.Label
+
+    '''<summary>
+    '''VTTDAOFNOTICEISSEDT_TEXT control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents VTTDAOFNOTICEISSEDT_TEXT As Global.System.Web.UI.WebControls.Label
+
+    '''<summary>
+    '''TTDAOFNOTICEISSEDT control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents TTDAOFNOTICEISSEDT As Global.TTDateWeb.TTControl.TTDateWeb
+
+    '''<summary>
+    '''LTTDAOFSALEDT_TEXT control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents LTTDAOFSALEDT_TEXT As Global.System.Web.UI.WebControls.Label
+
+    '''<summary>
+    '''VTTDAOFSALEDT_TEXT control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents VTTDAOFSALEDT_TEXT As Global.System.Web.UI.WebControls.Label
+
+    '''<summary>
+    '''TTDAOFSALEDT control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents TTDAOFSALEDT As Global.TTDateWeb.TTControl.TTDateWeb
+
+    '''<summary>
+    '''lttsfVALOFPROPERTY control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents lttsfVALOFPROPERTY As Global.System.Web.UI.WebControls.Label
+
+    '''<summary>
+    '''VttsfVALOFPROPERTY control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents VttsfVALOFPROPERTY As Global.System.Web.UI.WebControls.Label
+
+    '''<summary>
+    '''ttsfVALOFPROPERTY control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents ttsfVALOFPROPERTY As Global.TTtext.FRW.TTtext
+
+    '''<summary>
+    '''LCBOFMULFINANCE control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents LCBOFMULFINANCE As Global.System.Web.UI.WebControls.Label
+
+    '''<summary>
+    '''VCBOFMULFINANCE control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents VCBOFMULFINANCE As Global.System.Web.UI.WebControls.Label
+
+    '''<summary>
+    '''CBOFMULFINANCE control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents CBOFMULFINANCE As Global.System.Web.UI.WebControls.DropDownList
+
+    '''<summary>
+    '''LCBOFRAUD control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents LCBOFRAUD As Global.System.Web.UI.WebControls.Label
+
+    '''<summary>
+    '''VCBOFRAUD control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents VCBOFRAUD As Global.System.Web.UI.WebControls.Label
+
+    '''<summary>
+    '''CBOFRAUD control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents CBOFRAUD As Global.System.Web.UI.WebControls.DropDownList
+
+    '''<summary>
+    '''VTXTDocType control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents VTXTDocType As Global.System.Web.UI.WebControls.Label
+
+    '''<summary>
+    '''LTTNDocNum control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents LTTNDocNum As Global.System.Web.UI.WebControls.Label
+
+    '''<summary>
+    '''VTTNDocNum control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents VTTNDocNum As Global.System.Web.UI.WebControls.Label
+
+    '''<summary>
+    '''LTXTGN_CustomerInformation control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents LTXTGN_CustomerInformation As Global.System.Web.UI.WebControls.Label
+End Class
