@@ -1,0 +1,1 @@
+-- The database of the web application (loaded by start-web and run-tests before the other db/*.sql files).

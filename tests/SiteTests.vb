@@ -1,0 +1,8 @@
+Public Class SiteTests
+    <Fact>
+    Public Sub ErrorPageAnswersThroughTheFastCgiHost()
+        Dim page As WebPage = New Browser().Get("/Includes/TTErrPage.aspx")
+        Assert.Contains("An error occurred", page.Html)
+        Assert.True(page.Fields.ContainsKey("__VIEWSTATE"))
+    End Sub
+End Class
