@@ -13,12 +13,10 @@ Partial Public Class UL_LoanOnCashCertificate_View
     Inherits System.Web.UI.Page
 
     'Declaring variables
-    Dim objTdll As WELNONOFRW.FRW.TTDeveloper.StrManip
     Dim strlang As String
     Dim StrRtnErrMsg As String
     Dim StrXmlCaption, StrDetXmlSchema As String
     Dim dsFlds As DataSet
-    Dim objXmlMsg As WELNONOFRW.FRW.TTXMLMessage.clsXMLMessage
     Dim ColnEntVar() As Collection
     Dim StrScrType As String
 

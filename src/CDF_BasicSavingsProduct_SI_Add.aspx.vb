@@ -41,7 +41,7 @@ Partial Public Class UL_EMICalculator_MW_Add
         End Try
     End Sub
 
-    Private Sub ProcAsgnCaptn(ByRef xmlDoc As Xml.XmlDocument, ByVal DView As DataView)
+    Private Sub ProcAsgnCaptn(ByRef xmlDoc As System.Xml.XmlDocument, ByVal DView As DataView)
 
         Try
 
@@ -76,7 +76,7 @@ Partial Public Class UL_EMICalculator_MW_Add
         End Try
     End Sub
 
-    Private Sub ProcAsgnValToCaptn(ByRef xmlDoc As Xml.XmlDocument)
+    Private Sub ProcAsgnValToCaptn(ByRef xmlDoc As System.Xml.XmlDocument)
         Try
             Dim StrPgPrefix As String
             ' The first segment of the hidden value, the menu id, is used as the resource key
@@ -311,9 +311,9 @@ Partial Public Class UL_EMICalculator_MW_Add
     ''' MSGBOXSET must contain BTNTYPE, DEFFOCUS and DEFEVENT. The values are returned through the
     ''' ByRef parameters.
     ''' </summary>
-    Private Function FnMsgBoxSettings(ByVal XDoc As Xml.XmlDocument, ByRef StrBtnType As String, ByRef StrDefFocus As String, ByRef StrDefEvent As String)
+    Private Function FnMsgBoxSettings(ByVal XDoc As System.Xml.XmlDocument, ByRef StrBtnType As String, ByRef StrDefFocus As String, ByRef StrDefEvent As String)
         Try
-            Dim XEle As Xml.XmlElement
+            Dim XEle As System.Xml.XmlElement
             XEle = XDoc.SelectSingleNode("ERRMSG").Item("MSGBOXSET")
             StrBtnType = XEle.Item("BTNTYPE").InnerText
             StrDefFocus = XEle.Item("DEFFOCUS").InnerText

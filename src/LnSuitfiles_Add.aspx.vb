@@ -355,7 +355,7 @@ Partial Public Class UL_LnSuitfiles_Add
             Dim XDoc As New XmlDocument
             XDoc.XmlResolver = Nothing
             XDoc.LoadXml(Str)
-            Dim Element As Xml.XmlNodeList
+            Dim Element As System.Xml.XmlNodeList
             Element = XDoc.GetElementsByTagName(TagName)
             If Element.Count > 0 Then
                 FnGetTagValue = Element.Item(0).InnerXml

@@ -116,7 +116,7 @@ Partial Public Class UL_LON_SecValue
 
                 ProcAsgnEntValues()
                 StrXmlCaption = FnXMLforCaption()
-                Dim objXmlCpt As New Xml.XmlDocument
+                Dim objXmlCpt As New System.Xml.XmlDocument
                 ' Caption values are filled in through the XML document, and the result is kept in
                 ' ViewState because postbacks do not rebuild it.
                 objXmlCpt.LoadXml(StrXmlCaption)

@@ -154,7 +154,7 @@ Partial Public Class UL_PDCScreen_NEW_EMP
                 ProcAsgnEntValues()
 
                 StrXmlCaption = FnXMLforCaption()
-                Dim xmlDocGrid As New Xml.XmlDocument
+                Dim xmlDocGrid As New System.Xml.XmlDocument
                 xmlDocGrid.LoadXml(StrXmlCaption)
 
                 ' ----- Assigns Default values to Caption values -----'

@@ -209,7 +209,7 @@ Partial Class UL_AcctPayOutsDetl_Add
                         ' In view mode a child page does not redirect. It falls through to the
                         ' child-page branch below after its tag and state have already been
                         ' stored.
-                        If Not Me.IsChildPage() Then
+                        If Not Me.IsChildPage Then
                             Response.Redirect(StrAddPageName & "?ACR=" & strACR &
                                                     "&MID=" & strMID &
                                                     "&SCR=" & strSCR &
@@ -220,7 +220,7 @@ Partial Class UL_AcctPayOutsDetl_Add
                             Exit Function
                         End If
                     End If
-                    If Me.IsChildPage() Then
+                    If Me.IsChildPage Then
                         ' On a child page reached outside view mode, the tag is left unchanged.
                         ' Only ProcBtnUp runs, and BtnTriggered is set to "BtnUp" for later
                         ' requests in this session.

@@ -27,7 +27,6 @@ Imports TTGrid = WELNONOFRW.FRW.TTControls.TTGrid
 Imports TTLbl = WELNONOFRW.FRW.TTControls.TTLabel
 Imports TTMenu = WELNONOFRW.FRW.TTControls.TTMenu
 Imports TTOptBtn = WELNONOFRW.FRW.TTControls.TTOptionButton
-Imports TTtext = WELNONOFRW.FRW.TTControls.TTTextBox
 Imports TTimg = WELNONOFRW.FRW.TTControls.TTImage
 Imports FRWWEB = WELNONOFRW.FRW
 Imports WELNONOFRW.FRW.TTControls

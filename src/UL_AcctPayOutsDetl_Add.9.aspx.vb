@@ -13,7 +13,6 @@ Imports System.Web.UI.WebControls.WebControl
 
 Imports Microsoft.VisualBasic
 Imports System.Data.OleDb
-Imports System.Data.SqlDbType
 Imports TTUtils.CV
 Imports TTUtils
 Imports VB = Microsoft.VisualBasic

@@ -163,7 +163,7 @@ Partial Public Class UL_AcctPayOutsDetl_View
             Throw
         End Try
     End Function
-    Private Function FnMsgBoxSettings(ByVal XDoc As Xml.XmlDocument, ByRef StrBtnType As String, ByRef StrDefFocus As String, ByRef StrDefEvent As String)
+    Private Function FnMsgBoxSettings(ByVal XDoc As System.Xml.XmlDocument, ByRef StrBtnType As String, ByRef StrDefFocus As String, ByRef StrDefEvent As String)
         Try
             Dim RootEle As System.Xml.XmlNode = XDoc.SelectSingleNode("ERRMSG")
             Dim MsgBoxSetEle As System.Xml.XmlElement = RootEle.Item("MSGBOXSET")
@@ -177,10 +177,10 @@ Partial Public Class UL_AcctPayOutsDetl_View
     End Function
     Private Function FnShowMsgPage(ByVal Action As String, Optional ByVal AfterTbAction As Boolean = False)
         Try
-            Dim XDoc As Xml.XmlDocument
-            Dim RootEle As Xml.XmlNode
+            Dim XDoc As System.Xml.XmlDocument
+            Dim RootEle As System.Xml.XmlNode
             Dim StrRetScript As String
-            XDoc = New Xml.XmlDocument
+            XDoc = New System.Xml.XmlDocument
             XDoc.XmlResolver = Nothing
             XDoc.LoadXml(StrRtnErrMsg)
             RootEle = XDoc.SelectSingleNode("ERRMSG")

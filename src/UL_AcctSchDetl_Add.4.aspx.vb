@@ -19,7 +19,7 @@ Imports System.Web.UI.WebControls
 Imports WELNONO.OM_LOANS
 Partial Public Class UL_AcctSchDetl_Add
     Inherits System.Web.UI.Page
-    Private Sub TTNRevIntVarRate_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TTNRevIntVarRate_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TTNRevIntVarRate.TextChanged
         Try
             TTNRevIntVarRate.Attributes.Add("OnTextChanged", "fnOnProcessStart();")
             Dim tempEventRtn As Object = FnUIEventRtnFuncs("TTNRevIntVarRate", "TextChanged")

@@ -165,7 +165,7 @@ Partial Public Class UL_AcctSchDetl_Add
                     ' A child page never reaches ProcCancelAction; it goes up through ProcBtnUp
                     ' instead. From view mode the tag has already been set to Z and stored before
                     ' this point. The early exit skips the storage calls at the end.
-                    If IsChildPage() Then
+                    If IsChildPage Then
                         ProcBtnUp()
                         ' Set after ProcBtnUp returns, so the marker is only left in the session
                         ' if ProcBtnUp does not throw.

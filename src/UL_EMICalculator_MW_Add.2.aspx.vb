@@ -246,7 +246,7 @@ Partial Public Class UL_EMICalculator_MW_Add
         End Try
     End Sub
 
-    Private Sub btnHidden_ServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnHidden_ServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHidden.ServerClick
         Try
             btnHidden.Attributes.Add("OnServerClick", "fnOnProcessStart();")
             Dim StrOMSplValue As Object
@@ -300,7 +300,7 @@ Partial Public Class UL_EMICalculator_MW_Add
         End Try
     End Sub
 
-    Private Sub BtnParent_ServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub BtnParent_ServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnParent.ServerClick
         Try
             ' The action runs first. The flag is only read on the next first-load request of
             ' the page.
@@ -315,7 +315,7 @@ Partial Public Class UL_EMICalculator_MW_Add
         End Try
     End Sub
 
-    Private Sub btnGetIt_ServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnGetIt_ServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGetIt.ServerClick
         Try
             FnGetIt()
             Session("BtnTriggered") = "btnGetIt"

@@ -393,6 +393,7 @@ Partial Public Class UL_EMICalculator_MW_Add
             ' The stamp is the date in Global_asax.DateFormat, then two spaces, then the time of
             ' day, for example "<date>  14:05:09.1234567".
             Call FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            strXmlReturn = objOMan.FnSetToDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
             Call objXmlMsg.FuncGetXMLString(strXmlReturn(1), ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema)
             FnExecuteValues = strXmlReturn(0)
             Call FnExecuteTask()
@@ -405,6 +406,7 @@ Partial Public Class UL_EMICalculator_MW_Add
         Try
             Call FnAssignToDataset()
             Call FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            strXmlReturn = objOMan.FnCallFrmUIEvent(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), CtlName, EventName, blnAllowOverride)
             Call objXmlMsg.FuncGetXMLString(strXmlReturn(1), ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema)
             FnUIEventRtnFuncs = strXmlReturn(0)
             Call FnExecuteTask()

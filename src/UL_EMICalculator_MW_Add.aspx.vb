@@ -86,6 +86,8 @@ Partial Public Class UL_EMICalculator_MW_Add
     Protected WithEvents HDNDurYr As System.Web.UI.HtmlControls.HtmlInputHidden
     Protected WithEvents btnHidden As System.Web.UI.HtmlControls.HtmlInputButton
     Protected WithEvents BTNClose As System.Web.UI.HtmlControls.HtmlInputButton
+    Protected WithEvents BtnParent As System.Web.UI.HtmlControls.HtmlInputButton
+    Protected WithEvents btnGetIt As System.Web.UI.HtmlControls.HtmlInputButton
     Protected WithEvents Xml2 As System.Web.UI.WebControls.Xml
     Protected WithEvents tdBusDt As System.Web.UI.HtmlControls.HtmlTableCell
 

@@ -31,7 +31,7 @@ Partial Public Class UL_JewelLoan_Add : Inherits System.Web.UI.Page
 
 #Region "Variables"
 
-	Dim objTariff As OM_AcctCreation
+	Dim objTariff As OM_Loans.OM_AcctCreation
 	Dim objUIFunctions As New clsUIFunctions
 	''' <summary>
 	''' Field initializers run in declaration order, so objUIFunctions above must exist before this

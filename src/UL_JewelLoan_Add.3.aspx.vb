@@ -125,7 +125,7 @@ Partial Public Class UL_JewelLoan_Add
                 Dim SD As String = Format(TTDSanctionDt.Text, Global_asax.DateFormat)
                 Dim OD As String = Format(TTDOpeningDt.Text, Global_asax.DateFormat)
                 FnFillcombo(CBOCyID, "CurrID")
-                FnFillcombo(CBOSplRateID, "SplRate")
+                FnFillcombo(CBOSplRateID, "SplRt")
                 FnFillChkList(CKLChargeId, "AChrg", HDNAcctCharge)
                 FnFillcombo(CBOIntVariance, "IntVar")
                 ' These controls post back as soon as their value changes.

@@ -325,7 +325,7 @@ Partial Public Class UL_JewelLoan_Add
                 Case "CBOCyID"
                     FnFillcombo(CBOCyID, "CurrID")
                 Case "CBOSplRateID"
-                    FnFillcombo(CBOSplRateID, "SplRate")
+                    FnFillcombo(CBOSplRateID, "SplRt")
                     Case "CKLChargeId"
                         FnFillChkList(CKLChargeId, "AChrg", HDNAcctCharge)
                     Case "CBOIntVariance"

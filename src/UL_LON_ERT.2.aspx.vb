@@ -13,7 +13,6 @@ Imports System.IO.File
 Imports System.Web.HttpServerUtility
 
 Imports System.Web.UI.Page
-Imports System.String
 Imports Microsoft.VisualBasic.CompilerServices
 Imports WELNONOFRW
 Imports WELNONOFRW.FRW

@@ -183,8 +183,8 @@ Partial Public Class UL_LON_ERT
             Dim blnIsElementPresent As Boolean = False
             If Not ResValue = Nothing Then
                 Dim strLink As String = "DETAIL/Table[PageCtlName='" & StrName & "']/PageCtlName"
-                Dim objNodeList As Xml.XmlNodeList
-                Dim objNode As Xml.XmlNode
+                Dim objNodeList As System.Xml.XmlNodeList
+                Dim objNode As System.Xml.XmlNode
                 objNode = xmlDoc.SelectSingleNode(strLink)
                 If Not IsNothing(objNode) Then
                     objNodeList = objNode.ParentNode.SelectNodes("PageCtlCaption")

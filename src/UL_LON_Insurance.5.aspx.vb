@@ -218,7 +218,7 @@ Partial Public Class UL_LON_Insurance
         Try
             Dim XmlNodesCnt As Integer
             Dim ErrMsgNode As XmlNode
-            Dim XDoc As New Xml.XmlDocument
+            Dim XDoc As New System.Xml.XmlDocument
             XDoc.LoadXml(StrXML)
             ErrMsgNode = XDoc.SelectSingleNode("ERRMSG")
             ' chking for msgtype - muliple nodes
@@ -242,10 +242,10 @@ Partial Public Class UL_LON_Insurance
     ''' <param name="StrDefFocus">returns deffocus</param>
     ''' <param name="StrDefEvent">returns defevennt</param>
     ''' <remarks></remarks>
-    Private Function FnMsgBoxSettings(ByVal XDoc As Xml.XmlDocument, ByRef StrBtnType As String, _
+    Private Function FnMsgBoxSettings(ByVal XDoc As System.Xml.XmlDocument, ByRef StrBtnType As String, _
                                       ByRef StrDefFocus As String, ByRef StrDefEvent As String)
         Try
-            Dim XEle As Xml.XmlElement
+            Dim XEle As System.Xml.XmlElement
 
             XEle = XDoc.SelectSingleNode("ERRMSG").Item("MSGBOXSET")
             StrBtnType = XEle.Item("BTNTYPE").InnerText
@@ -268,7 +268,7 @@ Partial Public Class UL_LON_Insurance
             Dim StrBtnType, StrDefFocus, StrDefEvent As String
             Dim ClientScript As String
             Dim ErrMsgNode As XmlNode
-            Dim XDoc As New Xml.XmlDocument
+            Dim XDoc As New System.Xml.XmlDocument
             Dim strScrTyp As String
             XDoc.LoadXml(StrRtnErrMsg)
 
@@ -345,8 +345,8 @@ Partial Public Class UL_LON_Insurance
 #Region "Set Tag Value"
     Private Function FnSetTagValue(ByVal XMLStr As String, ByVal TagName As String, ByVal value As String) As String
         Try
-            Dim XmlDOc As New Xml.XmlDocument
-            Dim xElement As Xml.XmlElement
+            Dim XmlDOc As New System.Xml.XmlDocument
+            Dim xElement As System.Xml.XmlElement
             XmlDOc.LoadXml(XMLStr)
             xElement = XmlDOc.GetElementsByTagName(TagName).Item(0)
             xElement.InnerXml = FnGetTagValue(XMLStr, "MSGVALUE") & value
@@ -360,8 +360,8 @@ Partial Public Class UL_LON_Insurance
 #Region "Get Tag Value"
     Private Function FnGetTagValue(ByVal Str As String, ByVal TagName As String) As String
         Try
-            Dim XmlDoc As New Xml.XmlDocument
-            Dim xNodeLst As Xml.XmlNodeList
+            Dim XmlDoc As New System.Xml.XmlDocument
+            Dim xNodeLst As System.Xml.XmlNodeList
             XmlDoc.LoadXml(Str)
             xNodeLst = XmlDoc.GetElementsByTagName(TagName)
             If xNodeLst.Count > 0 Then

@@ -59,8 +59,8 @@ Partial Class UL_LON_Insurance
     ''' Open and Add both go to the same page here. They are separate fields, so pointing one at
     ''' another page leaves the other unchanged.
     ''' </summary>
-    Dim StrOpenPageName As String = "UL_LON_ERT.aspx"
-    Dim StrAddPageName As String = "UL_LON_ERT.aspx"
+    Dim StrOpenPageName As String = "UL_LON_Insurance.aspx"
+    Dim StrAddPageName As String = "UL_LON_Insurance.aspx"
 
 
     ''' <summary>

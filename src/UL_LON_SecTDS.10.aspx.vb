@@ -10,9 +10,12 @@ Imports System.Web.Script.Serialization
 Imports ClosedXML.Excel
 Imports System.Web.UI
 Imports System.Web.UI.WebControls
+Imports WELNONO.Global_asax
 
 Partial Class UL_LON_SecTDS
     Inherits System.Web.UI.Page
+
+    Dim arrParam() As String
 
     ''' <summary>
     ''' The steps run in a fixed order. The controls are copied into dsFlds before it is serialized,
@@ -30,7 +33,7 @@ Partial Class UL_LON_SecTDS
             arrParam = objOMan.FnSetToDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, strErrMsg))
             ' The reply in arrParam(1) is read back through objXmlMsg into dsFlds with
             ' strDetXmlSchema, while arrParam(0) is kept as the return value.
-            objXmlMsg.FuncGetXMLString(arrParam(1), ColnEntVar, dsFlds, strErrMsg, strDetXmlSchema)
+            objXmlMsg.FuncGetXMLString(arrParam(1), ColnEntVar, dsFlds, StrRtnErrMsg, strDetXmlSchema)
             FnSaveValues = arrParam(0)
             'Task Flds
             FnExecuteTask(False)
@@ -48,7 +51,7 @@ Partial Class UL_LON_SecTDS
             ' The request is built the same way as in the save path, but it is sent to
             ' FnFetchFrmDB.
             arrParam = objOMan.FnFetchFrmDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, strErrMsg))
-            objXmlMsg.FuncGetXMLString(arrParam(1), ColnEntVar, dsFlds, strErrMsg, strDetXmlSchema)
+            objXmlMsg.FuncGetXMLString(arrParam(1), ColnEntVar, dsFlds, StrRtnErrMsg, strDetXmlSchema)
             FnRetValues = arrParam(0)
             'Task Flds
             FnExecuteTask(False)
@@ -66,7 +69,7 @@ Partial Class UL_LON_SecTDS
             FnAssignToDataset()
             FnChangeColValues("evDateTime", Format(Now.Date, DateFormat) & "  " & Now.TimeOfDay.ToString, False)
             arrParam = objOMan.FnFetchFrmDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, strErrMsg))
-            objXmlMsg.FuncGetXMLString(arrParam(1), ColnEntVar, dsFlds, strErrMsg, strDetXmlSchema)
+            objXmlMsg.FuncGetXMLString(arrParam(1), ColnEntVar, dsFlds, StrRtnErrMsg, strDetXmlSchema)
             FnGetUnauthorised = arrParam(0)
             'Task Flds
             FnExecuteTask(False)
@@ -83,7 +86,7 @@ Partial Class UL_LON_SecTDS
             FnAssignToDataset()
             FnChangeColValues("evDateTime", Format(Now.Date, DateFormat) & "  " & Now.TimeOfDay.ToString, False)
             arrParam = objOMan.FnFetchFrmDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, strErrMsg))
-            objXmlMsg.FuncGetXMLString(arrParam(1), ColnEntVar, dsFlds, strErrMsg, strDetXmlSchema)
+            objXmlMsg.FuncGetXMLString(arrParam(1), ColnEntVar, dsFlds, StrRtnErrMsg, strDetXmlSchema)
             FnGetHistoryValues = arrParam(0)
             'Task Flds
             FnExecuteTask(False)
@@ -101,7 +104,7 @@ Partial Class UL_LON_SecTDS
             FnAssignToDataset()
             FnChangeColValues("evDateTime", Format(Now.Date, DateFormat) & "  " & Now.TimeOfDay.ToString, False)
             arrParam = objOMan.FnFetchFrmDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, strErrMsg))
-            objXmlMsg.FuncGetXMLString(arrParam(1), ColnEntVar, dsFlds, strErrMsg, strDetXmlSchema)
+            objXmlMsg.FuncGetXMLString(arrParam(1), ColnEntVar, dsFlds, StrRtnErrMsg, strDetXmlSchema)
             FnGetDraftValues = arrParam(0)
             'Task Flds
             FnExecuteTask(False)
@@ -118,7 +121,7 @@ Partial Class UL_LON_SecTDS
             ' The whole form goes to FnDeleteFrmDB, not only the key. BrID, PrdID and AcctID sit
             ' in the same row as every other field.
             arrParam = objOMan.FnDeleteFrmDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, strErrMsg))
-            objXmlMsg.FuncGetXMLString(arrParam(1), ColnEntVar, dsFlds, strErrMsg, strDetXmlSchema)
+            objXmlMsg.FuncGetXMLString(arrParam(1), ColnEntVar, dsFlds, StrRtnErrMsg, strDetXmlSchema)
             FnDeleteValues = arrParam(0)
             'Task Flds
             FnExecuteTask(False)
@@ -239,6 +242,11 @@ Partial Class UL_LON_SecTDS
                 .Add("ttsfVALOFPROPERTY", Type.GetType("System.String"))
                 .Add("CBOFMULFINANCE", Type.GetType("System.String"))
                 .Add("CBOFRAUD", Type.GetType("System.String"))
+                .Add("Landline", Type.GetType("System.String"))
+                .Add("Mobile", Type.GetType("System.String"))
+                .Add("Email", Type.GetType("System.String"))
+                .Add("FAX", Type.GetType("System.String"))
+                .Add("PAN", Type.GetType("System.String"))
             End With
             dColsNtry = Nothing
 

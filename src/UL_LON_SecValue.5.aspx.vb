@@ -1,5 +1,4 @@
 Imports System.Data.SqlClient
-Imports System.String
 Imports System.Collections.Generic
 Imports Microsoft.VisualBasic
 Imports System.Xml

@@ -17,7 +17,6 @@ Imports System.Web.UI.WebControls.TableRow
 Imports System.Web.UI.WebControls.Label
 Imports System.Web.UI.WebControls.DropDownList
 Imports System.Web.UI.WebControls.LinkButton
-Imports System.Web.UI.HtmlControls.HtmlInputText
 Imports System.Web.HttpServerUtility
 Imports System.Data.OleDb
 Imports TTDataAccess
@@ -31,6 +30,8 @@ Imports System.Web.UI.WebControls.ListControl
 #Region "Class-UL_LON_SecValue.aspx"
 Partial Public Class UL_LON_SecValue
     Inherits System.Web.UI.Page
+    Dim wrkdr As DataRow
+    Dim wCols As DataColumnCollection
 
 #Region "Dataset Functions"
     ''' <summary>

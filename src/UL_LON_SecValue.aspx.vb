@@ -65,8 +65,8 @@ Partial Class UL_LON_SecValue
     ''' The open and add targets both name the same page but are separate fields, so changing one
     ''' does not change the other.
     ''' </summary>
-    Dim StrOpenPageName As String = "UL_LON_ERT.aspx"
-    Dim StrAddPageName As String = "UL_LON_ERT.aspx"
+    Dim StrOpenPageName As String = "UL_LON_SecValue.aspx"
+    Dim StrAddPageName As String = "UL_LON_SecValue.aspx"
 #End Region
 
 

@@ -1,4 +1,5 @@
 Imports System.Xml
+Imports Xml = System.Xml
 Imports System.Data.OleDb
 Imports System.Data.DataSet
 Imports System.Collections.Generic

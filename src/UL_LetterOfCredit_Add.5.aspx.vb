@@ -76,7 +76,7 @@ Partial Public Class UL_LetterOfCredit_Add
 #End Region
 
 #Region "Date Format Actions"
-    Function FnChkDBNull(ByVal strValue As Object, ByVal StrType) As Object
+    Function FnChkDBNull(ByVal strValue As Object, ByVal StrType As Object) As Object
         Try
             Select Case UCase(Trim(StrType))
                 Case UCase("String")

@@ -1,6 +1,7 @@
 Imports System.Drawing.Imaging
 Imports System.Drawing
 Imports System
+Imports Xml = System.Xml
 Imports System.Web
 Imports System.Web.UI
 Imports System.Web.UI.WebControls

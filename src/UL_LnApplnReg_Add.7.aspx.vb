@@ -217,7 +217,7 @@ Partial Public Class UL_LnApplnReg_Add
             ' Element 1 of the result is XML that overwrites dsFlds, so the evTaskName read later
             ' comes from this response.
             objXmlMsg.FuncGetXMLString(StrRtnXmlStr(1), Me.ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema)
-            Me.FnExecuteValues = StrRtnXmlStr(0)
+            FnExecuteValues = StrRtnXmlStr(0)
             ' Runs after the dataset is refreshed so it acts on tasks the business layer has just
             ' returned.
             Call FnExecuteTask()
@@ -241,7 +241,7 @@ Partial Public Class UL_LnApplnReg_Add
             StrRtnXmlStr = objOMan.FnSetToDB(objXmlMsg.FuncSetXMLString(Me.ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
 
             objXmlMsg.FuncGetXMLString(StrRtnXmlStr(1), Me.ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema)
-            Me.FnPrintValues = StrRtnXmlStr(0)
+            FnPrintValues = StrRtnXmlStr(0)
             Call FnExecuteTask()
         Catch
             Throw
@@ -263,7 +263,7 @@ Partial Public Class UL_LnApplnReg_Add
             Call FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
             StrRtnXmlStr = objOMan.FnCallFrmUIEvent(objXmlMsg.FuncSetXMLString(Me.ColnEntVar, dsFlds, StrErrMsg), CtlName, EventName, blnAllowOverride)
             objXmlMsg.FuncGetXMLString(StrRtnXmlStr(1), Me.ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema)
-            Me.FnUIEventRtnFuncs = StrRtnXmlStr(0)
+            FnUIEventRtnFuncs = StrRtnXmlStr(0)
             Call FnExecuteTask()
         Catch
             Throw
@@ -284,7 +284,7 @@ Partial Public Class UL_LnApplnReg_Add
             Call FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
             StrRtnXmlStr = objOMan.FnInitPage(objXmlMsg.FuncSetXMLString(Me.ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
             objXmlMsg.FuncGetXMLString(StrRtnXmlStr(1), Me.ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema)
-            Me.FnPageInitFuncs = StrRtnXmlStr(0)
+            FnPageInitFuncs = StrRtnXmlStr(0)
             Call FnExecuteTask()
 
         Catch

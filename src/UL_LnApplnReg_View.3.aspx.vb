@@ -27,13 +27,13 @@ Partial Class UL_LnApplnReg_View
         Try
             HDNNominAddr.Value = FnChangeAttrib(HDNNominAddr.Value)
             If ToolTxt.Value = "V" Or ToolTxt.Value = "U" Or ToolTxt.Value = "H" Then
-                HDNNominAddr.Value = "Y"
+                HDNAddRO.Value = "Y"
             End If
             Dim strbuf As String = "<script language='javascript'>var objAdd=new Object(); var argobject=new Object();" & _
-            "argobject.strtag=document.getElementById('').value; " & _
-            "argobject.str=document.getElementById('').value; " & _
+            "argobject.strtag=document.getElementById('HDNAddRO').value; " & _
+            "argobject.str=document.getElementById('HDNNominAddr').value; " & _
             "objAdd=window.showModalDialog('/Includes/UL_Address.aspx',argobject, 'dialogHeight: 270px; dialogWidth: 600px;edge: Sunken;directories=no;center: Yes;help: no;scrollbars=no; resizable: No; status: no;toolbar=no;menubar=no;location=no; modal=yes;titlebar=no;');" & _
-            "document.getElementById('').value=objAdd.str;" & _
+            "document.getElementById('HDNNominAddr').value=objAdd.str;" & _
             "document.getElementById('ADDNomAdd').focus();</script>"
             RegisterStartupScript("Address", strbuf)
             Exit Sub

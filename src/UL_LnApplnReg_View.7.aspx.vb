@@ -14,6 +14,8 @@ Imports OM_LOANS
 
 Partial Public Class UL_LnApplnReg_View
     Inherits System.Web.UI.Page
+    Private dr As DataRow
+    Private dcColl As DataColumnCollection
 
 #Region "Dataset"
     ''' <summary>

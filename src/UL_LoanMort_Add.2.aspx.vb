@@ -61,10 +61,9 @@ Partial Public Class UL_LoanMort_Add
     Dim blnHasChildPage As Boolean = False
 
     ''' <summary>
-    ''' Holds the name of the view page for this record type. The string has to match that page's
-    ''' actual file name.
+    ''' Holds the name of the page that views a record: this page, which shows it read-only.
     ''' </summary>
-    Dim StrOpenPageName As String = "UL_LoanMort_View.aspx"
+    Dim StrOpenPageName As String = "UL_LoanMort_Add.aspx"
     ''' <summary>
     ''' Holds the name of this page itself. Renaming UL_LoanMort_Add.aspx means this string has to
     ''' change with it.

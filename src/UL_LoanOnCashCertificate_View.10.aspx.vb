@@ -11,7 +11,6 @@ Imports WELNONOFRW.FRW.TTXMLMessage
 Partial Public Class UL_LoanOnCashCertificate_View
     Inherits System.Web.UI.Page
 
-    Dim objXmlMsg As clsXMLMessage
 
 
     ''' <summary>

@@ -15,7 +15,6 @@ Partial Public Class UL_LoanOnCashCertificate_View
 
 #Region " Web Form Designer Generated Code "
 
-    Dim objTdll As WELNONOFRW.FRW.TTDeveloper.StrManip
 
     ''' <summary>
     ''' Sets focus to the ctrl passed as parameter.

@@ -17,7 +17,6 @@ Imports WELNONOFRW.FRW.TTDeveloper
 Partial Class UL_LoanOnCashCertificate_View
     Inherits System.Web.UI.Page
 
-    Dim objTdll As WELNONOFRW.FRW.TTDeveloper.StrManip
 
 #Region "toolbar"
     Private Function FnGHUToolBarAction(ByVal Action As String, Optional ByVal blnFrmShowMsg As Boolean = False)

@@ -15,8 +15,6 @@ Imports System.Xml
 Partial Public Class UL_LoanOnCashCertificate_View
     Inherits System.Web.UI.Page
 
-    Dim objTdll As StrManip
-    Dim objXmlMsg As WELNONOFRW.FRW.TTXMLMessage.clsXMLMessage
     Private Function FnInitScrSessions()
         Try
             Dim StrHdnPageQryStrVal As String

@@ -119,7 +119,5 @@ Partial Class UL_LoanOnCashCertificate_View
     ''' of these fields keep a value between postbacks. Each one must be assigned again in the
     ''' request that reads it.
     ''' </summary>
-    Dim objTdll As WELNONOFRW.FRW.TTDeveloper.StrManip
-    Dim objXmlMsg As WELNONOFRW.FRW.TTXMLMessage.clsXMLMessage
 
 End Class

@@ -9,7 +9,6 @@ Imports System.Data
 Imports WELNONOFRW.FRW.TTXMLMessage
 Partial Public Class UL_RiskAssessment
     Inherits System.Web.UI.Page
-    Dim StrErrMsg As String
 
     ''' <summary>
     ''' Deletes the record for the values now on the page and returns the first element of the

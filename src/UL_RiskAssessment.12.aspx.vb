@@ -2,11 +2,6 @@ Partial Public Class UL_RiskAssessment
     Inherits System.Web.UI.Page
 
     ''' <summary>
-    ''' These fields carry error text and the override flag to and from the server calls.
-    ''' </summary>
-    Dim StrErrMsg As String
-
-    ''' <summary>
     ''' Key and non-key controls are always toggled opposite to each other, so the user edits either
     ''' the lookup key or the details, never both. On a child page, every parent control stays
     ''' disabled whatever ShwNonKeyflds is.

@@ -44,7 +44,7 @@ Partial Public Class UL_RiskAssessment : Inherits System.Web.UI.Page
     ''' This starts as an empty ERRMSG element, so the error XML is well-formed before any message
     ''' is added.
     ''' </summary>
-    Dim StrErrMsg = "<ERRMSG></ERRMSG>"
+    Dim StrErrMsg As String = "<ERRMSG></ERRMSG>"
     Dim blnAllowOverride As Boolean = False
     Dim objAudTrl As New WELNONOFRW.FRW.TTAuditTrail.DAL_AuditTrial
     Dim objSecurity As New WELNONO.SAM.ClsSecurity()

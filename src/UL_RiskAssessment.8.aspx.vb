@@ -1,5 +1,6 @@
 Imports System.Math
 Imports System.Xml
+Imports Xml = System.Xml
 Imports System.Web
 Imports System.Web.UI
 Imports System.Web.UI.WebControls

@@ -12,7 +12,6 @@ Imports WELNONO.OM_Loans
 Partial Public Class UL_RiskAssessment
     Inherits System.Web.UI.Page
 
-    Dim StrErrMsg As String
 
 #Region "Page Events"
     Private Function FnInitScrSessions()

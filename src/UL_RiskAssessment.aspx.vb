@@ -141,7 +141,6 @@ Partial Public Class UL_RiskAssessment
 #Region "Variable Declartion"
 #Region "Form Variable Declaration"
     Private strlang As String
-    Private StrErrMsg As String 'Local string variable to catch the function return value
     Private StrRtnErrMsg As String
     Private StrXmlCaption As String
     Private StrDetXmlSchema As String

@@ -331,7 +331,7 @@ Partial Class UL_SecuredLoan_Add
                 Case "CBOIntVariance"
                     FnFillcombo(CBOIntVariance, "IntVar")
                 Case "CBOMortBy"
-                    FnFillcombo(CBOIntVariance, "MortBy")
+                    FnFillcombo(CBOMortBy, "MortBy")
             End Select
         Catch
             Throw

@@ -82,7 +82,7 @@ Public Class Browser
 
     ' The fields a browser would post: inputs (checked boxes only), text areas and lists.
     Private Shared Sub ReadFields(ByVal page As WebPage)
-        For Each m As Match In Regex.Matches(page.Html, "<input\b[^>]*>", RegexOptions.IgnoreCase)
+        For Each m As Match In Regex.Matches(page.Html, "<input\b(?:[^>""']|""[^""]*""|'[^']*')*>", RegexOptions.IgnoreCase)
             Dim name As String = Attr(m.Value, "name")
             If name Is Nothing Then Continue For
             Dim type As String = LCase(If(Attr(m.Value, "type"), "text"))

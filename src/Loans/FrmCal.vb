@@ -338,12 +338,12 @@ Public Class FrmCal
                 ' "log" is base 10, so 100 gives 2. "len" below is base e. An operand of 0 gives
                 ' negative infinity in both.
                 TxtRslt.Text = Math.Log10(Num3)
-                OpNameLab.Text = " اللوغاريتم الطبيعي"
+                OpNameLab.Text = " اللوغاريتم"
                 No2Lab.Text = No1Lab.Text
                 No1Lab.Text = ""
             Case "len"
                 TxtRslt.Text = Math.Log(Num3)
-                OpNameLab.Text = " اللوغاريتم"
+                OpNameLab.Text = " اللوغاريتم الطبيعي"
                 No2Lab.Text = No1Lab.Text
                 No1Lab.Text = ""
             Case "exp"
@@ -428,6 +428,7 @@ Public Class FrmCal
         No2Lab.Text = ""
         OpLab.Text = ""
         EqLab.Text = ""
+        Point = True
     End Sub
 
     ''' <summary>
@@ -439,6 +440,7 @@ Public Class FrmCal
         Num2 = 0
         Op = ""
         Num3 = 0
+        Point = True
     End Sub
 
 
@@ -456,7 +458,7 @@ Public Class FrmCal
             EqLab.Text = ""
         End If
         ' Point is cleared after the first press, so a second point in the same operand adds
-        ' nothing. SecOp and "=" set it back to True for the next operand.
+        ' nothing. SecOp, "=", C and CE set it back to True for the next operand.
         If Point = True Then
             If Val(Num1) = -1 Then
                 TxtRslt.Text = TxtRslt.Text & ButPoint.Text

@@ -1,0 +1,2 @@
+<%@ Control Language="C#" AutoEventWireup="false" Inherits="WELNONO.FileSelector" %>
+<input type="file" />

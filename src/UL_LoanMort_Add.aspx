@@ -1,0 +1,132 @@
+<%@ Page Language="C#" AutoEventWireup="false" Inherits="WELNONO.UL_LoanMort_Add" %>
+<%@ Register TagPrefix="tt" Namespace="TTtext.FRW" Assembly="WELNONO" %>
+<%@ Register TagPrefix="dt" Namespace="TTDateWeb.TTControl" Assembly="WELNONO" %>
+<%@ Register TagPrefix="gr" Namespace="WELNONO" Assembly="WELNONO" %>
+<!DOCTYPE html>
+<html>
+<head>
+    <title>Mortgage Details</title>
+    <script type="text/javascript" src="/Includes/UL_Common.js"></script>
+</head>
+<body onload="OnPageLoad()">
+<form id="Form1" method="post" runat="server">
+<table width="100%">
+    <tr><td id="tdBankName" runat="server"></td><td id="tdPrdDesc" runat="server"></td><td id="tdBusDt" runat="server"></td><td><asp:Label ID="LBLCmpName" runat="server" /></td></tr>
+    <tr><td id="tdMenuPath" runat="server" colspan="3"></td><td><asp:Label ID="LTXTPGCaption" runat="server" /></td></tr>
+</table>
+<div id="TTToolBar"></div>
+<div><input type="button" id="BtnParent" runat="server" value="BtnParent" /> <input type="button" id="BtnClose" runat="server" value="BtnClose" /> <input type="button" id="BtnHome" runat="server" value="BtnHome" /> <input type="button" id="BtnLogout" runat="server" value="BtnLogout" /> <input type="button" id="BtnExit" runat="server" value="BtnExit" /> <input type="button" id="BtnHelp" runat="server" value="BtnHelp" /> <input type="text" id="txtGetIt" runat="server" /> <input type="button" id="btnGetIt" runat="server" value="btnGetIt" /> <input type="button" id="btnChildMnu" runat="server" value="btnChildMnu" /></div>
+<div><asp:Xml ID="Xml1" runat="server" /> <asp:Xml ID="Xml2" runat="server" /></div>
+<div id="divKeyF" runat="server">
+    <table>
+        <tr><td><asp:Label ID="LTXTBrID" runat="server" /></td><td><tt:TTtext ID="TXTBrID" runat="server" /> <asp:TextBox ID="DTXTBrID" runat="server" /> <input type="button" id="TTFTXTBrID" runat="server" value="..." /> <asp:Label ID="VTXTBrID" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LTXTPrdID" runat="server" /></td><td><asp:TextBox ID="TXTPrdID" runat="server" /> <asp:TextBox ID="DTXTPrdID" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LTXTAcctID" runat="server" /></td><td><tt:TTtext ID="TXTAcctID" runat="server" /> <asp:TextBox ID="DTXTAcctID" runat="server" /> <input type="button" id="TTFTXTAcctID" runat="server" value="..." /> <asp:Label ID="VTXTAcctID" runat="server" /></td></tr>
+    </table>
+</div>
+<div id="divDet" runat="server">
+    <table>
+        <tr><td><asp:Label ID="LMULRemarks" runat="server" /></td><td><asp:TextBox ID="MULRemarks" runat="server" TextMode="MultiLine" /></td></tr>
+        <tr><td><asp:Label ID="LTTCAppliedAmt" runat="server" /></td><td><tt:TTtext ID="TTCAppliedAmt" runat="server" /> <asp:Label ID="VTTCAppliedAmt" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LTTCLnAmt" runat="server" /></td><td><tt:TTtext ID="TTCLnAmt" runat="server" /> <asp:Label ID="VTTCLnAmt" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LTTCSanctionAmt" runat="server" /></td><td><tt:TTtext ID="TTCSanctionAmt" runat="server" /> <asp:Label ID="VTTCSanctionAmt" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LTTCTotEligibleAmt" runat="server" /></td><td><tt:TTtext ID="TTCTotEligibleAmt" runat="server" /> <asp:Label ID="VTTCTotEligibleAmt" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LTTDOpeningDt_TEXT" runat="server" /></td><td><dt:TTDateWeb ID="TTDOpeningDt" runat="server" /> <asp:Label ID="VTTDOpeningDt_TEXT" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LTTDRepayStDt_TEXT" runat="server" /></td><td><dt:TTDateWeb ID="TTDRepayStDt" runat="server" /> <asp:Label ID="VTTDRepayStDt_TEXT" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LTTDSanctionDt_TEXT" runat="server" /></td><td><dt:TTDateWeb ID="TTDSanctionDt" runat="server" /> <asp:Label ID="VTTDSanctionDt_TEXT" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LTTDValueDt_TEXT" runat="server" /></td><td><dt:TTDateWeb ID="TTDValueDt" runat="server" /> <asp:Label ID="VTTDValueDt_TEXT" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LTTDDODeedDt_TEXT" runat="server" /></td><td><dt:TTDateWeb ID="TTDDODeedDt" runat="server" /> <asp:Label ID="VTTDDODeedDt_TEXT" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LTTDDOMDt_TEXT" runat="server" /></td><td><dt:TTDateWeb ID="TTDDOMDt" runat="server" /> <asp:Label ID="VTTDDOMDt_TEXT" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LTTDDOMDt1_TEXT" runat="server" /></td><td><dt:TTDateWeb ID="TTDDOMDt1" runat="server" /> <asp:Label ID="VTTDDOMDt1_TEXT" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LTTDDOMDt2_TEXT" runat="server" /></td><td><dt:TTDateWeb ID="TTDDOMDt2" runat="server" /> <asp:Label ID="VTTDDOMDt2_TEXT" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LTTDDOMDt3_TEXT" runat="server" /></td><td><dt:TTDateWeb ID="TTDDOMDt3" runat="server" /> <asp:Label ID="VTTDDOMDt3_TEXT" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LTTDEcumFrmDt_TEXT" runat="server" /></td><td><dt:TTDateWeb ID="TTDEcumFrmDt" runat="server" /> <asp:Label ID="VTTDEcumFrmDt_TEXT" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LTTDEcumToDt_TEXT" runat="server" /></td><td><dt:TTDateWeb ID="TTDEcumToDt" runat="server" /> <asp:Label ID="VTTDEcumToDt_TEXT" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LTTDFurEcumFrmDt_TEXT" runat="server" /></td><td><dt:TTDateWeb ID="TTDFurEcumFrmDt" runat="server" /> <asp:Label ID="VTTDFurEcumFrmDt_TEXT" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LTTDFurEcumToDt_TEXT" runat="server" /></td><td><dt:TTDateWeb ID="TTDFurEcumToDt" runat="server" /> <asp:Label ID="VTTDFurEcumToDt_TEXT" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LTTDDOCDt_TEXT" runat="server" /></td><td><dt:TTDateWeb ID="TTDDOCDt" runat="server" /> <asp:Label ID="VTTDDOCDt_TEXT" runat="server" /></td></tr>
+        <tr><td>TTDEPORIGI</td><td><dt:TTDateWeb ID="TTDEPORIGI" runat="server" /></td></tr>
+        <tr><td>TTDTPERFECT</td><td><dt:TTDateWeb ID="TTDTPERFECT" runat="server" /></td></tr>
+        <tr><td>TTLSTDT</td><td><dt:TTDateWeb ID="TTLSTDT" runat="server" /></td></tr>
+        <tr><td>TTDTDOC</td><td><dt:TTDateWeb ID="TTDTDOC" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LTTNBalanceDays" runat="server" /></td><td><tt:TTtext ID="TTNBalanceDays" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LTTNIntVarRate" runat="server" /></td><td><tt:TTtext ID="TTNIntVarRate" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LTTNMoratoriumMonth" runat="server" /></td><td><tt:TTtext ID="TTNMoratoriumMonth" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LTTNTenureDays" runat="server" /></td><td><tt:TTtext ID="TTNTenureDays" runat="server" /> <asp:Label ID="VTTNTenureDays" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LTTNTenureMonths" runat="server" /></td><td><tt:TTtext ID="TTNTenureMonths" runat="server" /> <asp:Label ID="VTTNTenureMonths" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LTXTAlterAcctID" runat="server" /></td><td><tt:TTtext ID="TXTAlterAcctID" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LTXTAppRegNo" runat="server" /></td><td><tt:TTtext ID="TXTAppRegNo" runat="server" /> <asp:TextBox ID="DTXTAppRegNo" runat="server" /> <input type="button" id="TTFTXTAppRegNo" runat="server" value="..." /></td></tr>
+        <tr><td><asp:Label ID="LTXTCusBrID" runat="server" /></td><td><tt:TTtext ID="TXTCusBrID" runat="server" /> <asp:TextBox ID="DTXTCusBrID" runat="server" /> <input type="button" id="TTFTXTCusBrID" runat="server" value="..." /> <asp:Label ID="VTXTCusBrID" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LTXTCusID" runat="server" /></td><td><tt:TTtext ID="TXTCusID" runat="server" AutoPostBack="true" /> <asp:TextBox ID="DTXTCusID" runat="server" /> <input type="button" id="TTFTXTCusID" runat="server" value="..." /> <asp:Label ID="VTXTCusID" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LTXTEmpDgnCd" runat="server" /></td><td><tt:TTtext ID="TXTEmpDgnCd" runat="server" /> <asp:TextBox ID="DTXTEmpDgnCd" runat="server" /> <input type="button" id="TTFTXTEmpDgnCd" runat="server" value="..." /> <asp:Label ID="VTXTEmpDgnCd" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LTXTLSONO" runat="server" /></td><td><tt:TTtext ID="TXTLSONO" runat="server" /> <asp:Label ID="VTXTLSONO" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LTXTSubReg" runat="server" /></td><td><tt:TTtext ID="TXTSubReg" runat="server" /> <asp:Label ID="VTXTSubReg" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LTXTTaluka" runat="server" /></td><td><tt:TTtext ID="TXTTaluka" runat="server" /> <asp:Label ID="VTXTTaluka" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LTXTPincode" runat="server" /></td><td><tt:TTtext ID="TXTPincode" runat="server" /> <asp:Label ID="VTXTPincode" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LTXTDistrict" runat="server" /></td><td><tt:TTtext ID="TXTDistrict" runat="server" /> <asp:Label ID="VTXTDistrict" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LTXTDocType" runat="server" /></td><td><tt:TTtext ID="TXTDocType" runat="server" /> <asp:Label ID="VTXTDocType" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LTTNDocNum" runat="server" /></td><td><tt:TTtext ID="TTNDocNum" runat="server" /> <asp:Label ID="VTTNDocNum" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LTXTPurpofLn" runat="server" /></td><td><tt:TTtext ID="TXTPurpofLn" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LTXTSanctionBy" runat="server" /></td><td><tt:TTtext ID="TXTSanctionBy" runat="server" /> <asp:TextBox ID="DTXTSanctionBy" runat="server" /> <input type="button" id="TTFTXTSanctionBy" runat="server" value="..." /> <asp:Label ID="VTXTSanctionBy" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LTXTSectorCode" runat="server" /></td><td><tt:TTtext ID="TXTSectorCode" runat="server" /> <asp:TextBox ID="DTXTSectorCode" runat="server" /> <input type="button" id="TTFTXTSectorCode" runat="server" value="..." /> <asp:Label ID="VTXTSectorCode" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LTXTSecId" runat="server" /></td><td><tt:TTtext ID="TXTSecId" runat="server" /> <asp:Label ID="VTXTSecId" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LTXTPropId" runat="server" /></td><td><tt:TTtext ID="TXTPropId" runat="server" /> <asp:Label ID="VTXTPropId" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LTXTSecVal" runat="server" /></td><td><tt:TTtext ID="TXTSecVal" runat="server" /> <asp:Label ID="VTXTSecVal" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LTTSFSFDDT_TEXT" runat="server" /></td><td><dt:TTDateWeb ID="TTSFSFDDT" runat="server" /> <asp:Label ID="VTTSFSFDDT_TEXT" runat="server" /></td></tr>
+        <tr><td>ttsfplintamt</td><td><tt:TTtext ID="ttsfplintamt" runat="server" /> <asp:Label ID="Vttsfplintamt" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LCBOFSARFAESIINITD" runat="server" /></td><td><asp:DropDownList ID="CBOFSARFAESIINITD" runat="server" /> <asp:Label ID="VCBOFSARFAESIINITD" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LTTDAOFPOSSIONDT_TEXT" runat="server" /></td><td><dt:TTDateWeb ID="TTDAOFPOSSIONDT" runat="server" /> <asp:Label ID="VTTDAOFPOSSIONDT_TEXT" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LLBLDefaulterList" runat="server" /></td><td><asp:TextBox ID="LBLDefaulterList" runat="server" /> <input type="button" id="TTFLBLDefaulterList" runat="server" value="..." /></td></tr>
+        <tr><td><asp:Label ID="LLBLDOB" runat="server" /></td><td><asp:TextBox ID="LBLDOB" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LLBLExpiryDt" runat="server" /></td><td><asp:TextBox ID="LBLExpiryDt" runat="server" /></td></tr>
+        <tr><td>TXTDOCNO</td><td><asp:TextBox ID="TXTDOCNO" runat="server" /></td></tr>
+        <tr><td>TXTSubregoffice</td><td><asp:TextBox ID="TXTSubregoffice" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LLBLFirstMonInst" runat="server" /></td><td><asp:TextBox ID="LBLFirstMonInst" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LLBLInstallmentAmount" runat="server" /></td><td><asp:TextBox ID="LBLInstallmentAmount" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LLBLMemFatHusLName" runat="server" /></td><td><asp:TextBox ID="LBLMemFatHusLName" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LLBLMemId" runat="server" /></td><td><asp:TextBox ID="LBLMemId" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LLBLMemLName" runat="server" /></td><td><asp:TextBox ID="LBLMemLName" runat="server" /> <asp:Label ID="VLBLMemLName" runat="server" /></td></tr>
+        <tr><td>TTDECFRMDT</td><td><dt:TTDateWeb ID="TTDECFRMDT" runat="server" /></td></tr>
+        <tr><td>TTDECTODT</td><td><dt:TTDateWeb ID="TTDECTODT" runat="server" /></td></tr>
+        <tr><td>TTDRECPT</td><td><dt:TTDateWeb ID="TTDRECPT" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LLBLRestMonthInst" runat="server" /></td><td><asp:TextBox ID="LBLRestMonthInst" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LLBLSurType" runat="server" /></td><td><asp:TextBox ID="LBLSurType" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LBTNADDRESS" runat="server" /></td><td><input type="button" id="BTNADDRESS" runat="server" value="BTNADDRESS" /> <asp:Label ID="VBTNADDRESS" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LBTNInterestParameter" runat="server" /></td><td><input type="button" id="BTNInterestParameter" runat="server" value="BTNInterestParameter" /></td></tr>
+        <tr><td><asp:Label ID="LBTNInterestRate" runat="server" /></td><td><input type="button" id="BTNInterestRate" runat="server" value="BTNInterestRate" /></td></tr>
+        <tr><td><asp:Label ID="LBTNRepaymentCalc" runat="server" /></td><td><input type="button" id="BTNRepaymentCalc" runat="server" value="BTNRepaymentCalc" /></td></tr>
+        <tr><td><asp:Label ID="LBTNRepaymentSch" runat="server" /></td><td><input type="button" id="BTNRepaymentSch" runat="server" value="BTNRepaymentSch" /></td></tr>
+        <tr><td><asp:Label ID="LCBOCyID" runat="server" /></td><td><asp:DropDownList ID="CBOCyID" runat="server" /> <asp:Label ID="VCBOCyID" runat="server" /></td></tr>
+        <tr><td>CBOBorrower</td><td><asp:DropDownList ID="CBOBorrower" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LCBOIntVariance" runat="server" /></td><td><asp:DropDownList ID="CBOIntVariance" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LCBOSanctnAuth" runat="server" /></td><td><asp:DropDownList ID="CBOSanctnAuth" runat="server" /> <asp:Label ID="VCBOSanctnAuth" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LCBOSplRateID" runat="server" /></td><td><asp:DropDownList ID="CBOSplRateID" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LCBOMortBy" runat="server" /></td><td><asp:DropDownList ID="CBOMortBy" runat="server" /> <asp:Label ID="VCBOMortBy" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LCHKAcctLevelAdd" runat="server" /></td><td><asp:CheckBox ID="CHKAcctLevelAdd" runat="server" AutoPostBack="true" /></td></tr>
+        <tr><td><asp:Label ID="LCHKWhetherRepatriate" runat="server" /></td><td><asp:CheckBox ID="CHKWhetherRepatriate" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LCKLChargeId" runat="server" /></td><td><asp:CheckBoxList ID="CKLChargeId" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LTTDAOFNOTICEISSEDT_TEXT" runat="server" /></td><td><dt:TTDateWeb ID="TTDAOFNOTICEISSEDT" runat="server" /> <asp:Label ID="VTTDAOFNOTICEISSEDT_TEXT" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LTTDAOFSALEDT_TEXT" runat="server" /></td><td><dt:TTDateWeb ID="TTDAOFSALEDT" runat="server" /> <asp:Label ID="VTTDAOFSALEDT_TEXT" runat="server" /></td></tr>
+        <tr><td>ttsfVALOFPROPERTY</td><td><tt:TTtext ID="ttsfVALOFPROPERTY" runat="server" /> <asp:Label ID="VttsfVALOFPROPERTY" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LCBOFMULFINANCE" runat="server" /></td><td><asp:DropDownList ID="CBOFMULFINANCE" runat="server" /> <asp:Label ID="VCBOFMULFINANCE" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LCBOFRAUD" runat="server" /></td><td><asp:DropDownList ID="CBOFRAUD" runat="server" /> <asp:Label ID="VCBOFRAUD" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="VHDNAddressHdn" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LTXTSF_Information" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="lttsfplintamt" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="msgvalue" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="sbProcess" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="lttsfVALOFPROPERTY" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LTXTGN_CustomerInformation" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LTXTGN_LoanInformation" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LTXTGN_AccountInformation" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LTXTGN_InterestInformation" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LTXTGN_RepaymentInformation" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LTXTGN_RemarkInformation" runat="server" /></td></tr>
+    </table>
+</div>
+<table width="100%"><tr><td id="sbUsrPnl" runat="server"></td><td id="sbDatePnl" runat="server"></td><td id="sbOprTag" runat="server"></td><td id="sbRecStatus" runat="server"></td><td id="sbRecModifiedStatus" runat="server"></td><td id="sbModifiedBy" runat="server"></td><td id="sbModifiedDate" runat="server"></td></tr></table>
+<div><input type="hidden" id="HDNAcctCharge" runat="server" /> <input type="hidden" id="HDNAddressHdn" runat="server" /> <input type="hidden" id="HDNAddressRdOnly" runat="server" /> <input type="hidden" id="HDNBrID_FK" runat="server" /> <input type="hidden" id="HDNBusnsDate" runat="server" /> <input type="hidden" id="HDNCusID_FK" runat="server" /> <input type="hidden" id="HDNEFI" runat="server" /> <input type="hidden" id="HDNGroupID" runat="server" /> <input type="hidden" id="HDNHdnRepaySch" runat="server" /> <input type="hidden" id="HDNInitial" runat="server" /> <input type="hidden" id="HDNIntParam" runat="server" /> <input type="hidden" id="HDNIntVarTemp" runat="server" /> <input type="hidden" id="HDNIntVarTmp" runat="server" /> <input type="hidden" id="HDNMemFatHusFName" runat="server" /> <input type="hidden" id="HDNMemFatHusMName" runat="server" /> <input type="hidden" id="HDNMemFName" runat="server" /> <input type="hidden" id="HDNMemMName" runat="server" /> <input type="hidden" id="HDNMnuID" runat="server" /> <input type="hidden" id="HDNOprBrID" runat="server" /> <input type="hidden" id="HDNParam" runat="server" /> <input type="hidden" id="HDNParamValue" runat="server" /> <input type="hidden" id="HDNPrdID_FK" runat="server" /> <input type="hidden" id="HDNProcessingDt" runat="server" /> <input type="hidden" id="HDNRepayTemp" runat="server" /> <input type="hidden" id="HDNROI" runat="server" /> <input type="hidden" id="HDNScrMVal" runat="server" /> <input type="hidden" id="HDNTag" runat="server" /> <input type="hidden" id="HDNTenureYears" runat="server" /> <input type="hidden" id="HDNTitle" runat="server" /> <input type="hidden" id="HDNCommon" runat="server" /> <input type="hidden" id="HdnPageQryStrVal" runat="server" /> <input type="hidden" id="HdnScrType" runat="server" /> <input type="hidden" id="HdnErrMsgvalue" runat="server" /> <input type="hidden" id="ToolTxt" runat="server" /> <input type="hidden" id="PrevToolTxt" runat="server" /> <input type="hidden" id="HdnErrMsgTxt" runat="server" /> <input type="hidden" id="HdnMenuID" runat="server" /> <input type="hidden" id="HdnScreenID" runat="server" /> <input type="hidden" id="Hdnxml" runat="server" /> <input type="hidden" id="hdndt" runat="server" /> <input type="hidden" id="HdnStrTag" runat="server" /> <input type="hidden" id="HDN_HDU_PK_ID" runat="server" /> <input type="hidden" id="HdnDynTlBrChange" runat="server" /> <input type="hidden" id="HDN_URL" runat="server" /> <input type="hidden" id="HDNDisableAll" runat="server" /></div>
+<div style="display:none"><input type="button" id="btnToolHidden" runat="server" value="btnToolHidden" /> <input type="button" id="btnGHUHidden" runat="server" value="btnGHUHidden" /> <input type="button" id="btnHdnErrMsg" runat="server" value="btnHdnErrMsg" /> <input type="button" id="btnHidden" runat="server" value="btnHidden" /></div>
+</form>
+</body>
+</html>
