@@ -35,29 +35,30 @@ Partial Public Class UL_PDCScreen_NEW_EMP
 
 #Region "----- Decls -----"
 
-    Dim objUIFunctions As clsUIFunctions
-    Dim StrSeperator As String
-    Dim dsXML As DataSet
-    Dim StrErrMsg As String
+    Dim objUIFunctions As New clsUIFunctions
+    Dim StrSeperator As String = objUIFunctions.FnGetDelimiter("GetIt")
+    Dim dsXML As New DataSet
+    Dim StrErrMsg As String = "<ERRMSG></ERRMSG>"
     Dim blnAllowOverride As Boolean
     Dim StrRtnErrMsg As String
     Dim StrXmlCaption As String
     Dim StrDetXmlSchema As String
-    Dim objAudTrl As DAL_AuditTrial
-    Dim objSecurity As ClsSecurity
-    Dim ObjWELNONO As clsWELNONO
-    Dim objXmlMsg As clsXMLMessage
+    Dim objAudTrl As New DAL_AuditTrial
+    Dim objSecurity As New ClsSecurity
+    Dim ObjWELNONO As New clsWELNONO
+    Dim objXmlMsg As New clsXMLMessage
     Dim ColnEntVar() As Collection
     Dim StrScrType As String
-    Dim objOMan As OM_PDCScreen_NEW
+    Dim objOMan As New OM_PDCScreen_NEW
     Dim ActionTag As String
-    Dim objErr As ErrorHandler
-    Dim StrOpenPageName, StrAddPageName As String
+    Dim objErr As New ErrorHandler
+    Dim StrOpenPageName As String = "UL_PDCScreen_NEW_EMP.aspx"
+    Dim StrAddPageName As String = "UL_PDCScreen_NEW_EMP.aspx"
 
 #End Region
 
 #Region "-------- Page Load -------"
-    Private Sub Page_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Page_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
 
 
         Try
@@ -267,7 +268,7 @@ Partial Public Class UL_PDCScreen_NEW_EMP
         End Try
     End Sub
 
-    Private Sub Page_PreRender(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Page_PreRender(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.PreRender
         Try
 
             Dim StrPageName, Scrptstry As String
@@ -310,7 +311,7 @@ Partial Public Class UL_PDCScreen_NEW_EMP
 #End Region
 
 #Region "-------- Button name:btnToolHidden(Hidden Button on toolbar) --------"
-    Private Sub btnToolHidden_ServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnToolHidden_ServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnToolHidden.ServerClick
         Try
             FnToolbarActions(ToolTxt.Value.Trim, False)
         Catch ex As Exception
@@ -324,7 +325,7 @@ Partial Public Class UL_PDCScreen_NEW_EMP
 
 #Region "-------- Button name:btnHidden(Hidden button for OM Actions) --------"
 
-    Private Sub btnHidden_ServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnHidden_ServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHidden.ServerClick
         Try
             Dim strMsg As String
             Dim strFuncRes As Object
@@ -359,7 +360,7 @@ Partial Public Class UL_PDCScreen_NEW_EMP
 #End Region
 
 #Region "-------- Button name:btnGHUHidden(Hidden Button For Toolbar actions after GHU On Master) --------"
-    Private Sub btnGHUHidden_ServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnGHUHidden_ServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGHUHidden.ServerClick
         Try
             ' A "1" value resets both the current and previous tool text to "Z" and restores the
             ' previous toolbar state instead of running the action.
@@ -380,7 +381,7 @@ Partial Public Class UL_PDCScreen_NEW_EMP
 #End Region
 
 #Region "-------- Button name:BtnParent(ParentButton) --------"
-    Private Sub BtnParent_ServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub BtnParent_ServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnParent.ServerClick
         Try
             ProcBtnUp()
             ' The flag is set after ProcBtnUp so the page loaded next picks up the parent action
@@ -395,7 +396,7 @@ Partial Public Class UL_PDCScreen_NEW_EMP
 #End Region
 
 #Region "-------- Button name:BtnClose(CloseButton) --------"
-    Private Sub BtnClose_ServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub BtnClose_ServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnClose.ServerClick
         Try
             ProcBtnClose()
         Catch ex As Exception
@@ -409,7 +410,7 @@ Partial Public Class UL_PDCScreen_NEW_EMP
 
 #Region "-------- Button Name : btngetIt --------"
 
-    Private Sub btnGetIt_ServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnGetIt_ServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGetIt.ServerClick
         Try
             FnGetIt()
         Catch ex As Exception
@@ -422,7 +423,7 @@ Partial Public Class UL_PDCScreen_NEW_EMP
 #End Region
 
 #Region "-------- Button name:btnHdnErrMsg(Hidden Button For Err Message) --------"
-    Private Sub btnHdnErrMsg_ServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnHdnErrMsg_ServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHdnErrMsg.ServerClick
         Dim blnCancelClicked As Boolean
         Dim strErrMsgVal As String
         Dim strarrEvent() As String
@@ -511,7 +512,7 @@ Partial Public Class UL_PDCScreen_NEW_EMP
 #End Region
 
 #Region "-------- Page unload --------"
-    Private Sub Page_Unload(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Page_Unload(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Unload
         Try
 
             ActionTag = Nothing

@@ -302,6 +302,24 @@ Partial Public Class UL_InPrincipal
             TXTOLDNET1.Text = ""
             TXTOLDPRIME1.Text = ""
             TXTOLDLTV1.Text = ""
+            CBOLoanPur.ClearSelection()
+            TTDSSENP.ClearSelection()
+            TTDSNbank.ClearSelection()
+            TTDSPrimesec.ClearSelection()
+            TTDSPerfSec.ClearSelection()
+            TTDSModofrepay.ClearSelection()
+            TTDSFinPaper.ClearSelection()
+            TXTCoapp.Text = ""
+            TXTTotMonInc.Text = ""
+            TXTTotMonDed.Text = ""
+            TXTProjCost.Text = ""
+            TXTCibil.Text = ""
+            TXTAmtReq.Text = ""
+            TXTFinDis.Text = ""
+            TXTbantxn.Text = ""
+            TXTmod.Text = ""
+            TXTperf.Text = ""
+            TXTprim.Text = ""
             HDNAddressRO.Value = ""
             HDNHAddTr.Value = ""
             HDNBusnsDt.Value = ""
@@ -321,6 +339,8 @@ Partial Public Class UL_InPrincipal
             DTXTPrdID.Text = ""                                                  ' AutoPopulated EndOfProcedure()
             TXTPrdID.Text = ""                                                  ' AutoPopulated EndOfProcedure()
             TXTAcctID.Text = ""                                                  ' AutoPopulated EndOfProcedure()
+            DTXTCusID.Text = ""
+            TXTCusID.Text = ""
         Catch ex As Exception
             Throw
         End Try
@@ -379,14 +399,7 @@ Partial Public Class UL_InPrincipal
             TXTBrID.Enabled = Enabled                                                ' AutoPopulated EndOfProcedure()
             TXTPrdID.Enabled = Enabled                                                ' AutoPopulated EndOfProcedure()
             TXTAcctID.Enabled = Enabled                                                ' AutoPopulated EndOfProcedure()
-        Catch ex As Exception
-            Throw
-        End Try
-    End Function
-
-    Public Function FnEnableParentFrmBtnCtls(ByVal Enabled As Boolean)
-        Try
-
+            TXTCusID.Enabled = Enabled
         Catch ex As Exception
             Throw
         End Try
@@ -456,17 +469,6 @@ Partial Public Class UL_InPrincipal
 
     Public Function FnFocusToFirstCtl()
         Try
-
-        Catch ex As Exception
-            Throw
-        End Try
-    End Function
-
-    Public Function FnGetOrSetAddDet(ByVal CtlName As String, ByVal TableName As String, ByVal SetXml As Boolean)
-        Try
-            If SetXml = True Then
-                Hdnxml.Value = dsFlds.Tables(TableName).Rows(0)(CtlName)
-            End If
 
         Catch ex As Exception
             Throw

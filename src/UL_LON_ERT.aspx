@@ -20,30 +20,11 @@
 <tr><td><asp:Label ID="LTXTChequeNo" runat="server" /></td><td><tt:TTtext ID="TXTChequeNo" runat="server" /> <asp:Label ID="VTXTChequeNo" runat="server" /></td></tr>
 <tr><td><asp:Label ID="LCBOPurpose" runat="server" /></td><td><asp:DropDownList ID="CBOPurpose" runat="server" /> <asp:Label ID="VCBOPurpose" runat="server" /></td></tr>
 <tr><td><asp:Label ID="LTTDChequeDt_TEXT" runat="server" /></td><td><dt:TTDateWeb ID="TTDChequeDt" runat="server" /> <asp:Label ID="VTTDChequeDt_TEXT" runat="server" /></td></tr>
-<tr><td><asp:Label ID="LTXTSanctnAmt" runat="server" /></td><td><asp:TextBox ID="TXTSanctnAmt" runat="server" /></td></tr>
-<tr><td><asp:Label ID="LTXTLnAmt" runat="server" /></td><td><asp:TextBox ID="TXTLnAmt" runat="server" /></td></tr>
-<tr><td><asp:Label ID="LTXTRevLnAmt" runat="server" /></td><td><asp:TextBox ID="TXTRevLnAmt" runat="server" /></td></tr>
-<tr><td><asp:Label ID="LTXTRevEMI" runat="server" /></td><td><asp:TextBox ID="TXTRevEMI" runat="server" /></td></tr>
-<tr><td><asp:Label ID="LTXTRevTenure" runat="server" /></td><td><asp:TextBox ID="TXTRevTenure" runat="server" /></td></tr>
-<tr><td></td><td><asp:RadioButton ID="RB1" runat="server" GroupName="RB" /></td></tr>
-<tr><td></td><td><asp:RadioButton ID="RB2" runat="server" GroupName="RB" /></td></tr>
-<tr><td><asp:Label ID="LTXTEMI" runat="server" /></td><td><asp:TextBox ID="TXTEMI" runat="server" /></td></tr>
-<tr><td><asp:Label ID="LTXTETENR" runat="server" /></td><td><asp:TextBox ID="TXTETENR" runat="server" /></td></tr>
-<tr><td><asp:Label ID="LTXTEROI" runat="server" /></td><td><asp:TextBox ID="TXTEROI" runat="server" /></td></tr>
-<tr><td></td><td><asp:RadioButton ID="RBROI1" runat="server" GroupName="RBROI" /></td></tr>
-<tr><td></td><td><asp:RadioButton ID="RBROI2" runat="server" GroupName="RBROI" /></td></tr>
-<tr><td><asp:Label ID="LTXTRevROI" runat="server" /></td><td><asp:TextBox ID="TXTRevROI" runat="server" /></td></tr>
-<tr><td><asp:Label ID="LTXTNewROI" runat="server" /></td><td><asp:TextBox ID="TXTNewROI" runat="server" /></td></tr>
-<tr><td><asp:Label ID="LTXTNewEMI" runat="server" /></td><td><asp:TextBox ID="TXTNewEMI" runat="server" /></td></tr>
-<tr><td><asp:Label ID="LTXTNewTenr" runat="server" /></td><td><asp:TextBox ID="TXTNewTenr" runat="server" /></td></tr>
-<tr><td></td><td><asp:RadioButton ID="RBEMI1" runat="server" GroupName="RBEMI" /></td></tr>
-<tr><td></td><td><asp:RadioButton ID="RBEMI2" runat="server" GroupName="RBEMI" /></td></tr>
-<tr><td></td><td><asp:RadioButton ID="RBTenr1" runat="server" GroupName="RBTenr" /></td></tr>
-<tr><td></td><td><asp:RadioButton ID="RBTenr2" runat="server" GroupName="RBTenr" /></td></tr>
-<tr><td></td><td><asp:RadioButton ID="RBROI3" runat="server" GroupName="RBROI" /></td></tr>
-<tr><td></td><td><asp:RadioButton ID="RB3" runat="server" GroupName="RB" /></td></tr>
-<tr><td></td><td><asp:RadioButton ID="RBEMI3" runat="server" GroupName="RBEMI" /></td></tr>
-<tr><td></td><td><asp:RadioButton ID="RBTenr3" runat="server" GroupName="RBTenr" /></td></tr>
+<tr><td colspan="2"><asp:Panel ID="PanelLR" runat="server"><table><tr><td><asp:Label ID="LTXTRevLnAmt" runat="server" /></td><td><asp:TextBox ID="TXTRevLnAmt" runat="server" /></td></tr><tr><td><asp:Label ID="LTXTRevEMI" runat="server" /></td><td><asp:TextBox ID="TXTRevEMI" runat="server" /></td></tr><tr><td><asp:Label ID="LTXTRevTenure" runat="server" /></td><td><asp:TextBox ID="TXTRevTenure" runat="server" /></td></tr><tr><td></td><td><asp:RadioButton ID="RB1" runat="server" GroupName="RB" /></td></tr><tr><td></td><td><asp:RadioButton ID="RB2" runat="server" GroupName="RB" /></td></tr><tr><td></td><td><asp:RadioButton ID="RB3" runat="server" GroupName="RB" /></td></tr></table></asp:Panel></td></tr>
+<tr><td colspan="2"><asp:Panel ID="SubPanel1" runat="server"><table><tr><td><asp:Label ID="LTXTSanctnAmt" runat="server" /></td><td><asp:TextBox ID="TXTSanctnAmt" runat="server" /></td></tr><tr><td><asp:Label ID="LTXTLnAmt" runat="server" /></td><td><asp:TextBox ID="TXTLnAmt" runat="server" /></td></tr><tr><td><asp:Label ID="LTXTEMI" runat="server" /></td><td><asp:TextBox ID="TXTEMI" runat="server" /></td></tr><tr><td><asp:Label ID="LTXTETENR" runat="server" /></td><td><asp:TextBox ID="TXTETENR" runat="server" /></td></tr><tr><td><asp:Label ID="LTXTEROI" runat="server" /></td><td><asp:TextBox ID="TXTEROI" runat="server" /></td></tr></table></asp:Panel></td></tr>
+<tr><td colspan="2"><asp:Panel ID="PanelROI" runat="server"><table><tr><td></td><td><asp:RadioButton ID="RBROI1" runat="server" GroupName="RBROI" /></td></tr><tr><td></td><td><asp:RadioButton ID="RBROI2" runat="server" GroupName="RBROI" /></td></tr><tr><td><asp:Label ID="LTXTRevROI" runat="server" /></td><td><asp:TextBox ID="TXTRevROI" runat="server" /></td></tr><tr><td><asp:Label ID="LTXTNewROI" runat="server" /></td><td><asp:TextBox ID="TXTNewROI" runat="server" /></td></tr><tr><td></td><td><asp:RadioButton ID="RBROI3" runat="server" GroupName="RBROI" /></td></tr></table></asp:Panel></td></tr>
+<tr><td colspan="2"><asp:Panel ID="PanelEMI" runat="server"><table><tr><td><asp:Label ID="LTXTNewEMI" runat="server" /></td><td><asp:TextBox ID="TXTNewEMI" runat="server" /></td></tr><tr><td></td><td><asp:RadioButton ID="RBEMI1" runat="server" GroupName="RBEMI" /></td></tr><tr><td></td><td><asp:RadioButton ID="RBEMI2" runat="server" GroupName="RBEMI" /></td></tr><tr><td></td><td><asp:RadioButton ID="RBEMI3" runat="server" GroupName="RBEMI" /></td></tr></table></asp:Panel></td></tr>
+<tr><td colspan="2"><asp:Panel ID="PanelTenr" runat="server"><table><tr><td><asp:Label ID="LTXTNewTenr" runat="server" /></td><td><asp:TextBox ID="TXTNewTenr" runat="server" /></td></tr><tr><td></td><td><asp:RadioButton ID="RBTenr1" runat="server" GroupName="RBTenr" /></td></tr><tr><td></td><td><asp:RadioButton ID="RBTenr2" runat="server" GroupName="RBTenr" /></td></tr><tr><td></td><td><asp:RadioButton ID="RBTenr3" runat="server" GroupName="RBTenr" /></td></tr></table></asp:Panel></td></tr>
 </table></div>
 <div>
 <input type="text" id="txtGetIt" runat="server" />
@@ -67,7 +48,6 @@
 <input type="hidden" id="HDNTENR" runat="server" />
 <asp:Label ID="LTXTPGCaption" runat="server" />
 <input type="button" id="btnHidden" runat="server" value="Hidden" />
-<asp:Panel ID="PanelLR" runat="server"></asp:Panel>
 <input type="button" id="btnChildMnu" runat="server" value="ChildMnu" />
 <input type="button" id="BtnParent" runat="server" value="Parent" />
 <input type="button" id="BtnClose" runat="server" value="Close" />
@@ -82,10 +62,6 @@
 <input type="hidden" id="HDNCommon" runat="server" />
 <input type="hidden" id="HdnErrMsgvalue" runat="server" />
 <input type="button" id="btnHdnErrMsg" runat="server" value="HdnErrMsg" />
-<asp:Panel ID="PanelROI" runat="server"></asp:Panel>
-<asp:Panel ID="SubPanel1" runat="server"></asp:Panel>
-<asp:Panel ID="PanelEMI" runat="server"></asp:Panel>
-<asp:Panel ID="PanelTenr" runat="server"></asp:Panel>
 <input type="button" id="btnGetIt" runat="server" value="GetIt" />
 <input type="hidden" id="HdnPageQryStrVal" runat="server" />
 <input type="hidden" id="HdnScrType" runat="server" />

@@ -559,30 +559,6 @@ Partial Public Class UL_LnApplnReg_Add
         End Try
     End Function
 
-    Private Function FnRtnBlnValue(ByVal Ctrl As Object) As String
-        Try
-            If Ctrl.Checked = True Then
-                Return "Y"
-            Else
-                Return "N"
-            End If
-        Catch
-            Throw
-        End Try
-    End Function
-
-    Private Function FnSetBlnValue(ByRef Ctrl As Object, ByVal CtrlValue As String) As Object
-        Try
-            If CtrlValue = "Y" Then
-                Ctrl.Checked = True
-            Else
-                Ctrl.Checked = False
-            End If
-        Catch
-            Throw
-        End Try
-    End Function
-
     Function FnChkDBNull(ByVal strValue, ByVal StrType)
         Try
             Select Case UCase(Trim(StrType))
@@ -748,15 +724,6 @@ Partial Public Class UL_LnApplnReg_Add
         End Try
     End Function
 
-    Private Function FnCtlSpecTasks(ByVal CtlID As String)
-        Try
-            Dim StrRtn As String
-            StrRtn = CtlID
-        Catch
-            Throw
-        End Try
-    End Function
-
     Private Function FnRecModifyStatus(Optional ByVal IsFrmErrMsg As Boolean = False)
         Try
             Dim StrTag() As String
@@ -837,26 +804,6 @@ Partial Public Class UL_LnApplnReg_Add
                 End Select
             Else
                 ToolTxt.Value = "Z"
-            End If
-        Catch
-            Throw
-        End Try
-    End Function
-
-    Public Function FnAsgnSessionVar()
-        Try
-            If Me.ViewState("OprtnTagTemp") <> Nothing Then
-                If Left(Me.ViewState("OprtnTagTemp"), 1) = "G" Then
-                    Session("ParentPgAction") = "N"
-                Else
-                    Session("ParentPgAction") = Left(Me.ViewState("OprtnTagTemp"), 1)
-                End If
-            Else
-                If Left(FnRtnColValue("evOprtnTag"), 1) = "G" Then
-                    Session("ParentPgAction") = "N"
-                Else
-                    Session("ParentPgAction") = Left(FnRtnColValue("evOprtnTag"), 1)
-                End If
             End If
         Catch
             Throw
@@ -1210,6 +1157,32 @@ Partial Public Class UL_LnApplnReg_Add
                 StrAlertStatement = FnRtnColValue("evOMSplValue")
                 RegisterStartupScript("TXTJointID", StrAlertStatement)
             End If
+            SetFocus("TXTJointID")
+        Catch ex As Exception
+            TTErrorHandler.ExceptionManager.Publish(ex)
+            Session("TTErrMsg") = TTErrorHandler.TTException.GetErrMsg(Err.Number, Err.Description, strlang, ex)
+            Response.Redirect("/Includes/TTErrPage.aspx")
+        End Try
+    End Sub
+
+    Private Sub btnAddToGRDGRID_ServerClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnAddToGRDGRID.ServerClick
+        Dim dsGrid As New DataSet("GRID")
+        Dim dtGrid As DataTable
+        Try
+            If Trim(TXTJointID.Text) = "" Then Exit Sub
+            If GRDGRID.GetGridXml <> "" Then dsGrid.ReadXml(New IO.StringReader(GRDGRID.GetGridXml))
+            If dsGrid.Tables.Count = 0 Then
+                dtGrid = dsGrid.Tables.Add("JointApplicant")
+                For Each strCol As String In New String() {"Type", "JointID", "MemberNo", "AppFName", "AppLName"}
+                    dtGrid.Columns.Add(strCol)
+                Next
+            End If
+            dtGrid = dsGrid.Tables(0)
+            dtGrid.Rows.Add(CBOType.SelectedValue, TXTJointID.Text, TXTMemberNo.Text, TXTAppFName.Text, TXTAppLName.Text)
+            GRDGRID.GetGridXml = dsGrid.GetXml()
+            GRDGRID.GetRecCnt = dtGrid.Rows.Count
+            CBOType.ClearSelection()
+            TXTJointID.Text = "" : TXTMemberNo.Text = "" : TXTAppFName.Text = "" : TXTAppLName.Text = ""
             SetFocus("TXTJointID")
         Catch ex As Exception
             TTErrorHandler.ExceptionManager.Publish(ex)

@@ -42,8 +42,8 @@ Partial Class UL_LnSarfaesi_Add
     Dim objTdll As New WELNONOFRW.FRW.TTDeveloper.StrManip
     Dim objEncoder As New WELNONOFRW.FRW.TTDeveloper.Encoder
     Public blnHasChildPage As Boolean = False
-    Public StrOpenPageName As String = "UL_LoanSuit_View.aspx"
-    Public StrAddPageName As String = "UL_LnSuitfiles_Add.aspx"
+    Public StrOpenPageName As String = "UL_LnSarfaesi_Add.aspx"
+    Public StrAddPageName As String = "UL_LnSarfaesi_Add.aspx"
     Public ObjDAL As New DAL_SAMCommon
 
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()

@@ -52,9 +52,9 @@ Partial Public Class UL_LnSuitfiles_Add
     Dim blnHasChildPage As Boolean = False
     ''' <summary>
     ''' Public so the page class built from the markup, which derives from this class, can read it.
-    ''' The value must match the view page's file name exactly.
+    ''' The screen has no view page: a record is opened on this page itself.
     ''' </summary>
-    Public StrOpenPageName As String = "UL_LoanSuit_View.aspx"
+    Public StrOpenPageName As String = "UL_LnSuitfiles_Add.aspx"
     ''' <summary>
     ''' Names this page itself.
     ''' </summary>

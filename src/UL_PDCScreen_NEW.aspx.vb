@@ -12,12 +12,12 @@ Partial Public Class UL_PDCScreen_NEW_EMP
     ''' <summary>
     ''' Supplies the child menu data used by ProcChildMenu.
     ''' </summary>
-    Dim ObjOmMgr As OM_MainPage
+    Dim ObjOmMgr As New OM_MainPage
     Dim IsChildPage As Boolean
     ''' <summary>
     ''' Reads the caption resources in the current language held in strlang.
     ''' </summary>
-    Dim objTdll As TTDeveloper.StrManip
+    Dim objTdll As New TTDeveloper.StrManip
     Dim blnHasChildPage As Boolean
 
     Protected WithEvents Xml2 As Global.System.Web.UI.WebControls.Xml

@@ -330,7 +330,7 @@ Partial Public Class UL_PDCScreen_NEW_EMP
                 TXTBrID.Text = FnChkDBNull(.Item("BrID"), "String")
                 DTXTCMPID.Text = FnChkDBNull(.Item("DCMPID"), "String")
                 TXTCMPID.Text = FnChkDBNull(.Item("CMPID"), "String")
-                TXTRECEIPT.Text = FnChkDBNull(.Item("MICRNo"), "String")
+                TXTRECEIPT.Text = FnChkDBNull(.Item("RECEIPT"), "String")
                 TTDProcessDt.Text = FnChkDBNull(.Item("ProcessDt"), "String")
                 TXTInstrNo.Text = FnChkDBNull(.Item("Instrno"), "String")
                 TXTBankName.Text = FnChkDBNull(.Item("DraweeBank"), "String")

@@ -697,11 +697,10 @@ Partial Public Class UL_PDCScreen_NEW_EMP
             dsNewxml = ds1
             DT = ds1.Tables(0)
 
-            For K As Integer = 0 To ds1.Tables("ITEMDET").Rows.Count - 1
-                ' Row K is paired with grid item K, and the text of the dropdown, not its value,
-                ' goes into cmpname. datagrid1.Items holds only the rows of the current page, so
-                ' this needs at least as many grid items as ITEMDET rows.
-                ds1.Tables("ITEMDET").Rows.Item(K).Item("cmpname") = CType(datagrid1.Items(K).Cells(4).FindControl("LBLChequesubmission"), DropDownList).SelectedItem.Text
+            For K As Integer = 0 To datagrid1.Items.Count - 1
+                ' Grid item K of the current page is paired with its ITEMDET row, and the text of
+                ' the dropdown, not its value, goes into cmpname.
+                ds1.Tables("ITEMDET").Rows.Item(datagrid1.CurrentPageIndex * datagrid1.PageSize + K).Item("cmpname") = CType(datagrid1.Items(K).Cells(4).FindControl("LBLChequesubmission"), DropDownList).SelectedItem.Text
             Next
             FnGridProperty(2)
             ' The edited dataset is written back to btnHidden, which the paging and update
@@ -715,7 +714,7 @@ Partial Public Class UL_PDCScreen_NEW_EMP
         End Try
     End Function
 
-    Private Sub Button1_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Button1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button1.Click
         Try
             ' The grid page size and page number can only be changed when ToolTxt is "M".
             If ToolTxt.Value = "M" Then
@@ -744,7 +743,7 @@ Partial Public Class UL_PDCScreen_NEW_EMP
         End Try
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Button2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button2.Click
         Try
             If ToolTxt.Value = "M" Then
                 Dim ds As DataSet
@@ -801,7 +800,7 @@ Partial Public Class UL_PDCScreen_NEW_EMP
         End Try
     End Function
 
-    Private Sub datagrid1_ItemCommand(ByVal source As Object, ByVal e As System.Web.UI.WebControls.DataGridCommandEventArgs)
+    Private Sub datagrid1_ItemCommand(ByVal source As Object, ByVal e As System.Web.UI.WebControls.DataGridCommandEventArgs) Handles datagrid1.ItemCommand
         If e.CommandName = "Update" Then
             Dim DR As DataRow
             Dim ds1 As DataSet
@@ -821,7 +820,7 @@ Partial Public Class UL_PDCScreen_NEW_EMP
         End If
     End Sub
 
-    Sub datagrid1_PageIndexChanged(ByVal source As Object, ByVal e As DataGridPageChangedEventArgs)
+    Sub datagrid1_PageIndexChanged(ByVal source As Object, ByVal e As DataGridPageChangedEventArgs) Handles datagrid1.PageIndexChanged
         Try
             Dim OPDT As New DataTable
             Dim DT As New DataTable
@@ -865,11 +864,11 @@ Partial Public Class UL_PDCScreen_NEW_EMP
     End Sub
 
 
-    Private Sub Button3_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Button3_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button3.Click
         FnGridUpdate()
     End Sub
 
-    Private Sub DTXTBRSPrdId_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub DTXTBRSPrdId_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles DTXTBRSPrdId.TextChanged
     End Sub
 
 

@@ -14,12 +14,12 @@ Partial Public Class UL_PDCScreen_NEW_EMP
     Inherits System.Web.UI.Page
 
     Protected ds1 As DataView
-    Dim objTxn As TTDataAccess.FRW.TTDataAccess.DAComCon
-    Dim objBbkConfig As WELNONOFRW.FRW.CBS_Config.CBS_Config
+    Dim objTxn As New TTDataAccess.FRW.TTDataAccess.DAComCon
+    Dim objBbkConfig As New WELNONOFRW.FRW.CBS_Config.CBS_Config
 
     Protected WithEvents BtnAddToGrd As Global.System.Web.UI.WebControls.Button
 
-    Protected Sub datagrid1_SelectedIndexChanged1(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Protected Sub datagrid1_SelectedIndexChanged1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles datagrid1.SelectedIndexChanged
         Dim purpose As String
         Dim objTxn As TTDataAccess.FRW.TTDataAccess.DAComCon
         objTxn = New TTDataAccess.FRW.TTDataAccess.DAComCon
@@ -66,12 +66,12 @@ Partial Public Class UL_PDCScreen_NEW_EMP
         Next
     End Sub
 
-    Protected Sub datagrid1_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Protected Sub datagrid1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles datagrid1.Load
         CreateDataSource()
     End Sub
 
 
-    Protected Sub datagrid1_ItemCreated(ByVal sender As Object, ByVal e As System.Web.UI.WebControls.DataGridItemEventArgs)
+    Protected Sub datagrid1_ItemCreated(ByVal sender As Object, ByVal e As System.Web.UI.WebControls.DataGridItemEventArgs) Handles datagrid1.ItemCreated
     End Sub
     Public Function CreateDataSource() As System.Collections.ICollection
 
@@ -101,7 +101,7 @@ Partial Public Class UL_PDCScreen_NEW_EMP
         ds1 = New DataView(ds.Tables(0))
 
     End Function
-    Protected Sub datagrid1_ItemDataBound(ByVal sender As Object, ByVal e As System.Web.UI.WebControls.DataGridItemEventArgs)
+    Protected Sub datagrid1_ItemDataBound(ByVal sender As Object, ByVal e As System.Web.UI.WebControls.DataGridItemEventArgs) Handles datagrid1.ItemDataBound
         Dim LBLChequesubmission As DropDownList
         LBLChequesubmission = e.Item.FindControl("LBLChequesubmission")
         ' Rows without a company list, such as header or footer rows, are skipped.
@@ -119,7 +119,7 @@ Partial Public Class UL_PDCScreen_NEW_EMP
         End If
 
     End Sub
-    Private Sub BtnAddToGrd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub BtnAddToGrd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnAddToGrd.Click
         Dim dsGrid As New System.Data.DataSet
         btnHidden.Attributes.Add("OnClick", "fnOnProcessStart();")
         Dim sRtnVal As String
@@ -145,7 +145,7 @@ Partial Public Class UL_PDCScreen_NEW_EMP
     Protected Sub companyid(ByVal sender As Object, ByVal e As EventArgs)
 
     End Sub
-    Private Sub datagrid1_PreRender(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub datagrid1_PreRender(ByVal sender As Object, ByVal e As System.EventArgs) Handles datagrid1.PreRender
         Dim i As DataGridItem
 
         For Each i In datagrid1.Items

@@ -209,15 +209,15 @@ Public Class LoansTests
         Next
     End Sub
 
-    ' The first start-date box is emptied from 13 up, the second from 32 up.
+    ' The start day is emptied from 32 up, the start month from 13 up.
     <Fact>
     Public Sub StartDateBoxesEmptyWhenOutOfRange()
         For Each f In BothForms()
-            Ctl(f, "SDTxt").Text = "13"
-            Ctl(f, "SMoTxt").Text = "31"
-            Assert.Equal({"", "31"}, {Ctl(f, "SDTxt").Text, Ctl(f, "SMoTxt").Text})
-            Ctl(f, "SMoTxt").Text = "32"
-            Assert.Equal("", Ctl(f, "SMoTxt").Text)
+            Ctl(f, "SDTxt").Text = "31"
+            Ctl(f, "SMoTxt").Text = "13"
+            Assert.Equal({"31", ""}, {Ctl(f, "SDTxt").Text, Ctl(f, "SMoTxt").Text})
+            Ctl(f, "SDTxt").Text = "32"
+            Assert.Equal("", Ctl(f, "SDTxt").Text)
         Next
     End Sub
 

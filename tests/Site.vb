@@ -52,7 +52,7 @@ Public Class Browser
             Dim body As New StringBuilder
             For Each kv As KeyValuePair(Of String, String) In data
                 If body.Length > 0 Then body.Append("&")
-                body.Append(Uri.EscapeDataString(kv.Key)).Append("=").Append(Uri.EscapeDataString(If(kv.Value, "")))
+                body.Append(WebUtility.UrlEncode(kv.Key)).Append("=").Append(WebUtility.UrlEncode(If(kv.Value, "")))
             Next
             Dim bytes() As Byte = Encoding.UTF8.GetBytes(body.ToString)
             Using s As IO.Stream = req.GetRequestStream()

@@ -1,3 +1,6 @@
+' The page tests share one site and one database: they run one after another.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 Public Class SiteTests
     <Fact>
     Public Sub ErrorPageAnswersThroughTheFastCgiHost()

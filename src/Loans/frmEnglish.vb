@@ -424,8 +424,8 @@ Public Class frmEnglish
     Private Sub SMoTxt_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SMoTxt.TextChanged
         ' Any edit, keypad input included, turns the red focus colour back to maroon.
         SMoTxt.ForeColor = Color.Maroon
-        ' Any value of 32 or more empties the box.
-        If Val(SMoTxt.Text) >= 32 Then
+        ' A month of 13 or more empties the box.
+        If Val(SMoTxt.Text) >= 13 Then
             SMoTxt.Text = ""
         End If
         ' Two characters count as a complete entry. SelectAll only selects the year text and does
@@ -597,9 +597,9 @@ Public Class frmEnglish
     End Sub
     Private Sub SDTxt_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles SDTxt.TextChanged
         SDTxt.ForeColor = Color.Maroon
-        ' Any value of 13 or more empties the box. Two characters then select the text in SMoTxt,
+        ' A day of 32 or more empties the box. Two characters then select the text in SMoTxt,
         ' without moving focus.
-        If Val(SDTxt.Text) >= 13 Then
+        If Val(SDTxt.Text) >= 32 Then
             SDTxt.Text = ""
         End If
         If Len(SDTxt.Text) >= 2 Then

@@ -396,8 +396,8 @@ Public Class frmarabic
     Private Sub SMoTxt_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SMoTxt.TextChanged
         ' Typing replaces the red focus colour with maroon.
         Me.SMoTxt.ForeColor = Color.Maroon
-        ' This field accepts values up to 31; 32 or more clears it.
-        If Val(Me.SMoTxt.Text) >= 32 Then
+        ' A month of 13 or more clears it.
+        If Val(Me.SMoTxt.Text) >= 13 Then
             Me.SMoTxt.Text = ""
         End If
         ' After two characters, the year field's text is selected. SelectAll does not move focus,
@@ -563,8 +563,8 @@ Public Class frmarabic
 
     Private Sub SDTxt_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SDTxt.TextChanged
         Me.SDTxt.ForeColor = Color.Maroon
-        ' This field accepts values up to 12; 13 or more clears it.
-        If Val(Me.SDTxt.Text) >= 13 Then
+        ' A day of 32 or more clears it.
+        If Val(Me.SDTxt.Text) >= 32 Then
             Me.SDTxt.Text = ""
         End If
         ' SelectAll does not move focus, so the pad keeps typing into this field.

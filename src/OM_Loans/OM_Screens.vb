@@ -62,7 +62,7 @@ Namespace OM_Loans
     Partial Public Class OM_LON_Insurance
         Inherits OMBase
         Public Sub New()
-            MyBase.New("PrdID|AcctID", "SAM_tERT")
+            MyBase.New("BrID|PrdID|AcctID", "SAM_tERT")
         End Sub
     End Class
 

@@ -25,10 +25,10 @@ Namespace OM_Loans
             End If
         End Sub
 
-        ' The collateral kept under this ID, with its sections, into the screen
+        ' An existing collateral: the one kept under this ID, with its sections, into the screen
         Protected Sub UIEvent_TXTColl_ID(ByVal m As OMMessage)
             Dim strCollID As String = Trim(m.Fld("LON_tCollatDetl", "Coll_ID"))
-            If strCollID = "" Then Exit Sub
+            If strCollID = "" OrElse m.Fld("TBLCONTROL", "CollExt") <> "Y" Then Exit Sub
             Dim dt As DataTable = DbRows("SELECT * FROM lon_tcollatdetl WHERE coll_id = @p0 LIMIT 1", strCollID)
             If dt.Rows.Count = 0 Then
                 m.AddMsg("Validations", "Collateral " & strCollID & " does not exist")

@@ -13,7 +13,8 @@ Namespace OM_Loans
     ''' in and the value follows from them. The rate, the percentage and the appraiser's fee of a
     ''' product and option are rows of lon_tjlprdrate (db/screens_07.sql).
     ''' Liens: a deposit (dep_tdepacctmst) earns DepInterestRate per cent a year from DepDt; the
-    ''' loan may reach its amount with the interest accrued up to the business date.
+    ''' loan may reach its amount with the interest accrued up to the business date, and the
+    ''' loan's TotEligibleAmt is that of all the deposits of the lien grid (LODGrid).
     ''' </summary>
     Partial Public Class OM_AcctCreation
 

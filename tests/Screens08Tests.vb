@@ -1,0 +1,155 @@
+' The pay-out instructions (UL_AcctPayOutsDetl_Add/_View), the schedule revision (UL_AcctSchDetl_Add/_View),
+' the ERT (UL_LON_ERT) and the EMI calculator (UL_EMICalculator_MW_Add), over HTTP, read back from the page
+' and PostgreSQL. The revision works on account 001/SL01/80001 of db/screens_08.sql: 420000 outstanding,
+' 60 months, product SL01 at 10.50 % plus the account's 0.50.
+
+Public Class Screens08Tests
+    Private Const PayUrl As String = "/UL_AcctPayOutsDetl_Add.aspx?MID=LON01&SCR=SCR01&MPT=Loans/AcctPayOutsDetl&ACR=NMVDFCARGHUEPL"
+    Private Const PayViewUrl As String = "/UL_AcctPayOutsDetl_View.aspx?MID=LON01&SCR=SCR01&MPT=Loans/AcctPayOutsDetl&ACR=NMVDFCARGHUEPL"
+    Private Const SchUrl As String = "/UL_AcctSchDetl_Add.aspx?MID=LON02&SCR=SCR02&MPT=Loans/AcctSchDetl&ACR=NMVDFCARGHUEPL"
+    Private Const SchViewUrl As String = "/UL_AcctSchDetl_View.aspx?MID=LON02&SCR=SCR02&MPT=Loans/AcctSchDetl&ACR=NMVDFCARGHUEPL"
+    Private Const ErtUrl As String = "/UL_LON_ERT.aspx?MID=LON07&SCR=SCR07&MPT=Loans/LON_ERT&ACR=NMVDFCARGHUEPL"
+    Private Const EmiUrl As String = "/UL_EMICalculator_MW_Add.aspx?MID=LON04&SCR=SCR04&MPT=Loans/EMICalculator_MW&ACR=NMVDFCARGHUEPL"
+    Private ReadOnly AcctID As String = "P" & Guid.NewGuid().ToString("N").Substring(0, 8)
+    Private Const Grid As String = "<ROWS><ROW><PayOutType>ECS</PayOutType><SequenceNo>1</SequenceNo><CreditPercentage>60</CreditPercentage></ROW>" &
+        "<ROW><PayOutType>TRF</PayOutType><SequenceNo>2</SequenceNo><CreditPercentage>40</CreditPercentage></ROW></ROWS>"
+
+    ' A toolbar action as the page's script sends it, on the given key
+    Private Shared Function Act(ByVal page As WebPage, ByVal tag As String, ByVal acct As String, ByVal ParamArray fields() As String) As WebPage
+        Dim values As New List(Of String) From {"ToolTxt", tag, "btnToolHidden", "", "TXTBrID", "001", "TXTPrdID", "SL01", "TXTAcctID", acct}
+        values.AddRange(fields)
+        Return page.Post(values.ToArray())
+    End Function
+
+    ' An ECS pay-out of this test's account, confirmed
+    Private Function PayOutSaved() As WebPage
+        Dim page As WebPage = Act(New Browser().Get(PayUrl), "N", AcctID).Post("TXTPayOutType", "ecs")
+        Assert.Equal("ECS to another bank", page.Value("DTXTPayOutType"))
+        page = Act(page, "C", AcctID, "TTNSequenceNo", "1", "TTNCreditPercentage", "60", "TXTDestAcctNo", "998877", "GRDGrdAcctPayOut$GridXml", Grid)
+        Assert.Contains("waiting for authorisation", page.Html)
+        Return page
+    End Function
+
+    ' The sample account opened for its revision (M), the revised rate 1 % above the current one
+    Private Shared Function Revising(ByVal ParamArray fields() As String) As WebPage
+        Dim page As WebPage = Act(New Browser().Get(SchUrl), "M", "80001")
+        page = page.Post("LBLRevLnAmt", "", "CBOConPrepay", "N", "CBOTenureOptn", "", "TTNExtendedMonths", "0", "CBORevIntVariance", "+", "TTNRevIntVarRate", "1", "BTNRateofInterest", "")
+        Return page.Post(fields)
+    End Function
+
+#Region "UL_AcctPayOutsDetl_Add / _View"
+    <Fact>
+    Public Sub PayOutConfirmSavesTheInstruction()
+        PayOutSaved()
+        Dim row As DataRow = Db.Rows("SELECT * FROM sam_tacctpayouts WHERE brid = '001' AND prdid = 'SL01' AND acctid = @p0", AcctID).Rows(0)
+        Assert.Equal("ECS", row("payouttype"))
+        Assert.Equal("N", row("isownbank"))
+        Assert.Equal("998877", row("destacctno"))
+    End Sub
+
+    <Fact>
+    Public Sub PayOutTypeOpensTheFieldsItPaysThrough()
+        Dim page As WebPage = Act(New Browser().Get(PayUrl), "N", AcctID)
+        Dim ecs As String = page.Post("TXTPayOutType", "ECS").Html
+        Assert.Contains("FnExecuteTasks('ECS')", ecs)
+        Assert.Contains("FnExecuteTasks('TSK_OWNBANK_DSB')", ecs)
+        Assert.Contains("FnTaskGroupsProp('TXTPayOutAcctID','false'", ecs)
+        Dim trf As WebPage = page.Post("TXTPayOutType", "TRF")
+        Assert.Equal("Y", trf.Value("HDNIsOwnBank"))
+        Assert.Contains("FnExecuteTasks('ECSDisable')", trf.Html)
+        Assert.DoesNotContain("TSK_OWNBANK_DSB", trf.Html)
+        Assert.Contains("Pay-out type XX does not exist", page.Post("TXTPayOutType", "XX").Html)
+    End Sub
+
+    <Fact>
+    Public Sub GridValidationChecksSequencesAndPercentages()
+        Dim page As WebPage = Act(New Browser().Get(PayUrl), "N", AcctID)
+        Assert.Contains("The pay-out instructions are valid", page.Post("GRDGrdAcctPayOut$GridXml", Grid, "BTNGrdValdn", "").Html)
+        Assert.Contains("add up to 90, not 100", page.Post("GRDGrdAcctPayOut$GridXml", Grid.Replace(">40<", ">30<"), "BTNGrdValdn", "").Html)
+        Assert.Contains("Sequence number 1 is repeated", page.Post("GRDGrdAcctPayOut$GridXml", Grid.Replace(">2<", ">1<"), "BTNGrdValdn", "").Html)
+        Assert.Contains("Add the pay-out instructions to the grid", page.Post("BTNGrdValdn", "").Html)
+    End Sub
+
+    <Fact>
+    Public Sub PayOutViewShowsTheSavedInstruction()
+        PayOutSaved()
+        Dim page As WebPage = Act(New Browser().Get(PayViewUrl), "V", AcctID)
+        Assert.Equal("ECS", page.Value("VLBPayOutType"))
+        Assert.Equal("60", page.Value("VLBCreditPercentage"))
+        Assert.Contains("No record found for the key 001|SL01|" & AcctID & "X", Act(page, "V", AcctID & "X").Html)
+    End Sub
+
+    <Fact>
+    Public Sub PayOutDeleteRemovesTheInstruction()
+        Dim page As WebPage = Act(Act(PayOutSaved(), "M", AcctID), "D", AcctID)
+        Assert.Contains("Record deleted", page.Html)
+        Assert.Null(Db.Scalar("SELECT acctid FROM sam_tacctpayouts WHERE acctid = @p0", AcctID))
+    End Sub
+#End Region
+
+#Region "UL_AcctSchDetl_Add / _View"
+    <Fact>
+    Public Sub RevisedRateMovesTheCurrentRate()
+        Dim page As WebPage = Revising()
+        Assert.Equal("11.00", page.Value("LBLCurROI"))
+        Assert.Equal("12.00", page.Value("LBLProROI"))
+        Assert.Equal("10.50", page.Post("CBORevIntVariance", "-", "TTNRevIntVarRate", "0.5").Value("LBLProROI"))
+    End Sub
+
+    <Fact>
+    Public Sub RevisionRevisesTheInstalmentAndConfirmSavesIt()
+        Dim page As WebPage = Revising("CBOReOptn", "E", "CBOTenureOptn", "+", "TTNExtendedMonths", "12", "TTDRevDate", "01/01/2027", "BTNRepayCalc", "")
+        Assert.Equal("8211.08", page.Value("LBLRevEMi"))
+        Assert.Equal("72", page.Value("LBLRevTenure"))
+        Assert.Equal("01/01/2033", page.Value("LBLRevExpDate"))
+        Assert.Contains("waiting for authorisation", Act(page, "C", "80001", "TXTRevID", "R1").Html)
+        Assert.Equal("8211.08", Db.Scalar("SELECT eminew FROM lon_tacctschdetl WHERE brid = '001' AND prdid = 'SL01' AND acctid = '80001'"))
+        Assert.Equal("8211.08", Act(New Browser().Get(SchViewUrl), "V", "80001").Value("VLBEFI"))
+    End Sub
+
+    <Fact>
+    Public Sub RevisionRevisesTheTenureThatTheInstalmentRepays()
+        Dim page As WebPage = Revising("CBOReOptn", "T", "TXTEmiAmt", "10000", "TTDRevDate", "01/01/2027", "BTNRepayCalc", "")
+        Assert.Equal("55", page.Value("LBLRevTenure"))
+        Assert.Contains("does not cover the interest", page.Post("TXTEmiAmt", "4000", "BTNRepayCalc", "").Html)
+        Assert.Contains("Choose the revision option", page.Post("CBOReOptn", "", "BTNRepayCalc", "").Html)
+    End Sub
+
+    <Fact>
+    Public Sub RevisedScheduleRepaysTheBalance()
+        Dim page As WebPage = Revising("CBOReOptn", "E", "TTDRevDate", "01/01/2027", "BTNRepSch", "")
+        Dim sch As New DataSet
+        sch.ReadXml(New IO.StringReader(page.Value("HDNRepaySch")))
+        Assert.Equal(60, sch.Tables(0).Rows.Count)
+        Assert.Equal("01/02/2027", sch.Tables(0).Rows(0)("DueDate"))
+        Assert.Equal("4200.00", sch.Tables(0).Rows(0)("Interest"))
+        Assert.Equal("0.00", sch.Tables(0).Rows(59)("Balance"))
+    End Sub
+
+    <Fact>
+    Public Sub ConsideredPrepaymentLowersThePrincipal()
+        Dim page As WebPage = Revising("HDNAdvColln", "20000", "CBOConPrepay", "Y")
+        Assert.Equal("400000.00", page.Value("LBLRevLnAmt"))
+        Assert.Equal("420000.00", page.Post("CBOConPrepay", "N").Value("LBLRevLnAmt"))
+    End Sub
+#End Region
+
+    <Fact>
+    Public Sub ErtConfirmSavesThePurposeAndModifyReadsItBack()
+        Dim page As WebPage = Act(New Browser().Get(ErtUrl), "N", AcctID)
+        Assert.Contains("waiting for authorisation", Act(page, "C", AcctID, "CBOPurpose", "ROI Change").Html)
+        Assert.Equal("ROI Change", Act(New Browser().Get(ErtUrl), "M", AcctID).Value("CBOPurpose"))
+    End Sub
+
+    <Fact>
+    Public Sub EmiCalculatorShowsTheInstalmentAndSchedule()
+        Dim page As WebPage = New Browser().Get(EmiUrl)
+        Dim result As WebPage = page.Post("LBLLoanAmount", "100000", "LBLRateofInterest", "12", "LBLDurMon", "12", "LBLFrequency", "M", "btnHidden", "")
+        Assert.Equal("8884.88", result.Value("HDNEMI"))
+        Assert.Equal("12", result.Value("GRDShowResult$RecCnt"))
+        Assert.Contains("<td align="""">0.00</td></tr></table>", result.Html)
+        Assert.Equal("4", page.Post("LBLLoanAmount", "100000", "LBLRateofInterest", "12", "LBLDurMon", "12", "LBLFrequency", "Q", "btnHidden", "").Value("GRDShowResult$RecCnt"))
+        Assert.Contains("Enter the frequency", page.Post("LBLLoanAmount", "100000", "LBLDurMon", "12", "LBLFrequency", "W", "btnHidden", "").Html)
+    End Sub
+
+End Class
