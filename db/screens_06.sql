@@ -33,8 +33,8 @@ CREATE TABLE IF NOT EXISTS sam_taddetl (brid text, prdid text, acctid text, addr
 ALTER TABLE sam_taddetl ADD COLUMN IF NOT EXISTS cusid text;
 DELETE FROM sam_taddetl WHERE cusid IN ('C001', 'C002', 'C003') AND coalesce(acctid, '') = '';
 INSERT INTO sam_taddetl (cusid, brid, prdid, acctid, address) VALUES
-('C001', '', '', '', '<DETAIL><Address><AddLine1>12 MG Road</AddLine1><AddLine2>Camp</AddLine2><City>Pune</City><State>Maharashtra</State><PinCode>411001</PinCode></Address></DETAIL>'),
-('C002', '', '', '', '<DETAIL><Address><AddLine1>4 Park Street</AddLine1><AddLine2></AddLine2><City>Mumbai</City><State>Maharashtra</State><PinCode>400001</PinCode></Address></DETAIL>');
+('C001', '', '', '', '<NewDataSet><Table><Add1>12 MG Road</Add1><Add2>Camp</Add2><Add3></Add3><City>Pune</City><State>Maharashtra</State><Country>India</Country><PinCode>411001</PinCode></Table></NewDataSet>'),
+('C002', '', '', '', '<NewDataSet><Table><Add1>4 Park Street</Add1><Add2></Add2><Add3></Add3><City>Mumbai</City><State>Maharashtra</State><Country>India</Country><PinCode>400001</PinCode></Table></NewDataSet>');
 
 -- Products: the rate of interest (% a year) and the interest parameters of each loan product.
 CREATE TABLE IF NOT EXISTS lon_tprdmst (prdid text PRIMARY KEY, prdname text NOT NULL, cyid text, roi numeric(6,2) NOT NULL,

@@ -420,9 +420,9 @@ Partial Public Class UL_AcctPayOutsDetl_Add
 
     Function FnRetSessionVar()
         Try
-            TXTBrID.Text = Session("BrID")
-            TXTPrdID.Text = Session("PrdID")
-            TXTAcctID.Text = Session("AcctID")
+            TXTBrID.Text = Session("BrID_LON")
+            TXTPrdID.Text = Session("PrdID_LON")
+            TXTAcctID.Text = Session("AcctID_LON")
             ' Screen type "V" forces view mode whatever action the parent page saved.
             If StrScrType = "V" Then ToolTxt.Value = "V" Else ToolTxt.Value = Session("ParentPgAction")
             ' The tag is set before the fields are copied into the dataset so the copy carries the

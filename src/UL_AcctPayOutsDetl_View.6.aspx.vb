@@ -406,9 +406,9 @@ Partial Public Class UL_AcctPayOutsDetl_View : Inherits System.Web.UI.Page
 
     Public Function FnRetSessionVar()
         Try
-            CType(TXTBrID, TTtext.FRW.TTtext).Text = Session.Item("BrID")
-            CType(TXTPrdID, TTtext.FRW.TTtext).Text = Session.Item("PrdID")
-            CType(TXTAcctID, TTtext.FRW.TTtext).Text = Session.Item("AcctID")
+            CType(TXTBrID, TTtext.FRW.TTtext).Text = Session.Item("BrID_LON")
+            CType(TXTPrdID, TTtext.FRW.TTtext).Text = Session.Item("PrdID_LON")
+            CType(TXTAcctID, TTtext.FRW.TTtext).Text = Session.Item("AcctID_LON")
             ' Screen type V always forces view mode, whatever the parent page's action was.
             If StrScrType = "V" Then
                 ToolTxt.Value = "V"

@@ -709,14 +709,6 @@ Partial Public Class UL_AcctPayOutsDetl_View
         End Try
     End Function
 
-    Public Function FnEnableParentFrmBtnCtls(ByVal Enabled As Boolean)
-        Try
-
-        Catch
-            Throw
-        End Try
-    End Function
-
     Public Function FnEnableBtnCtls(ByVal Enabled As Boolean)
         Try
             BTNGrdValdn.Disabled = Not Enabled

@@ -581,9 +581,9 @@ Partial Public Class UL_JewelLoan_Add
 
     Public Function FnAsgnSessionVar()
         Try
-            Session("BrID") = TXTBrID.Text.ToString
-            Session("PrdID") = LBLPrdID.Text.ToString
-            Session("AcctID") = TXTAcctID.Text.ToString
+            Session("BrID_LON") = TXTBrID.Text.ToString
+            Session("PrdID_LON") = LBLPrdID.Text.ToString
+            Session("AcctID_LON") = TXTAcctID.Text.ToString
             Session("NewAccountID") = TXTNewAccountID.Text.ToString
             If ViewState("OprtnTagTemp") <> Nothing Then
                 ' Only the first character of the operation tag is kept, and "G" is stored as "N";

@@ -541,9 +541,9 @@ Partial Public Class UL_JewelLoan_View
 
         Try
 
-            Session("BrID") = DirectCast(TXTBrID, TextBox).Text.ToString '' BrID
-            Session("PrdID") = LBLPrdID.Text.ToString '' PrdID
-            Session("AcctID") = DirectCast(TXTAcctID, TextBox).Text.ToString '' AcctID
+            Session("BrID_LON") = DirectCast(TXTBrID, TextBox).Text.ToString '' BrID
+            Session("PrdID_LON") = LBLPrdID.Text.ToString '' PrdID
+            Session("AcctID_LON") = DirectCast(TXTAcctID, TextBox).Text.ToString '' AcctID
 
             If ViewState("OprtnTagTemp") <> Nothing Then
                 If Left(ViewState("OprtnTagTemp"), 1) = "G" Then

@@ -12,7 +12,7 @@
 <div><asp:Label ID="LBLCmpName" runat="server" /> <asp:Label ID="LTXTPGCaption" runat="server" /> <input type="button" id="BtnParent" runat="server" value="Up" /> <input type="button" id="BtnClose" runat="server" value="Close" /> <input type="button" id="BtnHome" runat="server" value="Home" /> <input type="button" id="BtnLogout" runat="server" value="Logout" /> <input type="button" id="BtnExit" runat="server" value="Exit" /> <input type="button" id="BtnHelp" runat="server" value="Help" /> <input type="button" id="btnChildMnu" runat="server" value="Menu" /> <input type="text" id="txtGetIt" runat="server" /> <input type="button" id="btnGetIt" runat="server" value="Get It" /></div>
 <div id="toolbar"></div>
 <asp:Xml ID="Xml1" runat="server" />
-<asp:Xml ID="Xml2" runat="server" />
+<asp:Xml ID="Xml2" runat="server" TransformSource="~/Includes/UL_ChildMenu.xslt" />
 <div id="divKeyF" runat="server"><table>
 <tr><td><asp:Label ID="LTXTBrID" runat="server" /></td><td><asp:TextBox ID="TXTBrID" runat="server" /> <asp:TextBox ID="DTXTBrID" runat="server" /></td></tr>
 <tr><td><asp:Label ID="LLBLPrdID" runat="server" /></td><td><asp:TextBox ID="LBLPrdID" runat="server" /> <asp:TextBox ID="DLBLPrdID" runat="server" /></td></tr>

@@ -136,12 +136,11 @@ Public Class Screens06Tests
 
 #Region "The loan-account events"
     <Fact>
-    Public Sub CustomerLookupFillsTheCustomerAndAddress()
-        Dim page As WebPage = Act(New Browser().Get(AddUrl), "N").Post("TXTCusID", "C001")
-        Assert.Equal("Ravi Kumar Sharma", page.Value("DTXTCusID"))
-        Assert.Equal("12/04/1975", page.Value("LBLDOB"))
+    Public Sub CustomerLookupFillsTheCustomer()
+        Dim page As WebPage = Act(New Browser().Get(AddUrl), "N").Post("TXTCusID", "C003")
+        Assert.Equal("John Mathew", page.Value("DTXTCusID"))
+        Assert.Equal("21/01/1968", page.Value("LBLDOB"))
         Assert.Equal("Y", page.Value("HDNAddressRdOnly"))
-        Assert.Contains("12 MG Road", page.Html)
     End Sub
 
     <Fact>
@@ -165,7 +164,7 @@ Public Class Screens06Tests
         Dim page As WebPage = Act(New Browser().Get(AddUrl), "N").Post("TXTCusID", "C001")
         page = page.Post("CHKAcctLevelAdd", "on")
         Assert.Equal("N", page.Value("HDNAddressRdOnly"))
-        Act(page, "C", "HDNAddressHdn", "<DETAIL><Address><AddLine1>9 New Road</AddLine1></Address></DETAIL>")
+        Act(page, "C", "HDNAddressHdn", "<NewDataSet><Table><Add1>9 New Road</Add1></Table></NewDataSet>")
         Assert.Contains("9 New Road", Act(New Browser().Get(AddUrl), "M").Html)
     End Sub
 

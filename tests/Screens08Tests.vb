@@ -85,6 +85,16 @@ Public Class Screens08Tests
         Assert.Contains("Record deleted", page.Html)
         Assert.Null(Db.Scalar("SELECT acctid FROM sam_tacctpayouts WHERE acctid = @p0", AcctID))
     End Sub
+    <Fact>
+    Public Sub PayOutChildPageTakesTheLoanAccountOfItsParent()
+        Dim br As New Browser
+        Dim parent As WebPage = br.Get("/UL_SecuredLoan_Add.aspx?MID=LON19&SCR=SCR19&MPT=Loans/SecuredLoan&ACR=NMVDFCARGHUEPL")
+        parent = parent.Post("ToolTxt", "M", "btnToolHidden", "", "TXTBrID", "001", "LBLPrdID", "SL01", "TXTAcctID", "80001")
+        Assert.Contains("FnOpenWindow('UL_AcctPayOutsDetl_Add.aspx'", parent.Post("HDNCommon", "UL_AcctPayOutsDetl_Add.aspx|LON01", "btnChildMnu", "").Html)
+        Dim child As WebPage = br.Get(PayUrl & "&CHILD=YES")
+        Assert.Equal("80001", child.Value("TXTAcctID"))
+        Assert.Equal("SL01", child.Value("TXTPrdID"))
+    End Sub
 #End Region
 
 #Region "UL_AcctSchDetl_Add / _View"

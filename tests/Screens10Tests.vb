@@ -145,7 +145,7 @@ Public Class Screens10Tests
         Assert.Equal("M1001", page.Value("TXTMemNo"))
         Assert.Equal("Mr", page.Value("CBOTitle"))
         Assert.Equal("Sharma", page.Value("TXTMemLName"))
-        Assert.Contains("value=""&lt;DETAIL>&lt;Address>&lt;AddLine1>12 MG Road", page.Html)
+        Assert.Contains("value=""&lt;NewDataSet>&lt;Table>&lt;Add1>12 MG Road", page.Html)
         Assert.Equal("Customer C999 does not exist", Message(page.Post("TXTCusID", "C999")))
     End Sub
 

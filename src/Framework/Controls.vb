@@ -152,7 +152,12 @@ Public Class Grid
         End If
         Dim arrHidden() As String = Split(FnState("HiddenColumns"), ",")
         lstCols.RemoveAll(Function(arrCol) Array.IndexOf(arrHidden, arrCol(0)) >= 0)
-        writer.Write("<table id=""" & ClientID & """ class=""Grid"" border=""1"" cellspacing=""0""><tr>")
+        ' The client script (UL_Common.js) adds, changes and removes rows by these settings.
+        writer.Write("<table id=""" & ClientID & """ class=""Grid"" border=""1"" cellspacing=""0""")
+        For Each strName As String In New String() {"Columns", "HiddenColumns", "TotalColumns", "DataSrc"}
+            writer.Write(" data-" & strName.ToLower() & "=""" & HttpUtility.HtmlAttributeEncode(FnState(strName)) & """")
+        Next
+        writer.Write(If(Enabled, "", " disabled=""disabled""") & "><tr>")
         For Each arrCol As String() In lstCols
             writer.Write("<th style=""width:" & arrCol(2) & """>" & HttpUtility.HtmlEncode(arrCol(1)) & "</th>")
         Next

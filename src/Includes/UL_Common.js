@@ -169,3 +169,136 @@ function FnAddressOk() {
     if (!window.dialogArguments && window.opener && window.opener.FnAddressDone) window.opener.FnAddressDone(xml);
     window.close();
 }
+
+// The grids (Grid, src/Framework/Controls.vb): a table of class "Grid" whose rows are the XML of the
+// hidden input <grid>_GridXml (<ROWS><ROW><Field>..). Its add button btnAddToGRD<name> copies the row
+// fields of its area (data-datasrc, else the element <name>, else the grid's section) into a new row,
+// or into the row last clicked, which the click loads back into the fields; a row's Remove button
+// moves the row into <grid>_DelRows. The fields of data-totalcolumns are summed into <grid>_TotXml and
+// into the page's Tot<field>. A field's control is its prefix and the field (TTNGrWt: GrWt).
+var rxGridPrefix = /^(D?)(TXT|TTN|TTC|TTD|CBO|MUL|LBL|HDN|CHK)/;
+
+function FnGridField(el) { return rxGridPrefix.test(el.id) ? el.id.replace(rxGridPrefix, '$1') : ''; }
+
+function FnGridDoc(grid, part) {
+    return new DOMParser().parseFromString(FnEl(grid.id + '_' + part).value || '<ROWS/>', 'text/xml');
+}
+
+function FnGridRows(doc) { return Array.prototype.slice.call(doc.documentElement.children); }
+
+// A cell's text (null when the row has none), or sets it when a value is given.
+function FnGridCell(row, field, value) {
+    for (var c = row.firstElementChild; c; c = c.nextElementSibling) if (c.nodeName == field) break;
+    if (value === undefined) return c ? c.textContent : null;
+    if (!c) c = row.appendChild(row.ownerDocument.createElement(field));
+    c.textContent = value;
+}
+
+// The columns shown, [field, caption, width, align], from "Caption:width:align:field,..", else each
+// field of the first row (null without a document); less the hidden ones.
+function FnGridColumns(grid, doc) {
+    var spec = grid.getAttribute('data-columns'), cols = [], first = doc && doc.documentElement.firstElementChild;
+    if (spec) spec.split(',').forEach(function (s) { var a = s.split(':'); cols.push([a[3] || '', a[0], a[1] || '', a[2] || '']); });
+    else if (!doc) return null;
+    else for (var c = first && first.firstElementChild; c; c = c.nextElementSibling) cols.push([c.nodeName, c.nodeName, '', '']);
+    var hidden = grid.getAttribute('data-hiddencolumns').split(',').map(function (h) { return h.replace(rxGridPrefix, '$1'); });
+    return cols.filter(function (col) { return hidden.indexOf(col[0]) < 0; });
+}
+
+// The row fields of the grid's area: those its columns and hidden columns name, or all of them.
+function FnGridFields(grid) {
+    var src = grid.getAttribute('data-datasrc'), cols = FnGridColumns(grid, null);
+    var area = (src && document.querySelector(src)) || FnEl(grid.id.replace(/^GRD/, '')) || grid.parentNode.closest('div[id]') || document.forms[0];
+    var hidden = grid.getAttribute('data-hiddencolumns').split(','), list = area.querySelectorAll('input, select, textarea'), fields = [];
+    for (var i = 0; i < list.length; i++) {
+        var f = FnGridField(list[i]);
+        if (!f || /^(button|submit|reset|image)$/.test(list[i].type)) continue;
+        if (!cols || cols.some(function (col) { return col[0] == f; }) || hidden.indexOf(list[i].id) >= 0) fields.push(list[i]);
+    }
+    return fields;
+}
+
+function FnGridShow(grid) {
+    var doc = FnGridDoc(grid, 'GridXml'), cols = FnGridColumns(grid, doc), off = grid.hasAttribute('disabled');
+    while (grid.rows.length) grid.deleteRow(0);
+    var head = grid.insertRow(-1);
+    cols.concat([['', '', '', '']]).forEach(function (col) {
+        var th = document.createElement('th');
+        th.style.width = col[2];
+        th.textContent = col[1];
+        head.appendChild(th);
+    });
+    FnGridRows(doc).forEach(function (row, i) {
+        var tr = grid.insertRow(-1), btn = document.createElement('input');
+        tr.onclick = function () { FnGridSelect(grid, i); };
+        cols.forEach(function (col) { var td = tr.insertCell(-1); td.align = col[3]; td.textContent = (col[0] && FnGridCell(row, col[0])) || ''; });
+        btn.type = 'button';
+        btn.value = 'Remove';
+        btn.disabled = off;
+        btn.onclick = function (e) { e.stopPropagation(); FnGridRemove(grid, i); };
+        tr.insertCell(-1).appendChild(btn);
+    });
+}
+
+// A click on a row loads it into the fields; the add button then changes that row.
+function FnGridSelect(grid, i) {
+    if (grid.hasAttribute('disabled')) return;
+    var row = FnGridRows(FnGridDoc(grid, 'GridXml'))[i];
+    FnGridFields(grid).forEach(function (el) {
+        var value = FnGridCell(row, FnGridField(el)) || '';
+        if (el.type == 'checkbox') el.checked = value == 'Y'; else el.value = value;
+    });
+    grid.selRow = i;
+    for (var r = 1; r < grid.rows.length; r++) grid.rows[r].style.background = r == i + 1 ? '#ddd' : '';
+}
+
+function FnGridAdd(grid) {
+    if (grid.hasAttribute('disabled')) return;
+    var doc = FnGridDoc(grid, 'GridXml'), rows = FnGridRows(doc);
+    var row = grid.selRow >= 0 ? rows[grid.selRow] : doc.documentElement.appendChild(doc.createElement(rows.length ? rows[0].nodeName : 'ROW'));
+    FnGridFields(grid).forEach(function (el) {
+        FnGridCell(row, FnGridField(el), el.type == 'checkbox' ? (el.checked ? 'Y' : 'N') : el.value);
+        if (el.type == 'checkbox') el.checked = false; else if (el.tagName == 'SELECT') el.selectedIndex = 0; else el.value = '';
+    });
+    FnGridSave(grid, doc, null);
+}
+
+function FnGridRemove(grid, i) {
+    if (grid.hasAttribute('disabled')) return;
+    var doc = FnGridDoc(grid, 'GridXml'), row = FnGridRows(doc)[i], del = FnGridDoc(grid, 'DelRows');
+    del.documentElement.appendChild(del.importNode(row, true));
+    doc.documentElement.removeChild(row);
+    FnGridSave(grid, doc, del);
+}
+
+// Keeps the rows, their count, the deleted rows and the totals in the grid's hidden inputs.
+function FnGridSave(grid, doc, del) {
+    var xs = new XMLSerializer(), rows = FnGridRows(doc), tot = grid.getAttribute('data-totalcolumns');
+    FnEl(grid.id + '_GridXml').value = xs.serializeToString(doc);
+    FnEl(grid.id + '_RecCnt').value = rows.length;
+    if (del) FnEl(grid.id + '_DelRows').value = xs.serializeToString(del);
+    if (tot) {
+        var totDoc = new DOMParser().parseFromString('<TOTAL/>', 'text/xml');
+        tot.split(',').forEach(function (id) {
+            var f = id.replace(rxGridPrefix, '$1'), sum = 0, list = document.querySelectorAll('[id$="Tot' + f + '"]');
+            rows.forEach(function (row) { sum += parseFloat(FnGridCell(row, f)) || 0; });
+            sum = String(Math.round(sum * 1000) / 1000);
+            FnGridCell(totDoc.documentElement, f, sum);
+            for (var k = 0; k < list.length; k++) if (FnGridField(list[k]) == 'Tot' + f) list[k].value = sum;
+        });
+        FnEl(grid.id + '_TotXml').value = xs.serializeToString(totDoc);
+    }
+    grid.selRow = -1;
+    FnGridShow(grid);
+}
+
+// Each grid shown with its row controls; an add button the server handles (it posts back) is left to it.
+document.addEventListener('DOMContentLoaded', function () {
+    var grids = document.querySelectorAll('table.Grid');
+    for (var i = 0; i < grids.length; i++) (function (grid) {
+        var btn = FnEl('btnAddToGRD' + grid.id.replace(/^GRD/, ''));
+        if (btn && !btn.getAttribute('onclick')) btn.addEventListener('click', function () { FnGridAdd(grid); });
+        grid.selRow = -1;
+        FnGridShow(grid);
+    })(grids[i]);
+});

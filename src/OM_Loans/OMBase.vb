@@ -13,6 +13,8 @@ Namespace OM_Loans
     Partial Public MustInherit Class OMBase
         Private ReadOnly StrKeyFields() As String
         Private ReadOnly StrTables() As String
+        ' Tables the screen only reads: fetched with the record, never written or deleted by it
+        Private ReadOnly StrReadTables() As String
         Private StrScrXmlSchema, StrScrXmlCaption, StrParentMnuId, StrParentScrId, StrParentXML As String
         Private Shared ReadOnly ColDbColumns As New Dictionary(Of String, List(Of String))
 
@@ -22,9 +24,10 @@ Namespace OM_Loans
         Public Const StsDraft As String = "DRAFT"
         Public Const StsExecuted As String = "EXECUTED"
 
-        Protected Sub New(ByVal strKeys As String, ByVal strTableList As String)
+        Protected Sub New(ByVal strKeys As String, ByVal strTableList As String, Optional ByVal strReadList As String = "")
             StrKeyFields = strKeys.Split("|"c)
-            StrTables = strTableList.Split(","c)
+            StrTables = If(strTableList = "", New String() {}, strTableList.Split(","c))
+            StrReadTables = If(strReadList = "", New String() {}, strReadList.Split(","c))
         End Sub
 
 #Region "Properties set by the pages"
@@ -138,6 +141,8 @@ Namespace OM_Loans
                         Exit Select
                     End If
                     FnKeepHistory(m.Ds, strKey, rec)
+                    ' The address window hands the account's address back through HDNAddressHdn only
+                    If m.Fld("TBLCONTROL", "AddressHdn") <> "" Then m.SetFld("SAM_tAddDetl", "ADDRESS", m.Fld("TBLCONTROL", "AddressHdn"))
                     FnWrite(m.Ds, strKey)
                     FnSetStatus(m, strKey, IIf(Right(strTag, 1) = "C", StsUnauthorised, StsExecuted), True)
                     DbExec("DELETE FROM om_tdraft WHERE omname = @p0 AND keyval = @p1", StrOMName, strKey)
@@ -287,6 +292,9 @@ Namespace OM_Loans
             For Each strSpec As String In StrTables
                 lst.Add(strSpec.Split("("c)(0))
             Next
+            For Each strSpec As String In StrReadTables
+                lst.Add(strSpec.Split("("c)(0))
+            Next
             lst.Add("TBLCONTROL")
             Return lst
         End Function
@@ -331,7 +339,9 @@ Namespace OM_Loans
         Private Function FnLoad(ByVal ds As DataSet, ByVal strKey As String) As Boolean
             Dim blnFound As Boolean = False
             Dim strFields() As String = Nothing, strVals() As String = Nothing
-            For Each strSpec As String In StrTables
+            Dim lstSpecs As New List(Of String)(StrTables)
+            lstSpecs.AddRange(StrReadTables)
+            For Each strSpec As String In lstSpecs
                 Dim strTable As String = strSpec.Split("("c)(0)
                 If Not ds.Tables.Contains(strTable) OrElse Not FnTableKey(ds, strSpec, strFields, strVals) Then Continue For
                 Dim dt As DataTable = DbRows("SELECT * FROM """ & strTable.ToLower() & """ WHERE " & FnWhere(strFields, 0) & " LIMIT 1", strVals)
@@ -353,11 +363,16 @@ Namespace OM_Loans
             For Each strSpec As String In StrTables
                 Dim strTable As String = strSpec.Split("("c)(0)
                 If Not ds.Tables.Contains(strTable) OrElse ds.Tables(strTable).Rows.Count = 0 OrElse Not FnTableKey(ds, strSpec, strFields, strVals) Then Continue For
+                ' A master row (own key, such as the customer) or an account that another screen keeps
+                ' keeps its stored values where this screen sends none
+                Dim blnShared As Boolean = strSpec.Contains("(") OrElse DbRows("SELECT 1 FROM om_trecord WHERE keyval = @p0 AND omname <> @p1", strKey, StrOMName).Rows.Count > 0
                 Dim lstCols As New List(Of String), lstArgs As New List(Of Object)
                 For Each dc As DataColumn In ds.Tables(strTable).Columns
+                    Dim strVal As String = If(IsDBNull(ds.Tables(strTable).Rows(0)(dc)), Nothing, ds.Tables(strTable).Rows(0)(dc) & "")
+                    If blnShared AndAlso strVal & "" = "" Then Continue For
                     If FnDbColumns(strTable).Contains(dc.ColumnName.ToLower()) AndAlso Not FnIsIn(strFields, dc.ColumnName) AndAlso Not lstCols.Contains(dc.ColumnName.ToLower()) Then
                         lstCols.Add(dc.ColumnName.ToLower())
-                        lstArgs.Add(If(IsDBNull(ds.Tables(strTable).Rows(0)(dc)), Nothing, ds.Tables(strTable).Rows(0)(dc) & ""))
+                        lstArgs.Add(strVal)
                     End If
                 Next
                 Dim strSets(lstCols.Count - 1) As String

@@ -13,7 +13,7 @@ Namespace OM_Loans
     Partial Public Class OM_AcctSchDetl
         Inherits OMBase
         Public Sub New()
-            MyBase.New("BrID|PrdID|AcctID", "LON_tAcctSchDetl,LON_tInstEnt,LON_tAcctBaln")
+            MyBase.New("BrID|PrdID|AcctID", "LON_tAcctSchDetl", "LON_tInstEnt,LON_tAcctBaln")
         End Sub
     End Class
 
@@ -27,7 +27,7 @@ Namespace OM_Loans
     Partial Public Class OM_AcctCreation
         Inherits OMBase
         Public Sub New()
-            MyBase.New("BrID|PrdID|AcctID", "LON_tInstEnt,CUS_tCusMst(CusID),SAM_tAddDetl,LON_tAcctCharges,LON_tJLRate,LON_tJLDetl,SAM_tLienRefDet")
+            MyBase.New("BrID|PrdID|AcctID", "LON_tInstEnt,SAM_tAddDetl,LON_tAcctCharges,LON_tJLRate,LON_tJLDetl,SAM_tLienRefDet", "CUS_tCusMst(CusID)")
         End Sub
     End Class
 
@@ -69,7 +69,7 @@ Namespace OM_Loans
     Partial Public Class OM_LON_SecTDS
         Inherits OMBase
         Public Sub New()
-            MyBase.New("BrID|PrdID|AcctID", "LON_tInstEnt,CUS_tCusMst(CusID),SAM_tAddDetl,LON_tAcctCharges")
+            MyBase.New("BrID|PrdID|AcctID", "LON_tInstEnt,SAM_tAddDetl,LON_tAcctCharges", "CUS_tCusMst(CusID)")
         End Sub
     End Class
 
@@ -90,21 +90,21 @@ Namespace OM_Loans
     Partial Public Class OM_LoanSarfaesi
         Inherits OMBase
         Public Sub New()
-            MyBase.New("BrID|PrdID|AcctID", "LON_tInstEnt")
+            MyBase.New("BrID|PrdID|AcctID", "", "LON_tInstEnt")
         End Sub
     End Class
 
     Partial Public Class OM_LoanSuit
         Inherits OMBase
         Public Sub New()
-            MyBase.New("BrID|PrdID|AcctID", "LON_tInstEnt")
+            MyBase.New("BrID|PrdID|AcctID", "", "LON_tInstEnt")
         End Sub
     End Class
 
     Partial Public Class OM_LoanMort
         Inherits OMBase
         Public Sub New()
-            MyBase.New("BrID|PrdID|AcctID", "LON_tInstEnt")
+            MyBase.New("BrID|PrdID|AcctID", "", "LON_tInstEnt")
         End Sub
     End Class
 

@@ -9,7 +9,7 @@ Namespace OM_Loans
     ''' BTNRepaymentSch (ServerClick).
     ''' Fields: TBLCONTROL.AddressHdn (HDNAddressHdn, the address as XML), AddressRdOnly
     ''' (HDNAddressRdOnly, "Y" when the address window only shows it), IntParam (HDNIntParam),
-    ''' ROI (HDNROI), InstallmentAmount, FirstMonInst, RestMonthInst (labels), HdnRepaySch
+    ''' ROI (HDNROI), InstallmentAmount, FirstMonInst, RestMonthInst (LBL... fields), HdnRepaySch
     ''' (HDNHdnRepaySch, the schedule as XML); LON_tInstEnt.ExpiryDt (LBLExpiryDt).
     ''' Customers are rows of cus_tcusmst by CusID; addresses are rows of sam_taddetl, a customer's
     ''' with its CusID and no account, an account's with BrID, PrdID and AcctID; products and their
