@@ -19,10 +19,11 @@
 <div id="divDet" runat="server"><table>
 <tr><td></td><td><input type="button" id="btnAddToGRDGrdAcctPayOut" runat="server" value="AddToGRDGrdAcctPayOut" /></td></tr>
 <tr><td><asp:Label ID="LBTNGrdValdn" runat="server" /></td><td><input type="button" id="BTNGrdValdn" runat="server" value="GrdValdn" /></td></tr>
-<tr><td><asp:Label ID="LCHKExcessAmtCredit" runat="server" /></td><td><asp:CheckBox ID="CHKExcessAmtCredit" runat="server" /></td></tr>
-<tr><td><asp:Label ID="LCHKRemove" runat="server" /></td><td><asp:CheckBox ID="CHKRemove" runat="server" /></td></tr>
 <tr><td></td><td><gr:Grid ID="GRDGrdAcctPayOut" runat="server" /> <asp:Label ID="VGRDGrdAcctPayOut" runat="server" /></td></tr>
 <tr><td><asp:Label ID="LLBLAcctName" runat="server" /></td><td><asp:TextBox ID="LBLAcctName" runat="server" /></td></tr>
+<tr><td colspan="2"><table id="GrdAcctPayOut">
+<tr><td><asp:Label ID="LCHKExcessAmtCredit" runat="server" /></td><td><asp:CheckBox ID="CHKExcessAmtCredit" runat="server" /></td></tr>
+<tr><td><asp:Label ID="LCHKRemove" runat="server" /></td><td><asp:CheckBox ID="CHKRemove" runat="server" /></td></tr>
 <tr><td><asp:Label ID="LLBLPayoutAcctName" runat="server" /></td><td><asp:TextBox ID="LBLPayoutAcctName" runat="server" /></td></tr>
 <tr><td><asp:Label ID="LLBLPayOutPrdID" runat="server" /></td><td><asp:TextBox ID="LBLPayOutPrdID" runat="server" /> <asp:TextBox ID="DLBLPayOutPrdID" runat="server" /> <asp:Label ID="VLBLPayOutPrdID" runat="server" /></td></tr>
 <tr><td><asp:Label ID="LTTNCreditPercentage" runat="server" /></td><td><tt:TTtext ID="TTNCreditPercentage" runat="server" /></td></tr>
@@ -35,6 +36,7 @@
 <tr><td><asp:Label ID="LTXTPayOutAcctID" runat="server" /></td><td><tt:TTtext ID="TXTPayOutAcctID" runat="server" /> <input type="button" id="TTFTXTPayOutAcctID" runat="server" value="..." /> <asp:Label ID="VTXTPayOutAcctID" runat="server" /></td></tr>
 <tr><td><asp:Label ID="LTXTPayOutBrID" runat="server" /></td><td><tt:TTtext ID="TXTPayOutBrID" runat="server" /> <asp:TextBox ID="DTXTPayOutBrID" runat="server" /> <input type="button" id="TTFTXTPayOutBrID" runat="server" value="..." /> <asp:Label ID="VTXTPayOutBrID" runat="server" /></td></tr>
 <tr><td><asp:Label ID="LTXTPayOutType" runat="server" /></td><td><tt:TTtext ID="TXTPayOutType" runat="server" AutoPostBack="true" /> <asp:TextBox ID="DTXTPayOutType" runat="server" /> <input type="button" id="TTFTXTPayOutType" runat="server" value="..." /> <asp:Label ID="VTXTPayOutType" runat="server" /></td></tr>
+</table></td></tr>
 </table></div>
 <div>
 <input type="hidden" id="HdnPageQryStrVal" runat="server" />

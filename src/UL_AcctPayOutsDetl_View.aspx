@@ -19,10 +19,11 @@
 <div id="divDet" runat="server"><table>
 <tr><td></td><td><input type="button" id="btnAddToGRDGrdAcctPayOut" runat="server" value="AddToGRDGrdAcctPayOut" /></td></tr>
 <tr><td><asp:Label ID="LBTNGrdValdn" runat="server" /></td><td><input type="button" id="BTNGrdValdn" runat="server" value="GrdValdn" /></td></tr>
-<tr><td><asp:Label ID="LCHKExcessAmtCredit" runat="server" /></td><td><asp:CheckBox ID="CHKExcessAmtCredit" runat="server" /></td></tr>
-<tr><td><asp:Label ID="LCHKRemove" runat="server" /></td><td><asp:CheckBox ID="CHKRemove" runat="server" /></td></tr>
 <tr><td></td><td><gr:Grid ID="GRDGrdAcctPayOut" runat="server" /> <asp:Label ID="VGRDGrdAcctPayOut" runat="server" /></td></tr>
 <tr><td><asp:Label ID="LVLBAcctName" runat="server" /></td><td><asp:TextBox ID="VLBAcctName" runat="server" /></td></tr>
+<tr><td colspan="2"><table id="GrdAcctPayOut">
+<tr><td><asp:Label ID="LCHKExcessAmtCredit" runat="server" /></td><td><asp:CheckBox ID="CHKExcessAmtCredit" runat="server" /></td></tr>
+<tr><td><asp:Label ID="LCHKRemove" runat="server" /></td><td><asp:CheckBox ID="CHKRemove" runat="server" /></td></tr>
 <tr><td><asp:Label ID="LVLBCreditPercentage" runat="server" /></td><td><asp:TextBox ID="VLBCreditPercentage" runat="server" /></td></tr>
 <tr><td><asp:Label ID="LVLBDestAcctName" runat="server" /></td><td><asp:TextBox ID="VLBDestAcctName" runat="server" /></td></tr>
 <tr><td><asp:Label ID="LVLBDestAcctNo" runat="server" /></td><td><asp:TextBox ID="VLBDestAcctNo" runat="server" /></td></tr>
@@ -35,6 +36,7 @@
 <tr><td><asp:Label ID="LVLBPayOutPrdID" runat="server" /></td><td><asp:TextBox ID="VLBPayOutPrdID" runat="server" /> <asp:TextBox ID="DVLBPayOutPrdID" runat="server" /> <asp:Label ID="VVLBPayOutPrdID" runat="server" /></td></tr>
 <tr><td><asp:Label ID="LVLBPayOutType" runat="server" /></td><td><asp:TextBox ID="VLBPayOutType" runat="server" /> <asp:TextBox ID="DVLBPayOutType" runat="server" /> <asp:Label ID="VVLBPayOutType" runat="server" /></td></tr>
 <tr><td><asp:Label ID="LVLBSequenceNo" runat="server" /></td><td><asp:TextBox ID="VLBSequenceNo" runat="server" /> <asp:Label ID="VVLBSequenceNo" runat="server" /></td></tr>
+</table></td></tr>
 </table></div>
 <div>
 <input type="button" id="btnChildMnu" runat="server" value="ChildMnu" />

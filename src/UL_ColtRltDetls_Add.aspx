@@ -26,8 +26,10 @@
 </div>
 <div id="divDet" runat="server">
     <table>
+        <tr><td>GRDColtDetGrd</td><td><gr:Grid ID="GRDColtDetGrd" runat="server" /> <asp:Label ID="VGRDColtDetGrd" runat="server" /></td></tr>
+        <tr><td>btnAddToGRDColtDetGrd</td><td><input type="button" id="btnAddToGRDColtDetGrd" runat="server" value="btnAddToGRDColtDetGrd" /></td></tr>
+        <tr><td colspan="2"><table id="ColtDetGrd">
         <tr><td><asp:Label ID="LMULDescr" runat="server" /></td><td><asp:TextBox ID="MULDescr" runat="server" TextMode="MultiLine" /></td></tr>
-        <tr><td><asp:Label ID="LMULDocDetails" runat="server" /></td><td><asp:TextBox ID="MULDocDetails" runat="server" TextMode="MultiLine" /></td></tr>
         <tr><td><asp:Label ID="LMULInsurDesc" runat="server" /></td><td><asp:TextBox ID="MULInsurDesc" runat="server" TextMode="MultiLine" /></td></tr>
         <tr><td><asp:Label ID="LMULLegalOpinion" runat="server" /></td><td><asp:TextBox ID="MULLegalOpinion" runat="server" TextMode="MultiLine" /></td></tr>
         <tr><td><asp:Label ID="LTTCArticleValue" runat="server" /></td><td><tt:TTtext ID="TTCArticleValue" runat="server" /> <asp:Label ID="VTTCArticleValue" runat="server" /></td></tr>
@@ -47,12 +49,7 @@
         <tr><td><asp:Label ID="LTTDAssNotedDate_TEXT" runat="server" /></td><td><dt:TTDateWeb ID="TTDAssNotedDate" runat="server" /> <asp:Label ID="VTTDAssNotedDate_TEXT" runat="server" /></td></tr>
         <tr><td><asp:Label ID="LTTDCollDate_TEXT" runat="server" /></td><td><dt:TTDateWeb ID="TTDCollDate" runat="server" /> <asp:Label ID="VTTDCollDate_TEXT" runat="server" /></td></tr>
         <tr><td><asp:Label ID="LTTDDate_Of_Purchase_TEXT" runat="server" /></td><td><dt:TTDateWeb ID="TTDDate_Of_Purchase" runat="server" /> <asp:Label ID="VTTDDate_Of_Purchase_TEXT" runat="server" /></td></tr>
-        <tr><td><asp:Label ID="LTTDDate_Title_Deeds_TEXT" runat="server" /></td><td><dt:TTDateWeb ID="TTDDate_Title_Deeds" runat="server" /> <asp:Label ID="VTTDDate_Title_Deeds_TEXT" runat="server" /></td></tr>
-        <tr><td><asp:Label ID="LTTDDocDt_TEXT" runat="server" /></td><td><dt:TTDateWeb ID="TTDDocDt" runat="server" /> <asp:Label ID="VTTDDocDt_TEXT" runat="server" /></td></tr>
-        <tr><td><asp:Label ID="LTTDDocDueDt_TEXT" runat="server" /></td><td><dt:TTDateWeb ID="TTDDocDueDt" runat="server" /> <asp:Label ID="VTTDDocDueDt_TEXT" runat="server" /></td></tr>
         <tr><td><asp:Label ID="LTTDDueDate_TEXT" runat="server" /></td><td><dt:TTDateWeb ID="TTDDueDate" runat="server" /> <asp:Label ID="VTTDDueDate_TEXT" runat="server" /></td></tr>
-        <tr><td><asp:Label ID="LTTDEncumFrmDt_TEXT" runat="server" /></td><td><dt:TTDateWeb ID="TTDEncumFrmDt" runat="server" /> <asp:Label ID="VTTDEncumFrmDt_TEXT" runat="server" /></td></tr>
-        <tr><td><asp:Label ID="LTTDEncumToDt_TEXT" runat="server" /></td><td><dt:TTDateWeb ID="TTDEncumToDt" runat="server" /> <asp:Label ID="VTTDEncumToDt_TEXT" runat="server" /></td></tr>
         <tr><td><asp:Label ID="LTTDInsurFrm_TEXT" runat="server" /></td><td><dt:TTDateWeb ID="TTDInsurFrm" runat="server" /> <asp:Label ID="VTTDInsurFrm_TEXT" runat="server" /></td></tr>
         <tr><td><asp:Label ID="LTTDInsurTo_TEXT" runat="server" /></td><td><dt:TTDateWeb ID="TTDInsurTo" runat="server" /> <asp:Label ID="VTTDInsurTo_TEXT" runat="server" /></td></tr>
         <tr><td><asp:Label ID="LTTDManufactureDate_TEXT" runat="server" /></td><td><dt:TTDateWeb ID="TTDManufactureDate" runat="server" /> <asp:Label ID="VTTDManufactureDate_TEXT" runat="server" /></td></tr>
@@ -60,10 +57,6 @@
         <tr><td><asp:Label ID="LTTDPurchaseDate_LON_tConsArtDetl_TEXT" runat="server" /></td><td><dt:TTDateWeb ID="TTDPurchaseDate_LON_tConsArtDetl" runat="server" /> <asp:Label ID="VTTDPurchaseDate_LON_tConsArtDetl_TEXT" runat="server" /></td></tr>
         <tr><td><asp:Label ID="LTTDValuationDate_TEXT" runat="server" /></td><td><dt:TTDateWeb ID="TTDValuationDate" runat="server" /> <asp:Label ID="VTTDValuationDate_TEXT" runat="server" /></td></tr>
         <tr><td><asp:Label ID="LTTDValueDate_TEXT" runat="server" /></td><td><dt:TTDateWeb ID="TTDValueDate" runat="server" /> <asp:Label ID="VTTDValueDate_TEXT" runat="server" /></td></tr>
-        <tr><td>GRDCollatDoc</td><td><gr:Grid ID="GRDCollatDoc" runat="server" /> <asp:Label ID="VGRDCollatDoc" runat="server" /></td></tr>
-        <tr><td>GRDColtDetGrd</td><td><gr:Grid ID="GRDColtDetGrd" runat="server" /> <asp:Label ID="VGRDColtDetGrd" runat="server" /></td></tr>
-        <tr><td>btnAddToGRDCollatDoc</td><td><input type="button" id="btnAddToGRDCollatDoc" runat="server" value="btnAddToGRDCollatDoc" /></td></tr>
-        <tr><td>btnAddToGRDColtDetGrd</td><td><input type="button" id="btnAddToGRDColtDetGrd" runat="server" value="btnAddToGRDColtDetGrd" /></td></tr>
         <tr><td><asp:Label ID="LCBOIncomePeriod" runat="server" /></td><td><asp:DropDownList ID="CBOIncomePeriod" runat="server" /></td></tr>
         <tr><td><asp:Label ID="LCBONew_or_Old" runat="server" /></td><td><asp:DropDownList ID="CBONew_or_Old" runat="server" AutoPostBack="true" /></td></tr>
         <tr><td><asp:Label ID="LCBOSalesPeriod" runat="server" /></td><td><asp:DropDownList ID="CBOSalesPeriod" runat="server" /></td></tr>
@@ -92,12 +85,7 @@
         <tr><td><asp:Label ID="LTXTAuditorName" runat="server" /></td><td><tt:TTtext ID="TXTAuditorName" runat="server" /> <asp:TextBox ID="DTXTAuditorName" runat="server" /> <input type="button" id="TTFTXTAuditorName" runat="server" value="..." /> <asp:Label ID="VTXTAuditorName" runat="server" /></td></tr>
         <tr><td><asp:Label ID="LTXTColDetail" runat="server" /></td><td><tt:TTtext ID="TXTColDetail" runat="server" /> <asp:Label ID="VTXTColDetail" runat="server" /></td></tr>
         <tr><td><asp:Label ID="LTXTColl_ID" runat="server" /></td><td><tt:TTtext ID="TXTColl_ID" runat="server" AutoPostBack="true" /> <input type="button" id="TTFTXTColl_ID" runat="server" value="..." /> <asp:Label ID="VTXTColl_ID" runat="server" /></td></tr>
-        <tr><td><asp:Label ID="LTXTDoc_In" runat="server" /></td><td><tt:TTtext ID="TXTDoc_In" runat="server" /></td></tr>
-        <tr><td><asp:Label ID="LTXTDocLocation" runat="server" /></td><td><tt:TTtext ID="TXTDocLocation" runat="server" /></td></tr>
-        <tr><td><asp:Label ID="LTXTDocName" runat="server" /></td><td><tt:TTtext ID="TXTDocName" runat="server" /></td></tr>
         <tr><td><asp:Label ID="LTXTDocNo" runat="server" /></td><td><tt:TTtext ID="TXTDocNo" runat="server" /></td></tr>
-        <tr><td><asp:Label ID="LTXTElecFileName" runat="server" /></td><td><tt:TTtext ID="TXTElecFileName" runat="server" /></td></tr>
-        <tr><td><asp:Label ID="LTXTElecFilePath" runat="server" /></td><td><tt:TTtext ID="TXTElecFilePath" runat="server" /></td></tr>
         <tr><td><asp:Label ID="LTXTHypothecationDetl" runat="server" /></td><td><tt:TTtext ID="TXTHypothecationDetl" runat="server" /></td></tr>
         <tr><td><asp:Label ID="LTXTInsurCoName" runat="server" /></td><td><tt:TTtext ID="TXTInsurCoName" runat="server" /></td></tr>
         <tr><td><asp:Label ID="LTXTInsurNo" runat="server" /></td><td><tt:TTtext ID="TXTInsurNo" runat="server" /></td></tr>
@@ -113,15 +101,31 @@
         <tr><td><asp:Label ID="LTXTSecOwnerBrID" runat="server" /></td><td><tt:TTtext ID="TXTSecOwnerBrID" runat="server" /> <asp:TextBox ID="DTXTSecOwnerBrID" runat="server" /> <input type="button" id="TTFTXTSecOwnerBrID" runat="server" value="..." /></td></tr>
         <tr><td><asp:Label ID="LTXTSecOwnerCusID" runat="server" /></td><td><tt:TTtext ID="TXTSecOwnerCusID" runat="server" /> <input type="button" id="TTFTXTSecOwnerCusID" runat="server" value="..." /> <asp:Label ID="VTXTSecOwnerCusID" runat="server" /></td></tr>
         <tr><td><asp:Label ID="LTXTVehicleType" runat="server" /></td><td><tt:TTtext ID="TXTVehicleType" runat="server" /> <input type="button" id="TTFTXTVehicleType" runat="server" value="..." /> <asp:Label ID="VTXTVehicleType" runat="server" /></td></tr>
-        <tr><td><asp:Label ID="msgvalue" runat="server" /></td></tr>
-        <tr><td><asp:Label ID="sbProcess" runat="server" /></td></tr>
         <tr><td><asp:Label ID="LTXTGN_PROPERTY" runat="server" /></td></tr>
         <tr><td><asp:Label ID="LTXTGN_AUTOMOBILES" runat="server" /></td></tr>
         <tr><td><asp:Label ID="LTXTGN_FORM_SECURITY" runat="server" /></td></tr>
         <tr><td><asp:Label ID="LTXTGN_CONSUMER_ARTICLES" runat="server" /></td></tr>
         <tr><td><asp:Label ID="LTXTGN_STOCK_IN_TRADE" runat="server" /></td></tr>
         <tr><td><asp:Label ID="LTXTGN_FURNITURE_MACHINERY" runat="server" /></td></tr>
+        </table></td></tr>
+        <tr><td>GRDCollatDoc</td><td><gr:Grid ID="GRDCollatDoc" runat="server" /> <asp:Label ID="VGRDCollatDoc" runat="server" /></td></tr>
+        <tr><td>btnAddToGRDCollatDoc</td><td><input type="button" id="btnAddToGRDCollatDoc" runat="server" value="btnAddToGRDCollatDoc" /></td></tr>
+        <tr><td colspan="2"><table id="CollatDoc">
         <tr><td><asp:Label ID="LTXTGN_SECURITYDOCUMENTS" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LMULDocDetails" runat="server" /></td><td><asp:TextBox ID="MULDocDetails" runat="server" TextMode="MultiLine" /></td></tr>
+        <tr><td><asp:Label ID="LTTDDate_Title_Deeds_TEXT" runat="server" /></td><td><dt:TTDateWeb ID="TTDDate_Title_Deeds" runat="server" /> <asp:Label ID="VTTDDate_Title_Deeds_TEXT" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LTTDDocDt_TEXT" runat="server" /></td><td><dt:TTDateWeb ID="TTDDocDt" runat="server" /> <asp:Label ID="VTTDDocDt_TEXT" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LTTDDocDueDt_TEXT" runat="server" /></td><td><dt:TTDateWeb ID="TTDDocDueDt" runat="server" /> <asp:Label ID="VTTDDocDueDt_TEXT" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LTTDEncumFrmDt_TEXT" runat="server" /></td><td><dt:TTDateWeb ID="TTDEncumFrmDt" runat="server" /> <asp:Label ID="VTTDEncumFrmDt_TEXT" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LTTDEncumToDt_TEXT" runat="server" /></td><td><dt:TTDateWeb ID="TTDEncumToDt" runat="server" /> <asp:Label ID="VTTDEncumToDt_TEXT" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LTXTDoc_In" runat="server" /></td><td><tt:TTtext ID="TXTDoc_In" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LTXTDocLocation" runat="server" /></td><td><tt:TTtext ID="TXTDocLocation" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LTXTDocName" runat="server" /></td><td><tt:TTtext ID="TXTDocName" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LTXTElecFileName" runat="server" /></td><td><tt:TTtext ID="TXTElecFileName" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LTXTElecFilePath" runat="server" /></td><td><tt:TTtext ID="TXTElecFilePath" runat="server" /></td></tr>
+        </table></td></tr>
+        <tr><td><asp:Label ID="msgvalue" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="sbProcess" runat="server" /></td></tr>
     </table>
 </div>
 <table width="100%"><tr><td id="sbUsrPnl" runat="server"></td><td id="sbDatePnl" runat="server"></td><td id="sbOprTag" runat="server"></td><td id="sbRecStatus" runat="server"></td><td id="sbRecModifiedStatus" runat="server"></td><td id="sbModifiedBy" runat="server"></td><td id="sbModifiedDate" runat="server"></td></tr></table>

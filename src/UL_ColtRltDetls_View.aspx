@@ -26,14 +26,14 @@
 </div>
 <div id="divDet" runat="server">
     <table>
+        <tr><td>GRDColtDetGrd</td><td><gr:Grid ID="GRDColtDetGrd" runat="server" /> <asp:Label ID="VGRDColtDetGrd" runat="server" /></td></tr>
+        <tr><td>btnAddToGRDColtDetGrd</td><td><input type="button" id="btnAddToGRDColtDetGrd" runat="server" value="btnAddToGRDColtDetGrd" /></td></tr>
+        <tr><td colspan="2"><table id="ColtDetGrd">
         <tr><td><asp:Label ID="LMULDescr" runat="server" /></td><td><asp:TextBox ID="MULDescr" runat="server" TextMode="MultiLine" /></td></tr>
         <tr><td><asp:Label ID="LVLBSalesPeriod" runat="server" /></td><td><asp:TextBox ID="VLBSalesPeriod" runat="server" /></td></tr>
         <tr><td><asp:Label ID="LVLBNew_or_Old" runat="server" /></td><td><asp:TextBox ID="VLBNew_or_Old" runat="server" /></td></tr>
-        <tr><td><asp:Label ID="LVLBDate_Title_Deeds" runat="server" /></td><td><asp:TextBox ID="VLBDate_Title_Deeds" runat="server" /></td></tr>
         <tr><td><asp:Label ID="LVLBInsurCoName" runat="server" /></td><td><asp:TextBox ID="VLBInsurCoName" runat="server" /></td></tr>
-        <tr><td><asp:Label ID="LVLBEncumToDt" runat="server" /></td><td><asp:TextBox ID="VLBEncumToDt" runat="server" /> <asp:Label ID="VVLBEncumToDt" runat="server" /></td></tr>
         <tr><td><asp:Label ID="LVLBNoOfPrevOwners" runat="server" /></td><td><asp:TextBox ID="VLBNoOfPrevOwners" runat="server" /></td></tr>
-        <tr><td>btnAddToGRDCollatDoc</td><td><input type="button" id="btnAddToGRDCollatDoc" runat="server" value="btnAddToGRDCollatDoc" /></td></tr>
         <tr><td><asp:Label ID="LVLBArea" runat="server" /></td><td><asp:TextBox ID="VLBArea" runat="server" /></td></tr>
         <tr><td><asp:Label ID="LVLBNo_Of_Units" runat="server" /></td><td><asp:TextBox ID="VLBNo_Of_Units" runat="server" /></td></tr>
         <tr><td><asp:Label ID="LVLBSecCode" runat="server" /></td><td><asp:TextBox ID="VLBSecCode" runat="server" /></td></tr>
@@ -51,7 +51,6 @@
         <tr><td><asp:Label ID="LCHKCollExt" runat="server" /></td><td><asp:CheckBox ID="CHKCollExt" runat="server" /></td></tr>
         <tr><td><asp:Label ID="LCHKRtOfRCBook" runat="server" /></td><td><asp:CheckBox ID="CHKRtOfRCBook" runat="server" /></td></tr>
         <tr><td><asp:Label ID="LVLBPledgeToOthIns" runat="server" /></td><td><asp:TextBox ID="VLBPledgeToOthIns" runat="server" /></td></tr>
-        <tr><td><asp:Label ID="LVLBDocDt" runat="server" /></td><td><asp:TextBox ID="VLBDocDt" runat="server" /> <asp:Label ID="VVLBDocDt" runat="server" /></td></tr>
         <tr><td><asp:Label ID="LVLBModel" runat="server" /></td><td><asp:TextBox ID="VLBModel" runat="server" /></td></tr>
         <tr><td><asp:Label ID="LVLBFaceValue" runat="server" /></td><td><asp:TextBox ID="VLBFaceValue" runat="server" /></td></tr>
         <tr><td><asp:Label ID="LVLBMakerName" runat="server" /></td><td><asp:TextBox ID="VLBMakerName" runat="server" /></td></tr>
@@ -61,27 +60,21 @@
         <tr><td><asp:Label ID="LVLBInsurNo" runat="server" /></td><td><asp:TextBox ID="VLBInsurNo" runat="server" /></td></tr>
         <tr><td><asp:Label ID="LVLBHypothecationDetl" runat="server" /></td><td><asp:TextBox ID="VLBHypothecationDetl" runat="server" /></td></tr>
         <tr><td><asp:Label ID="LVLBModelType" runat="server" /></td><td><asp:TextBox ID="VLBModelType" runat="server" /></td></tr>
-        <tr><td><asp:Label ID="LVLBDoc_In" runat="server" /></td><td><asp:TextBox ID="VLBDoc_In" runat="server" /></td></tr>
         <tr><td><asp:Label ID="LVLBArticleType" runat="server" /></td><td><asp:TextBox ID="VLBArticleType" runat="server" /> <asp:TextBox ID="DVLBArticleType" runat="server" /></td></tr>
-        <tr><td><asp:Label ID="LVLBDocDueDt" runat="server" /></td><td><asp:TextBox ID="VLBDocDueDt" runat="server" /> <asp:Label ID="VVLBDocDueDt" runat="server" /></td></tr>
         <tr><td><asp:Label ID="LVLBValuationDate" runat="server" /></td><td><asp:TextBox ID="VLBValuationDate" runat="server" /></td></tr>
         <tr><td><asp:Label ID="LVLBInsurFrm" runat="server" /></td><td><asp:TextBox ID="VLBInsurFrm" runat="server" /> <asp:Label ID="VVLBInsurFrm" runat="server" /></td></tr>
         <tr><td><asp:Label ID="LVLBSecOwnerBrID" runat="server" /></td><td><asp:TextBox ID="VLBSecOwnerBrID" runat="server" /> <asp:TextBox ID="DVLBSecOwnerBrID" runat="server" /></td></tr>
         <tr><td><asp:Label ID="LVLBInsurTo" runat="server" /></td><td><asp:TextBox ID="VLBInsurTo" runat="server" /> <asp:Label ID="VVLBInsurTo" runat="server" /></td></tr>
         <tr><td><asp:Label ID="LVLBColl_ID" runat="server" /></td><td><asp:TextBox ID="VLBColl_ID" runat="server" /></td></tr>
-        <tr><td>GRDColtDetGrd</td><td><gr:Grid ID="GRDColtDetGrd" runat="server" /> <asp:Label ID="VGRDColtDetGrd" runat="server" /></td></tr>
         <tr><td><asp:Label ID="LVLBManufactureBy" runat="server" /></td><td><asp:TextBox ID="VLBManufactureBy" runat="server" /></td></tr>
         <tr><td><asp:Label ID="LVLBArticleDesc" runat="server" /></td><td><asp:TextBox ID="VLBArticleDesc" runat="server" /></td></tr>
         <tr><td><asp:Label ID="LVLBChassisNo" runat="server" /></td><td><asp:TextBox ID="VLBChassisNo" runat="server" /></td></tr>
-        <tr><td><asp:Label ID="LVLBDocLocation" runat="server" /></td><td><asp:TextBox ID="VLBDocLocation" runat="server" /></td></tr>
         <tr><td><asp:Label ID="LVLBRCBookNo" runat="server" /></td><td><asp:TextBox ID="VLBRCBookNo" runat="server" /></td></tr>
         <tr><td><asp:Label ID="LVLBIncomePeriod" runat="server" /></td><td><asp:TextBox ID="VLBIncomePeriod" runat="server" /></td></tr>
-        <tr><td>GRDCollatDoc</td><td><gr:Grid ID="GRDCollatDoc" runat="server" /> <asp:Label ID="VGRDCollatDoc" runat="server" /></td></tr>
         <tr><td><asp:Label ID="LVLBManufactureDate" runat="server" /></td><td><asp:TextBox ID="VLBManufactureDate" runat="server" /> <asp:Label ID="VVLBManufactureDate" runat="server" /></td></tr>
         <tr><td><asp:Label ID="LVLBDate_Of_Purchase" runat="server" /></td><td><asp:TextBox ID="VLBDate_Of_Purchase" runat="server" /> <asp:Label ID="VVLBDate_Of_Purchase" runat="server" /></td></tr>
         <tr><td><asp:Label ID="LVLBPurchaseDate" runat="server" /></td><td><asp:TextBox ID="VLBPurchaseDate" runat="server" /> <asp:Label ID="VVLBPurchaseDate" runat="server" /></td></tr>
         <tr><td><asp:Label ID="LVLBValueDate" runat="server" /></td><td><asp:TextBox ID="VLBValueDate" runat="server" /></td></tr>
-        <tr><td><asp:Label ID="LVLBDocName" runat="server" /></td><td><asp:TextBox ID="VLBDocName" runat="server" /></td></tr>
         <tr><td><asp:Label ID="LCHKInsurReq" runat="server" /></td><td><asp:CheckBox ID="CHKInsurReq" runat="server" /></td></tr>
         <tr><td><asp:Label ID="LVLBValue_per_Unit" runat="server" /></td><td><asp:TextBox ID="VLBValue_per_Unit" runat="server" /></td></tr>
         <tr><td><asp:Label ID="LVLBSurrenderValue" runat="server" /></td><td><asp:TextBox ID="VLBSurrenderValue" runat="server" /></td></tr>
@@ -97,7 +90,6 @@
         <tr><td><asp:Label ID="LVLBRegnNo" runat="server" /></td><td><asp:TextBox ID="VLBRegnNo" runat="server" /></td></tr>
         <tr><td><asp:Label ID="LVLBUnitSqfeet_Meter" runat="server" /></td><td><asp:TextBox ID="VLBUnitSqfeet_Meter" runat="server" /></td></tr>
         <tr><td><asp:Label ID="LVLBAssNotedDate" runat="server" /></td><td><asp:TextBox ID="VLBAssNotedDate" runat="server" /></td></tr>
-        <tr><td><asp:Label ID="LMULDocDetails" runat="server" /></td><td><asp:TextBox ID="MULDocDetails" runat="server" TextMode="MultiLine" /></td></tr>
         <tr><td><asp:Label ID="LVLBStatus" runat="server" /></td><td><asp:TextBox ID="VLBStatus" runat="server" /></td></tr>
         <tr><td><asp:Label ID="LVLBUndividedShare" runat="server" /></td><td><asp:TextBox ID="VLBUndividedShare" runat="server" /></td></tr>
         <tr><td><asp:Label ID="LVLBSecWorth" runat="server" /></td><td><asp:TextBox ID="VLBSecWorth" runat="server" /> <asp:Label ID="VVLBSecWorth" runat="server" /></td></tr>
@@ -106,23 +98,35 @@
         <tr><td><asp:Label ID="LVLBIncome" runat="server" /></td><td><asp:TextBox ID="VLBIncome" runat="server" /></td></tr>
         <tr><td><asp:Label ID="LVLBModelYear" runat="server" /></td><td><asp:TextBox ID="VLBModelYear" runat="server" /></td></tr>
         <tr><td><asp:Label ID="LVLBInsurAmt" runat="server" /></td><td><asp:TextBox ID="VLBInsurAmt" runat="server" /></td></tr>
-        <tr><td><asp:Label ID="LVLBElecFileName" runat="server" /></td><td><asp:TextBox ID="VLBElecFileName" runat="server" /></td></tr>
         <tr><td><asp:Label ID="LVLBColDetail" runat="server" /></td><td><asp:TextBox ID="VLBColDetail" runat="server" /> <asp:Label ID="VVLBColDetail" runat="server" /></td></tr>
         <tr><td><asp:Label ID="LVLBAuditorName" runat="server" /></td><td><asp:TextBox ID="VLBAuditorName" runat="server" /></td></tr>
         <tr><td><asp:Label ID="LVLBAssetType" runat="server" /></td><td><asp:TextBox ID="VLBAssetType" runat="server" /> <asp:TextBox ID="DVLBAssetType" runat="server" /></td></tr>
-        <tr><td><asp:Label ID="LVLBElecFilePath" runat="server" /></td><td><asp:TextBox ID="VLBElecFilePath" runat="server" /></td></tr>
-        <tr><td><asp:Label ID="LVLBEncumFrmDt" runat="server" /></td><td><asp:TextBox ID="VLBEncumFrmDt" runat="server" /> <asp:Label ID="VVLBEncumFrmDt" runat="server" /></td></tr>
-        <tr><td>btnAddToGRDColtDetGrd</td><td><input type="button" id="btnAddToGRDColtDetGrd" runat="server" value="btnAddToGRDColtDetGrd" /></td></tr>
-        <tr><td><asp:Label ID="msgvalue" runat="server" /></td></tr>
-        <tr><td><asp:Label ID="sbProcess" runat="server" /></td></tr>
-        <tr><td><asp:Label ID="VHDNCollType" runat="server" /></td></tr>
         <tr><td><asp:Label ID="LTXTGN_PROPERTY" runat="server" /></td></tr>
         <tr><td><asp:Label ID="LTXTGN_AUTOMOBILES" runat="server" /></td></tr>
         <tr><td><asp:Label ID="LTXTGN_FORM_SECURITY" runat="server" /></td></tr>
         <tr><td><asp:Label ID="LTXTGN_CONSUMER_ARTICLES" runat="server" /></td></tr>
         <tr><td><asp:Label ID="LTXTGN_STOCK_IN_TRADE" runat="server" /></td></tr>
         <tr><td><asp:Label ID="LTXTGN_FURNITURE_MACHINERY" runat="server" /></td></tr>
+        </table></td></tr>
+        <tr><td>btnAddToGRDCollatDoc</td><td><input type="button" id="btnAddToGRDCollatDoc" runat="server" value="btnAddToGRDCollatDoc" /></td></tr>
+        <tr><td>GRDCollatDoc</td><td><gr:Grid ID="GRDCollatDoc" runat="server" /> <asp:Label ID="VGRDCollatDoc" runat="server" /></td></tr>
+        <tr><td colspan="2"><table id="CollatDoc">
         <tr><td><asp:Label ID="LTXTGN_SECURITYDOCUMENTS" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LVLBDate_Title_Deeds" runat="server" /></td><td><asp:TextBox ID="VLBDate_Title_Deeds" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LVLBEncumToDt" runat="server" /></td><td><asp:TextBox ID="VLBEncumToDt" runat="server" /> <asp:Label ID="VVLBEncumToDt" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LVLBDocDt" runat="server" /></td><td><asp:TextBox ID="VLBDocDt" runat="server" /> <asp:Label ID="VVLBDocDt" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LVLBDoc_In" runat="server" /></td><td><asp:TextBox ID="VLBDoc_In" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LVLBDocDueDt" runat="server" /></td><td><asp:TextBox ID="VLBDocDueDt" runat="server" /> <asp:Label ID="VVLBDocDueDt" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LVLBDocLocation" runat="server" /></td><td><asp:TextBox ID="VLBDocLocation" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LVLBDocName" runat="server" /></td><td><asp:TextBox ID="VLBDocName" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LMULDocDetails" runat="server" /></td><td><asp:TextBox ID="MULDocDetails" runat="server" TextMode="MultiLine" /></td></tr>
+        <tr><td><asp:Label ID="LVLBElecFileName" runat="server" /></td><td><asp:TextBox ID="VLBElecFileName" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LVLBElecFilePath" runat="server" /></td><td><asp:TextBox ID="VLBElecFilePath" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="LVLBEncumFrmDt" runat="server" /></td><td><asp:TextBox ID="VLBEncumFrmDt" runat="server" /> <asp:Label ID="VVLBEncumFrmDt" runat="server" /></td></tr>
+        </table></td></tr>
+        <tr><td><asp:Label ID="msgvalue" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="sbProcess" runat="server" /></td></tr>
+        <tr><td><asp:Label ID="VHDNCollType" runat="server" /></td></tr>
     </table>
 </div>
 <table width="100%"><tr><td id="sbUsrPnl" runat="server"></td><td id="sbDatePnl" runat="server"></td><td id="sbOprTag" runat="server"></td><td id="sbRecStatus" runat="server"></td><td id="sbRecModifiedStatus" runat="server"></td><td id="sbModifiedBy" runat="server"></td><td id="sbModifiedDate" runat="server"></td></tr></table>

@@ -315,6 +315,16 @@ Partial Public Class UL_EMICalculator_MW_Add
         End Try
     End Sub
 
+    Private Sub BTNClose_ServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTNClose.ServerClick
+        Try
+            ProcBtnUp(True)
+        Catch Ex As Exception
+            TTErrorHandler.ExceptionManager.Publish(Ex)
+            Session("TTErrMsg") = TTErrorHandler.TTException.GetErrMsg(Err.Number, Err.Description, strlang)
+            Response.Redirect("/Includes/TTErrPage.aspx")
+        End Try
+    End Sub
+
     Private Sub btnGetIt_ServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGetIt.ServerClick
         Try
             FnGetIt()

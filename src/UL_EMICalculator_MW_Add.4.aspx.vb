@@ -114,13 +114,18 @@ Partial Public Class UL_EMICalculator_MW_Add
         End Try
     End Sub
 
-    Private Sub ProcBtnUp()
+    ' Up opens the parent menu; Close (blnTopMenu) the top menu
+    Private Sub ProcBtnUp(Optional ByVal blnTopMenu As Boolean = False)
         Try
             Dim dsMenuDetl As DataSet
             Dim DrMenuDetl As DataRow
             Dim MenuPath As String
             dsMenuDetl = New DataSet
-            dsMenuDetl = ObjOmMgr.FnGetUpMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Session("evUsrId") + Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Session("evUsrId"), Session("evJobRole"))
+            If blnTopMenu Then
+                dsMenuDetl = ObjOmMgr.FnGetTopMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Session("evUsrId") + Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Session("evUsrId"), Session("evJobRole"))
+            Else
+                dsMenuDetl = ObjOmMgr.FnGetUpMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Session("evUsrId") + Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Session("evUsrId"), Session("evJobRole"))
+            End If
             If dsMenuDetl.Tables.Count > 0 Then
                 DrMenuDetl = dsMenuDetl.Tables(0).Rows(0)
                 HdnPageQryStrVal.Value = FnChkDBNull(DrMenuDetl("MId").Trim, "String") + "|"

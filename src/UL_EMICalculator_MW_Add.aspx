@@ -16,6 +16,13 @@
 <div id="divDet" runat="server"><table>
 <tr><td></td><td><input type="button" id="btnAddToGRDShowResult" runat="server" value="AddToGRDShowResult" /></td></tr>
 <tr><td></td><td><gr:Grid ID="GRDShowResult" runat="server" /> <asp:Label ID="VGRDShowResult" runat="server" /></td></tr>
+<tr><td colspan="2"><table id="ShowResult"><tr><td>
+<input type="hidden" id="HDNDate" runat="server" />
+<input type="hidden" id="HDNEMI" runat="server" />
+<input type="hidden" id="HDNPrincipalDemand" runat="server" />
+<input type="hidden" id="HDNInterestDemand" runat="server" />
+<input type="hidden" id="HDNBalance" runat="server" />
+</td></tr></table></td></tr>
 <tr><td><asp:Label ID="LLBLDurDay" runat="server" /></td><td><asp:TextBox ID="LBLDurDay" runat="server" /></td></tr>
 <tr><td><asp:Label ID="LLBLDurMon" runat="server" /></td><td><asp:TextBox ID="LBLDurMon" runat="server" /></td></tr>
 <tr><td><asp:Label ID="LLBLFrequency" runat="server" /></td><td><asp:TextBox ID="LBLFrequency" runat="server" /></td></tr>
@@ -48,11 +55,6 @@
 <input type="hidden" id="HDN_HDU_PK_ID" runat="server" />
 <input type="hidden" id="hdnGrdRecStatus" runat="server" />
 <asp:Label ID="LTXTPGCaption" runat="server" />
-<input type="hidden" id="HDNDate" runat="server" />
-<input type="hidden" id="HDNEMI" runat="server" />
-<input type="hidden" id="HDNPrincipalDemand" runat="server" />
-<input type="hidden" id="HDNInterestDemand" runat="server" />
-<input type="hidden" id="HDNBalance" runat="server" />
 <input type="hidden" id="HDNDurYr" runat="server" />
 <input type="button" id="btnHidden" runat="server" value="Hidden" />
 <asp:Xml ID="Xml2" runat="server" />

@@ -239,11 +239,11 @@ Partial Class UL_LnApplnReg_Add
         Try
             If IsChildPage = True Then
                 If TTDReceiptDate.Enabled = True Then
-                    SetFocus("TTDReceiptDate_TEXT")
+                    SetFocus("TTDReceiptDate")
                 End If
             Else
                 If TTDReceiptDate.Enabled = True Then
-                    SetFocus("TTDReceiptDate_TEXT")
+                    SetFocus("TTDReceiptDate")
                 End If
             End If
         Catch

@@ -162,4 +162,9 @@ Public Class Screens08Tests
         Assert.Contains("Enter the frequency", page.Post("LBLLoanAmount", "100000", "LBLDurMon", "12", "LBLFrequency", "W", "btnHidden", "").Html)
     End Sub
 
+    <Fact>
+    Public Sub EmiCalculatorCloseOpensItsTopMenu()
+        Assert.Contains("FnLinkUp('/UL_SecuredLoan_Add.aspx?ACR=NMVDFCARGHUEPL&MID=LON19&SCR=SCR19&MPT=Loans/SecuredLoan')", New Browser().Get(EmiUrl).Post("BTNClose", "").Html)
+    End Sub
+
 End Class

@@ -176,7 +176,7 @@ function FnAddressOk() {
 // or into the row last clicked, which the click loads back into the fields; a row's Remove button
 // moves the row into <grid>_DelRows. The fields of data-totalcolumns are summed into <grid>_TotXml and
 // into the page's Tot<field>. A field's control is its prefix and the field (TTNGrWt: GrWt).
-var rxGridPrefix = /^(D?)(TXT|TTN|TTC|TTD|CBO|MUL|LBL|HDN|CHK)/;
+var rxGridPrefix = /^(D?)(TXT|TTN|TTC|TTD|CBO|MUL|LBL|VLB|HDN|CHK)/;
 
 function FnGridField(el) { return rxGridPrefix.test(el.id) ? el.id.replace(rxGridPrefix, '$1') : ''; }
 
