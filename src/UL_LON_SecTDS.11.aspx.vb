@@ -111,6 +111,11 @@ Partial Public Class UL_LON_SecTDS
             CBOFMULFINANCE.Items.FindByValue(FnChkDBNull(dRow("CBOFMULFINANCE"), "String")).Selected = True
             CBOFRAUD.ClearSelection()
             CBOFRAUD.Items.FindByValue(FnChkDBNull(dRow("CBOFRAUD"), "String")).Selected = True
+            TxtLandline.Text = FnChkDBNull(dRow("Landline"), "String")
+            TxtMobile.Text = FnChkDBNull(dRow("Mobile"), "String")
+            TXTEmail.Text = FnChkDBNull(dRow("Email"), "String")
+            TxtFax.Text = FnChkDBNull(dRow("FAX"), "String")
+            TxtPAN.Text = FnChkDBNull(dRow("PAN"), "String")
             ' Releasing the row makes each block pick up its own row. A block can never read the
             ' row left over from the one before.
             dRow = Nothing

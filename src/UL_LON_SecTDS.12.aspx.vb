@@ -126,6 +126,11 @@ Partial Public Class UL_LON_SecTDS
             ttsfVALOFPROPERTY.text = ""
             CBOFMULFINANCE.ClearSelection()
             CBOFRAUD.ClearSelection()
+            TxtLandline.Text = ""
+            TxtMobile.Text = ""
+            TXTEmail.Text = ""
+            TxtFax.Text = ""
+            TxtPAN.Text = ""
         Catch
             ' Throw with no operand rethrows the same exception with its original stack trace. No
             ' error is handled in this class; every Catch passes it on to the caller.

@@ -439,8 +439,7 @@ Partial Public Class UL_LON_SecValue
 
     ''' <summary>
     ''' The branch fields DTXTBrID and TXTBrID are left untouched, so the branch stays filled after
-    ''' a clear. After ClearSelection each drop-down shows its first item when rendered. CBOProperty
-    ''' and TXTTBulk are not cleared here.
+    ''' a clear. After ClearSelection each drop-down shows its first item when rendered.
     ''' </summary>
     Function FnClearKeyCtls()
         Try
@@ -485,6 +484,8 @@ Partial Public Class UL_LON_SecValue
             CBOTypofProperty.ClearSelection()
             CBOTypeOfTrans.ClearSelection()
             CBOVacant.ClearSelection()
+            CBOProperty.ClearSelection()
+            TXTTBulk.Text = ""
             TXTBuilderName.Text = ""
             TXTProjectName.Text = ""
             TXTSpecify.Text = ""

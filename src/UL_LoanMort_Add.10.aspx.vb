@@ -33,6 +33,16 @@ Partial Public Class UL_LoanMort_Add
             CBOMortBy.ClearSelection()
             TXTDistrict.Text = ""
             TXTTaluka.Text = ""
+            TTDEPORIGI.Text = ""
+            TTDTPERFECT.Text = ""
+            CBOBorrower.ClearSelection()
+            TXTDOCNO.Text = ""
+            TTDTDOC.Text = ""
+            TXTSubregoffice.Text = ""
+            TTLSTDT.Text = ""
+            TTDECFRMDT.Text = ""
+            TTDECTODT.Text = ""
+            TTDRECPT.Text = ""
 
         Catch ex As Exception
             Throw

@@ -693,6 +693,7 @@ Partial Public Class UL_PDCScreen_NEW_EMP
             Dim dsold As New DataSet
             Dim dsNewxml As New DataSet
             Dim ds1 As DataSet
+            If btnHidden.Value = "" Then Exit Function
             ds1 = objTdll.FnXMLToDS(btnHidden.Value, "")
             dsNewxml = ds1
             DT = ds1.Tables(0)

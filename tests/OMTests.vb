@@ -89,10 +89,25 @@ Public Class OMTests
 
     <Fact>
     Public Sub Delete()
+        ' another menu's unauthorised record of the same key stays; another screen's record, of
+        ' another table, keeps none of this screen's rows
+        Db.Scalar("INSERT INTO ttunauthdata (mnuid, keyfields) VALUES ('LON07', @p0) RETURNING 1", "1|2|" & AcctID)
+        Db.Scalar("INSERT INTO om_trecord (omname, keyval, status) VALUES ('OM_AcctPayOuts', @p0, 'AUTHORISED') RETURNING 1", "1|2|" & AcctID)
         Dim page As WebPage = Act(Act(Saved("F-1"), "M"), "D")
         Assert.Contains("Record deleted", page.Html)
         Assert.Null(Status())
         Assert.Equal(0L, Db.Scalar("SELECT count(*) FROM sam_tert WHERE acctid = @p0", AcctID))
+        Assert.Equal("LON07", Db.Scalar("SELECT string_agg(mnuid, ',') FROM ttunauthdata WHERE keyfields = @p0", "1|2|" & AcctID))
+    End Sub
+
+    ' SAM_tERT is written by the ERT screen too: its record keeps the row, and this screen no longer finds its own
+    <Fact>
+    Public Sub DeleteKeepsTheRowOfAnotherScreenOfTheTable()
+        Db.Scalar("INSERT INTO om_trecord (omname, keyval, status) VALUES ('OM_LON_ERT', @p0, 'AUTHORISED') RETURNING 1", "1|2|" & AcctID)
+        Dim page As WebPage = Act(Act(Saved("F-1"), "M"), "D")
+        Assert.Equal("DELETED", Status())
+        Assert.Equal(1L, Db.Scalar("SELECT count(*) FROM sam_tert WHERE acctid = @p0", AcctID))
+        Assert.Contains("No record found for the key 1|2|" & AcctID, Act(page, "M").Html)
     End Sub
 
     <Fact>
@@ -105,6 +120,9 @@ Public Class OMTests
     Public Sub PrintOpensTheReportOfTheRecord()
         Dim page As WebPage = Act(Act(Saved("F-1"), "M"), "P")
         Dim report As String = System.Text.RegularExpressions.Regex.Match(page.Html, "window.open\('([^']*)'").Groups(1).Value
-        Assert.Contains("F-1", New Browser().Get(report).Html)
+        Dim html As String = New Browser().Get(report).Html
+        Assert.Contains("F-1", html)
+        ' and what the screen keeps in TBLCONTROL
+        Assert.Contains("<th>OprBrID</th>", html)
     End Sub
 End Class

@@ -236,6 +236,7 @@ Public Class Screens06Tests
         Assert.Contains("waiting for authorisation", page.Html)
         Dim row As DataRow = Db.Rows("SELECT * FROM lon_tinstent WHERE brid = '001' AND prdid = 'TDS01' AND acctid = @p0", AcctID).Rows(0)
         Assert.Equal("C002|0201234567|9876543210|a@b.in|0207654321|ABCDE1234F", String.Join("|", row("cusid"), row("landline"), row("mobile"), row("email"), row("fax"), row("pan")))
+        Assert.Equal("ABCDE1234F", ActTds(New Browser().Get(TdsUrl), "M").Value("TxtPAN"))
         page = New Browser().Get("/UL_LoanMort_Add.aspx?MID=LON15&SCR=SCR15&MPT=Loans/LoanMort&ACR=NMVDFCARGHUEPL")
         page = page.Post("ToolTxt", "M", "btnToolHidden", "", "TXTBrID", "001", "TXTPrdID", "TDS01", "TXTAcctID", AcctID)
         Assert.DoesNotContain("No record found", page.Html)

@@ -291,6 +291,10 @@ Public Class Screens07Tests
         Assert.Equal("7520.55", p.Value("LBLDepAccruInt"))
         Assert.Equal("107520.55", p.Value("LBLEligibleAmt"))
         Assert.Equal("158520.55", p.Value("LBLTotEligibleAmt"))
+        ' with no date of its own the interest runs to the session's business date, shown in tdBusDt: 50000 at 7 per cent from 15/06/2024
+        p = p.Post("HDNBusnsDate", "", "TXTAcctID_SAM_tLienRefDet", "D1002")
+        Dim busDt As Date = Date.ParseExact(System.Text.RegularExpressions.Regex.Match(p.Html, "id=""tdBusDt""[^>]*>\s*([^<\s]*)").Groups(1).Value, "dd/MM/yyyy", Nothing)
+        Assert.Equal(Format(Math.Round(3500 * (busDt - #6/15/2024#).Days / 365, 2), "0.00"), p.Value("LBLDepAccruInt"))
     End Sub
 
     <Fact>

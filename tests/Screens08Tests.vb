@@ -16,7 +16,7 @@ Public Class Screens08Tests
 
     ' A toolbar action as the page's script sends it, on the given key
     Private Shared Function Act(ByVal page As WebPage, ByVal tag As String, ByVal acct As String, ByVal ParamArray fields() As String) As WebPage
-        Dim values As New List(Of String) From {"ToolTxt", tag, "btnToolHidden", "", "TXTBrID", "001", "TXTPrdID", "SL01", "TXTAcctID", acct}
+        Dim values As New List(Of String) From {"ToolTxt", tag, IIf("GHU".Contains(tag), "btnGHUHidden", "btnToolHidden"), "", "TXTBrID", "001", "TXTPrdID", "SL01", "TXTAcctID", acct}
         values.AddRange(fields)
         Return page.Post(values.ToArray())
     End Function
@@ -144,11 +144,28 @@ Public Class Screens08Tests
     End Sub
 #End Region
 
+    ' The maker-checker and draft actions of each record page of this issue
+    <Theory, InlineData(PayUrl, "TXTDestAcctNo", "111", "222"), InlineData(SchUrl, "TXTRevID", "R1", "R2"), InlineData(ErtUrl, "CBOPurpose", "ROI Change", "EMI Change")>
+    Public Sub RecordWaitsForApprovalKeepsItsHistoryAndItsDraft(ByVal url As String, ByVal field As String, ByVal first As String, ByVal second As String)
+        Act(Act(New Browser().Get(url), "N", AcctID), "C", AcctID, field, first)
+        Assert.Contains("waiting for authorisation", Act(Act(New Browser().Get(url), "M", AcctID), "C", AcctID, field, second).Html)
+        Assert.Equal(second, Act(New Browser().Get(url), "U", AcctID).Value(field))
+        Assert.Equal(first, Act(New Browser().Get(url), "H", AcctID).Value(field))
+        Assert.Contains("/stubs/OMReport.aspx?OM=", Act(New Browser().Get(url), "P", AcctID).Html)
+        Assert.Contains("Record approved", Act(New Browser().Get(url), "A", AcctID).Html)
+        Assert.Contains("No unauthorised record", Act(New Browser().Get(url), "R", AcctID).Html)
+        Assert.Contains("Draft saved", Act(Act(New Browser().Get(url), "N", AcctID & "D"), "F", AcctID & "D", field, first).Html)
+        Assert.Equal(first, Act(New Browser().Get(url), "G", AcctID & "D").Value(field))
+    End Sub
+
     <Fact>
     Public Sub ErtConfirmSavesThePurposeAndModifyReadsItBack()
         Dim page As WebPage = Act(New Browser().Get(ErtUrl), "N", AcctID)
         Assert.Contains("waiting for authorisation", Act(page, "C", AcctID, "CBOPurpose", "ROI Change").Html)
         Assert.Equal("ROI Change", Act(New Browser().Get(ErtUrl), "M", AcctID).Value("CBOPurpose"))
+        Dim unauth As String = Act(New Browser().Get(ErtUrl), "U", AcctID).Html
+        Assert.Contains("id=""PanelROI""", unauth)
+        Assert.DoesNotContain("id=""PanelEMI""", unauth)
     End Sub
 
     <Fact>

@@ -14,7 +14,7 @@ Public Class Screens09Tests
     ' A toolbar action: the fields given, then ToolTxt and a click of btnToolHidden
     Private Shared Function Act(ByVal p As WebPage, ByVal strCode As String, ByVal ParamArray kv() As String) As WebPage
         Dim lst As New List(Of String)(kv)
-        lst.AddRange(New String() {"ToolTxt", strCode, "btnToolHidden", ""})
+        lst.AddRange(New String() {"ToolTxt", strCode, IIf("GHU".Contains(strCode), "btnGHUHidden", "btnToolHidden"), ""})
         Return p.Post(lst.ToArray())
     End Function
 
@@ -85,8 +85,10 @@ Public Class Screens09Tests
     <Fact>
     Public Sub SecValueUnauthorisedAndPrint()
         Dim strAcct As String = NewAcct()
-        Dim p As WebPage = AddRecord(cSecValue, strAcct, "TXTSecID", "SEC2")
-        p = Act(Act(p, "Z"), "U", "TXTBrID", "001", "TXTPrdID", "HL", "TXTAcctID", strAcct)
+        Dim p As WebPage = AddRecord(cSecValue, strAcct, "TXTSecID", "SEC2", "TXTTBulk", "BULK2")
+        p = Act(p, "Z")
+        Assert.Equal("", p.Value("TXTTBulk"))
+        p = Act(p, "U", "TXTBrID", "001", "TXTPrdID", "HL", "TXTAcctID", strAcct)
         Assert.Equal("SEC2", p.Value("TXTSecID"))
         p = Act(p, "P")
         Assert.Contains("/stubs/OMReport.aspx?OM=OM_LON_SecValue", p.Html)
@@ -152,6 +154,24 @@ Public Class Screens09Tests
     End Sub
 #End Region
 
+    ' The maker-checker and draft actions of the collateral and mortgage pages (the mortgage's account opened)
+    <Theory, InlineData(cColl, "TXTLocation"), InlineData(cLoanMort, "TXTDOCNO")>
+    Public Sub RecordWaitsForApprovalKeepsItsHistoryAndItsDraft(ByVal strUrl As String, ByVal strField As String)
+        Dim strAcct As String = NewAcct()
+        Db.Rows("INSERT INTO om_trecord (omname, keyval, status) VALUES ('OM_AcctCreation', @p0, 'AUTHORISED') RETURNING 1", "001|HL|" & strAcct)
+        Dim strKey() As String = {"TXTBrID", "001", "TXTPrdID", "HL", "TXTAcctID", strAcct}
+        AddRecord(strUrl, strAcct, "TXTSecCode", "S01", strField, "first")
+        Assert.Contains("Record saved", Act(Act(New Browser().Get(strUrl), "M", strKey), "C", strField, "second").Html)
+        Assert.Equal("second", Act(New Browser().Get(strUrl), "U", strKey).Value(strField))
+        Assert.Equal("first", Act(New Browser().Get(strUrl), "H", strKey).Value(strField))
+        Assert.Contains("Record approved", Act(New Browser().Get(strUrl), "A", strKey).Html)
+        Assert.Contains("No unauthorised record", Act(New Browser().Get(strUrl), "R", strKey).Html)
+        Assert.Contains("Record deleted", Act(Act(New Browser().Get(strUrl), "M", strKey), "D", strKey).Html)
+        strKey(5) &= "D"
+        Assert.Contains("Draft saved", Act(Act(New Browser().Get(strUrl), "N"), "F", strKey.Concat({strField, "draft"}).ToArray()).Html)
+        Assert.Equal("draft", Act(New Browser().Get(strUrl), "G", strKey).Value(strField))
+    End Sub
+
 #Region "Mortgage"
     <Fact>
     Public Sub MortgageOfAnOpenedAccountIsKept()
@@ -162,9 +182,19 @@ Public Class Screens09Tests
         Db.Rows("INSERT INTO om_trecord (omname, keyval, status) VALUES ('OM_AcctCreation', @p0, 'AUTHORISED') RETURNING 1", "001|HL|" & strAcct)
         p = Act(p, "C", "TXTDOCNO", "DEED1")
         Assert.Contains("Record saved", p.Html)
-        p = Act(Act(p, "Z"), "V", "TXTBrID", "001", "TXTPrdID", "HL", "TXTAcctID", strAcct)
+        p = Act(p, "Z")
+        Assert.Equal("", p.Value("TXTDOCNO"))
+        p = Act(p, "V", "TXTBrID", "001", "TXTPrdID", "HL", "TXTAcctID", strAcct)
         Assert.Contains("UL_LoanMort_Add.aspx", p.Url)
         Assert.Equal("DEED1", p.Value("TXTDOCNO"))
+    End Sub
+
+    ' The page sends only the account's key: 001/SL01/80001 of db/screens_08.sql, 500000 over 60 months at 11 %
+    <Fact>
+    Public Sub MortgageRepaymentWorksOnTheAccountsOwnFigures()
+        Dim p As WebPage = Act(New Browser().Get(cLoanMort), "N", "TXTBrID", "001", "TXTPrdID", "SL01", "TXTAcctID", "80001")
+        Assert.Contains("alert('Instalment: 10871.21 a month for 60 months')", p.Post("BTNRepaymentCalc", "").Html)
+        Assert.Contains("<tr><td>60</td><td>01/01/2030</td>", p.Post("BTNRepaymentSch", "").Html)
     End Sub
 #End Region
 

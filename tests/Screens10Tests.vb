@@ -165,6 +165,15 @@ Public Class Screens10Tests
         Assert.Contains("<td align="""">G</td><td align="""">C003</td>", page.Html)
     End Sub
 
+    <Fact>
+    Public Sub AddPageOpensTheApplicantAndNomineeAddressesToEdit()
+        Dim page As WebPage = Act(Screen("LnApplnReg"), New Browser().Get(LnAddUrl), "N").Post("TXTCusID", "C001")
+        Dim address As WebPage = page.Post("ADDADDRESS", "")
+        Assert.Equal("", address.Value("HDNAddRO"))
+        Assert.Contains("argobject.str=document.getElementById('HDNAddress').value", address.Html)
+        Assert.Contains("document.getElementById('HDNNominAddr').value=objAdd.str", page.Post("ADDNomAdd", "").Html)
+    End Sub
+
     ' The grid's rows as the page holds them (the helper's reader stops at the first '>' of a value)
     Private Shared Function GridXml(ByVal page As WebPage) As String
         Return WebUtility.HtmlDecode(Regex.Match(page.Html, "name=""GRDGRID\$GridXml"" id=""GRDGRID_GridXml"" value=""([^""]*)""").Groups(1).Value)

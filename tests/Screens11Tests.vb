@@ -83,7 +83,8 @@ Public Class Screens11Tests
         Assert.Contains("Product SL01: Reducing interest", p.Post("BTNInterestParameter", "").Html)
         ' the page carries no customer, so the address window asks for one
         Assert.Contains("Enter the customer ID", p.Post("BTNADDRESS", "").Html)
-        Assert.Contains("Enter the loan amount", p.Post("BTNRepaymentCalc", "").Html)
+        ' the loan figures are the opened account's: 100000 at 10.50 % over 12 months
+        Assert.Contains("Instalment: 8814.86 a month for 12 months", p.Post("BTNRepaymentCalc", "").Html)
         Assert.Contains("FnLinkUp('/UL_LnSarfaesi_Add.aspx?ACR=NMVDFCARGHUEPL&MID=LON13", p.Post("BtnClose", "").Html)
         Assert.Contains("UL_LnSuitfiles_Add.aspx", p.Post("txtGetIt", "SUT", "btnGetIt", "").Url)
     End Sub
@@ -104,7 +105,7 @@ Public Class Screens11Tests
     <Fact>
     Public Sub SuitEventsAndChildMenu()
         Dim p As WebPage = Act(New Browser().Get(cSuit), "N")
-        Assert.Contains("Enter the loan amount", p.Post("BTNRepaymentSch", "").Html)
+        Assert.Contains("<tr><td>12</td><td>01/01/2027</td>", p.Post("BTNRepaymentSch", "").Html)
         Assert.Contains("Product SL01", p.Post("BTNInterestParameter", "").Html)
         Assert.Contains("Product NOPRD does not exist", p.Post("TXTPrdID", "NOPRD", "BTNInterestParameter", "").Html)
         Assert.Contains("FnOpenWindow('/UL_AcctPayOutsDetl_Add.aspx?MID=LON01')", p.Post("HDNCommon", "/UL_AcctPayOutsDetl_Add.aspx?MID=LON01", "btnChildMnu", "").Html)
@@ -135,6 +136,11 @@ Public Class Screens11Tests
         p = PDCAct(PDCAct(p, "L"), "M")
         Assert.Contains("<td>100001</td>", p.Html)
         Assert.Contains("<td>100002</td>", p.Html)
+    End Sub
+
+    <Fact>
+    Public Sub SaveBeforeAnyChequeKeepsTheRecord()
+        Assert.Contains("waiting for authorisation", PDCAct(PDCAct(New Browser().Get(cPDC), "N"), "C").Html)
     End Sub
 
     <Fact>

@@ -44,6 +44,8 @@ var objTB = {
     Action: function (c) {
         if (FnEl('PrevToolTxt') && FnEl('ToolTxt')) FnEl('PrevToolTxt').value = FnEl('ToolTxt').value;
         if (FnEl('ToolTxt')) FnEl('ToolTxt').value = c;
+        // a new action, not the answer to the last message box
+        if (FnEl('HdnErrMsgvalue')) FnEl('HdnErrMsgvalue').value = '';
         var btn = ('GHU'.indexOf(c) >= 0 && FnEl('btnGHUHidden')) ? FnEl('btnGHUHidden') : FnEl('btnToolHidden');
         fnOnProcessStart();
         if (btn) btn.click();
@@ -112,20 +114,24 @@ function FnTaskGroupsProp(ctl, enable, visible, readOnly, rowHide, clearCtl) {
     if (on(clearCtl)) el.value = '';
 }
 
-// Browsers without showModalDialog: the dialog opens as a window, the call returns the old value,
-// and the window's answer (FnAddressDone) replaces it in the hidden address field that holds it.
+// Browsers without showModalDialog: the dialog opens as a window and the call returns the old value.
+// The caller's next assignment of that value names the field that the window's answer (FnAddressDone)
+// goes into.
 if (!window.showModalDialog) {
     window.showModalDialog = function (url, args) {
+        var proto = HTMLInputElement.prototype, desc = Object.getOwnPropertyDescriptor(proto, 'value');
+        var restore = function () { Object.defineProperty(proto, 'value', desc); };
         window.dialogArgs = args;
+        Object.defineProperty(proto, 'value', { configurable: true, get: desc.get,
+            set: function (v) { restore(); window.dialogField = this; desc.set.call(this, v); } });
+        setTimeout(restore, 0);
         window.open(url, 'TTDialog', 'width=600,height=300');
         return { str: args.str };
     };
 }
 
 function FnAddressDone(str) {
-    var old = window.dialogArgs.str, inputs = document.getElementsByTagName('input');
-    for (var i = 0; i < inputs.length; i++)
-        if (inputs[i].type == 'hidden' && /add/i.test(inputs[i].id) && inputs[i].value == old) inputs[i].value = str;
+    if (window.dialogField) window.dialogField.value = str;
 }
 
 // The address window (UL_Address.aspx): the fields of the address XML (<NewDataSet><Table><Field>..),

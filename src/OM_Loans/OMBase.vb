@@ -23,6 +23,7 @@ Namespace OM_Loans
         Public Const StsRejected As String = "REJECTED"
         Public Const StsDraft As String = "DRAFT"
         Public Const StsExecuted As String = "EXECUTED"
+        Public Const StsDeleted As String = "DELETED"
 
         Protected Sub New(ByVal strKeys As String, ByVal strTableList As String, Optional ByVal strReadList As String = "")
             StrKeyFields = strKeys.Split("|"c)
@@ -133,10 +134,10 @@ Namespace OM_Loans
                 Case "N"
                     FnStatus(m, Nothing)
                 Case "M", "V"
-                    If FnLoad(m.Ds, strKey) Then FnStatus(m, rec) Else m.AddMsg("Validations", "No record found for the key " & strKey)
+                    If (rec Is Nothing OrElse rec("status") <> StsDeleted) AndAlso FnLoad(m.Ds, strKey) Then FnStatus(m, rec) Else m.AddMsg("Validations", "No record found for the key " & strKey)
                 Case "C", "E"
                     If FnKeyMissing(m) Then Exit Select
-                    If Left(strTag, 1) = "N" AndAlso rec IsNot Nothing Then
+                    If Left(strTag, 1) = "N" AndAlso rec IsNot Nothing AndAlso rec("status") <> StsDeleted Then
                         m.AddMsg("Validations", "A record with the key " & strKey & " already exists")
                         Exit Select
                     End If
@@ -194,12 +195,12 @@ Namespace OM_Loans
                         FnStatus(m, dt.Rows(0))
                     End If
                 Case "D"
-                    If rec Is Nothing Then
+                    If rec Is Nothing OrElse rec("status") = StsDeleted Then
                         m.AddMsg("Validations", "No record found for the key " & strKey)
                         Exit Select
                     End If
                     FnKeepHistory(m.Ds, strKey, rec)
-                    FnDelete(m.Ds, strKey)
+                    FnDelete(m.Ds, strKey, m.Ent("evMnuId"))
                     FnStatus(m, Nothing)
                     m.AddMsg("Process", "Record deleted")
                 Case "P"
@@ -363,9 +364,9 @@ Namespace OM_Loans
             For Each strSpec As String In StrTables
                 Dim strTable As String = strSpec.Split("("c)(0)
                 If Not ds.Tables.Contains(strTable) OrElse ds.Tables(strTable).Rows.Count = 0 OrElse Not FnTableKey(ds, strSpec, strFields, strVals) Then Continue For
-                ' A master row (own key, such as the customer) or an account that another screen keeps
-                ' keeps its stored values where this screen sends none
-                Dim blnShared As Boolean = strSpec.Contains("(") OrElse DbRows("SELECT 1 FROM om_trecord WHERE keyval = @p0 AND omname <> @p1", strKey, StrOMName).Rows.Count > 0
+                ' A master row (own key) or a row that another screen writing this table keeps a record
+                ' under keeps its stored values where this screen sends none
+                Dim blnShared As Boolean = strSpec.Contains("(") OrElse FnShared(strTable, strKey)
                 Dim lstCols As New List(Of String), lstArgs As New List(Of Object)
                 For Each dc As DataColumn In ds.Tables(strTable).Columns
                     Dim strVal As String = If(IsDBNull(ds.Tables(strTable).Rows(0)(dc)), Nothing, ds.Tables(strTable).Rows(0)(dc) & "")
@@ -396,25 +397,45 @@ Namespace OM_Loans
             Next
         End Sub
 
-        ' Deletes the record's status, drafts and control values, and its rows unless another screen keeps a record under the same key
-        Private Sub FnDelete(ByVal ds As DataSet, ByVal strKey As String)
-            If DbRows("SELECT 1 FROM om_trecord WHERE keyval = @p0 AND omname <> @p1", strKey, StrOMName).Rows.Count = 0 Then
-                Dim strFields() As String = Nothing, strVals() As String = Nothing
-                For Each strSpec As String In StrTables
-                    If strSpec.Contains("(") OrElse Not FnTableKey(ds, strSpec, strFields, strVals) Then Continue For
-                    DbExec("DELETE FROM """ & strSpec.ToLower() & """ WHERE " & FnWhere(strFields, 0), strVals)
-                Next
+        ' True when another screen that writes this table keeps a record under the same key
+        Private Function FnShared(ByVal strTable As String, ByVal strKey As String) As Boolean
+            For Each row As DataRow In DbRows("SELECT omname FROM om_trecord WHERE keyval = @p0 AND omname <> @p1 AND status <> @p2", strKey, StrOMName, StsDeleted).Rows
+                Dim typOM As Type = Me.GetType().Assembly.GetType(GetType(OMBase).Namespace & "." & row(0))
+                If typOM IsNot Nothing AndAlso Array.Exists(CType(Activator.CreateInstance(typOM), OMBase).StrTables, Function(s) s.Split("("c)(0) = strTable) Then Return True
+            Next
+            Return False
+        End Function
+
+        ' Deletes the record's status, drafts and control values, and each of its rows that no other screen writing that table keeps a record under
+        Private Sub FnDelete(ByVal ds As DataSet, ByVal strKey As String, ByVal strMnuId As String)
+            Dim strFields() As String = Nothing, strVals() As String = Nothing
+            Dim blnKept As Boolean = False
+            For Each strSpec As String In StrTables
+                If strSpec.Contains("(") OrElse Not FnTableKey(ds, strSpec, strFields, strVals) Then Continue For
+                If FnShared(strSpec, strKey) Then blnKept = True : Continue For
+                DbExec("DELETE FROM """ & strSpec.ToLower() & """ WHERE " & FnWhere(strFields, 0), strVals)
+            Next
+            ' A row another screen still keeps stays: the record is then marked deleted, so this screen no longer finds it
+            If blnKept Then
+                DbExec("UPDATE om_trecord SET status = @p2 WHERE omname = @p0 AND keyval = @p1", StrOMName, strKey, StsDeleted)
+            Else
+                DbExec("DELETE FROM om_trecord WHERE omname = @p0 AND keyval = @p1", StrOMName, strKey)
             End If
-            DbExec("DELETE FROM om_trecord WHERE omname = @p0 AND keyval = @p1", StrOMName, strKey)
             DbExec("DELETE FROM om_tdraft WHERE omname = @p0 AND keyval = @p1", StrOMName, strKey)
-            DbExec("DELETE FROM TTUnAuthData WHERE KeyFields = @p0", strKey)
+            DbExec("DELETE FROM TTUnAuthData WHERE KeyFields = @p0 AND MnuId = @p1", strKey, strMnuId)
         End Sub
 
-        ' The stored rows of the OM's tables kept under the screen's key, and its status row, for the report page
+        ' The stored rows of the OM's tables kept under the screen's key, its status row and what its screen keeps in TBLCONTROL, for the report page
         Friend Function FnStoredRows(ByVal strKey As String) As List(Of DataTable)
             Dim lst As New List(Of DataTable)
             lst.Add(DbRows("SELECT status, modifiedby, modifieddate FROM om_trecord WHERE omname = @p0 AND keyval = @p1", StrOMName, strKey))
             lst(0).TableName = StrOMName
+            Dim rec As DataRow = FnRecord(strKey)
+            If rec IsNot Nothing AndAlso rec("ctlxml") & "" <> "" Then
+                Dim dsCtl As New DataSet
+                dsCtl.ReadXml(New IO.StringReader(rec("ctlxml")))
+                lst.AddRange(dsCtl.Tables.Cast(Of DataTable)().Select(Function(tbl) tbl.Copy()))
+            End If
             For Each strSpec As String In StrTables
                 If strSpec.Contains("(") Then Continue For
                 lst.Add(DbRows("SELECT * FROM """ & strSpec.ToLower() & """ WHERE " & FnWhere(StrKeyFields, 0), strKey.Split("|"c)))

@@ -13,7 +13,8 @@ Namespace OM_Loans
     ''' in and the value follows from them. The rate, the percentage and the appraiser's fee of a
     ''' product and option are rows of lon_tjlprdrate (db/screens_07.sql).
     ''' Liens: a deposit (dep_tdepacctmst) earns DepInterestRate per cent a year from DepDt; the
-    ''' loan may reach its amount with the interest accrued up to the business date, and the
+    ''' loan may reach its amount with the interest accrued up to the business date (TBLCONTROL's,
+    ''' else the session's evBusnsDt), and the
     ''' loan's TotEligibleAmt is that of all the deposits of the lien grid (LODGrid).
     ''' </summary>
     Partial Public Class OM_AcctCreation
@@ -109,7 +110,7 @@ Namespace OM_Loans
             Dim dblAmt As Double = Val(dep("depamt") & "")
             Dim dtFrom, dtTo As Date
             Dim dblInt As Double = 0
-            If FnParseDate(dep("depdt") & "", dtFrom) AndAlso FnParseDate(m.Fld("TBLCONTROL", "BusnsDate"), dtTo) AndAlso dtTo > dtFrom Then
+            If FnParseDate(dep("depdt") & "", dtFrom) AndAlso FnParseDate(If(m.Fld("TBLCONTROL", "BusnsDate") = "", m.Ent("evBusnsDt"), m.Fld("TBLCONTROL", "BusnsDate")), dtTo) AndAlso dtTo > dtFrom Then
                 dblInt = Math.Round(dblAmt * Val(dep("depinterestrate") & "") / 100 * (dtTo - dtFrom).Days / 365, 2)
             End If
             For Each strCol As String In New String() {"ApplntLName", "DepAmt", "DepDt", "MatDt", "AccType"}

@@ -115,9 +115,9 @@ Namespace OM_Loans
             Dim prd As DataRow = FnProduct(m)
             If prd Is Nothing Then Return -1
             Dim dblRate As Double = Val(prd("roi") & "")
-            Select Case Trim(m.Fld("LON_tInstEnt", "IntVariance"))
-                Case "+" : dblRate += Val(m.Fld("LON_tInstEnt", "IntVarRate"))
-                Case "-" : dblRate -= Val(m.Fld("LON_tInstEnt", "IntVarRate"))
+            Select Case Trim(FnAcct(m, "IntVariance"))
+                Case "+" : dblRate += Val(FnAcct(m, "IntVarRate"))
+                Case "-" : dblRate -= Val(FnAcct(m, "IntVarRate"))
             End Select
             Return dblRate
         End Function
@@ -144,10 +144,10 @@ Namespace OM_Loans
             If Not FnRepayTerms(m, dblAmt, dblRate, intMonths, dblEMI) Then Exit Sub
             Dim dblFirst As Double = dblEMI
             Dim dtOpen, dtRepaySt As Date
-            If FnDate(m.Fld("LON_tInstEnt", "OpeningDt"), dtOpen) Then
-                m.SetFld("LON_tInstEnt", "ExpiryDt", Format(dtOpen.AddMonths(Val(m.Fld("LON_tInstEnt", "TenureMonths"))).AddDays(Val(m.Fld("LON_tInstEnt", "TenureDays"))), Global_asax.DateFormat))
+            If FnDate(FnAcct(m, "OpeningDt"), dtOpen) Then
+                m.SetFld("LON_tInstEnt", "ExpiryDt", Format(dtOpen.AddMonths(Val(FnAcct(m, "TenureMonths"))).AddDays(Val(FnAcct(m, "TenureDays"))), Global_asax.DateFormat))
                 ' The days beyond a month before the first repayment carry interest of their own
-                If FnDate(m.Fld("LON_tInstEnt", "RepayStDt"), dtRepaySt) AndAlso dtRepaySt > dtOpen.AddMonths(1) Then
+                If FnDate(FnAcct(m, "RepayStDt"), dtRepaySt) AndAlso dtRepaySt > dtOpen.AddMonths(1) Then
                     dblFirst += Math.Round(dblAmt * dblRate * 12 / 365 * (dtRepaySt - dtOpen.AddMonths(1)).Days, 2)
                 End If
             End If
@@ -163,8 +163,8 @@ Namespace OM_Loans
             Dim dblAmt, dblRate, dblEMI As Double, intMonths As Integer
             If Not FnRepayTerms(m, dblAmt, dblRate, intMonths, dblEMI) Then Exit Sub
             Dim dtDue As Date
-            If Not FnDate(m.Fld("LON_tInstEnt", "RepayStDt"), dtDue) Then
-                If FnDate(m.Fld("LON_tInstEnt", "OpeningDt"), dtDue) Then dtDue = dtDue.AddMonths(1 + Val(m.Fld("LON_tInstEnt", "MoratoriumMonth"))) Else dtDue = Now.Date.AddMonths(1)
+            If Not FnDate(FnAcct(m, "RepayStDt"), dtDue) Then
+                If FnDate(FnAcct(m, "OpeningDt"), dtDue) Then dtDue = dtDue.AddMonths(1 + Val(FnAcct(m, "MoratoriumMonth"))) Else dtDue = Now.Date.AddMonths(1)
             End If
             Dim dt As New DataTable("Schedule")
             For Each strCol As String In New String() {"InstNo", "DueDate", "OpeningBal", "Principal", "Interest", "Instalment", "ClosingBal"}
@@ -189,17 +189,24 @@ Namespace OM_Loans
 
         ' The amount (loan amount, else the sanction), the monthly rate (TBLCONTROL.ROI, else the product's), the months to repay and the EMI; False with a message when one is missing
         Private Shared Function FnRepayTerms(ByVal m As OMMessage, ByRef dblAmt As Double, ByRef dblRate As Double, ByRef intMonths As Integer, ByRef dblEMI As Double) As Boolean
-            dblAmt = Val(m.Fld("LON_tInstEnt", "LnAmt"))
-            If dblAmt <= 0 Then dblAmt = Val(m.Fld("LON_tInstEnt", "SanctionAmt"))
+            dblAmt = Val(FnAcct(m, "LnAmt"))
+            If dblAmt <= 0 Then dblAmt = Val(FnAcct(m, "SanctionAmt"))
             dblRate = If(m.Fld("TBLCONTROL", "ROI") = "", FnRate(m), Val(m.Fld("TBLCONTROL", "ROI"))) / 1200
             If dblRate < 0 Then Return False
-            intMonths = Val(m.Fld("LON_tInstEnt", "TenureMonths")) - Val(m.Fld("LON_tInstEnt", "MoratoriumMonth"))
+            intMonths = Val(FnAcct(m, "TenureMonths")) - Val(FnAcct(m, "MoratoriumMonth"))
             If dblAmt <= 0 OrElse intMonths <= 0 OrElse dblRate <= 0 Then
                 m.AddMsg("Validations", "Enter the loan amount, the tenure in months and the rate of interest")
                 Return False
             End If
             dblEMI = Math.Round(dblAmt * dblRate * (1 + dblRate) ^ intMonths / ((1 + dblRate) ^ intMonths - 1), 2)
             Return True
+        End Function
+
+        ' A loan figure of the message; a screen whose dataset carries only the account's key (SARFAESI, suits filed, mortgage) has the account's stored one
+        Private Shared Function FnAcct(ByVal m As OMMessage, ByVal strField As String) As String
+            If Not m.Ds.Tables.Contains("LON_tInstEnt") OrElse m.Ds.Tables("LON_tInstEnt").Columns.Contains(strField) Then Return m.Fld("LON_tInstEnt", strField)
+            Dim dt As DataTable = DbRows("SELECT * FROM lon_tinstent WHERE brid = @p0 AND prdid = @p1 AND acctid = @p2", Trim(m.Fld("LON_tInstEnt", "BrID")), Trim(m.Fld("LON_tInstEnt", "PrdID")), Trim(m.Fld("LON_tInstEnt", "AcctID")))
+            Return If(dt.Rows.Count = 0, "", dt.Rows(0)(strField.ToLower()) & "")
         End Function
 
         Private Shared Function FnDate(ByVal strDate As String, ByRef dtValue As Date) As Boolean
