@@ -364,9 +364,9 @@ Namespace OM_Loans
             For Each strSpec As String In StrTables
                 Dim strTable As String = strSpec.Split("("c)(0)
                 If Not ds.Tables.Contains(strTable) OrElse ds.Tables(strTable).Rows.Count = 0 OrElse Not FnTableKey(ds, strSpec, strFields, strVals) Then Continue For
-                ' A master row (own key) or a row that another screen writing this table keeps a record
-                ' under keeps its stored values where this screen sends none
-                Dim blnShared As Boolean = strSpec.Contains("(") OrElse FnShared(strTable, strKey)
+                ' A row that another screen writing this table keeps a record under keeps its stored values
+                ' where this screen sends none
+                Dim blnShared As Boolean = FnShared(strTable, strKey)
                 Dim lstCols As New List(Of String), lstArgs As New List(Of Object)
                 For Each dc As DataColumn In ds.Tables(strTable).Columns
                     Dim strVal As String = If(IsDBNull(ds.Tables(strTable).Rows(0)(dc)), Nothing, ds.Tables(strTable).Rows(0)(dc) & "")
@@ -411,7 +411,7 @@ Namespace OM_Loans
             Dim strFields() As String = Nothing, strVals() As String = Nothing
             Dim blnKept As Boolean = False
             For Each strSpec As String In StrTables
-                If strSpec.Contains("(") OrElse Not FnTableKey(ds, strSpec, strFields, strVals) Then Continue For
+                If Not FnTableKey(ds, strSpec, strFields, strVals) Then Continue For
                 If FnShared(strSpec, strKey) Then blnKept = True : Continue For
                 DbExec("DELETE FROM """ & strSpec.ToLower() & """ WHERE " & FnWhere(strFields, 0), strVals)
             Next
@@ -437,7 +437,6 @@ Namespace OM_Loans
                 lst.AddRange(dsCtl.Tables.Cast(Of DataTable)().Select(Function(tbl) tbl.Copy()))
             End If
             For Each strSpec As String In StrTables
-                If strSpec.Contains("(") Then Continue For
                 lst.Add(DbRows("SELECT * FROM """ & strSpec.ToLower() & """ WHERE " & FnWhere(StrKeyFields, 0), strKey.Split("|"c)))
                 lst(lst.Count - 1).TableName = strSpec
             Next

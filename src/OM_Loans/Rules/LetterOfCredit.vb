@@ -11,13 +11,9 @@ Namespace OM_Loans
         ' The applicant's name and, unless the account keeps its own, the customer's address (shown only)
         Private Sub UIEvent_TXTCustomerID(ByVal m As OMMessage)
             Dim strCusID As String = Trim(m.Fld("LON_tLCCreation", "CustomerID"))
-            If strCusID = "" Then Exit Sub
-            Dim dt As DataTable = DbRows("SELECT * FROM cus_tcusmst WHERE cusid = @p0", strCusID)
-            If dt.Rows.Count = 0 Then
-                m.AddMsg("Validations", "Customer " & strCusID & " does not exist")
-                Exit Sub
-            End If
-            m.SetFld("LON_tLCCreation", "CustName", Trim(Trim(dt.Rows(0)("memfname") & " " & dt.Rows(0)("memmname")) & " " & dt.Rows(0)("memlname")))
+            Dim cus As DataRow = FnCustomer(m, strCusID)
+            If cus Is Nothing Then Exit Sub
+            m.SetFld("LON_tLCCreation", "CustName", Trim(Trim(cus("memfname") & " " & cus("memmname")) & " " & cus("memlname")))
             If m.Fld("TBLCONTROL", "AcctLevelAdd") <> "Y" Then
                 m.SetFld("TBLCONTROL", "CusAddressHdn", FnCusAddress(strCusID))
                 m.SetFld("TBLCONTROL", "CusAddressRdOnly", "Y")
@@ -49,14 +45,7 @@ Namespace OM_Loans
             Return "VUH".Contains(Left(Trim(m.Ent("evOprtnTag")) & "Z", 1))
         End Function
 
-        Private Shared Function FnCusAddress(ByVal strCusID As String) As String
-            Dim dt As DataTable = DbRows("SELECT address FROM sam_taddetl WHERE cusid = @p0 AND coalesce(acctid, '') = ''", strCusID)
-            Return IIf(dt.Rows.Count = 0, "", dt.Rows(0)(0) & "")
-        End Function
 
-        Private Shared Function FnAddressWindow(ByVal strReadOnlyId As String, ByVal strAddressId As String) As String
-            Return "<script type='text/javascript'>var argobject=new Object(); argobject.strtag=document.getElementById('" & strReadOnlyId & "').value; argobject.str=document.getElementById('" & strAddressId & "').value; var objAdd=window.showModalDialog('/Includes/UL_Address.aspx',argobject,'dialogHeight: 270px; dialogWidth: 600px;'); if (objAdd) document.getElementById('" & strAddressId & "').value=objAdd.str;</script>"
-        End Function
     End Class
 
 End Namespace

@@ -15,10 +15,10 @@ Namespace OM_Loans
             m.SetFld("LON_tLnApplnReg", "Title", cus("title"))
             m.SetFld("LON_tLnApplnReg", "Initial", cus("initial"))
             m.SetFld("LON_tLnApplnReg", "MemLName", cus("memlname"))
-            Dim dt As DataTable = DbRows("SELECT address FROM sam_taddetl WHERE cusid = @p0 AND coalesce(acctid, '') = ''", cus("cusid"))
-            If dt.Rows.Count > 0 Then
-                m.SetFld("TBLCONTROL", "Address", dt.Rows(0)(0))
-                m.SetFld("SAM_tAddDetl", "ADDRESS", dt.Rows(0)(0))
+            Dim strAddress As String = FnCusAddress(cus("cusid") & "")
+            If strAddress <> "" Then
+                m.SetFld("TBLCONTROL", "Address", strAddress)
+                m.SetFld("SAM_tAddDetl", "ADDRESS", strAddress)
             End If
         End Sub
 
@@ -35,16 +35,6 @@ Namespace OM_Loans
             m.SetFld("LON_tLnApplnRegDetl", "AppLName", cus("memlname"))
         End Sub
 
-        ' The customer's row; Nothing for a blank id, and with a message for one that does not exist
-        Private Shared Function FnCustomer(ByVal m As OMMessage, ByVal strCusID As String) As DataRow
-            If Trim(strCusID) = "" Then Return Nothing
-            Dim dt As DataTable = DbRows("SELECT * FROM cus_tcusmst WHERE cusid = @p0", Trim(strCusID))
-            If dt.Rows.Count = 0 Then
-                m.AddMsg("Validations", "Customer " & Trim(strCusID) & " does not exist")
-                Return Nothing
-            End If
-            Return dt.Rows(0)
-        End Function
     End Class
 
 End Namespace

@@ -24,16 +24,12 @@ Namespace OM_Loans
         Protected Sub UIEvent_TXTCusID(ByVal m As OMMessage)
             Dim strCusID As String = Trim(m.Fld("LON_tInstEnt", "CusID"))
             m.SetEnt("evOMSplValue", "")
-            If strCusID = "" Then Exit Sub
-            Dim dt As DataTable = DbRows("SELECT * FROM cus_tcusmst WHERE cusid = @p0", strCusID)
-            If dt.Rows.Count = 0 Then
-                m.AddMsg("Validations", "Customer " & strCusID & " does not exist")
-                Exit Sub
-            End If
-            For Each dc As DataColumn In dt.Columns
+            Dim cus As DataRow = FnCustomer(m, strCusID)
+            If cus Is Nothing Then Exit Sub
+            For Each dc As DataColumn In cus.Table.Columns
                 If Array.IndexOf(StrCusKeys, dc.ColumnName) >= 0 Then Continue For
-                m.SetFld("LON_tInstEnt", dc.ColumnName, dt.Rows(0)(dc))
-                m.SetFld("CUS_tCusMst", dc.ColumnName, dt.Rows(0)(dc))
+                m.SetFld("LON_tInstEnt", dc.ColumnName, cus(dc))
+                m.SetFld("CUS_tCusMst", dc.ColumnName, cus(dc))
             Next
             m.SetFld("LON_tInstEnt", "DCusID", Trim(Trim(m.Fld("LON_tInstEnt", "MemFName") & " " & m.Fld("LON_tInstEnt", "MemMName")) & " " & m.Fld("LON_tInstEnt", "MemLName")))
             If Not FnYes(m.Fld("LON_tInstEnt", "AcctLevelAdd")) Then
@@ -54,7 +50,7 @@ Namespace OM_Loans
             End If
             m.SetFld("TBLCONTROL", "AddressRdOnly", If(blnAcctLevel, "N", "Y"))
             m.SetFld("SAM_tAddDetl", "ADDRESS", m.Fld("TBLCONTROL", "AddressHdn"))
-            m.SetEnt("evOMSplValue", "<script type='text/javascript'>var argobject=new Object(); argobject.strtag=document.getElementById('HDNAddressRdOnly').value; argobject.str=document.getElementById('HDNAddressHdn').value; var objAdd=window.showModalDialog('/Includes/UL_Address.aspx',argobject,'dialogHeight: 270px; dialogWidth: 600px;'); if (objAdd) document.getElementById('HDNAddressHdn').value=objAdd.str;</script>")
+            m.SetEnt("evOMSplValue", FnAddressWindow("HDNAddressRdOnly", "HDNAddressHdn"))
         End Sub
 
         ' Account-level address on: the account's stored address (or the customer's to start from), editable; off: the customer's
@@ -72,7 +68,23 @@ Namespace OM_Loans
             m.SetFld("SAM_tAddDetl", "ADDRESS", m.Fld("TBLCONTROL", "AddressHdn"))
         End Sub
 
-        Private Shared Function FnCusAddress(ByVal strCusID As String) As String
+        ' The customer's row; Nothing for a blank id, and with a message for one that does not exist
+        Protected Shared Function FnCustomer(ByVal m As OMMessage, ByVal strCusID As String) As DataRow
+            If Trim(strCusID) = "" Then Return Nothing
+            Dim dt As DataTable = DbRows("SELECT * FROM cus_tcusmst WHERE cusid = @p0", Trim(strCusID))
+            If dt.Rows.Count = 0 Then
+                m.AddMsg("Validations", "Customer " & Trim(strCusID) & " does not exist")
+                Return Nothing
+            End If
+            Return dt.Rows(0)
+        End Function
+
+        ' The script that opens the address window on the page's hidden read-only flag and address fields
+        Protected Shared Function FnAddressWindow(ByVal strReadOnlyId As String, ByVal strAddressId As String) As String
+            Return "<script type='text/javascript'>var argobject=new Object(); argobject.strtag=document.getElementById('" & strReadOnlyId & "').value; argobject.str=document.getElementById('" & strAddressId & "').value; var objAdd=window.showModalDialog('/Includes/UL_Address.aspx',argobject,'dialogHeight: 270px; dialogWidth: 600px;'); if (objAdd) document.getElementById('" & strAddressId & "').value=objAdd.str;</script>"
+        End Function
+
+        Protected Shared Function FnCusAddress(ByVal strCusID As String) As String
             If strCusID = "" Then Return ""
             Dim dt As DataTable = DbRows("SELECT address FROM sam_taddetl WHERE cusid = @p0 AND coalesce(acctid, '') = ''", strCusID)
             Return If(dt.Rows.Count = 0, "", dt.Rows(0)(0) & "")
