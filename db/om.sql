@@ -171,7 +171,7 @@ CREATE TABLE "lon_tjldetl" (
 
 DROP TABLE IF EXISTS "sam_tadddetl" CASCADE;
 CREATE TABLE "sam_tadddetl" (
-    "lano" text, "brid" text, "prdid" text, "acctid" text, "address" text
+    "lano" text, "brid" text, "prdid" text, "acctid" text, "address" text, "cusid" text
 );
 
 DROP TABLE IF EXISTS "lon_tacctcharges" CASCADE;

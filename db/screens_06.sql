@@ -28,11 +28,9 @@ INSERT INTO cus_tcusmst (cusid, cusbrid, title, initial, memfname, memmname, mem
 ('C002', '001', 'Mrs', 'A', 'Anita', '', 'Desai', 'Suresh', '', 'Desai', 'M1002', 'Husband', '03/09/1982', 'N'),
 ('C003', '002', 'Mr', 'J', 'John', '', 'Mathew', 'Thomas', '', 'Mathew', 'M1003', 'Father', '21/01/1968', 'Y');
 
--- Addresses: a customer's has its cusid and no account; an account's own has brid, prdid and acctid.
-CREATE TABLE IF NOT EXISTS sam_taddetl (brid text, prdid text, acctid text, address text);
-ALTER TABLE sam_taddetl ADD COLUMN IF NOT EXISTS cusid text;
-DELETE FROM sam_taddetl WHERE cusid IN ('C001', 'C002', 'C003') AND coalesce(acctid, '') = '';
-INSERT INTO sam_taddetl (cusid, brid, prdid, acctid, address) VALUES
+-- Addresses (sam_tadddetl of db/om.sql): a customer's has its cusid and no account; an account's own has brid, prdid and acctid.
+DELETE FROM sam_tadddetl WHERE cusid IN ('C001', 'C002', 'C003') AND coalesce(acctid, '') = '';
+INSERT INTO sam_tadddetl (cusid, brid, prdid, acctid, address) VALUES
 ('C001', '', '', '', '<NewDataSet><Table><Add1>12 MG Road</Add1><Add2>Camp</Add2><Add3></Add3><City>Pune</City><State>Maharashtra</State><Country>India</Country><PinCode>411001</PinCode></Table></NewDataSet>'),
 ('C002', '', '', '', '<NewDataSet><Table><Add1>4 Park Street</Add1><Add2></Add2><Add3></Add3><City>Mumbai</City><State>Maharashtra</State><Country>India</Country><PinCode>400001</PinCode></Table></NewDataSet>');
 

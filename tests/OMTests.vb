@@ -1,5 +1,8 @@
 ' The object managers' maker-checker actions, through the toolbar of the Security Valuation
-' screen (UL_LON_SecValue, OM_LON_SecValue, table SAM_tERT), read back from the page and PostgreSQL.
+' screen (UL_LON_SecValue, OM_LON_SecValue, table SAM_tERT), read back from the page and PostgreSQL;
+' then the grids' rows, the address table and a new record's read tables on the screens that use them.
+Imports System.Text.RegularExpressions
+
 Public Class OMTests
     Private Const Url As String = "/UL_LON_SecValue.aspx?MID=LON10&SCR=SCR10&MPT=Loans/LON_SecValue&ACR=NMVDFCARGHUEPL"
     Private ReadOnly AcctID As String = "T" & Guid.NewGuid().ToString("N").Substring(0, 8)
@@ -125,4 +128,97 @@ Public Class OMTests
         ' and what the screen keeps in TBLCONTROL
         Assert.Contains("<th>OprBrID</th>", html)
     End Sub
+
+#Region "Grid rows, the address table, a new record's read tables (issue 14)"
+    ' A toolbar action on the page at url, with the fields given
+    Private Shared Function Tool(ByVal page As WebPage, ByVal tag As String, ByVal ParamArray fields() As String) As WebPage
+        Dim values As New List(Of String)(fields)
+        values.AddRange({"ToolTxt", tag, "btnToolHidden", ""})
+        Return page.Post(values.ToArray())
+    End Function
+
+    ' A row as the grid's add button builds it: a cell for each field of the grid's area (its id less
+    ' the control prefix), blank but for the values given
+    Private Shared Function GridRow(ByVal page As WebPage, ByVal area As String, ByVal ParamArray values() As String) As String
+        Dim html As String = Regex.Match(page.Html, "<table id=""" & area & """>.*?</table>", RegexOptions.Singleline).Value
+        Dim row As String = ""
+        For Each mt As Match In Regex.Matches(html, "<(?:input|select|textarea)[^>]*?\sid=""(D?)(?:TXT|TTN|TTC|TTD|CBO|MUL|LBL|HDN|CHK)(\w+)""")
+            Dim cell As String = mt.Groups(1).Value & mt.Groups(2).Value
+            Dim i As Integer = Array.IndexOf(values, cell)
+            row &= "<" & cell & ">" & If(i >= 0, values(i + 1), "") & "</" & cell & ">"
+        Next
+        Return "<ROW>" & row & "</ROW>"
+    End Function
+
+    ' Each jewel of the grid is a row of lon_tjldetl under the account; a change replaces them and D removes them
+    <Fact>
+    Public Sub GridRowsAreRowsOfTheirTable()
+        Const jl As String = "/UL_JewelLoan_Add.aspx?MID=LON06&SCR=SCR06&MPT=Loans/JewelLoan&ACR=NMVDFCARGHUEPL"
+        Dim keys() As String = {"TXTBrID", "001", "LBLPrdID", "JL01", "TXTAcctID", AcctID}
+        Dim page As WebPage = Tool(New Browser().Get(jl), "N", keys)
+        Dim jewels As String = "<ROWS>" & GridRow(page, "JLDetlGrid", "JewelType", "CHAIN", "GrWt", "25.5", "IgnoreWt", "1.5") &
+            GridRow(page, "JLDetlGrid", "JewelType", "RING", "GrWt", "30", "IgnoreWt", "2") & GridRow(page, "JLDetlGrid", "JewelType", "BANGLE", "GrWt", "12", "IgnoreWt", "0") & "</ROWS>"
+        Tool(page, "C", "TXTBrID", "001", "LBLPrdID", "JL01", "TXTAcctID", AcctID, "TXTCusID", "C001", "GRDJLDetlGrid$GridXml", jewels)
+        Dim sql As String = "SELECT string_agg(jeweltype || ' ' || grwt || '/' || ignorewt, ', ' ORDER BY jeweltype) FROM lon_tjldetl WHERE brid = '001' AND prdid = 'JL01' AND acctid = @p0"
+        Assert.Equal("BANGLE 12/0, CHAIN 25.5/1.5, RING 30/2", Db.Scalar(sql, AcctID))
+        page = Tool(New Browser().Get(jl), "M", keys)
+        Assert.Contains("BANGLE", page.Value("GRDJLDetlGrid$GridXml"))
+        Tool(page, "C", "GRDJLDetlGrid$GridXml", "<ROWS>" & GridRow(page, "JLDetlGrid", "JewelType", "RING", "GrWt", "30", "IgnoreWt", "2") & "</ROWS>")
+        Assert.Equal("RING 30/2", Db.Scalar(sql, AcctID))
+        Tool(New Browser().Get(jl), "D", keys)
+        Assert.Equal(0L, Db.Scalar("SELECT count(*) FROM lon_tjldetl WHERE acctid = @p0", AcctID))
+    End Sub
+
+    ' The existing-collateral lookup finds the second collateral of the grid, with its own section
+    <Fact>
+    Public Sub CollateralOfTheGridIsFoundByItsID()
+        Const coll As String = "/UL_ColtRltDetls_Add.aspx?MID=LON03&SCR=SCR03&MPT=Loans/ColtRltDetls&ACR=NMVDFCARGHUEPL"
+        Dim page As WebPage = Tool(New Browser().Get(coll), "N")
+        Dim grid As String = "<ROWS>" & GridRow(page, "ColtDetGrd", "SecCode", "S01", "Coll_ID", "A" & AcctID, "Location", "Pune") &
+            GridRow(page, "ColtDetGrd", "SecCode", "S02", "Coll_ID", "B" & AcctID, "RegnNo", "MH12AB1234") & "</ROWS>"
+        Tool(page, "C", "TXTBrID", "001", "TXTPrdID", "HL", "TXTAcctID", AcctID, "GRDColtDetGrd$GridXml", grid)
+        page = Tool(New Browser().Get(coll), "N").Post("CHKCollExt", "on").Post("TXTColl_ID", "B" & AcctID)
+        Assert.Equal("S02", page.Value("TXTSecCode"))
+        Assert.Equal("MH12AB1234", page.Value("TXTRegnNo"))
+    End Sub
+
+    ' The account's own address, kept on C, comes back when the account-level box is ticked again on M
+    <Fact>
+    Public Sub AccountLevelAddressIsFoundAgain()
+        Const sl As String = "/UL_SecuredLoan_Add.aspx?MID=LON19&SCR=SCR19&MPT=Loans/SecuredLoan&ACR=NMVDFCARGHUEPL"
+        Dim keys() As String = {"TXTBrID", "001", "LBLPrdID", "SL01", "TXTAcctID", AcctID}
+        Dim page As WebPage = Tool(New Browser().Get(sl), "N", keys).Post("TXTCusID", "C001").Post("CHKAcctLevelAdd", "on")
+        Tool(page, "C", "HDNAddressHdn", "<NewDataSet><Table><Add1>9 New Road</Add1></Table></NewDataSet>")
+        page = Tool(New Browser().Get(sl), "M", keys)
+        page.Fields.Remove("CHKAcctLevelAdd")
+        page = page.Post()
+        Assert.Contains("12 MG Road", page.Value("HDNAddressHdn"))
+        Assert.Contains("9 New Road", page.Post("CHKAcctLevelAdd", "on").Value("HDNAddressHdn"))
+    End Sub
+
+    ' A revision started with N works from the account as M does: 11.25 less 0.25, its amount, the rate it saves
+    <Fact>
+    Public Sub NewRevisionStartsFromTheAccount()
+        Const sch As String = "/UL_AcctSchDetl_Add.aspx?MID=LON02&SCR=SCR02&MPT=Loans/AcctSchDetl&ACR=NMVDFCARGHUEPL"
+        Tool(Tool(New Browser().Get("/UL_SecuredLoan_Add.aspx?MID=LON19&SCR=SCR19&MPT=Loans/SecuredLoan&ACR=NMVDFCARGHUEPL"), "N", "TXTBrID", "001", "LBLPrdID", "SL02", "TXTAcctID", AcctID),
+             "C", "TXTCusID", "C001", "TTCLnAmt", "100000", "TTNTenureMonths", "12", "TTDOpeningDt", "01/01/2026", "CBOIntVariance", "-", "TTNIntVarRate", "0.25")
+        Dim keys() As String = {"TXTBrID", "001", "TXTPrdID", "SL02", "TXTAcctID", AcctID}
+        Dim page As WebPage = Tool(New Browser().Get(sch), "N", keys).Post("CBORevIntVariance", "+", "TTNRevIntVarRate", "1.5", "BTNRateofInterest", "")
+        Assert.Equal("11.00", page.Value("LBLCurROI"))
+        page = page.Post("CBOReOptn", "E", "TTDRevDate", "01/01/2027", "BTNRepayCalc", "")
+        Assert.Equal("", Regex.Match(page.Html, "<MSGVALUE>(.*?)</MSGVALUE>").Groups(1).Value)
+        Tool(page, "C", "TXTRevID", "R1")
+        page = Tool(New Browser().Get(sch), "M", keys).Post("CBORevIntVariance", "+", "TTNRevIntVarRate", "1.5", "BTNRateofInterest", "")
+        Assert.Equal("12.50", page.Value("LBLProROI"))
+    End Sub
+
+    ' The letter of credit keeps the looked-up applicant's address when the address window is not opened
+    <Fact>
+    Public Sub LetterOfCreditKeepsTheApplicantsAddress()
+        Const lc As String = "/UL_LetterOfCredit_Add.aspx?MID=LON11&SCR=SCR11&MPT=Loans/LetterOfCredit&ACR=NMVDFCARGHUEPL"
+        Dim page As WebPage = Tool(New Browser().Get(lc), "N", "TXTBrID", "001", "LBLPrdID", "P10", "TXTAcctID", AcctID).Post("TXTCustomerID", "C002")
+        Tool(page, "C")
+        Assert.Contains("4 Park Street", Db.Scalar("SELECT address FROM sam_tadddetl WHERE brid = '001' AND prdid = 'P10' AND acctid = @p0", AcctID))
+    End Sub
+#End Region
 End Class

@@ -5,7 +5,8 @@ Namespace OM_Loans
     ''' <summary>
     ''' The shared machinery of the object managers. Each OM_* names its key fields and the
     ''' dataset tables it keeps; a table is stored in the PostgreSQL table of the same name, keyed
-    ''' by the screen's key fields, or by its own written as "CUS_tCusMst(CusID)".
+    ''' by the screen's key fields, or by its own written as "CUS_tCusMst(CusID)"; the rows of a grid
+    ''' that fills a table (FnGridRows) are that table's rows under the key.
     ''' What the screen keeps in TBLCONTROL, the record's status, its drafts and its history are
     ''' kept per object manager and key in om_trecord, om_tdraft and om_thistory.
     ''' The action is the last letter of evOprtnTag; "NC" is a confirm of a new record.
@@ -13,7 +14,7 @@ Namespace OM_Loans
     Partial Public MustInherit Class OMBase
         Private ReadOnly StrKeyFields() As String
         Private ReadOnly StrTables() As String
-        ' Tables the screen only reads: fetched with the record, never written or deleted by it
+        ' Tables the screen only reads: fetched with the record and for a new one, never written or deleted by it
         Private ReadOnly StrReadTables() As String
         Private StrScrXmlSchema, StrScrXmlCaption, StrParentMnuId, StrParentScrId, StrParentXML As String
         Private Shared ReadOnly ColDbColumns As New Dictionary(Of String, List(Of String))
@@ -132,6 +133,7 @@ Namespace OM_Loans
             Dim rec As DataRow = FnRecord(strKey)
             Select Case Right(strTag, 1)
                 Case "N"
+                    FnLoad(m.Ds, strKey, True)
                     FnStatus(m, Nothing)
                 Case "M", "V"
                     If (rec Is Nothing OrElse rec("status") <> StsDeleted) AndAlso FnLoad(m.Ds, strKey) Then FnStatus(m, rec) Else m.AddMsg("Validations", "No record found for the key " & strKey)
@@ -336,34 +338,79 @@ Namespace OM_Loans
             Return String.Join(" AND ", strParts)
         End Function
 
-        ' Fills the OM's tables of ds from the stored record and TBLCONTROL from om_trecord; False when nothing is stored
-        Private Function FnLoad(ByVal ds As DataSet, ByVal strKey As String) As Boolean
+        ' Fills the OM's tables of ds from the stored record and TBLCONTROL from om_trecord; False when nothing is stored.
+        ' blnReadOnly (a new record): only the tables the screen reads, from what is stored of them.
+        ' A grid's table stays as the page sent it: its stored rows are the grid's, kept in TBLCONTROL.
+        Private Function FnLoad(ByVal ds As DataSet, ByVal strKey As String, Optional ByVal blnReadOnly As Boolean = False) As Boolean
             Dim blnFound As Boolean = False
             Dim strFields() As String = Nothing, strVals() As String = Nothing
-            Dim lstSpecs As New List(Of String)(StrTables)
+            Dim lstSpecs As New List(Of String)(If(blnReadOnly, New String() {}, StrTables))
             lstSpecs.AddRange(StrReadTables)
+            Dim rec As DataRow = If(blnReadOnly, Nothing, FnRecord(strKey))
+            If rec IsNot Nothing Then FnRestore(ds, rec("ctlxml") & "")
             For Each strSpec As String In lstSpecs
                 Dim strTable As String = strSpec.Split("("c)(0)
-                If Not ds.Tables.Contains(strTable) OrElse Not FnTableKey(ds, strSpec, strFields, strVals) Then Continue For
+                If Not ds.Tables.Contains(strTable) OrElse Not FnTableKey(ds, strSpec, strFields, strVals) OrElse FnGridRows(ds, strTable, strFields) IsNot Nothing Then Continue For
                 Dim dt As DataTable = DbRows("SELECT * FROM """ & strTable.ToLower() & """ WHERE " & FnWhere(strFields, 0) & " LIMIT 1", strVals)
                 blnFound = blnFound OrElse dt.Rows.Count > 0
+                If blnReadOnly AndAlso dt.Rows.Count = 0 Then Continue For
                 For Each dc As DataColumn In ds.Tables(strTable).Columns
                     If dt.Columns.Contains(dc.ColumnName) AndAlso Not FnIsIn(strFields, dc.ColumnName) Then
                         OMMessage.FnPut(ds.Tables(strTable), dc.ColumnName, If(dt.Rows.Count > 0, dt.Rows(0)(dc.ColumnName), Nothing))
                     End If
                 Next
             Next
-            Dim rec As DataRow = FnRecord(strKey)
-            If rec IsNot Nothing Then FnRestore(ds, rec("ctlxml") & "")
             Return blnFound OrElse rec IsNot Nothing
         End Function
 
-        ' Writes the OM's tables of ds: an update of the stored row, else an insert
+        ' The rows of a grid of TBLCONTROL (a <Grid>_GrdXml, or the cheque grid DataGrid1) whose cells hold more than half of
+        ' a table's fields beside its key, each row its cells by name; Nothing when no grid holds the table
+        Private Shared Function FnGridRows(ByVal ds As DataSet, ByVal strTable As String, ByVal strFields() As String) As List(Of Dictionary(Of String, String))
+            If Not ds.Tables.Contains("TBLCONTROL") OrElse ds.Tables("TBLCONTROL").Rows.Count = 0 Then Return Nothing
+            Dim lstOwn As List(Of String) = ds.Tables(strTable).Columns.Cast(Of DataColumn)().Select(Function(dc) dc.ColumnName).Where(Function(s) Not FnIsIn(strFields, s)).ToList()
+            For Each dc As DataColumn In ds.Tables("TBLCONTROL").Columns
+                Dim strXml As String = Trim(ds.Tables("TBLCONTROL").Rows(0)(dc) & "")
+                If Not (dc.ColumnName.EndsWith("_GrdXml") OrElse dc.ColumnName = "DataGrid1") OrElse strXml = "" Then Continue For
+                Dim xDoc As New XmlDocument
+                xDoc.LoadXml(strXml)
+                Dim lstRows As New List(Of Dictionary(Of String, String))
+                For Each xRow As XmlNode In xDoc.DocumentElement.SelectNodes("*")
+                    lstRows.Add(New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase))
+                    For Each xCell As XmlNode In xRow.SelectNodes("*")
+                        lstRows(lstRows.Count - 1)(xCell.Name) = xCell.InnerText
+                    Next
+                Next
+                If lstRows.Count > 0 AndAlso lstOwn.FindAll(Function(s) FnCell(lstRows(0), s, strTable) IsNot Nothing).Count * 2 > lstOwn.Count Then Return lstRows
+            Next
+            Return Nothing
+        End Function
+
+        ' A grid row's cell of a table's column: the cell of that name, else for a column <Column>_<Table> the cell <Column>
+        Private Shared Function FnCell(ByVal dicRow As Dictionary(Of String, String), ByVal strColumn As String, ByVal strTable As String) As String
+            If dicRow.ContainsKey(strColumn) Then Return dicRow(strColumn)
+            If Not strColumn.EndsWith("_" & strTable, StringComparison.OrdinalIgnoreCase) Then Return Nothing
+            Dim strBare As String = strColumn.Substring(0, strColumn.Length - strTable.Length - 1)
+            Return If(dicRow.ContainsKey(strBare), dicRow(strBare), Nothing)
+        End Function
+
+        ' Writes the OM's tables of ds: an update of the stored row, else an insert; a grid's rows replace the table's rows
         Private Sub FnWrite(ByVal ds As DataSet, ByVal strKey As String)
             Dim strFields() As String = Nothing, strVals() As String = Nothing
             For Each strSpec As String In StrTables
                 Dim strTable As String = strSpec.Split("("c)(0)
                 If Not ds.Tables.Contains(strTable) OrElse ds.Tables(strTable).Rows.Count = 0 OrElse Not FnTableKey(ds, strSpec, strFields, strVals) Then Continue For
+                Dim lstGrid As List(Of Dictionary(Of String, String)) = FnGridRows(ds, strTable, strFields)
+                If lstGrid IsNot Nothing Then
+                    DbExec("DELETE FROM """ & strTable.ToLower() & """ WHERE " & FnWhere(strFields, 0), strVals)
+                    For Each dicRow As Dictionary(Of String, String) In lstGrid
+                        Dim lstNames As New List(Of String)(strFields), lstRowArgs As New List(Of Object)(strVals)
+                        For Each strCol As String In FnDbColumns(strTable).Where(Function(c) Not FnIsIn(strFields, c))
+                            lstNames.Add(strCol) : lstRowArgs.Add(FnCell(dicRow, strCol, strTable))
+                        Next
+                        FnInsert(strTable, lstNames, lstRowArgs)
+                    Next
+                    Continue For
+                End If
                 ' A row that another screen writing this table keeps a record under keeps its stored values
                 ' where this screen sends none
                 Dim blnShared As Boolean = FnShared(strTable, strKey)
@@ -384,17 +431,18 @@ Namespace OM_Loans
                 args.AddRange(lstArgs)
                 If lstCols.Count > 0 AndAlso DbExec("UPDATE """ & strTable.ToLower() & """ SET " & String.Join(", ", strSets) & " WHERE " & FnWhere(strFields, 0), args.ToArray()) > 0 Then Continue For
                 If lstCols.Count = 0 AndAlso DbRows("SELECT 1 FROM """ & strTable.ToLower() & """ WHERE " & FnWhere(strFields, 0), strVals).Rows.Count > 0 Then Continue For
-                Dim strNames As New List(Of String), strParams As New List(Of String)
-                For Each strField As String In strFields
-                    strNames.Add(strField.ToLower())
-                Next
+                Dim strNames As New List(Of String)(strFields)
                 strNames.AddRange(lstCols)
-                For i As Integer = 0 To args.Count - 1
-                    strNames(i) = """" & strNames(i) & """"
-                    strParams.Add("@p" & i)
-                Next
-                DbExec("INSERT INTO """ & strTable.ToLower() & """ (" & String.Join(", ", strNames) & ") VALUES (" & String.Join(", ", strParams) & ")", args.ToArray())
+                FnInsert(strTable, strNames, args)
             Next
+        End Sub
+
+        Private Shared Sub FnInsert(ByVal strTable As String, ByVal lstNames As List(Of String), ByVal args As List(Of Object))
+            Dim strParams As New List(Of String)
+            For i As Integer = 0 To args.Count - 1
+                strParams.Add("@p" & i)
+            Next
+            DbExec("INSERT INTO """ & strTable.ToLower() & """ (""" & String.Join(""", """, lstNames).ToLower() & """) VALUES (" & String.Join(", ", strParams) & ")", args.ToArray())
         End Sub
 
         ' True when another screen that writes this table keeps a record under the same key

@@ -25,7 +25,7 @@ Namespace OM_Loans
             End If
         End Sub
 
-        ' An existing collateral: the one kept under this ID, with its sections, into the screen
+        ' An existing collateral: the one kept under this ID, with its sections (the section rows of that ID first), into the screen
         Protected Sub UIEvent_TXTColl_ID(ByVal m As OMMessage)
             Dim strCollID As String = Trim(m.Fld("LON_tCollatDetl", "Coll_ID"))
             If strCollID = "" OrElse m.Fld("TBLCONTROL", "CollExt") <> "Y" Then Exit Sub
@@ -37,7 +37,7 @@ Namespace OM_Loans
             Dim row As DataRow = dt.Rows(0)
             FnCopyRow(m, "LON_tCollatDetl", row)
             For Each strTable As String In StrSections
-                Dim dtSec As DataTable = DbRows("SELECT * FROM """ & strTable.ToLower() & """ WHERE brid = @p0 AND prdid = @p1 AND acctid = @p2 LIMIT 1", row("brid") & "", row("prdid") & "", row("acctid") & "")
+                Dim dtSec As DataTable = DbRows("SELECT * FROM """ & strTable.ToLower() & """ WHERE brid = @p0 AND prdid = @p1 AND acctid = @p2 ORDER BY coalesce(coll_id_" & strTable.ToLower() & ", '') = @p3 DESC LIMIT 1", row("brid") & "", row("prdid") & "", row("acctid") & "", strCollID)
                 If dtSec.Rows.Count > 0 Then FnCopyRow(m, strTable, dtSec.Rows(0))
             Next
             FnSectionTask(m, row("colltype") & "")

@@ -3,7 +3,7 @@ Namespace OM_Loans
     ''' <summary>
     ''' The rules of the letter of credit (UL_LetterOfCredit_Add): the applicant's lookup in the
     ''' customer master (cus_tcusmst) and the two addresses of the address window, the applicant's
-    ''' (TBLCONTROL.CusAddressHdn, the customer's row of sam_taddetl unless the account keeps its
+    ''' (TBLCONTROL.CusAddressHdn, the customer's row of sam_tadddetl unless the account keeps its
     ''' own) and the beneficiary's (TBLCONTROL.BenAddressHdn, kept as LON_tLCCreation.BenAddr).
     ''' </summary>
     Partial Public Class OM_LetterOfCredit
@@ -17,6 +17,8 @@ Namespace OM_Loans
             If m.Fld("TBLCONTROL", "AcctLevelAdd") <> "Y" Then
                 m.SetFld("TBLCONTROL", "CusAddressHdn", FnCusAddress(strCusID))
                 m.SetFld("TBLCONTROL", "CusAddressRdOnly", "Y")
+                ' the page reads the address back from SAM_tAddDetl.ADDRESS last
+                m.SetFld("SAM_tAddDetl", "ADDRESS", m.Fld("TBLCONTROL", "CusAddressHdn"))
             End If
         End Sub
 

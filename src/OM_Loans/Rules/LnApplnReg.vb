@@ -3,7 +3,7 @@ Namespace OM_Loans
     ''' <summary>
     ''' The rules of the loan application register (UL_LnApplnReg_Add): the applicant's and the
     ''' joint applicant's lookups in the customer master (cus_tcusmst); the applicant's address
-    ''' comes from the customer's row of sam_taddetl.
+    ''' comes from the customer's row of sam_tadddetl.
     ''' </summary>
     Partial Public Class OM_LnApplnReg
 

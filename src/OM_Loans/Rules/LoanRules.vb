@@ -11,7 +11,7 @@ Namespace OM_Loans
     ''' (HDNAddressRdOnly, "Y" when the address window only shows it), IntParam (HDNIntParam),
     ''' ROI (HDNROI), InstallmentAmount, FirstMonInst, RestMonthInst (LBL... fields), HdnRepaySch
     ''' (HDNHdnRepaySch, the schedule as XML); LON_tInstEnt.ExpiryDt (LBLExpiryDt).
-    ''' Customers are rows of cus_tcusmst by CusID; addresses are rows of sam_taddetl, a customer's
+    ''' Customers are rows of cus_tcusmst by CusID; addresses are rows of sam_tadddetl, a customer's
     ''' with its CusID and no account, an account's with BrID, PrdID and AcctID; products and their
     ''' interest parameters are rows of lon_tprdmst by PrdID (db/screens_06.sql).
     ''' </summary>
@@ -86,12 +86,12 @@ Namespace OM_Loans
 
         Protected Shared Function FnCusAddress(ByVal strCusID As String) As String
             If strCusID = "" Then Return ""
-            Dim dt As DataTable = DbRows("SELECT address FROM sam_taddetl WHERE cusid = @p0 AND coalesce(acctid, '') = ''", strCusID)
+            Dim dt As DataTable = DbRows("SELECT address FROM sam_tadddetl WHERE cusid = @p0 AND coalesce(acctid, '') = ''", strCusID)
             Return If(dt.Rows.Count = 0, "", dt.Rows(0)(0) & "")
         End Function
 
         Private Shared Function FnAcctAddress(ByVal m As OMMessage) As String
-            Dim dt As DataTable = DbRows("SELECT address FROM sam_taddetl WHERE brid = @p0 AND prdid = @p1 AND acctid = @p2", Trim(m.Fld("LON_tInstEnt", "BrID")), Trim(m.Fld("LON_tInstEnt", "PrdID")), Trim(m.Fld("LON_tInstEnt", "AcctID")))
+            Dim dt As DataTable = DbRows("SELECT address FROM sam_tadddetl WHERE brid = @p0 AND prdid = @p1 AND acctid = @p2", Trim(m.Fld("LON_tInstEnt", "BrID")), Trim(m.Fld("LON_tInstEnt", "PrdID")), Trim(m.Fld("LON_tInstEnt", "AcctID")))
             Return If(dt.Rows.Count = 0, "", dt.Rows(0)(0) & "")
         End Function
 
