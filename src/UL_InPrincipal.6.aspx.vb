@@ -407,7 +407,7 @@ Partial Class UL_InPrincipal
             Dim strAction As String
 
             ' The layout after splitting is: index 2 is the action, 3 the branch, 4 the product, 5
-            ' the account. Fields beyond 5 are ignored, and missing ones leave their text boxes
+            ' the customer. Fields beyond 5 are ignored, and missing ones leave their text boxes
             ' unchanged.
             strString = Split(KeyWords, StrSeperator)
             intl = strString.Length - 1
@@ -417,8 +417,8 @@ Partial Class UL_InPrincipal
                         TXTBrID.Text = strString(3).ToString()
                     Case 4 'PRODUCT
                         TXTPrdID.Text = strString(4).ToString()
-                    Case 5 'ACCOUNT
-                        TXTAcctID.Text = strString(5).ToString()
+                    Case 5 'CUSTOMER
+                        TXTCusID.Text = strString(5).ToString()
                 End Select
             Next
             If strString.Length > 1 Then 'Principally Assumes that the Parent Page will pass thisStringLen as value greaterThen 1

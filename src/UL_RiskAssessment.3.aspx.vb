@@ -176,6 +176,11 @@ Partial Public Class UL_RiskAssessment
                         Session.Remove("Dsflds")
                         FnRetriveFromDs()
                     End If
+                ElseIf Len(Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "CALLED")) = 1 Then
+                    GetDsfldsFrmSession()
+                    FnRetriveFromDs()
+                    ToolTxt.Value = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "CALLED")
+                    If InStr("GHU", ToolTxt.Value) > 0 Then FnGHUToolBarAction(ToolTxt.Value, True) Else FnToolbarActions(ToolTxt.Value, True)
                 End If
 
                 If Left(FnRtnColValue("evOprtnTag"), 1) <> "V" Then

@@ -244,6 +244,14 @@ Public Class Screens10Tests
         Assert.Equal("Y", page.Value("TTDSSENP"))
     End Sub
 
+    <Fact>
+    Public Sub GetItOpensTheInPrincipalRecordOfItsCustomer()
+        Dim s() As String = Screen("InPrincipal")
+        Act(s, Act(s, New Browser().Get(s(0)), "N", s(3), UCase(Key)), "C", s(3), UCase(Key), s(4), "first")
+        Dim page As WebPage = New Browser().Get(s(0)).Post("txtGetIt", "INP|M|001|P10|" & UCase(Key), "btnGetIt", "")
+        Assert.Equal("first", page.Value(s(4)))
+    End Sub
+
     <Theory, InlineData("InPrincipal"), InlineData("RiskAssessment")>
     Public Sub AddressWindowIsReadOnlyInView(ByVal name As String)
         Dim s() As String = Screen(name)
