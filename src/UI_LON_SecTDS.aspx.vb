@@ -238,6 +238,13 @@ Partial Public Class UL_LON_SecTDS
                         FnRetriveFromDs()
                     End If
 
+                ElseIf Len(Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "CALLED")) = 1 Then
+                    ' The action pressed after V: the record is shown and the action runs here.
+                    ToolTxt.Value = CStr(Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "CALLED"))
+                    dsFlds.Clear()
+                    dsFlds.ReadXml(New IO.StringReader(CType(Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "Dsflds"), DataSet).GetXml()), XmlReadMode.IgnoreSchema)
+                    FnRetriveFromDs()
+                    If InStr("GHU", ToolTxt.Value) > 0 Then FnGHUToolBarAction(ToolTxt.Value, True) Else FnToolbarActions(ToolTxt.Value, True)
                 End If
 
                 If Not Left(CStr(FnRtnColValue("evOprtnTag")), 1) = "V" Then

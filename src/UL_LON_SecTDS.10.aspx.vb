@@ -387,7 +387,7 @@ Partial Class UL_LON_SecTDS
 
             With dsFlds.Tables("LON_tInstEnt").Rows(0)
                 .Item("BrID") = TXTBrID.Text.ToString()
-                .Item("PrdID") = TXTPRDID.Text.ToString()
+                .Item("PrdID") = LBLPrdID.Text.ToString()
                 .Item("AcctID") = TXTAcctid.Text.ToString()
                 .Item("Landline") = TxtLandline.Text.ToString()
                 .Item("Mobile") = TxtMobile.Text.ToString()
@@ -443,7 +443,7 @@ Partial Class UL_LON_SecTDS
                 ' the row as read from the controls.
                 .Item("Remarks") = objEncoder.Encode(MULRemarks.Text.ToString())
                 .Item("ttsfplintamt") = ttsfplintamt.Text.ToString()
-                .Item("TTSFSFDDT") = TXTSecVal.Text.ToString()
+                .Item("TTSFSFDDT") = TTSFSFDDT.Text.ToString()
                 .Item("CBOFSARFAESIINITD") = CBOFSARFAESIINITD.SelectedItem.Value.ToString()
                 .Item("TTDAOFNOTICEISSEDT") = TTDAOFNOTICEISSEDT.Text.ToString()
                 .Item("TTDAOFPOSSIONDT") = TTDAOFPOSSIONDT.Text.ToString()

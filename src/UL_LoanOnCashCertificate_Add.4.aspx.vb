@@ -158,6 +158,14 @@ Partial Public Class UL_LoanOnCashCertificate_Add
                         Session.Remove("Dsflds")
                         FnRetriveFromDs()
                     End If
+                ElseIf Len(Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "CALLED")) = 1 Then
+                    ' The action pressed after V on the view page: the record is shown and the
+                    ' action runs here.
+                    ToolTxt.Value = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "CALLED")
+                    dsFlds.Clear()
+                    dsFlds.ReadXml(New IO.StringReader(Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "Dsflds").GetXml()), XmlReadMode.IgnoreSchema)
+                    FnRetriveFromDs()
+                    If InStr("GHU", ToolTxt.Value) > 0 Then FnGHUToolBarAction(ToolTxt.Value, True) Else FnToolbarActions(ToolTxt.Value, True)
                 End If
 
                 If Left(FnRtnColValue("evOprtnTag"), 1) <> "V" Then

@@ -414,7 +414,7 @@ Partial Class UL_SecuredLoan_Add
                 ' encoded form rather than the text as typed.
                 .Item("Remarks") = objEncoder.Encode(MULRemarks.Text.ToString)
                 .Item("ttsfplintamt") = Me.ttsfplintamt.Text.ToString
-                .Item("TTSFSFDDT") = Me.TXTSecVal.Text.ToString
+                .Item("TTSFSFDDT") = Me.TTSFSFDDT.Text.ToString
                 .Item("CBOFSARFAESIINITD") = Me.CBOFSARFAESIINITD.SelectedItem.Value.ToString
                 .Item("TTDAOFNOTICEISSEDT") = Me.TTDAOFNOTICEISSEDT.Text.ToString
                 .Item("TTDAOFPOSSIONDT") = Me.TTDAOFPOSSIONDT.Text.ToString

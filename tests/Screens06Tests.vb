@@ -7,7 +7,7 @@ Public Class Screens06Tests
     Private Const AddUrl As String = "/UL_SecuredLoan_Add.aspx?MID=LON19&SCR=SCR19&MPT=Loans/SecuredLoan&ACR=NMVDFCARGHUEPL"
     Private Const ViewUrl As String = "/UL_SecuredLoan_View.aspx?MID=LON19&SCR=SCR19&MPT=Loans/SecuredLoan&ACR=NMVDFCARGHUEPL"
     Private Const TdsUrl As String = "/UL_LON_SecTDS.aspx?MID=LON09&SCR=SCR09&MPT=Loans/LON_SecTDS&ACR=NMVDFCARGHUEPL"
-    Private ReadOnly AcctID As String = "S" & Guid.NewGuid().ToString("N").Substring(0, 8)
+    Private ReadOnly AcctID As String = "S" & Guid.NewGuid().ToString("N").Substring(0, 8).ToUpper()
 
     ' A toolbar action on the Add page as its script sends it, with this test's key and other fields
     Private Function Act(ByVal page As WebPage, ByVal tag As String, ByVal ParamArray fields() As String) As WebPage
@@ -26,7 +26,7 @@ Public Class Screens06Tests
 
     ' The same on UL_LON_SecTDS (product TDS01)
     Private Function ActTds(ByVal page As WebPage, ByVal tag As String, ByVal ParamArray fields() As String) As WebPage
-        Dim values As New List(Of String) From {"ToolTxt", tag, "btnToolHidden", "", "TXTBrID", "001", "TXTPRDID", "TDS01", "TXTAcctid", AcctID}
+        Dim values As New List(Of String) From {"ToolTxt", tag, "btnToolHidden", "", "TXTBrID", "001", "LBLPrdID", "TDS01", "TXTAcctid", AcctID}
         values.AddRange(fields)
         Return page.Post(values.ToArray())
     End Function
@@ -218,6 +218,9 @@ Public Class Screens06Tests
         Dim page As WebPage = New Browser().Get(ViewUrl).Post("ToolTxt", "V", "btnToolHidden", "", "TXTBrID", "001", "LBLPrdID", "SL01", "TXTAcctID", AcctID)
         page = page.Post("ToolTxt", "M", "btnToolHidden", "")
         Assert.Contains("UL_SecuredLoan_Add.aspx", page.Url)
+        Assert.Equal("100000", page.Value("TTCLnAmt"))
+        page.Post("ToolTxt", "C", "btnToolHidden", "", "TTCLnAmt", "150000")
+        Assert.Equal("150000", Inst("lnamt"))
     End Sub
 
     <Fact>
@@ -284,6 +287,21 @@ Public Class Screens06Tests
     Public Sub SecTdsClearAfterASaveAndCancel()
         Assert.Equal("", OpenedTds().Post("ToolTxt", "L", "btnToolHidden", "").Value("TXTCusID"))
         Assert.Equal("", ActTds(New Browser().Get(TdsUrl), "M").Post("ToolTxt", "Z", "btnToolHidden", "").Value("TXTCusID"))
+    End Sub
+
+    <Fact>
+    Public Sub SuitFiledDateIsStoredOnBothPages()
+        Act(Act(New Browser().Get(AddUrl), "N"), "C", "TXTCusID", "C001", "TTSFSFDDT", "15/03/2026", "TXTSecVal", "555000")
+        ActTds(ActTds(New Browser().Get(TdsUrl), "N"), "C", "TXTCusID", "C002", "TTSFSFDDT", "16/03/2026", "TXTSecVal", "555000")
+        Assert.Equal("15/03/2026|16/03/2026", Db.Scalar("SELECT string_agg(ttsfsfddt, '|' ORDER BY prdid) FROM lon_tinstent WHERE acctid = @p0", AcctID))
+    End Sub
+
+    <Fact>
+    Public Sub SecTdsGetItOpensTheRecord()
+        OpenedTds()
+        Dim page As WebPage = New Browser().Get(TdsUrl).Post("txtGetIt", "STD|M|001|TDS01|" & AcctID, "btnGetIt", "")
+        Assert.Equal("TDS01", page.Value("LBLPrdID"))
+        Assert.Equal("50000", page.Value("TTCLnAmt"))
     End Sub
 
     <Fact>
