@@ -135,12 +135,19 @@ Partial Class UL_AcctPayOutsDetl_Add
                         Session.Remove("Dsflds")
                         FnRetriveFromDs()
                     End If
+                End If
+                '/* An action pressed in view mode is handed on here: show the record viewed and do the action on it */
+                Dim strCalled As String = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "CALLED")
+                If Len(strCalled) = 1 Then
+                    GetDsfldsFrmSession()
+                    FnRetriveFromDs()
+                    ToolTxt.Value = strCalled
+                    If InStr("GHU", strCalled) > 0 Then FnGHUToolBarAction(strCalled, True) Else FnToolbarActions(strCalled, True)
                 End If              '/* If Page is Not view , Reset the Top Toolbar and Disable the Buttons to do further actions */
                 If Left(FnRtnColValue("evOprtnTag"), 1) <> "V" Then
                     If IsChildPage Then
                         BtnParent.Visible = True
-                        FnInitDataset()
-                        FnRetSessionVar()
+                        If Len(strCalled) <> 1 Then FnInitDataset() : FnRetSessionVar()
                     Else
                         BtnClose.Visible = True
                         ' A non-child page with an empty or "Z" toolbar value is reset through
