@@ -161,14 +161,24 @@ Partial Public Class UL_AcctSchDetl_Add
                     End If
                 End If
 
+                'An action pressed in view mode is handed on here: show the record viewed and do the action on it
+                Dim StrCalled As String = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "CALLED")
+                If Len(StrCalled) = 1 Then
+                    'The view page's dataset has fewer columns: its values are read into this page's own
+                    dsFlds.Clear()
+                    dsFlds.ReadXml(New IO.StringReader(Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "Dsflds").GetXml), XmlReadMode.IgnoreSchema)
+                    FnRetriveFromDs()
+                    ToolTxt.Value = StrCalled
+                    If InStr("GHU", StrCalled) > 0 Then FnGHUToolBarAction(StrCalled, True) Else FnToolbarActions(StrCalled, True)
+                End If
+
                 'Check and Set Operational Tag in case of New record generated 
                 'from other screen which calls Clnt_AcctSch_Add
                 'Now moved after the If Cnd bcz if FnGetIt() is called from the prevpage, then the tag must be passed first before further processing
                 If Left(FnRtnColValue("evOprtnTag"), 1) <> "V" Then
                     If IsChildPage = True Then
                         BtnParent.Visible = True
-                        FnInitDataset()
-                        FnRetSessionVar()
+                        If Len(StrCalled) <> 1 Then FnInitDataset() : FnRetSessionVar()
                     Else
                         BtnClose.Visible = True
                         If ToolTxt.Value = "Z" Or ToolTxt.Value = "" Then
