@@ -212,14 +212,25 @@ Partial Public Class UL_ColtRltDetls_Add
                     End If
                 End If
 
+                ' An action pressed in view mode is handed on here: show the record viewed and do
+                ' the action on it. The view page's dataset has fewer columns: its values are read
+                ' into this page's own.
+                Dim StrCalled As String = CType(Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "CALLED"), String)
+                If Len(StrCalled) = 1 Then
+                    dsFlds.Clear()
+                    dsFlds.ReadXml(New IO.StringReader(CType(Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "Dsflds"), DataSet).GetXml), XmlReadMode.IgnoreSchema)
+                    FnRetriveFromDs()
+                    ToolTxt.Value = StrCalled
+                    If InStr("GHU", StrCalled) > 0 Then FnGHUToolBarAction(StrCalled, True) Else FnToolbarActions(StrCalled, True)
+                End If
+
                 If Left(FnRtnColValue("evOprtnTag"), 1) <> "V" Then
                     ' A child page offers the Parent button and reloads session values. A
                     ' top-level page offers Close instead, and a toolbar value of "Z" or empty
                     ' cancels any pending action.
                     If IsChildPage Then
                         BtnParent.Visible = True
-                        FnInitDataset()
-                        FnRetSessionVar()
+                        If Len(StrCalled) <> 1 Then FnInitDataset() : FnRetSessionVar()
                     Else
                         BtnClose.Visible = True
                         If ToolTxt.Value = "Z" Or ToolTxt.Value = "" Then ProcCancelAction()
