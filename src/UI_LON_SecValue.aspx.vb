@@ -186,6 +186,15 @@ Partial Public Class UL_LON_SecValue
                     End If
                 End If
 
+                'An action pressed in view mode is handed on here: show the record viewed and do the action on it
+                Dim StrCalled As String = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "CALLED")
+                If Len(StrCalled) = 1 Then
+                    GetDsfldsFrmSession()
+                    FnRetriveFromDs()
+                    ToolTxt.Value = StrCalled
+                    If InStr("GHU", StrCalled) > 0 Then FnGHUToolBarAction(StrCalled, True) Else FnToolbarActions(StrCalled, True)
+                End If
+
                 If Not Left(FnRtnColValue("evOprtnTag"), 1) = "V" Then
                     ' A child page gets the Parent button and takes its values from the session. A
                     ' main page gets Close and cancels when no toolbar action is pending ("Z" or
@@ -193,8 +202,7 @@ Partial Public Class UL_LON_SecValue
                     If IsChildPage = True Then
 
                         BtnParent.Visible = True
-                        FnInitDataset()
-                        FnRetSessionVar()
+                        If Len(StrCalled) <> 1 Then FnInitDataset() : FnRetSessionVar()
                     Else
                         BtnClose.Visible = True
                         If ToolTxt.Value = "Z" Or ToolTxt.Value = "" Then

@@ -164,11 +164,18 @@ Partial Public Class UL_LON_ERT
                         FnRetriveFromDs()
                     End If
                 End If
+                'An action pressed in view mode is handed on here: show the record viewed and do the action on it
+                Dim StrCalled As String = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "CALLED")
+                If Len(StrCalled) = 1 Then
+                    GetDsfldsFrmSession()
+                    FnRetriveFromDs()
+                    ToolTxt.Value = StrCalled
+                    If InStr("GHU", StrCalled) > 0 Then FnGHUToolBarAction(StrCalled, True) Else FnToolbarActions(StrCalled, True)
+                End If
                 If Not Left(FnRtnColValue("evOprtnTag"), 1) = "V" Then
                     If IsChildPage Then
                         BtnParent.Visible = True
-                        FnInitDataset()             'To initialize Dataset
-                        FnRetSessionVar()
+                        If Len(StrCalled) <> 1 Then FnInitDataset() : FnRetSessionVar() 'To initialize Dataset
                     Else
                         BtnClose.Visible = True
                         ' "Z" or an empty toolbar value starts the screen in its cancelled state.
