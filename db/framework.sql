@@ -35,7 +35,7 @@ INSERT INTO SAM_tMnuMst VALUES
 ('LON01', 'SCR01', 'Account Pay Outs', 'Loans/AcctPayOutsDetl', 'NMVDFCARGHUEPL', '/UL_AcctPayOutsDetl_Add.aspx', 'S', 'LON19', 'APO', 'E'),
 ('LON02', 'SCR02', 'Account Schedule', 'Loans/AcctSchDetl', 'NMVDFCARGHUEPL', '/UL_AcctSchDetl_Add.aspx', 'S', 'LON19', 'ASD', 'E'),
 ('LON03', 'SCR03', 'Collateral Details', 'Loans/ColtRltDetls', 'NMVDFCARGHUEPL', '/UL_ColtRltDetls_Add.aspx', 'S', 'LON19', 'COL', 'E'),
-('LON04', 'SCR04', 'EMI Calculator', 'Loans/EMICalculator_MW', 'NMVDFCARGHUEPL', '/UL_EMICalculator_MW_Add.aspx', 'S', 'LON19', 'EMI', 'E'),
+('LON04', 'SCR04', 'EMI Calculator', 'Loans/EMICalculator_MW', 'NL', '/UL_EMICalculator_MW_Add.aspx', 'S', 'LON19', 'EMI', 'E'),
 ('LON05', 'SCR05', 'In-Principal Sanction', 'Loans/InPrincipal', 'NMVDFCARGHUEPL', '/UL_InPrincipal.aspx', 'S', NULL, 'INP', 'E'),
 ('LON06', 'SCR06', 'Jewel Loan', 'Loans/JewelLoan', 'NMVDFCARGHUEPL', '/UL_JewelLoan_Add.aspx', 'S', NULL, 'JWL', 'E'),
 ('LON07', 'SCR07', 'Equitable Registration of Title', 'Loans/LON_ERT', 'NMVDFCARGHUEPL', '/UL_LON_ERT.aspx', 'S', NULL, 'ERT', 'E'),

@@ -33,6 +33,9 @@
 </table></div>
 <div>
 <input type="button" id="btnChildMnu" runat="server" value="ChildMnu" />
+<input type="button" id="BtnParent" runat="server" value="Parent" />
+<input type="text" id="txtGetIt" runat="server" />
+<input type="button" id="btnGetIt" runat="server" value="GetIt" />
 <input type="button" id="BtnHome" runat="server" value="Home" />
 <input type="button" id="BtnLogout" runat="server" value="Logout" />
 <input type="button" id="BtnExit" runat="server" value="Exit" />

@@ -9,7 +9,7 @@ Public Class Screens08Tests
     Private Const SchUrl As String = "/UL_AcctSchDetl_Add.aspx?MID=LON02&SCR=SCR02&MPT=Loans/AcctSchDetl&ACR=NMVDFCARGHUEPL"
     Private Const SchViewUrl As String = "/UL_AcctSchDetl_View.aspx?MID=LON02&SCR=SCR02&MPT=Loans/AcctSchDetl&ACR=NMVDFCARGHUEPL"
     Private Const ErtUrl As String = "/UL_LON_ERT.aspx?MID=LON07&SCR=SCR07&MPT=Loans/LON_ERT&ACR=NMVDFCARGHUEPL"
-    Private Const EmiUrl As String = "/UL_EMICalculator_MW_Add.aspx?MID=LON04&SCR=SCR04&MPT=Loans/EMICalculator_MW&ACR=NMVDFCARGHUEPL"
+    Private Const EmiUrl As String = "/UL_EMICalculator_MW_Add.aspx?MID=LON04&SCR=SCR04&MPT=Loans/EMICalculator_MW&ACR=NL"
     Private ReadOnly AcctID As String = "P" & Guid.NewGuid().ToString("N").Substring(0, 8)
     Private Const Grid As String = "<ROWS><ROW><PayOutType>ECS</PayOutType><SequenceNo>1</SequenceNo><CreditPercentage>60</CreditPercentage></ROW>" &
         "<ROW><PayOutType>TRF</PayOutType><SequenceNo>2</SequenceNo><CreditPercentage>40</CreditPercentage></ROW></ROWS>"
@@ -94,6 +94,16 @@ Public Class Screens08Tests
         Dim child As WebPage = br.Get(PayUrl & "&CHILD=YES")
         Assert.Equal("80001", child.Value("TXTAcctID"))
         Assert.Equal("SL01", child.Value("TXTPrdID"))
+    End Sub
+
+    <Fact>
+    Public Sub PayOutChildViewHandsModifyOnToTheChildAddPage()
+        PayOutSaved()
+        Dim page As WebPage = Act(Act(New Browser().Get(PayViewUrl & "&CHILD=YES"), "V", AcctID), "M", AcctID)
+        Assert.Contains("UL_AcctPayOutsDetl_Add.aspx", page.Url)
+        Assert.Equal(AcctID, page.Value("TXTAcctID"))
+        Assert.Contains("waiting for authorisation", Act(page, "C", AcctID, "TXTDestAcctNo", "554433").Html)
+        Assert.Equal("554433", Db.Scalar("SELECT destacctno FROM sam_tacctpayouts WHERE acctid = @p0", AcctID))
     End Sub
 #End Region
 
@@ -182,6 +192,13 @@ Public Class Screens08Tests
     <Fact>
     Public Sub EmiCalculatorCloseOpensItsTopMenu()
         Assert.Contains("FnLinkUp('/UL_SecuredLoan_Add.aspx?ACR=NMVDFCARGHUEPL&MID=LON19&SCR=SCR19&MPT=Loans/SecuredLoan')", New Browser().Get(EmiUrl).Post("BTNClose", "").Html)
+    End Sub
+
+    <Fact>
+    Public Sub EmiCalculatorUpAndGetItOpenItsMenusWithOnlyItsOwnActions()
+        Dim page As WebPage = New Browser().Get(EmiUrl)
+        Assert.Contains("FnLinkUp('/UL_SecuredLoan_Add.aspx?ACR=NMVDFCARGHUEPL&MID=LON19", page.Post("__EVENTTARGET", "BtnParent").Html)
+        Assert.Equal("NL", page.Post("__EVENTTARGET", "btnGetIt", "txtGetIt", "emi").Value("HdnStrTag"))
     End Sub
 
 End Class
