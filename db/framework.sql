@@ -6,7 +6,7 @@
 --   LON01 APO AcctPayOutsDetl        /UL_AcctPayOutsDetl_Add.aspx?MID=LON01&SCR=SCR01&MPT=Loans/AcctPayOutsDetl&ACR=NMVDFCARGHUEPL
 --   LON02 ASD AcctSchDetl            /UL_AcctSchDetl_Add.aspx?MID=LON02&SCR=SCR02&MPT=Loans/AcctSchDetl&ACR=NMVDFCARGHUEPL
 --   LON03 COL ColtRltDetls           /UL_ColtRltDetls_Add.aspx?MID=LON03&SCR=SCR03&MPT=Loans/ColtRltDetls&ACR=NMVDFCARGHUEPL
---   LON04 EMI EMICalculator_MW       /UL_EMICalculator_MW_Add.aspx?MID=LON04&SCR=SCR04&MPT=Loans/EMICalculator_MW&ACR=NMVDFCARGHUEPL
+--   LON04 EMI EMICalculator_MW       /UL_EMICalculator_MW_Add.aspx?MID=LON04&SCR=SCR04&MPT=Loans/EMICalculator_MW&ACR=NL
 --   LON05 INP InPrincipal            /UL_InPrincipal.aspx?MID=LON05&SCR=SCR05&MPT=Loans/InPrincipal&ACR=NMVDFCARGHUEPL
 --   LON06 JWL JewelLoan              /UL_JewelLoan_Add.aspx?MID=LON06&SCR=SCR06&MPT=Loans/JewelLoan&ACR=NMVDFCARGHUEPL
 --   LON07 ERT LON_ERT                /UL_LON_ERT.aspx?MID=LON07&SCR=SCR07&MPT=Loans/LON_ERT&ACR=NMVDFCARGHUEPL

@@ -16,6 +16,7 @@
 <div id="divKeyF" runat="server"><table>
 <tr><td><asp:Label ID="LTXTBrID" runat="server" /></td><td><asp:TextBox ID="TXTBrID" runat="server" /> <asp:TextBox ID="DTXTBrID" runat="server" /></td></tr>
 <tr><td><asp:Label ID="LLBLPrdID" runat="server" /></td><td><asp:TextBox ID="LBLPrdID" runat="server" /> <asp:TextBox ID="DLBLPrdID" runat="server" /></td></tr>
+<tr><td></td><td><asp:TextBox ID="TXTPRDID" runat="server" Visible="false" /></td></tr>
 <tr><td><asp:Label ID="LTXTAcctID" runat="server" /></td><td><asp:TextBox ID="DTXTAcctID" runat="server" /></td></tr>
 <tr><td></td><td><asp:TextBox ID="TXTAcctid" runat="server" /></td></tr>
 </table></div>
