@@ -219,11 +219,22 @@ Partial Public Class UL_PDCScreen_NEW_EMP
                         FnRetriveFromDs()
                     End If
                 End If
+                ' An action pressed in V mode comes back here as its letter in CALLED (Get It's
+                ' hand-over puts the keys there): it runs on the viewed record.
+                Dim StrCalled As String = Session.Item(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + "CALLED")
+                If Len(StrCalled) = 1 Then
+                    GetDsfldsFrmSession()
+                    FnRetriveFromDs()
+                    ToolTxt.Value = StrCalled
+                    FnToolbarActions(ToolTxt.Value, True)
+                End If
                 If Left(FnRtnColValue("evOprtnTag"), 1) <> "V" Then
                     If Me.IsChildPage Then
                         BtnParent.Visible = True
-                        FnInitDataset()
-                        FnRetSessionVar()
+                        If Len(StrCalled) <> 1 Then
+                            FnInitDataset()
+                            FnRetSessionVar()
+                        End If
                     Else
                         BtnClose.Visible = True
                         ' A top-level page with no tool action, or with "Z", starts in the

@@ -165,12 +165,23 @@ Partial Public Class UL_LnSuitfiles_Add
                         FnRetriveFromDs()
                     End If
                 End If
+                ' An action pressed in V mode comes back here as its letter in CALLED (Get It's
+                ' hand-over puts the keys there): it runs on the viewed record.
+                Dim StrCalled As String = Session(FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 2) & "CALLED")
+                If Len(StrCalled) = 1 Then
+                    GetDsfldsFrmSession()
+                    FnRetriveFromDs()
+                    Me.ToolTxt.Value = StrCalled
+                    FnToolbarActions(ToolTxt.Value, True)
+                End If
 
                 If Left(FnRtnColValue("evOprtnTag"), 1) <> "V" Then
                     If IsChildPage Then
                         Me.BtnParent.Visible = True
-                        FnInitDataset()
-                        FnRetSessionVar()
+                        If Len(StrCalled) <> 1 Then
+                            FnInitDataset()
+                            FnRetSessionVar()
+                        End If
                     Else
                         Me.BtnClose.Visible = True
                         ' On a top-level screen with no pending toolbar action ("Z" or empty), the

@@ -177,12 +177,23 @@ Partial Public Class UL_LoanMort_Add
                         End If
                     End If
                 End If
+                ' An action pressed in V mode comes back here as its letter in CALLED (Get It's
+                ' hand-over puts the keys there): it runs on the viewed record.
+                Dim strCalled As String = CType(Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "CALLED"), String)
+                If Len(strCalled) = 1 Then
+                    GetDsfldsFrmSession()
+                    FnRetriveFromDs()
+                    ToolTxt.Value = strCalled
+                    FnToolbarActions(ToolTxt.Value, True)
+                End If
 
                 If (Left(FnRtnColValue("evOprtnTag"), 1) <> "V") Then
                     If IsChildPage = True Then
                         BtnParent.Visible = True
-                        FnInitDataset()
-                        FnRetSessionVar()
+                        If Len(strCalled) <> 1 Then
+                            FnInitDataset()
+                            FnRetSessionVar()
+                        End If
                     Else
                         BtnClose.Visible = True
                         'Set the Tool Bar Settings
