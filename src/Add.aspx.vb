@@ -44,6 +44,8 @@ Partial Public Class UL_LnSuitfiles_Add
                 Me.HDNBrID_FK.Value = CStr(FnChkDBNull(.Item("BrID_FK"), "String"))
                 Me.HDNPrdID_FK.Value = CStr(FnChkDBNull(.Item("PrdID_FK"), "String"))
                 Me.HDNCusID_FK.Value = CStr(FnChkDBNull(.Item("CusID_FK"), "String"))
+                Me.DTXTCusID.Text = CStr(FnChkDBNull(.Item("DCusID"), "String"))
+                FnSetBlnValue(CHKAcctLevelAdd, CStr(FnChkDBNull(.Item("AcctLevelAdd"), "String")))
                 Me.HDNOprBrID.Value = CStr(FnChkDBNull(.Item("OprBrID"), "String"))
             End With
 
@@ -152,6 +154,8 @@ Partial Public Class UL_LnSuitfiles_Add
                 ' Same rule again: the stored value must match an item in cbopossesion, or the
                 ' assignment throws.
                 Me.cbopossesion.Items.FindByValue(CStr(FnChkDBNull(.Item("cbopossesion"), "String"))).Selected = True
+                Me.HDNAddressHdn.Value = CStr(FnChkDBNull(.Item("AddressHdn"), "String"))
+                Me.HDNAddressRdOnly.Value = CStr(FnChkDBNull(.Item("AddressRdOnly"), "String"))
             End With
             If dsFlds.Tables("TBLCONTROLDEF").Rows.Count <= 0 Then
                 CurrRow2 = dsFlds.Tables("TBLCONTROLDEF").NewRow()

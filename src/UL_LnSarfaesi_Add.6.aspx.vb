@@ -42,6 +42,8 @@ Partial Class UL_LnSarfaesi_Add
             drCurrow("AcctID") = TXTAcctID.Text.ToString
             drCurrow("BrID_FK") = HDNBrID_FK.Value.ToString
             drCurrow("PrdID_FK") = HDNPrdID_FK.Value.ToString
+            drCurrow("CusID_FK") = TXTCusID.Text.ToString
+            drCurrow("AcctLevelAdd") = FnRtnBlnValue(CHKAcctLevelAdd)
             drCurrow("OprBrID") = HDNOprBrID.Value.ToString
             drCurrow("MnuId") = HdnMenuID.Value.ToString
             ' Setting the variable to Nothing only drops the local reference; the row stays in the
@@ -216,6 +218,8 @@ Partial Class UL_LnSarfaesi_Add
             drTTNew("TXTSARFAESI") = TXTSARFAESI.Text.ToString
             drTTNew("TXTProposedRecovery") = TXTProposedRecovery.Text.ToString
             drTTNew("TTDExpDateofRecovery") = TTDExpDateofRecovery.Text.ToString
+            drTTNew("AddressHdn") = HDNAddressHdn.Value.ToString
+            drTTNew("AddressRdOnly") = HDNAddressRdOnly.Value.ToString
             drTTNew = Nothing
             ' drTTNew is reused here for the new rows of TBLCONTROLDEF and TBLOMTASK. It was
             ' cleared just above, so it never still points at the TBLCONTROL row.

@@ -51,6 +51,8 @@ Partial Public Class UL_LnSarfaesi_Add
             HDNBrID_FK.Value = CStr(FnChkDBNull(drw1_1("BrID_FK"), "String"))
             HDNPrdID_FK.Value = CStr(FnChkDBNull(drw1_1("PrdID_FK"), "String"))
             HDNCusID_FK.Value = CStr(FnChkDBNull(drw1_1("CusID_FK"), "String"))
+            DTXTCusID.Text = CStr(FnChkDBNull(drw1_1("DCusID"), "String"))
+            FnSetBlnValue(CHKAcctLevelAdd, CStr(FnChkDBNull(drw1_1("AcctLevelAdd"), "String")))
             HDNOprBrID.Value = CStr(FnChkDBNull(drw1_1("OprBrID"), "String"))
             ' Cleared before drw1_1 is reused for the TBLCONTROL row.
             drw1_1 = Nothing
@@ -240,6 +242,8 @@ Partial Public Class UL_LnSarfaesi_Add
             CType(TXTSARFAESI, WebControls.TextBox).Text = CStr(FnChkDBNull(drw1_1("TXTSARFAESI"), "String"))
             CType(TXTProposedRecovery, WebControls.TextBox).Text = CStr(FnChkDBNull(drw1_1("TXTProposedRecovery"), "String"))
             TTDExpDateofRecovery.Text = CStr(FnChkDBNull(drw1_1("TTDExpDateofRecovery"), "String"))
+            HDNAddressHdn.Value = CStr(FnChkDBNull(drw1_1("AddressHdn"), "String"))
+            HDNAddressRdOnly.Value = CStr(FnChkDBNull(drw1_1("AddressRdOnly"), "String"))
             drw1_1 = Nothing
 
 

@@ -239,6 +239,8 @@ Partial Public Class UL_LnSuitfiles_Add
             dtTblColls.Add("BrID_FK", Type.GetType("System.String"))
             dtTblColls.Add("PrdID_FK", Type.GetType("System.String"))
             dtTblColls.Add("CusID_FK", Type.GetType("System.String"))
+            dtTblColls.Add("DCusID", Type.GetType("System.String"))
+            dtTblColls.Add("AcctLevelAdd", Type.GetType("System.String"))
             dtTblColls.Add("OprBrID", Type.GetType("System.String"))
             dtTblColls.Add("MnuId", Type.GetType("System.String"))
             dtTblColls = Nothing
@@ -354,6 +356,8 @@ Partial Public Class UL_LnSuitfiles_Add
             dtTblColls.Add("TXTappeal", Type.GetType("System.String"))
             dtTblColls.Add("TXTfdpCaseno", Type.GetType("System.String"))
             dtTblColls.Add("TXTepfail", Type.GetType("System.String"))
+            dtTblColls.Add("AddressHdn", Type.GetType("System.String"))
+            dtTblColls.Add("AddressRdOnly", Type.GetType("System.String"))
 
 
             dtTblColls = Nothing
@@ -425,6 +429,8 @@ Partial Public Class UL_LnSuitfiles_Add
 
             dtTblRow.Item("BrID_FK") = HdnBrID_FK.Value.ToString
             dtTblRow.Item("PrdID_FK") = HdnPrdID_FK.Value.ToString
+            dtTblRow.Item("CusID_FK") = CType(TXTCusID, TextBox).Text.ToString
+            dtTblRow.Item("AcctLevelAdd") = FnRtnBlnValue(CHKAcctLevelAdd)
 
             dtTblRow.Item("OprBrID") = HdnOprBrID.Value.ToString
             dtTblRow.Item("MnuId") = HdnMenuID.Value.ToString
@@ -557,6 +563,8 @@ Partial Public Class UL_LnSuitfiles_Add
             dtTblRow.Item("TXTappeal") = CType(TXTappeal, TextBox).Text.ToString
             dtTblRow.Item("TXTfdpCaseno") = CType(TXTfdpCaseno, TextBox).Text.ToString
             dtTblRow.Item("TXTepfail") = CType(TXTepfail, TextBox).Text.ToString
+            dtTblRow.Item("AddressHdn") = HDNAddressHdn.Value.ToString
+            dtTblRow.Item("AddressRdOnly") = HDNAddressRdOnly.Value.ToString
             dtTblRow = Nothing
 
             'Entity types-Dedicated Dataset Table for each entity

@@ -186,11 +186,13 @@ Partial Public Class UL_LoanMort_Add : Inherits System.Web.UI.Page
                 .Add("PrdID", Type.GetType("System.String"))
                 .Add("DAcctID", Type.GetType("System.String"))
                 .Add("AcctID", Type.GetType("System.String"))
-                ' CusID_FK is read back into HDNCusID_FK but is never written from the page. On a
-                ' reused row it keeps whatever the last reply put there.
+                ' CusID_FK carries the typed customer (TXTCusID) to the object manager and is read
+                ' back into HDNCusID_FK.
                 .Add("BrID_FK", Type.GetType("System.String"))
                 .Add("PrdID_FK", Type.GetType("System.String"))
                 .Add("CusID_FK", Type.GetType("System.String"))
+                .Add("DCusID", Type.GetType("System.String"))
+                .Add("AcctLevelAdd", Type.GetType("System.String"))
                 .Add("OprBrID", Type.GetType("System.String"))
                 .Add("MnuId", Type.GetType("System.String"))
             End With
@@ -231,6 +233,8 @@ Partial Public Class UL_LoanMort_Add : Inherits System.Web.UI.Page
                 .Add("ECFRMDT", Type.GetType("System.String"))
                 .Add("ECTODT", Type.GetType("System.String"))
                 .Add("RECPT", Type.GetType("System.String"))
+                .Add("AddressHdn", Type.GetType("System.String"))
+                .Add("AddressRdOnly", Type.GetType("System.String"))
 
             End With
 
@@ -288,6 +292,8 @@ Partial Public Class UL_LoanMort_Add : Inherits System.Web.UI.Page
                 .Item("AcctID") = TXTAcctID.Text.ToString
                 .Item("BrID_FK") = HDNBrID_FK.Value.ToString
                 .Item("PrdID_FK") = HDNPrdID_FK.Value.ToString
+                .Item("CusID_FK") = TXTCusID.Text.ToString
+                .Item("AcctLevelAdd") = FnRtnBlnValue(CHKAcctLevelAdd)
                 .Item("OprBrID") = HDNOprBrID.Value.ToString
                 .Item("MnuId") = HdnMenuID.Value.ToString
             End With
@@ -329,6 +335,8 @@ Partial Public Class UL_LoanMort_Add : Inherits System.Web.UI.Page
                 .Item("ECFRMDT") = TTDECFRMDT.Text.ToString
                 .Item("ECTODT") = TTDECTODT.Text.ToString
                 .Item("RECPT") = TTDRECPT.Text.ToString
+                .Item("AddressHdn") = HDNAddressHdn.Value.ToString
+                .Item("AddressRdOnly") = HDNAddressRdOnly.Value.ToString
             End With
 
 
@@ -389,6 +397,8 @@ Partial Public Class UL_LoanMort_Add : Inherits System.Web.UI.Page
                 HDNBrID_FK.Value = FnChkDBNull(.Item("BrID_FK"), "String")
                 HDNPrdID_FK.Value = FnChkDBNull(.Item("PrdID_FK"), "String")
                 HDNCusID_FK.Value = FnChkDBNull(.Item("CusID_FK"), "String")
+                DTXTCusID.Text = FnChkDBNull(.Item("DCusID"), "String")
+                FnSetBlnValue(CHKAcctLevelAdd, FnChkDBNull(.Item("AcctLevelAdd"), "String"))
                 HDNOprBrID.Value = FnChkDBNull(.Item("OprBrID"), "String")
             End With
 
@@ -434,6 +444,8 @@ Partial Public Class UL_LoanMort_Add : Inherits System.Web.UI.Page
                 TTDECFRMDT.Text = FnChkDBNull(.Item("ECFRMDT"), "String")
                 TTDECTODT.Text = FnChkDBNull(.Item("ECTODT"), "String")
                 TTDRECPT.Text = FnChkDBNull(.Item("RECPT"), "String")
+                HDNAddressHdn.Value = FnChkDBNull(.Item("AddressHdn"), "String")
+                HDNAddressRdOnly.Value = FnChkDBNull(.Item("AddressRdOnly"), "String")
             End With
 
             Dim drtblCtrlDef As DataRow

@@ -203,6 +203,8 @@ Partial Public Class UL_LnSarfaesi_Add
                 .Add("BrID_FK", Type.GetType("System.String"))
                 .Add("PrdID_FK", Type.GetType("System.String"))
                 .Add("CusID_FK", Type.GetType("System.String"))
+                .Add("DCusID", Type.GetType("System.String"))
+                .Add("AcctLevelAdd", Type.GetType("System.String"))
                 .Add("OprBrID", Type.GetType("System.String"))
                 .Add("MnuId", Type.GetType("System.String"))
             End With
@@ -367,6 +369,8 @@ Partial Public Class UL_LnSarfaesi_Add
                 .Add("TXTSARFAESI", Type.GetType("System.String"))
                 .Add("TXTProposedRecovery", Type.GetType("System.String"))
                 .Add("TTDExpDateofRecovery", Type.GetType("System.String"))
+                .Add("AddressHdn", Type.GetType("System.String"))
+                .Add("AddressRdOnly", Type.GetType("System.String"))
 
             End With
 

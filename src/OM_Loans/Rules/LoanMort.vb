@@ -18,6 +18,11 @@ Namespace OM_Loans
             Return MyBase.FnSetToDB(strXml, blnAllowOverride)
         End Function
 
+        ' The loan-account events of LoanRules.vb, on the customer the page hands on as CusID_FK
+        Public Shadows Function FnCallFrmUIEvent(ByVal strXml As String, ByVal strCtlName As String, ByVal strEventName As String, Optional ByVal blnAllowOverride As Boolean = False) As String()
+            Return MyBase.FnCallFrmUIEvent(FnCusIDFromFK(strXml), strCtlName, strEventName, blnAllowOverride)
+        End Function
+
     End Class
 
 End Namespace
