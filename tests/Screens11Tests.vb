@@ -6,6 +6,7 @@ Public Class Screens11Tests
     Private Const cSarfaesi As String = "/UL_LnSarfaesi_Add.aspx?MID=LON13&SCR=SCR13&MPT=Loans/LnSarfaesi&ACR=NMVDFCARGHUEPL"
     Private Const cSuit As String = "/UL_LnSuitfiles_Add.aspx?MID=LON14&SCR=SCR14&MPT=Loans/LnSuitfiles&ACR=NMVDFCARGHUEPL"
     Private Const cPDC As String = "/UL_PDCScreen_NEW_EMP.aspx?MID=LON17&SCR=SCR17&MPT=Loans/PDCScreen_NEW_EMP&ACR=NMVDFCARGHUEPL"
+    Private Const cLoanMort As String = "/UL_LoanMort_Add.aspx?MID=LON15&SCR=SCR15&MPT=Loans/LoanMort&ACR=NMVDFCARGHUEPL"
     Private ReadOnly AcctID As String = "R" & Guid.NewGuid().ToString("N").Substring(0, 8)
 
     Public Sub New()
@@ -77,11 +78,37 @@ Public Class Screens11Tests
         Assert.Equal(1L, Db.Scalar("SELECT count(*) FROM lon_tinstent WHERE acctid = @p0", AcctID))
     End Sub
 
+    ' V, then D on the viewed record: the page it hands D on to deletes it
+    <Fact>
+    Public Sub SarfaesiViewThenDeleteRemovesTheRecord()
+        Dim p As WebPage = Act(Saved(cSarfaesi, "TXTCourtName", "DRT Chennai"), "V")
+        Assert.Equal("DRT Chennai", p.Value("TXTCourtName"))
+        Assert.Contains("Record deleted", p.Post("ToolTxt", "D", "btnToolHidden", "").Html)
+        Assert.Null(Status("OM_LoanSarfaesi"))
+    End Sub
+
+    ' The customer typed on the pages that keep only the account's key: its name, or a message; the
+    ' address window with its address (shown only); the address editable once the box is ticked
+    <Fact>
+    Public Sub CustomerLookupAddressAndAccountLevelBoxOnTheAccountKeyPages()
+        For Each strUrl As String In {cSarfaesi, cSuit, cLoanMort}
+            Dim p As WebPage = Act(New Browser().Get(strUrl), "N")
+            Assert.Contains("Customer NOCUS does not exist", p.Post("TXTCusID", "NOCUS").Html)
+            p = p.Post("TXTCusID", "C001")
+            Assert.Equal("Ravi Kumar Sharma", p.Value("DTXTCusID"))
+            Dim q As WebPage = p.Post("BTNADDRESS", "")
+            Assert.Contains("/Includes/UL_Address.aspx", q.Html)
+            Assert.Contains("12 MG Road", q.Value("HDNAddressHdn"))
+            Assert.Equal("Y", q.Value("HDNAddressRdOnly"))
+            Assert.Equal("N", p.Post("CHKAcctLevelAdd", "on").Value("HDNAddressRdOnly"))
+        Next
+    End Sub
+
     <Fact>
     Public Sub SarfaesiLoanEventsAndNavigation()
         Dim p As WebPage = Act(New Browser().Get(cSarfaesi), "N")
         Assert.Contains("Product SL01: Reducing interest", p.Post("BTNInterestParameter", "").Html)
-        ' the page carries no customer, so the address window asks for one
+        ' with no customer typed, the address window asks for one
         Assert.Contains("Enter the customer ID", p.Post("BTNADDRESS", "").Html)
         ' the loan figures are the opened account's: 100000 at 10.50 % over 12 months
         Assert.Contains("Instalment: 8814.86 a month for 12 months", p.Post("BTNRepaymentCalc", "").Html)
