@@ -163,6 +163,10 @@ Public Class OMTests
         Assert.Equal("BANGLE 12/0, CHAIN 25.5/1.5, RING 30/2", Db.Scalar(sql, AcctID))
         page = Tool(New Browser().Get(jl), "M", keys)
         Assert.Contains("BANGLE", page.Value("GRDJLDetlGrid$GridXml"))
+        ' a grid emptied of all its rows leaves none
+        Tool(page, "C", "GRDJLDetlGrid$GridXml", "<ROWS/>")
+        Assert.Equal(0L, Db.Scalar("SELECT count(*) FROM lon_tjldetl WHERE acctid = @p0", AcctID))
+        page = Tool(New Browser().Get(jl), "M", keys)
         Tool(page, "C", "GRDJLDetlGrid$GridXml", "<ROWS>" & GridRow(page, "JLDetlGrid", "JewelType", "RING", "GrWt", "30", "IgnoreWt", "2") & "</ROWS>")
         Assert.Equal("RING 30/2", Db.Scalar(sql, AcctID))
         Tool(New Browser().Get(jl), "D", keys)
