@@ -401,9 +401,12 @@ Namespace OM_Loans
                 If Not ds.Tables.Contains(strTable) OrElse ds.Tables(strTable).Rows.Count = 0 OrElse Not FnTableKey(ds, strSpec, strFields, strVals) Then Continue For
                 Dim lstGrid As List(Of Dictionary(Of String, String)) = FnGridRows(ds, strTable, strFields)
                 ' A grid emptied of its rows: the table is the one the grid kept with the record filled
-                Dim rec As DataRow = FnRecord(strKey), dsOld As DataSet = ds.Copy()
-                If lstGrid Is Nothing AndAlso rec IsNot Nothing Then FnRestore(dsOld, rec("ctlxml") & "")
-                If lstGrid Is Nothing AndAlso rec IsNot Nothing AndAlso FnGridRows(dsOld, strTable, strFields) IsNot Nothing Then lstGrid = New List(Of Dictionary(Of String, String))
+                Dim rec As DataRow = If(lstGrid Is Nothing, FnRecord(strKey), Nothing)
+                If rec IsNot Nothing Then
+                    Dim dsOld As DataSet = ds.Copy()
+                    FnRestore(dsOld, rec("ctlxml") & "")
+                    If FnGridRows(dsOld, strTable, strFields) IsNot Nothing Then lstGrid = New List(Of Dictionary(Of String, String))
+                End If
                 If lstGrid IsNot Nothing Then
                     DbExec("DELETE FROM """ & strTable.ToLower() & """ WHERE " & FnWhere(strFields, 0), strVals)
                     For Each dicRow As Dictionary(Of String, String) In lstGrid
