@@ -228,9 +228,9 @@ Partial Public Class UL_LoanOnCashCertificate_View
             Dim strScript As String = "FnOpenWindow("
             For IntCnt As Integer = 0 To strChildPgs.Length - 1
                 If Not IntCnt = (strChildPgs.Length - 1) Then
-                    strScript = strScript & "'" & strChildPgs(IntCnt) & "',"
+                    strScript = strScript & "'" & HttpUtility.JavaScriptStringEncode(strChildPgs(IntCnt)) & "',"
                 Else
-                    strScript = strScript & "'" & strChildPgs(IntCnt) & "')"
+                    strScript = strScript & "'" & HttpUtility.JavaScriptStringEncode(strChildPgs(IntCnt)) & "')"
                 End If
             Next
             HDNCommon.Value = ""
