@@ -109,7 +109,7 @@ Partial Public Class UL_JewelLoan_Add
 
 
     Private Sub ProcAsgnCaptn(ByRef xmlDoc As XmlDocument, ByVal DView As DataView)
-        Dim YYYY As String
+        Dim YYYY As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
         Try
             Const CONTROL_CAPTION As String = "PageCtlCaption"
             Const CONTROL_PAGECTLNAME As String = "PageCtlName"
