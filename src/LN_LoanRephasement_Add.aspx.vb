@@ -475,6 +475,7 @@ Partial Public Class UL_AcctSchDetl_Add
             Dim NdList As XmlNodeList
             Dim Cnt As Integer
             Dim strDS As String
+            strDS = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
 
             ' With an empty view, Cnt is -1 and the loop does not run.
             Cnt = DView.Count - 1
