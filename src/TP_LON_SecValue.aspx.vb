@@ -233,7 +233,7 @@ Partial Public Class UL_LON_SecValue
                 Case "CBOSATIS"
                     Call FnFillcombo(CBOSATIS, "IntVar")
                 Case "CBOcersai"
-                    Call FnFillcombo(CBOSATIS, "Cersai")
+                    Call FnFillcombo(CBOcersai, "Cersai")
                 Case "CBOProperty"
                     Call FnFillcombo(CBOProperty, "Property")
 
@@ -346,7 +346,7 @@ Partial Public Class UL_LON_SecValue
                         CType(TXTAcctID, TTText.FRW.TTText).Text = Arr(5).ToString
                 End Select
             Next
-            If Arr.Length > 1 Then
+            If Arr.Length > 2 Then
                 StrTlBr = Arr(2)
                 Select Case StrTlBr
                     Case "C"
@@ -362,7 +362,7 @@ Partial Public Class UL_LON_SecValue
                         FnToolbarActions(ToolTxt.Value, True)
                 End Select
             Else
-                ' With no separator in the key string, the action falls back to "Z" without
+                ' With fewer than three fields in the key string, the action falls back to "Z" without
                 ' calling FnToolbarActions.
                 ToolTxt.Value = "Z"
             End If
