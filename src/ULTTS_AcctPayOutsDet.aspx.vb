@@ -264,12 +264,12 @@ Partial Public Class UL_AcctPayOutsDetl_View
                 Dim objDR As DataRow = objDS.Tables(0).Rows(0)
                 Dim strTemp As String
                 strTemp = HdnPageQryStrVal.Value
-                HdnPageQryStrVal.Value = FnChkDBNull(objDR("MId").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(objDR("ScrId").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(objDR("MenuPath").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(objDR("AccessRights").Trim, "String")
-                strUrl = FnChkDBNull(objDR("link").Trim, "String")
-                strMnuType = FnChkDBNull(objDR("MnuType").Trim, "String")
+                HdnPageQryStrVal.Value = FnChkDBNull(objDR("MId"), "String").Trim + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(objDR("ScrId"), "String").Trim + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(objDR("MenuPath"), "String").Trim + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(objDR("AccessRights"), "String").Trim
+                strUrl = FnChkDBNull(objDR("link"), "String").Trim
+                strMnuType = FnChkDBNull(objDR("MnuType"), "String").Trim
                 If strMnuType = "M" Then
                     strTarget = strUrl
                 Else
@@ -298,12 +298,12 @@ Partial Public Class UL_AcctPayOutsDetl_View
                 Dim objDR As DataRow = objDS.Tables(0).Rows(0)
                 Dim strTemp As String
                 strTemp = HdnPageQryStrVal.Value
-                HdnPageQryStrVal.Value = FnChkDBNull(objDR("MId").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(objDR("ScrId").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(objDR("MenuPath").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(objDR("AccessRights").Trim, "String")
-                strUrl = FnChkDBNull(objDR("link").Trim, "String")
-                strMnuType = FnChkDBNull(objDR("MnuType").Trim, "String")
+                HdnPageQryStrVal.Value = FnChkDBNull(objDR("MId"), "String").Trim + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(objDR("ScrId"), "String").Trim + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(objDR("MenuPath"), "String").Trim + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(objDR("AccessRights"), "String").Trim
+                strUrl = FnChkDBNull(objDR("link"), "String").Trim
+                strMnuType = FnChkDBNull(objDR("MnuType"), "String").Trim
                 If strMnuType = "M" Then
                     strTarget = strUrl
                 Else
