@@ -372,16 +372,16 @@ Partial Public Class UL_AcctPayOutsDetl_Add
         Try
             dsUpMenu = New DataSet
             dsUpMenu = ObjOmMgr.FnGetUpMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Session("evUsrId") + Now.TimeOfDay.ToString(), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Session("evUsrId"), Session("evJobRole"))
-            If dsUpMenu.Tables.Count > 0 Then
+            If dsUpMenu.Tables.Count > 0 AndAlso dsUpMenu.Tables(0).Rows.Count > 0 Then
                 Dim dr As DataRow = dsUpMenu.Tables(0).Rows(0)
                 strHdnPageQryStrVal = HdnPageQryStrVal.Value
 
-                HdnPageQryStrVal.Value = FnChkDBNull(dr("MId").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(dr("ScrId").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(dr("MenuPath").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(dr("AccessRights").Trim, "String")
-                StrLinkPage = FnChkDBNull(dr("link").Trim, "String")
-                BtnType = FnChkDBNull(dr("MnuType").Trim, "String")
+                HdnPageQryStrVal.Value = Trim(FnChkDBNull(dr("MId"), "String")) + "|"
+                HdnPageQryStrVal.Value += Trim(FnChkDBNull(dr("ScrId"), "String")) + "|"
+                HdnPageQryStrVal.Value += Trim(FnChkDBNull(dr("MenuPath"), "String")) + "|"
+                HdnPageQryStrVal.Value += Trim(FnChkDBNull(dr("AccessRights"), "String"))
+                StrLinkPage = Trim(FnChkDBNull(dr("link"), "String"))
+                BtnType = Trim(FnChkDBNull(dr("MnuType"), "String"))
                 If BtnType = "M" Then
                     StrUpLink = StrLinkPage
                 Else
