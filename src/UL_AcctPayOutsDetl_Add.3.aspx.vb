@@ -31,13 +31,13 @@ Partial Public Class UL_AcctPayOutsDetl_Add
                 ' AccessRights). For example, "M1|S9|Loans|RW" gives "RW" at position 4. It must
                 ' be restored before the page renders.
                 StrStoreHdnVal = HdnPageQryStrVal.Value
-                HdnPageQryStrVal.Value = FnChkDBNull(DRBtnPage("MId").Trim(), "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(DRBtnPage("ScrId").Trim(), "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(DRBtnPage("MenuPath").Trim(), "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(DRBtnPage("AccessRights").Trim(), "String")
+                HdnPageQryStrVal.Value = FnChkDBNull(DRBtnPage("MId"), "String").Trim() + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(DRBtnPage("ScrId"), "String").Trim() + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(DRBtnPage("MenuPath"), "String").Trim() + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(DRBtnPage("AccessRights"), "String").Trim()
 
-                strBtnPgDet = FnChkDBNull(DRBtnPage("link").Trim(), "String")
-                StrBtnPgType = FnChkDBNull(DRBtnPage("MnuType").Trim(), "String")
+                strBtnPgDet = FnChkDBNull(DRBtnPage("link"), "String").Trim()
+                StrBtnPgType = FnChkDBNull(DRBtnPage("MnuType"), "String").Trim()
                 ' Menu type "M" links open as stored, with no ACR/MID/SCR/MPT query string added.
                 If StrBtnPgType = "M" Then
                     strBtnPgNm = strBtnPgDet
