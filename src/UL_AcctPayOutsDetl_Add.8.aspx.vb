@@ -326,6 +326,8 @@ Partial Class UL_AcctPayOutsDetl_Add
             HDNIsOwnBank.Value = ""
             DTXTPayOutBrID.Text = ""
             TXTPayOutBrID.Text = ""
+            DLBLPayOutPrdID.Text = ""
+            LBLPayOutPrdID.Text = ""
             TXTPayOutAcctID.Text = ""
             LBLPayoutAcctName.Text = ""
             FnSetBlnValue(CHKExcessAmtCredit, CStr(False))
