@@ -453,7 +453,7 @@ Partial Public Class UL_AcctPayOutsDetl_View
     End Sub
 
     Private Sub ProcAsgnCaptn(ByRef xmlDoc As System.Xml.XmlDocument, ByVal DView As DataView)
-        Dim prefix As String
+        Dim prefix As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
         Try
             Dim i As Integer
             Dim nlist As System.Xml.XmlNodeList
