@@ -225,7 +225,7 @@ Partial Public Class UL_AcctPayOutsDetl_View
                 FnRetriveFromDs()
             Else
                 Dim StrScrptMsg As String
-                StrScrptMsg = "<SCRIPT language='javascript'>" & "FnDispMsg('" & StrRtnErrMsg & "','','','" & StrBtnType & "', 'Alert',true,'" & StrDefFocus & "','" & StrDefEvent & "','" & StrRetScript & "');"
+                StrScrptMsg = "<SCRIPT language='javascript'>" & "FnDispMsg('" & HttpUtility.JavaScriptStringEncode(StrRtnErrMsg) & "','','','" & StrBtnType & "', 'Alert',true,'" & StrDefFocus & "','" & StrDefEvent & "','" & HttpUtility.JavaScriptStringEncode(StrRetScript) & "');"
                 If AfterTbAction = True And FnIsMsgTypeExist(UCase(StrRtnErrMsg), UCase("Process")) = True Then
                     Dim StrGetScrType As String
                     If ViewState("ScrType") <> Nothing Then
