@@ -359,7 +359,7 @@ Partial Public Class UL_AcctPayOutsDetl_View : Inherits System.Web.UI.Page
                         CType(TXTAcctID, TTtext.FRW.TTtext).Text = StrSessionVar(5).ToString
                 End Select
             Next i
-            If StrSessionVar.Length > 1 Then
+            If StrSessionVar.Length > 2 Then
                 Select Case StrSessionVar(2)
                     Case "C"
                         ' Action C is kept in ToolTxt, but the toolbar runs M for it.
@@ -373,7 +373,7 @@ Partial Public Class UL_AcctPayOutsDetl_View : Inherits System.Web.UI.Page
                         FnToolbarActions(ToolTxt.Value, True)
                 End Select
             Else
-                ' A key string without a separator sets action Z and runs no toolbar action.
+                ' A key string without an action part sets action Z and runs no toolbar action.
                 ToolTxt.Value = "Z"
             End If
         Catch
