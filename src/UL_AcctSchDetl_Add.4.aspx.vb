@@ -77,7 +77,7 @@ Partial Public Class UL_AcctSchDetl_Add
             FrmDate = CDate(TTDRevDate.Text)
             ToDt = CDate(LBLRevExpDate.Text)
             LBLRevTenure.Text = DateDiff(DateInterval.Month, FrmDate, ToDt).ToString()
-            LBLRevTenure.Text = LBLTmpRevMon.Text
+            LBLTmpRevMon.Text = LBLRevTenure.Text
             SetFocus("MULRemarks")
             CBOPurPose.Enabled = False
             CBORevIntVariance.Enabled = False
@@ -243,12 +243,12 @@ Partial Public Class UL_AcctSchDetl_Add
             If DSUpMenu.Tables.Count > 0 Then
                 objDR = DSUpMenu.Tables(0).Rows(0)
                 strTempMenu = HdnPageQryStrVal.Value
-                HdnPageQryStrVal.Value = FnChkDBNull(objDR("MId").Trim(), "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(objDR("ScrId").Trim(), "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(objDR("MenuPath").Trim(), "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(objDR("AccessRights").Trim(), "String")
-                StrLink = FnChkDBNull(objDR("link").Trim(), "String")
-                StrMnuPath = FnChkDBNull(objDR("MnuType").Trim(), "String")
+                HdnPageQryStrVal.Value = FnChkDBNull(objDR("MId"), "String").Trim() + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(objDR("ScrId"), "String").Trim() + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(objDR("MenuPath"), "String").Trim() + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(objDR("AccessRights"), "String").Trim()
+                StrLink = FnChkDBNull(objDR("link"), "String").Trim()
+                StrMnuPath = FnChkDBNull(objDR("MnuType"), "String").Trim()
                 If StrMnuPath = "M" Then
                     strUpMenu = StrLink
                 Else
@@ -275,12 +275,12 @@ Partial Public Class UL_AcctSchDetl_Add
             If DsTopLink.Tables.Count > 0 Then
                 ObjDR = DsTopLink.Tables(0).Rows(0)
                 strTempMenu = HdnPageQryStrVal.Value
-                HdnPageQryStrVal.Value = FnChkDBNull(ObjDR("MId").Trim(), "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(ObjDR("ScrId").Trim(), "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(ObjDR("MenuPath").Trim(), "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(ObjDR("AccessRights").Trim(), "String")
-                StrLink = FnChkDBNull(ObjDR("link").Trim(), "String")
-                StrMnuPath = FnChkDBNull(ObjDR("MnuType").Trim(), "String")
+                HdnPageQryStrVal.Value = FnChkDBNull(ObjDR("MId"), "String").Trim() + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(ObjDR("ScrId"), "String").Trim() + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(ObjDR("MenuPath"), "String").Trim() + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(ObjDR("AccessRights"), "String").Trim()
+                StrLink = FnChkDBNull(ObjDR("link"), "String").Trim()
+                StrMnuPath = FnChkDBNull(ObjDR("MnuType"), "String").Trim()
                 If StrMnuPath = "M" Then
                     StrTopMenu = StrLink
                 Else
