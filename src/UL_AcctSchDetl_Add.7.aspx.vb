@@ -390,7 +390,10 @@ Partial Public Class UL_AcctSchDetl_Add
             ' The earlier selection is restored by value. With nothing selected, the code is ""
             ' and matches the "<Select>" entry added above. FindByValue returns Nothing when the
             ' earlier code is missing from the new list.
-            ctrlName.Items.FindByValue(FnChkDBNull(strSelCode, "String")).Selected() = True
+            Dim LstSelItem As ListItem = ctrlName.Items.FindByValue(FnChkDBNull(strSelCode, "String"))
+            If Not IsNothing(LstSelItem) Then
+                LstSelItem.Selected() = True
+            End If
         Catch
 
             Throw
@@ -447,7 +450,7 @@ Partial Public Class UL_AcctSchDetl_Add
             Next
 
             'Default the Operation to Modify Mode
-            If KeyWordsSplit.Length > 1 Then
+            If KeyWordsSplit.Length > 2 Then
                 ' Position 2 holds the mode. "C" is kept in ToolTxt, but the toolbar is driven as
                 ' "M". Empty becomes "Z".
                 Select Case KeyWordsSplit(2)
@@ -462,7 +465,7 @@ Partial Public Class UL_AcctSchDetl_Add
                         FnToolbarActions(ToolTxt.Value, True)
                 End Select
             Else
-                ' With a single element, the mode is set to "Z" without calling the toolbar.
+                ' With fewer than three elements, the mode is set to "Z" without calling the toolbar.
                 ToolTxt.Value = "Z"
             End If
         Catch
