@@ -154,14 +154,14 @@ Partial Public Class UL_AcctSchDetl_View
         Try
 
             dsPath = ObjOmMgr.FnGetUpMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Session.Item("evUsrId") + Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Session.Item("evUsrId"), Session.Item("evJobRole"))
-            If dsPath.Tables.Count > 0 Then
+            If dsPath.Tables.Count > 0 AndAlso dsPath.Tables(0).Rows.Count > 0 Then
                 dr = dsPath.Tables(0).Rows(0)
-                HdnPageQryStrVal.Value = FnChkDBNull(dr("MId").Trim(), "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(dr("ScrId").Trim(), "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(dr("MenuPath").Trim(), "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(dr("AccessRights").Trim(), "String")
-                StrLnk = FnChkDBNull(dr("link").Trim(), "String")
-                StrMnuType = FnChkDBNull(dr("MnuType").Trim(), "String")
+                HdnPageQryStrVal.Value = FnChkDBNull(dr("MId"), "String").ToString().Trim() + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(dr("ScrId"), "String").ToString().Trim() + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(dr("MenuPath"), "String").ToString().Trim() + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(dr("AccessRights"), "String").ToString().Trim()
+                StrLnk = FnChkDBNull(dr("link"), "String").ToString().Trim()
+                StrMnuType = FnChkDBNull(dr("MnuType"), "String").ToString().Trim()
                 If StrMnuType = "M" Then
                     StrPath = StrLnk
                 Else
@@ -190,14 +190,14 @@ Partial Public Class UL_AcctSchDetl_View
         Try
 
             dsPath = ObjOmMgr.FnGetTopMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Session.Item("evUsrId") + Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Session.Item("evUsrId"), Session.Item("evJobRole"))
-            If dsPath.Tables.Count > 0 Then
+            If dsPath.Tables.Count > 0 AndAlso dsPath.Tables(0).Rows.Count > 0 Then
                 dr = dsPath.Tables(0).Rows(0)
-                HdnPageQryStrVal.Value = FnChkDBNull(dr("MId").Trim(), "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(dr("ScrId").Trim(), "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(dr("MenuPath").Trim(), "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(dr("AccessRights").Trim(), "String")
-                StrLnk = FnChkDBNull(dr("link").Trim(), "String")
-                StrMnuType = FnChkDBNull(dr("MnuType").Trim(), "String")
+                HdnPageQryStrVal.Value = FnChkDBNull(dr("MId"), "String").ToString().Trim() + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(dr("ScrId"), "String").ToString().Trim() + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(dr("MenuPath"), "String").ToString().Trim() + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(dr("AccessRights"), "String").ToString().Trim()
+                StrLnk = FnChkDBNull(dr("link"), "String").ToString().Trim()
+                StrMnuType = FnChkDBNull(dr("MnuType"), "String").ToString().Trim()
                 If StrMnuType = "M" Then
                     StrPath = StrLnk
                 Else
