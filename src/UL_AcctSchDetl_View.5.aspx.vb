@@ -260,7 +260,7 @@ Partial Public Class UL_AcctSchDetl_View
     End Sub
 
     Private Sub ProcAsgnCaptn(ByRef xmlDoc As System.Xml.XmlDocument, ByVal DView As DataView)
-        Dim HdnSel As String
+        Dim HdnSel As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
         Try
             Dim intcnt As Integer
             Dim strName As String
