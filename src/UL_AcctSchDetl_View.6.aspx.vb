@@ -156,7 +156,7 @@ Partial Public Class UL_AcctSchDetl_View
             If Action = "E" And FnGetTagValue(StrRtnErrMsg, "MSGVALUE") = "" Then 'Onerror We Go Back To Query Screen Retaining The Same Value
                 FnRetriveFromDs() 'Just Restore The Session Value & Go To Query Screen Retaining The Same Value
             Else
-                StrMsgBoxScript = "<SCRIPT language='javascript'>" & "FnDispMsg('" & StrRtnErrMsg & "','','','" & StrBtnType & "', 'Alert',true,'" & StrDefFocus & "','" & StrDefEvent & "');"
+                StrMsgBoxScript = "<SCRIPT language='javascript'>" & "FnDispMsg('" & Replace(Replace(Replace(Replace(StrRtnErrMsg, "\", "\\"), "'", "\'"), vbCr, "\r"), vbLf, "\n") & "','','','" & StrBtnType & "', 'Alert',true,'" & StrDefFocus & "','" & StrDefEvent & "');"
 
                 If AfterTbAction = True And FnIsMsgTypeExist(UCase(StrRtnErrMsg), UCase("Process")) = True Then
                     If Not ViewState("ScrType") = Nothing Then 'CHANGE03-AFTER DELETE ACTION - SETS STRSCRTYPE ACCORDING TO ACTION AFTER TB ACTION WAS PERFORMED
