@@ -218,7 +218,7 @@ Partial Public Class UL_AcctSchDetl_View
                 End Select
             Next
 
-            If StrScr.Length > 1 Then
+            If StrScr.Length > 2 Then
                 Dim StrNewTool As String
                 StrNewTool = StrScr(2)
                 ' Mode "C" keeps "C" in ToolTxt but draws the toolbar as "M". An empty mode
@@ -234,7 +234,7 @@ Partial Public Class UL_AcctSchDetl_View
                     FnToolbarActions(ToolTxt.Value, True)
                 End If
             Else
-                ' With a single segment the mode falls back to "Z" and FnToolbarActions is not
+                ' Without a mode segment the mode falls back to "Z" and FnToolbarActions is not
                 ' called.
                 ToolTxt.Value = "Z"
             End If
