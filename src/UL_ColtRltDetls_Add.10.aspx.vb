@@ -323,9 +323,10 @@ Partial Public Class UL_ColtRltDetls_Add
             End If
 
             ' FindByValue returns Nothing when the previously selected value is not in the
-            ' reloaded list, and setting Selected then throws. The empty value always matches the
+            ' reloaded list, and then no item is marked selected. The empty value always matches the
             ' "<Select>" entry added above.
-            ctrlName.Items.FindByValue(FnChkDBNull(StrSelValue, TypeName(""))).Selected = True
+            Dim LstSelItem As System.Web.UI.WebControls.ListItem = ctrlName.Items.FindByValue(FnChkDBNull(StrSelValue, TypeName("")))
+            If Not IsNothing(LstSelItem) Then LstSelItem.Selected = True
 
         Catch ex As Exception
             Throw
