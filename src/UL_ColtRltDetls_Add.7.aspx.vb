@@ -19,7 +19,7 @@ Partial Public Class UL_ColtRltDetls_Add
             Dim DSGetLink As New DataSet
             Dim Link, RedirectQueryString, MnuType As String
             DSGetLink = ObjOmMgr.FnGetTopMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Session("evUsrId") + Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Session("evUsrId"), Session("evJobRole"))
-            If DSGetLink.Tables.Count > 0 Then
+            If DSGetLink.Tables.Count > 0 AndAlso DSGetLink.Tables(0).Rows.Count > 0 Then
                 'Trim all values returned in the dataset
                 Dim Row As DataRow = DSGetLink.Tables(0).Rows(0)
                 ' The hidden query string is saved here and restored after the redirect link is
@@ -28,12 +28,12 @@ Partial Public Class UL_ColtRltDetls_Add
                 Dim tempquerystring As String = HdnPageQryStrVal.Value
                 ' The field is rebuilt as MId|ScrId|MenuPath|AccessRights. Positions 1 to 4 of
                 ' this value are what the ACR, MID, SCR and MPT parameters read below.
-                HdnPageQryStrVal.Value = FnChkDBNull(Row.Item("MId").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(Row.Item("ScrId").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(Row.Item("MenuPath").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(Row.Item("AccessRights").Trim, "String")
-                Link = FnChkDBNull(Row.Item("link").Trim, "String")
-                MnuType = FnChkDBNull(Row.Item("MnuType").Trim, "String")
+                HdnPageQryStrVal.Value = Trim(FnChkDBNull(Row.Item("MId"), "String")) + "|"
+                HdnPageQryStrVal.Value += Trim(FnChkDBNull(Row.Item("ScrId"), "String")) + "|"
+                HdnPageQryStrVal.Value += Trim(FnChkDBNull(Row.Item("MenuPath"), "String")) + "|"
+                HdnPageQryStrVal.Value += Trim(FnChkDBNull(Row.Item("AccessRights"), "String"))
+                Link = Trim(FnChkDBNull(Row.Item("link"), "String"))
+                MnuType = Trim(FnChkDBNull(Row.Item("MnuType"), "String"))
                 ' A menu type of "M" links to the target as it stands. Any other type gets the
                 ' access rights, menu id, screen id and menu path appended, in that order.
                 If MnuType = "M" Then
