@@ -145,12 +145,12 @@ Partial Public Class UL_ColtRltDetls_View
                 DRow1 = dsMenu.Tables(0).Rows(0)
                 Dim StrPartailQueryStrVal As String
                 StrPartailQueryStrVal = HdnPageQryStrVal.Value
-                HdnPageQryStrVal.Value = FnChkDBNull(DRow1("MId").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(DRow1("ScrId").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(DRow1("MenuPath").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(DRow1("AccessRights").Trim, "String")
-                strlink = FnChkDBNull(DRow1("link").Trim, "String")
-                strMnuType = FnChkDBNull(DRow1("MnuType").Trim, "String")
+                HdnPageQryStrVal.Value = FnChkDBNull(DRow1("MId"), "String").Trim + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(DRow1("ScrId"), "String").Trim + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(DRow1("MenuPath"), "String").Trim + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(DRow1("AccessRights"), "String").Trim
+                strlink = FnChkDBNull(DRow1("link"), "String").Trim
+                strMnuType = FnChkDBNull(DRow1("MnuType"), "String").Trim
                 If strMnuType = "M" Then
                     stropenpage = strlink
                 Else
@@ -181,13 +181,13 @@ Partial Public Class UL_ColtRltDetls_View
                 Dim StrPartailQueryStrVal As String
                 StrPartailQueryStrVal = HdnPageQryStrVal.Value
 
-                HdnPageQryStrVal.Value = FnChkDBNull(DRow1("MId").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(DRow1("ScrId").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(DRow1("MenuPath").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(DRow1("AccessRights").Trim, "String")
+                HdnPageQryStrVal.Value = FnChkDBNull(DRow1("MId"), "String").Trim + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(DRow1("ScrId"), "String").Trim + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(DRow1("MenuPath"), "String").Trim + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(DRow1("AccessRights"), "String").Trim
 
-                strlink = FnChkDBNull(DRow1("link").Trim, "String")
-                strMnuType = FnChkDBNull(DRow1("MnuType").Trim, "String")
+                strlink = FnChkDBNull(DRow1("link"), "String").Trim
+                strMnuType = FnChkDBNull(DRow1("MnuType"), "String").Trim
 
                 If strMnuType = "M" Then
                     stropenpage = strlink
