@@ -350,7 +350,7 @@ Partial Public Class UL_ColtRltDetls_View
     End Sub
 
     Private Sub ProcAsgnCaptn(ByRef xmlDoc As XmlDocument, ByVal DView As DataView)
-        Dim strPrefix As String
+        Dim strPrefix As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
 
         Try
             Dim intI As Integer
