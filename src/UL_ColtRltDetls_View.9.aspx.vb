@@ -323,7 +323,7 @@ Partial Public Class UL_ColtRltDetls_View
 
                 End Select
             Next
-            If StrArrVar.Length > 1 Then
+            If StrArrVar.Length > 2 Then
                 Select Case StrArrVar(2)
                     ' Action "C" stays "C" in ToolTxt, but the toolbar is driven in "M" mode.
                     Case "C"
@@ -338,7 +338,7 @@ Partial Public Class UL_ColtRltDetls_View
                         FnToolbarActions(ToolTxt.Value, True)
                 End Select
             Else
-                ' With fewer than two parts, only ToolTxt is set to "Z" and no toolbar action
+                ' With fewer than three parts, only ToolTxt is set to "Z" and no toolbar action
                 ' runs.
                 ToolTxt.Value = "Z"
             End If
