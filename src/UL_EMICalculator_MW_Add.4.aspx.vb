@@ -128,12 +128,12 @@ Partial Public Class UL_EMICalculator_MW_Add
             End If
             If dsMenuDetl.Tables.Count > 0 Then
                 DrMenuDetl = dsMenuDetl.Tables(0).Rows(0)
-                HdnPageQryStrVal.Value = FnChkDBNull(DrMenuDetl("MId").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(DrMenuDetl("ScrId").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(DrMenuDetl("MenuPath").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(DrMenuDetl("AccessRights").Trim, "String")
-                Dim Path As String = FnChkDBNull(DrMenuDetl("link").Trim, "String")
-                Dim strType As String = FnChkDBNull(DrMenuDetl("MnuType").Trim, "String")
+                HdnPageQryStrVal.Value = Trim(FnChkDBNull(DrMenuDetl("MId"), "String")) + "|"
+                HdnPageQryStrVal.Value += Trim(FnChkDBNull(DrMenuDetl("ScrId"), "String")) + "|"
+                HdnPageQryStrVal.Value += Trim(FnChkDBNull(DrMenuDetl("MenuPath"), "String")) + "|"
+                HdnPageQryStrVal.Value += Trim(FnChkDBNull(DrMenuDetl("AccessRights"), "String"))
+                Dim Path As String = Trim(FnChkDBNull(DrMenuDetl("link"), "String"))
+                Dim strType As String = Trim(FnChkDBNull(DrMenuDetl("MnuType"), "String"))
                 If strType = "M" Then
                     MenuPath = Path
                 Else
