@@ -532,7 +532,7 @@ Partial Public Class UL_InPrincipal
             LTXTCusName.Text = FnAsgnCaptn(xmlDoc, "Customer Name", "LTXTCusName", objTdll.FNReadResource(StrSbLanCod & "_LTXTCusName", strlang, "CAPTION"))
             LTXTCoapp.Text = FnAsgnCaptn(xmlDoc, "Number Of Coapplicant(s)", "LTXTCoapp", objTdll.FNReadResource(StrSbLanCod & "_LTXTCoapp", strlang, "CAPTION"))
 
-            LTXTTotMonInc.Text = FnAsgnCaptn(xmlDoc, "Total monthly income", "LTXTTotMonInc", objTdll.FNReadResource(StrSbLanCod & "_PrdID", strlang, "CAPTION"))
+            LTXTTotMonInc.Text = FnAsgnCaptn(xmlDoc, "Total monthly income", "LTXTTotMonInc", objTdll.FNReadResource(StrSbLanCod & "_LTXTTotMonInc", strlang, "CAPTION"))
             LTXTTotMonDed.Text = FnAsgnCaptn(xmlDoc, "Total monthly deduction", "LTXTTotMonDed", objTdll.FNReadResource(StrSbLanCod & "_LTXTTotMonDed", strlang, "CAPTION"))
             LTXTProjCost.Text = FnAsgnCaptn(xmlDoc, "Project cost", "LTXTProjCost", objTdll.FNReadResource(StrSbLanCod & "_LTXTProjCost", strlang, "CAPTION"))
             LTXTbussenp.Text = FnAsgnCaptn(xmlDoc, "In case of Business/SE NP", "LTXTbussenp", objTdll.FNReadResource(StrSbLanCod & "_LTXTbussenp", strlang, "CAPTION"))
@@ -540,8 +540,8 @@ Partial Public Class UL_InPrincipal
             LTXTnbank.Text = FnAsgnCaptn(xmlDoc, "Nbanking transactoin", "LTXTnbank", objTdll.FNReadResource(StrSbLanCod & "_LTXTnbank", strlang, "CAPTION"))
             LTXTprimesec.Text = FnAsgnCaptn(xmlDoc, "Prime Security", "LTXTprimesec", objTdll.FNReadResource(StrSbLanCod & "_LTXTprimesec", strlang, "CAPTION"))
             LTXTperfs.Text = FnAsgnCaptn(xmlDoc, "Perfection of security", "LTXTperfs", objTdll.FNReadResource(StrSbLanCod & "_LTXTperfs", strlang, "CAPTION"))
-            LTXTmodofrepay.Text = FnAsgnCaptn(xmlDoc, "Mode of repayment", "LTXTmodofrepay", objTdll.FNReadResource(StrSbLanCod & "LTXTmodofrepay", strlang, "CAPTION"))
-            LTXTCibil.Text = FnAsgnCaptn(xmlDoc, "Risk Rate", "LTXTCibil", objTdll.FNReadResource(StrSbLanCod & "LTXTCibil", strlang, "CAPTION"))
+            LTXTmodofrepay.Text = FnAsgnCaptn(xmlDoc, "Mode of repayment", "LTXTmodofrepay", objTdll.FNReadResource(StrSbLanCod & "_LTXTmodofrepay", strlang, "CAPTION"))
+            LTXTCibil.Text = FnAsgnCaptn(xmlDoc, "Risk Rate", "LTXTCibil", objTdll.FNReadResource(StrSbLanCod & "_LTXTCibil", strlang, "CAPTION"))
             LTXTLoanPur.Text = FnAsgnCaptn(xmlDoc, "Loan Purpose", "CFPOL", objTdll.FNReadResource(StrSbLanCod & "_CFPOL", strlang, "CAPTION"))
         Catch
             Throw
