@@ -398,7 +398,7 @@ Partial Public Class UL_InPrincipal
             Else
 
                 StrScript = "<SCRIPT language='javascript'>" & _
-                              "FnDispMsg('" & StrRtnErrMsg & "','','','" & _
+                              "FnDispMsg('" & HttpUtility.JavaScriptStringEncode(StrRtnErrMsg) & "','','','" & _
                             StrBtnType & "', 'Alert',true,'" & _
                             StrDefFocus & "','" & _
                              StrDefEvent & "','" & _
