@@ -371,7 +371,8 @@ Partial Class UL_InPrincipal
                 End If
                 DtTbl = Nothing
             End If
-            ctrlName.Items.FindByValue(FnChkDBNull(strSelItem, "String")).Selected = True
+            Dim lstSelItem As ListItem = ctrlName.Items.FindByValue(FnChkDBNull(strSelItem, "String"))
+            If Not IsNothing(lstSelItem) Then lstSelItem.Selected = True
         Catch
             Throw
         End Try
@@ -421,7 +422,7 @@ Partial Class UL_InPrincipal
                         TXTCusID.Text = strString(5).ToString()
                 End Select
             Next
-            If strString.Length > 1 Then 'Principally Assumes that the Parent Page will pass thisStringLen as value greaterThen 1
+            If strString.Length > 2 Then 'Principally Assumes that the Parent Page will pass thisStringLen as value greaterThen 2
                 strAction = strString(2)
                 Select Case strAction
                     ' "C" is shown in ToolTxt, but the toolbar runs as "M".
