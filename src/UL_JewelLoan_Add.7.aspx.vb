@@ -467,7 +467,8 @@ Partial Public Class UL_JewelLoan_Add
                     End If
                 End With
             End If
-            ctrlName.Items.FindByValue(FnChkDBNull(strvalue, "String")).Selected = True
+            Dim LstItm As ListItem = ctrlName.Items.FindByValue(FnChkDBNull(strvalue, "String"))
+            If Not IsNothing(LstItm) Then LstItm.Selected = True
         Catch
             Throw
         End Try
@@ -553,7 +554,7 @@ Partial Public Class UL_JewelLoan_Add
                 End Select
                 J += 1
             End While
-            If TmpArr.Length > 1 Then
+            If TmpArr.Length > 2 Then
                 Select Case TmpArr(2)
                     ' A "C" tag runs the toolbar as "M" while ToolTxt keeps "C".
                     Case "C"
@@ -570,7 +571,7 @@ Partial Public Class UL_JewelLoan_Add
                         FnToolbarActions(ToolTxt.Value, True)
                 End Select
             Else
-                ' With a single part, ToolTxt becomes "Z" but no toolbar action is run.
+                ' With fewer than three parts, ToolTxt becomes "Z" but no toolbar action is run.
                 ToolTxt.Value = "Z"
             End If
             Return Nothing
