@@ -327,9 +327,14 @@ Partial Public Class UL_JewelLoan_Add
             LBLAppraiserFee.Text = ""
 
             TTCLnAmt.Text = ""
+            TTDSanctionDt.Text = ""
+            TTDOpeningDt.Text = ""
+            HDNValueDt.Value = ""
+            HDNProcessingDt.Value = ""
             TTNTenureMonths.Text = ""
             HDNTenureDays.Value = ""
             LBLExpiryDt.Text = ""
+            CBOJLOptionChg.ClearSelection()
             CBOCyID.ClearSelection()
             CBOSplRateID.ClearSelection()
             ' Clearing the check list leaves HDNAcctCharge emptied above as well, so no charge
