@@ -28,16 +28,16 @@ Partial Public Class UL_JewelLoan_View
             Dim RetMnuType As String
 
             DsMenu = ObjOmMgr.FnGetUpMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Session("evUsrId") + Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Session("evUsrId"), Session("evJobRole"))
-            If DsMenu.Tables.Count > 0 Then
+            If DsMenu.Tables.Count > 0 AndAlso DsMenu.Tables(0).Rows.Count > 0 Then
                 DrCurRow = DsMenu.Tables(0).Rows(0)
                 CurPgQryString = HdnPageQryStrVal.Value
-                HdnPageQryStrVal.Value = FnChkDBNull(DrCurRow("MId").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(DrCurRow("ScrId").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(DrCurRow("MenuPath").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(DrCurRow("AccessRights").Trim, "String")
+                HdnPageQryStrVal.Value = FnChkDBNull(DrCurRow("MId"), "String").ToString.Trim + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(DrCurRow("ScrId"), "String").ToString.Trim + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(DrCurRow("MenuPath"), "String").ToString.Trim + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(DrCurRow("AccessRights"), "String").ToString.Trim
 
-                retLinkString = FnChkDBNull(DrCurRow("link").Trim, "String")
-                RetMnuType = FnChkDBNull(DrCurRow("MnuType").Trim, "String")
+                retLinkString = FnChkDBNull(DrCurRow("link"), "String").ToString.Trim
+                RetMnuType = FnChkDBNull(DrCurRow("MnuType"), "String").ToString.Trim
                 If RetMnuType = "M" Then
                     RetUrlString = retLinkString
                 Else
@@ -62,16 +62,16 @@ Partial Public Class UL_JewelLoan_View
             Dim CurPgQryString As String
             Dim RetMnuType As String
             DsMenu = ObjOmMgr.FnGetTopMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Session("evUsrId") + Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Session("evUsrId"), Session("evJobRole"))
-            If DsMenu.Tables.Count > 0 Then
+            If DsMenu.Tables.Count > 0 AndAlso DsMenu.Tables(0).Rows.Count > 0 Then
                 DrCurRow = DsMenu.Tables(0).Rows(0)
                 CurPgQryString = HdnPageQryStrVal.Value
-                HdnPageQryStrVal.Value = FnChkDBNull(DrCurRow("MId").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(DrCurRow("ScrId").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(DrCurRow("MenuPath").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(DrCurRow("AccessRights").Trim, "String")
+                HdnPageQryStrVal.Value = FnChkDBNull(DrCurRow("MId"), "String").ToString.Trim + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(DrCurRow("ScrId"), "String").ToString.Trim + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(DrCurRow("MenuPath"), "String").ToString.Trim + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(DrCurRow("AccessRights"), "String").ToString.Trim
 
-                retLinkString = FnChkDBNull(DrCurRow("link").Trim, "String")
-                RetMnuType = FnChkDBNull(DrCurRow("MnuType").Trim, "String")
+                retLinkString = FnChkDBNull(DrCurRow("link"), "String").ToString.Trim
+                RetMnuType = FnChkDBNull(DrCurRow("MnuType"), "String").ToString.Trim
                 If RetMnuType = "M" Then
                     RetUrlString = retLinkString
                 Else
