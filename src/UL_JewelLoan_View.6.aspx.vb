@@ -120,7 +120,7 @@ Partial Public Class UL_JewelLoan_View
     Private Sub ProcAsgnCaptn(ByRef xmlDoc As XmlDocument, ByVal DView As DataView)
         Dim i As Integer
         Dim StrPrntPth As String
-        Dim StrControlPrefixName As String
+        Dim StrControlPrefixName As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
         Dim ActNode As XmlNode
         Try
 
