@@ -432,7 +432,8 @@ Partial Public Class UL_JewelLoan_View
                 End If
                 dtTbl = Nothing
             End If
-            ctrlName.Items.FindByValue(FnChkDBNull(strCodeList, "String")).Selected = True
+            Dim objSelItem As ListItem = ctrlName.Items.FindByValue(FnChkDBNull(strCodeList, "String"))
+            If Not IsNothing(objSelItem) Then objSelItem.Selected = True
         Catch       'Error Section
             Throw
         End Try
@@ -509,7 +510,7 @@ Partial Public Class UL_JewelLoan_View
 
             Next
 
-            If StrKyFld.Length > 1 Then
+            If StrKyFld.Length > 2 Then
                 StrActTag = StrKyFld(2)
 
                 If StrActTag = "C" Then             ''-- If It is Enquiry
