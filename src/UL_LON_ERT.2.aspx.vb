@@ -27,6 +27,7 @@ Partial Public Class UL_LON_ERT
         'Do not modify it using the code editor.
         Try
             InitializeComponent()
+            btnHidden.Attributes.Add("onclick", "fnOnProcessStart();")
         Catch Ex As Exception
             ' The error page shows whatever is stored in Session("TTErrMsg"), so the message must
             ' be set before the redirect.
@@ -263,8 +264,6 @@ Partial Public Class UL_LON_ERT
     End Sub
     Private Sub btnHidden_ServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHidden.ServerClick
         Try
-
-            btnHidden.Attributes.Add("OnServerClick", "fnOnProcessStart();")
 
             Dim FnCallStatus = FnUIEventRtnFuncs("btnHidden", "ServerClick")
             If FnCallStatus <> "-1" Then
