@@ -229,23 +229,23 @@ Partial Public Class UL_LON_ERT
 		Try
 			dsUpMenuDetl = New DataSet
 			dsUpMenuDetl = ObjOmMgr.FnGetUpMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Session("evUsrId") + Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Session("evUsrId"), Session("evJobRole"))
-			If dsUpMenuDetl.Tables.Count > 0 Then
+			If dsUpMenuDetl.Tables.Count > 0 AndAlso dsUpMenuDetl.Tables(0).Rows.Count > 0 Then
 				With dsUpMenuDetl.Tables(0).Rows(0)
                     
                        strHdn = HdnPageQryStrVal.Value
 
-                       HdnPageQryStrVal.Value = FnChkDBNull(.Item("MId").Trim, "String") + "|"
+                       HdnPageQryStrVal.Value = FnChkDBNull(.Item("MId"), "String").Trim + "|"
 
                       
-                       HdnPageQryStrVal.Value += FnChkDBNull(.Item("ScrId").Trim, "String") + "|"
+                       HdnPageQryStrVal.Value += FnChkDBNull(.Item("ScrId"), "String").Trim + "|"
                       
 
-                       HdnPageQryStrVal.Value += FnChkDBNull(.Item("MenuPath").Trim, "String") + "|"
+                       HdnPageQryStrVal.Value += FnChkDBNull(.Item("MenuPath"), "String").Trim + "|"
                        
-                       HdnPageQryStrVal.Value += FnChkDBNull(.Item("AccessRights").Trim, "String")
+                       HdnPageQryStrVal.Value += FnChkDBNull(.Item("AccessRights"), "String").Trim
                        
-					strLink = FnChkDBNull(.Item("link").Trim, "String")
-					strMncType = FnChkDBNull(.Item("MnuType").Trim, "String")
+					strLink = FnChkDBNull(.Item("link"), "String").Trim
+					strMncType = FnChkDBNull(.Item("MnuType"), "String").Trim
 					If strMncType = "M" Then
 						strActualLink = strLink
 					Else
@@ -277,17 +277,17 @@ Partial Public Class UL_LON_ERT
                If dsUpMenuDetl.Tables.Count > 0 Then
                    With dsUpMenuDetl.Tables(0).Rows(0)
                        strHdn = HdnPageQryStrVal.Value
-                       HdnPageQryStrVal.Value = FnChkDBNull(.Item("MId").Trim, "String") + "|"
+                       HdnPageQryStrVal.Value = FnChkDBNull(.Item("MId"), "String").Trim + "|"
 
-                       HdnPageQryStrVal.Value += FnChkDBNull(.Item("ScrId").Trim, "String") + "|"
-
-
-                       HdnPageQryStrVal.Value += FnChkDBNull(.Item("MenuPath").Trim, "String") + "|"
+                       HdnPageQryStrVal.Value += FnChkDBNull(.Item("ScrId"), "String").Trim + "|"
 
 
-                       HdnPageQryStrVal.Value += FnChkDBNull(.Item("AccessRights").Trim, "String")
-                       strLink = FnChkDBNull(.Item("link").Trim, "String")
-                       strMncType = FnChkDBNull(.Item("MnuType").Trim, "String")
+                       HdnPageQryStrVal.Value += FnChkDBNull(.Item("MenuPath"), "String").Trim + "|"
+
+
+                       HdnPageQryStrVal.Value += FnChkDBNull(.Item("AccessRights"), "String").Trim
+                       strLink = FnChkDBNull(.Item("link"), "String").Trim
+                       strMncType = FnChkDBNull(.Item("MnuType"), "String").Trim
                        If strMncType = "M" Then
                            strActualLink = strLink
                        Else
