@@ -610,7 +610,7 @@ Partial Public Class UL_LON_ERT
             LTXTLnAmt.Text = FnAsgnCaptn(xmlDoc, "Loan Amount", "LnAmt", objTdll.FNReadResource(strPageID & "_LnAmt", strlang, "CAPTION"))
             LTXTRevLnAmt.Text = FnAsgnCaptn(xmlDoc, "Revised Loan Amount", "RevLnAmt", objTdll.FNReadResource(strPageID & "_RevLnAmt", strlang, "CAPTION"))
             LTXTRevEMI.Text = FnAsgnCaptn(xmlDoc, "Revised EMI", "RevEMI", objTdll.FNReadResource(strPageID & "_RevEMI", strlang, "CAPTION"))
-            LTXTRevROI.Text = FnAsgnCaptn(xmlDoc, "Revised ROI", "RevEMI", objTdll.FNReadResource(strPageID & "_RevROI", strlang, "CAPTION"))
+            LTXTRevROI.Text = FnAsgnCaptn(xmlDoc, "Revised ROI", "RevROI", objTdll.FNReadResource(strPageID & "_RevROI", strlang, "CAPTION"))
             LTXTRevTenure.Text = FnAsgnCaptn(xmlDoc, "Revised Tenure", "RevTenr", objTdll.FNReadResource(strPageID & "_RevTenr", strlang, "CAPTION"))
 
             'RADIO buttens 
