@@ -329,8 +329,11 @@ Partial Public Class UL_LON_ERT
             ' The selection was read before Items.Clear, which would otherwise lose it. When
             ' nothing was selected, StrSelValue1 is "" and the "<Select>" entry is chosen again.
             ' If the previous value is not in the refreshed list, FindByValue returns Nothing and
-            ' this line throws.
-            ctrlName.Items.FindByValue(FnChkDBNull(StrSelValue1, "String")).Selected = True
+            ' no entry is marked, so the first entry stays shown.
+            Dim selItem As ListItem = ctrlName.Items.FindByValue(FnChkDBNull(StrSelValue1, "String"))
+            If Not IsNothing(selItem) Then
+                selItem.Selected = True
+            End If
         Catch
             Throw
         End Try
@@ -368,7 +371,7 @@ Partial Public Class UL_LON_ERT
 
                 End Select
             Next
-            If ArrKeyWordValues.Length > 1 Then
+            If ArrKeyWordValues.Length > 2 Then
                 strOperation = ArrKeyWordValues(2)
                 Select Case strOperation
                     ' ToolTxt keeps "C" while the toolbar is driven in mode "M".
