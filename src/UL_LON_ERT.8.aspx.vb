@@ -87,6 +87,7 @@ Partial Public Class UL_LON_ERT
 
                 Me.PanelLR.Visible = False
                 Me.PanelROI.Visible = False
+                Me.SubPanel1.Visible = False
                 Me.PanelTenr.Visible = False
                 Me.PanelEMI.Visible = False
 
@@ -103,7 +104,8 @@ Partial Public Class UL_LON_ERT
             Dim strResult() As String ' Array Is used To hold multiple return values from Middle tier.
             ' evDateTime is the date in Global_asax.DateFormat, two spaces, then the time of day
             ' as hh:mm:ss with fractions, for example "14:05:09.1234567".
-            FnChangeColValues("evDateTime", Format(Now().Date, Global_asax.DateFormat) + "  " + Now().TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now()
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString, False)
             strResult = objOMan.FnSetToDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
 
             ' Read the return values from Middle tier.
