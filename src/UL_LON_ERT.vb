@@ -253,7 +253,7 @@ Partial Public Class UL_LON_ERT
                 Call FnRetriveFromDs()
                 Exit Function
             Else
-                StrScript = "<SCRIPT language='javascript'>" & "FnDispMsg('" & StrRtnErrMsg & "','','','" & strBtnTyp & "', 'Alert',true,'" & strDefEvent & "','" & strDefFocus & "');"
+                StrScript = "<SCRIPT language='javascript'>" & "FnDispMsg('" & System.Web.HttpUtility.JavaScriptStringEncode(StrRtnErrMsg) & "','','','" & strBtnTyp & "', 'Alert',true,'" & strDefEvent & "','" & strDefFocus & "');"
             End If
 
             If AfterTbAction And FnIsMsgTypeExist(UCase(StrRtnErrMsg), UCase("Process")) Then
