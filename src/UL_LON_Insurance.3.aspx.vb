@@ -269,6 +269,7 @@ Partial Public Class UL_LON_Insurance
             Dim xmlNod As XmlNode
             Dim Ctrl, XmlString As String
             Dim ind As Integer
+            Ctrl = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
             For ind = 0 To DView.Count - 1
                 XmlString = "DETAIL/Table[PageCtlName='" & Mid(DView.Item(ind).Item("Name"), Ctrl.Length + 2) & "']/PageCtlName"
                 xmlNod = xmlDoc.SelectSingleNode(XmlString)
