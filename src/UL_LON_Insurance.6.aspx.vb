@@ -310,7 +310,7 @@ Partial Public Class UL_LON_Insurance
             End If
             ' The blank "<Select>" entry is always added first, so when nothing was selected
             ' before, FindByValue("") picks it.
-            ctrlName.Items.FindByValue(FnChkDBNull(strValue, "String")).Selected = True
+            If Not IsNothing(ctrlName.Items.FindByValue(FnChkDBNull(strValue, "String"))) Then ctrlName.Items.FindByValue(FnChkDBNull(strValue, "String")).Selected = True
         Catch
             Throw
         End Try
@@ -341,7 +341,7 @@ Partial Public Class UL_LON_Insurance
                         TXTAcctID.Text = ArrKeyField(TXNREFNUM).ToString()
                 End Select
             Next
-            If ArrKeyField.Length > 1 Then
+            If ArrKeyField.Length > 2 Then
                 ActnTag = ArrKeyField(2)
                 Select Case ActnTag
                     ' Example: parts [x, y, "C", "001", "P1", "A9"] give branch 001, product P1
