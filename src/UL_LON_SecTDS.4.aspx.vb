@@ -159,12 +159,12 @@ Partial Public Class UL_LON_SecTDS
                 drTmp = dsTmp.Tables(0).Rows(0)
                 dr = HdnPageQryStrVal.Value
                 'HdnPageQryStrVal.Value = "MenuID|ScrId|MenuPath|AccessRights"
-                HdnPageQryStrVal.Value = FnChkDBNull(drTmp("MId").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(drTmp("ScrId").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(drTmp("MenuPath").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(drTmp("AccessRights").Trim, "String")
-                UpUrlLink = FnChkDBNull(drTmp("link").Trim, "String")
-                MenuType = FnChkDBNull(drTmp("MnuType").Trim, "String")
+                HdnPageQryStrVal.Value = FnChkDBNull(drTmp("MId"), "String").Trim + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(drTmp("ScrId"), "String").Trim + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(drTmp("MenuPath"), "String").Trim + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(drTmp("AccessRights"), "String").Trim
+                UpUrlLink = FnChkDBNull(drTmp("link"), "String").Trim
+                MenuType = FnChkDBNull(drTmp("MnuType"), "String").Trim
                 If MenuType = "M" Then
                     UpUrl = UpUrlLink
                 Else
@@ -192,12 +192,12 @@ Partial Public Class UL_LON_SecTDS
                 drTmp = dsTmp.Tables(0).Rows(0)
                 dr = HdnPageQryStrVal.Value
                 'HdnPageQryStrVal.Value = "MenuID|ScrId|MenuPath|AccessRights"
-                HdnPageQryStrVal.Value = FnChkDBNull(drTmp("MId").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(drTmp("ScrId").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(drTmp("MenuPath").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(drTmp("AccessRights").Trim, "String")
-                TopUrlLink = FnChkDBNull(drTmp("link").Trim, "String")
-                MenuType = FnChkDBNull(drTmp("MnuType").Trim, "String")
+                HdnPageQryStrVal.Value = FnChkDBNull(drTmp("MId"), "String").Trim + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(drTmp("ScrId"), "String").Trim + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(drTmp("MenuPath"), "String").Trim + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(drTmp("AccessRights"), "String").Trim
+                TopUrlLink = FnChkDBNull(drTmp("link"), "String").Trim
+                MenuType = FnChkDBNull(drTmp("MnuType"), "String").Trim
                 If MenuType = "M" Then
                     TopUrl = TopUrlLink
                 Else
