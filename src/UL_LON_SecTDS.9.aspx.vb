@@ -453,10 +453,13 @@ Partial Public Class UL_LON_SecTDS
                 End If
                 ObjDataTable = Nothing
             End If
-            ' FindByValue returns Nothing when the earlier value is not among the new items, so
-            ' this line needs the previous selection to still exist after the reload. With no
-            ' earlier selection the empty value picks the "<Select>" entry.
-            ctrlName.Items.FindByValue(CType(FnChkDBNull(StrSelectedValue, "String"), String)).Selected = True
+            ' FindByValue returns Nothing when the earlier value is not among the new items, and
+            ' the list then keeps its default first entry. With no earlier selection the empty
+            ' value picks the "<Select>" entry.
+            Dim ObjPrevItem As ListItem = ctrlName.Items.FindByValue(CType(FnChkDBNull(StrSelectedValue, "String"), String))
+            If ObjPrevItem IsNot Nothing Then
+                ObjPrevItem.Selected = True
+            End If
 
         Catch
             Throw
