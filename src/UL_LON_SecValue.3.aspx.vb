@@ -192,13 +192,13 @@ Partial Public Class UL_LON_SecValue
                 Dim ActlLink As String
                 Dim StrTmp As String
                 StrTmp = HdnPageQryStrVal.Value
-                HdnPageQryStrVal.Value = FnChkDBNull(DrUp("MId").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(DrUp("ScrId").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(DrUp("MenuPath").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(DrUp("AccessRights").Trim, "String")
+                HdnPageQryStrVal.Value = FnChkDBNull(DrUp("MId"), "String").Trim + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(DrUp("ScrId"), "String").Trim + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(DrUp("MenuPath"), "String").Trim + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(DrUp("AccessRights"), "String").Trim
 
-                AspPg = FnChkDBNull(DrUp("link").Trim, "String")
-                MnuTyp = FnChkDBNull(DrUp("MnuType").Trim, "String")
+                AspPg = FnChkDBNull(DrUp("link"), "String").Trim
+                MnuTyp = FnChkDBNull(DrUp("MnuType"), "String").Trim
 
                 If MnuTyp = "M" Then
                     ActlLink = AspPg
@@ -223,20 +223,20 @@ Partial Public Class UL_LON_SecValue
         Try
             Dim DsClose As New DataSet
             DsClose = ObjOmMgr.FnGetTopMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, QrSr.screenId) + Session("evUsrId") + DateAndTime.Now.TimeOfDay.ToString(), FnRetPageHdnVal(HdnPageQryStrVal.Value, QrSr.menuId), Session("evUsrId"), Session("evJobRole"))
-            If DsClose.Tables.Count > 0 Then
+            If DsClose.Tables.Count > 0 AndAlso DsClose.Tables(0).Rows.Count > 0 Then
                 Dim DrClose As DataRow = DsClose.Tables(0).Rows(0)
                 Dim AspPg As String
                 Dim MnuTyp As String
                 Dim ActlLink As String
                 Dim StrTmp As String
                 StrTmp = HdnPageQryStrVal.Value
-                HdnPageQryStrVal.Value = FnChkDBNull(DrClose("MId").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(DrClose("ScrId").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(DrClose("MenuPath").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(DrClose("AccessRights").Trim, "String")
+                HdnPageQryStrVal.Value = FnChkDBNull(DrClose("MId"), "String").Trim + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(DrClose("ScrId"), "String").Trim + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(DrClose("MenuPath"), "String").Trim + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(DrClose("AccessRights"), "String").Trim
 
-                AspPg = FnChkDBNull(DrClose("link").Trim, "String")
-                MnuTyp = FnChkDBNull(DrClose("MnuType").Trim, "String")
+                AspPg = FnChkDBNull(DrClose("link"), "String").Trim
+                MnuTyp = FnChkDBNull(DrClose("MnuType"), "String").Trim
 
                 If MnuTyp = "M" Then
                     ActlLink = AspPg
