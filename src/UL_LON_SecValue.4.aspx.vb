@@ -285,6 +285,7 @@ Partial Public Class UL_LON_SecValue
         Dim strCtlPrefix As String
         Try
             Dim intctr As Integer
+            strCtlPrefix = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
 
             For intctr = 0 To DView.Count - 1
                 Dim strlev As String = "DETAIL/Table[PageCtlName=" & "'" & Mid(DView.Item(intctr)("Name"), strCtlPrefix.Length + 2) & "'" & "]/PageCtlName"
