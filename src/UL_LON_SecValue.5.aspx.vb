@@ -257,7 +257,7 @@ Partial Public Class UL_LON_SecValue
                         StrDefFocus = "ok"
                         StrDefEvent = "ok"
                     Case "C", "A", "E"
-                        blnFieldOrTbMsg = FnIsMsgTypeExist(UCase(StrRtnErrMsg), UCase("BRExceptions"))
+                        blnFieldOrTbMsg = FnIsMsgTypeExist(StrRtnErrMsg, "BRExceptions")
                         If blnFieldOrTbMsg Then
                             StrRtnErrMsg = FnSetTagValue(StrRtnErrMsg, "MSGVALUE", " Do You Want to Continue? ")
                             StrBtnType = "yesno"
@@ -276,7 +276,7 @@ Partial Public Class UL_LON_SecValue
                 Exit Function
             End If
             StrTB = "<SCRIPT language='javascript'>FnDispMsg('" & System.Web.HttpUtility.JavaScriptStringEncode(StrRtnErrMsg) & "','','','" & System.Web.HttpUtility.JavaScriptStringEncode(StrBtnType) & "', 'Alert',true,'" & System.Web.HttpUtility.JavaScriptStringEncode(StrDefFocus) & "','" & System.Web.HttpUtility.JavaScriptStringEncode(StrDefEvent) & "');"
-            If AfterTbAction And FnIsMsgTypeExist(UCase(StrRtnErrMsg), UCase("Process")) Then
+            If AfterTbAction And FnIsMsgTypeExist(StrRtnErrMsg, "Process") Then
                 Dim strScrType As String
                 If Not Me.ViewState("ScrType") = Nothing Then
                     strScrType = CType(Me.ViewState("ScrType"), String)
@@ -289,7 +289,7 @@ Partial Public Class UL_LON_SecValue
                 End If
                 Me.HdnScrType.Value = Trim(strScrType)
                 StrTB &= "FnAfterTBaction('" & Trim(strScrType) & "');"
-            ElseIf FnIsMsgTypeExist(UCase(StrRtnErrMsg), UCase("Validations")) Then
+            ElseIf FnIsMsgTypeExist(StrRtnErrMsg, "Validations") Then
                 Me.ToolTxt.Value = CType(Me.ViewState("PreTBAction"), String)
                 Dim strScrType As String
                 If Not Me.ViewState("ScrType") = Nothing Then
