@@ -318,6 +318,9 @@ Partial Public Class UL_LON_SecValue
 
                 TTDateason.Text = FnChkDBNull(.Item("Asondate"), "String")
                 TXTLasupd.Text = FnChkDBNull(.Item("Lasupdate"), "String")
+                Txtupdated.Text = FnChkDBNull(.Item("Updateby"), "String")
+                Txtupdatedon.Text = FnChkDBNull(.Item("Updateon"), "String")
+                Txtlstappr.Text = FnChkDBNull(.Item("Lstappr"), "String")
 
 
                 TXTMarketval.Text = FnChkDBNull(.Item("Marketval"), "String")
