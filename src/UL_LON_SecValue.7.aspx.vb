@@ -436,7 +436,7 @@ Partial Public Class UL_LON_SecValue : Inherits System.Web.UI.Page
   "  </Table>" & _
 "<Table>" & _
   "    <PageCtlName>SecID</PageCtlName>" & _
-  "    <PageCtlCaption>Sanction Amount</PageCtlCaption>" & _
+  "    <PageCtlCaption>Security ID</PageCtlCaption>" & _
   "  </Table>" & _
 "<Table>" & _
   "    <PageCtlName>PropID</PageCtlName>" & _
