@@ -326,7 +326,7 @@ Partial Public Class UL_LetterOfCredit_Add
     Private Sub ProcAsgnCaptn(ByRef xmlDoc As XmlDocument, ByVal DView As DataView)
         Try
             Dim intCnt As Integer
-            Dim strStartNamespaceDelimiterPos As String
+            Dim strStartNamespaceDelimiterPos As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
             Dim XPath As String
             Dim objNode As XmlNode
             Dim xnLst As XmlNodeList
