@@ -37,12 +37,12 @@ Partial Public Class UL_LnApplnReg_Add
                 ' The fields are joined in the order MId|ScrId|MenuPath|AccessRights, which must
                 ' match positions 1 to 4 read by FnRetPageHdnVal (1 menu, 2 screen, 3 path, 4
                 ' access).
-                HdnPageQryStrVal.Value = FnChkDBNull(drTmp.Item("MId").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(drTmp.Item("ScrId").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(drTmp.Item("MenuPath").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(drTmp.Item("AccessRights").Trim, "String")
-                strLink = FnChkDBNull(drTmp.Item("link").Trim, "String")
-                StrMnuType = FnChkDBNull(drTmp.Item("MnuType").Trim, "String")
+                HdnPageQryStrVal.Value = Trim(FnChkDBNull(drTmp.Item("MId"), "String")) + "|"
+                HdnPageQryStrVal.Value += Trim(FnChkDBNull(drTmp.Item("ScrId"), "String")) + "|"
+                HdnPageQryStrVal.Value += Trim(FnChkDBNull(drTmp.Item("MenuPath"), "String")) + "|"
+                HdnPageQryStrVal.Value += Trim(FnChkDBNull(drTmp.Item("AccessRights"), "String"))
+                strLink = Trim(FnChkDBNull(drTmp.Item("link"), "String"))
+                StrMnuType = Trim(FnChkDBNull(drTmp.Item("MnuType"), "String"))
 
                 ' Menu type "M" opens the link as it is; every other type gets the ACR, MID, SCR
                 ' and MPT query string built from the values just loaded.
