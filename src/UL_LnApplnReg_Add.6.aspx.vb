@@ -433,7 +433,7 @@ Partial Class UL_LnApplnReg_Add
     ''' </summary>
     Public Function FnGetOrSetAddDet(ByVal CtlName As String, ByVal TableName As String, ByVal SetXml As Boolean)
         Try
-            If SetXml = True Then Hdnxml.Value = dsFlds.Tables(TableName).Rows(0).Item(CtlName)
+            If SetXml = True Then Hdnxml.Value = FnChkDBNull(dsFlds.Tables(TableName).Rows(0).Item(CtlName), "String")
         Catch
             Throw
         Finally
