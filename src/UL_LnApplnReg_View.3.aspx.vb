@@ -137,16 +137,16 @@ Partial Class UL_LnApplnReg_View
             '*** Get sub Menu Link
             dsMt = New DataSet
             dsMt = ObjOmMgr.FnGetUpMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Session("evUsrId") + System.DateTime.Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Session("evUsrId"), Session("evJobRole"))
-            If dsMt.Tables.Count > 0 Then
+            If dsMt.Tables.Count > 0 AndAlso dsMt.Tables(0).Rows.Count > 0 Then
                 '*** Resolve Current Page URL with query string
                 dsMtRow = dsMt.Tables(0).Rows(0)
                 strTemp = HdnPageQryStrVal.Value
-                HdnPageQryStrVal.Value = FnChkDBNull(dsMtRow.Item("MId").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(dsMtRow.Item("ScrId").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(dsMtRow.Item("MenuPath").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(dsMtRow.Item("AccessRights").Trim, "String")
-                strArgs = FnChkDBNull(dsMtRow.Item("link").Trim, "String")
-                LinkType = FnChkDBNull(dsMtRow.Item("MnuType").Trim, "String")
+                HdnPageQryStrVal.Value = FnChkDBNull(dsMtRow.Item("MId"), "String").Trim + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(dsMtRow.Item("ScrId"), "String").Trim + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(dsMtRow.Item("MenuPath"), "String").Trim + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(dsMtRow.Item("AccessRights"), "String").Trim
+                strArgs = FnChkDBNull(dsMtRow.Item("link"), "String").Trim
+                LinkType = FnChkDBNull(dsMtRow.Item("MnuType"), "String").Trim
                 If LinkType = "M" Then
                     strArgsNew = strArgs
                 Else
@@ -183,12 +183,12 @@ Partial Class UL_LnApplnReg_View
                 '*** Resolve Current Page URL with query string
                 dsMtRow = dsMt.Tables(0).Rows(0)
                 strTemp = HdnPageQryStrVal.Value
-                HdnPageQryStrVal.Value = FnChkDBNull(dsMtRow.Item("MId").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(dsMtRow.Item("ScrId").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(dsMtRow.Item("MenuPath").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(dsMtRow.Item("AccessRights").Trim, "String")
-                strArgs = FnChkDBNull(dsMtRow.Item("link").Trim, "String")
-                LinkType = FnChkDBNull(dsMtRow.Item("MnuType").Trim, "String")
+                HdnPageQryStrVal.Value = FnChkDBNull(dsMtRow.Item("MId"), "String").Trim + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(dsMtRow.Item("ScrId"), "String").Trim + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(dsMtRow.Item("MenuPath"), "String").Trim + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(dsMtRow.Item("AccessRights"), "String").Trim
+                strArgs = FnChkDBNull(dsMtRow.Item("link"), "String").Trim
+                LinkType = FnChkDBNull(dsMtRow.Item("MnuType"), "String").Trim
                 If LinkType = "M" Then
                     strArgsNew = strArgs
 
