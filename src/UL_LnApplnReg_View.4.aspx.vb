@@ -362,6 +362,7 @@ Partial Public Class UL_LnApplnReg_View
         Dim XlstCaption As System.Xml.XmlNodeList
         Dim strControlName As String
         Try
+            strControlName = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
             For intCnt = 0 To DView.Count - 1
                 strXmlPath = "DETAIL/Table[PageCtlName='" & Mid(DView(intCnt)("Name"), strControlName.Length + 2) & "']/PageCtlName"
                 xmlNode = xmlDoc.SelectSingleNode(strXmlPath)
