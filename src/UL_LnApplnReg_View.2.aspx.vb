@@ -334,7 +334,7 @@ Partial Public Class UL_LnApplnReg_View
             strTempErrMsgType = HdnErrMsgvalue.Value
             ' Answering "Y" to a business-rule exception allows an override. The previous toolbar
             ' action is then run again.
-            If strTempErrMsgType = "Y" And FnIsMsgTypeExist(UCase(Me.ViewState("StrRtnErrMsg")), UCase("BRExceptions")) = True Then
+            If strTempErrMsgType = "Y" And FnIsMsgTypeExist(Me.ViewState("StrRtnErrMsg"), UCase("BRExceptions")) = True Then
                 blnAllowOverride = True
                 FnChangeColValues("evOprtnTag", Me.ViewState("PreTBAction"), False)
                 FnToolbarActions(ToolTxt.Value.Trim, True)
@@ -374,7 +374,7 @@ Partial Public Class UL_LnApplnReg_View
 
                 If Me.ViewState("IsFromEvent") <> "True" Then		'It is not return from UIEvents->CheckUIEvents
                     If ToolTxt.Value = "C" Then
-                        If FnIsMsgTypeExist(UCase(Me.ViewState("StrRtnErrMsg")), UCase("Process")) Then
+                        If FnIsMsgTypeExist(Me.ViewState("StrRtnErrMsg"), UCase("Process")) Then
                             ' On a save ("C") that raised a process message, answering "N"
                             ' cancels. If child pages exist, the tag is kept and the action
                             ' returns to modify ("M").

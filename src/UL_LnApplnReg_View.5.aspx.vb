@@ -209,7 +209,9 @@ Partial Class UL_LnApplnReg_View
             XDoc.XmlResolver = Nothing
             XDoc.LoadXml(StrXML)
             XNod = XDoc.SelectSingleNode("ERRMSG")
-            IntNodCnt = XNod.SelectNodes(MsgType).Count
+            For Each XChild As XmlNode In XNod.ChildNodes
+                If UCase(XChild.Name) = UCase(MsgType) Then IntNodCnt += 1
+            Next
             If IntNodCnt > 0 Then FnIsMsgTypeExist = True
         Catch
             Throw
@@ -251,7 +253,7 @@ Partial Class UL_LnApplnReg_View
                     Case "F", "V", "D", "N", "M", "R", "H", "G", "U", "PB", "Z", "AP", "P" : StrBtnType = "ok" : StrDefFocus = "ok" : StrDefEvent = "ok"
 
                     Case "C", "A", "E"
-                        bln_ExceptionExists = FnIsMsgTypeExist(UCase(StrRtnErrMsg), UCase("BRExceptions"))
+                        bln_ExceptionExists = FnIsMsgTypeExist(StrRtnErrMsg, UCase("BRExceptions"))
                         If bln_ExceptionExists Then
                             StrRtnErrMsg = FnSetTagValue(StrRtnErrMsg, "MSGVALUE", objTdll.FNReadResource("P038", strlang, "MSG"))
                             StrBtnType = "yesno" : StrDefFocus = "yes" : StrDefEvent = "no"
@@ -279,7 +281,7 @@ Partial Class UL_LnApplnReg_View
             End If
 
             StrScript = "<SCRIPT language='javascript'>FnDispMsg('" & System.Web.HttpUtility.JavaScriptStringEncode(StrRtnErrMsg) & "','','','" & System.Web.HttpUtility.JavaScriptStringEncode(StrBtnType) & "', 'Alert',true,'" & System.Web.HttpUtility.JavaScriptStringEncode(StrDefFocus) & "','" & System.Web.HttpUtility.JavaScriptStringEncode(StrDefEvent) & "','" & System.Web.HttpUtility.JavaScriptStringEncode(StrChildCoBorr) & "');"
-            If AfterTbAction And FnIsMsgTypeExist(UCase(StrRtnErrMsg), UCase("Process")) Then
+            If AfterTbAction And FnIsMsgTypeExist(StrRtnErrMsg, UCase("Process")) Then
                 If ViewState("ScrType") <> Nothing Then
                     StrScrType = ViewState("ScrType")
                 Else
@@ -293,7 +295,7 @@ Partial Class UL_LnApplnReg_View
                 HdnScrType.Value = Trim(StrScrType)
                 StrScript = StrScript & "FnAfterTBaction('" & System.Web.HttpUtility.JavaScriptStringEncode(Trim(StrScrType)) & "');"
             Else 'in the case of message as Vallidation failed,main screen to be shown for further action
-                If FnIsMsgTypeExist(UCase(StrRtnErrMsg), UCase("Validations")) Then
+                If FnIsMsgTypeExist(StrRtnErrMsg, UCase("Validations")) Then
                     ToolTxt.Value = ViewState("PreTBAction")
                     If ViewState("ScrType") <> Nothing Then
                         StrScrType = ViewState("ScrType")
