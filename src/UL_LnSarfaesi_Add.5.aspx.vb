@@ -462,7 +462,8 @@ Partial Public Class UL_LnSarfaesi_Add
                     End If
                 End With
             End If
-            ctrlName.Items.FindByValue(FnChkDBNull(strValue, "String")).Selected = True
+            Dim selItem As ListItem = ctrlName.Items.FindByValue(FnChkDBNull(strValue, "String"))
+            If Not IsNothing(selItem) Then selItem.Selected = True
         Catch
             Throw
         End Try
@@ -546,9 +547,9 @@ Partial Public Class UL_LnSarfaesi_Add
                         TXTAcctID.Text = SesValueAll(5).ToString
                 End Select
             Next
-            If SesValueAll.Length > 1 Then
+            If SesValueAll.Length > 2 Then
                 ' Position 2 is the last action. "C" is shown as "C" but the toolbar is driven as
-                ' "M", and an empty action becomes "Z". With a single element only ToolTxt is set
+                ' "M", and an empty action becomes "Z". With fewer than three elements only ToolTxt is set
                 ' to "Z" and no toolbar action runs.
                 Select Case SesValueAll(2)
                     Case "C"
