@@ -29,12 +29,12 @@ Partial Class UL_LnSuitfiles_Add
                 drTopMenu = dsTopMenu.Tables(0).Rows(0)
                 ChildPageState = HdnPageQryStrVal.Value
 
-                HdnPageQryStrVal.Value = FnChkDBNull(drTopMenu.Item("MId").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(drTopMenu.Item("ScrId").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(drTopMenu.Item("MenuPath").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(drTopMenu.Item("AccessRights").Trim, "String")
-                strMenuLinkName = FnChkDBNull(drTopMenu.Item("link").Trim, "String")
-                strMenuType = FnChkDBNull(drTopMenu.Item("MnuType").Trim, "String")
+                HdnPageQryStrVal.Value = FnChkDBNull(drTopMenu.Item("MId"), "String").Trim + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(drTopMenu.Item("ScrId"), "String").Trim + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(drTopMenu.Item("MenuPath"), "String").Trim + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(drTopMenu.Item("AccessRights"), "String").Trim
+                strMenuLinkName = FnChkDBNull(drTopMenu.Item("link"), "String").Trim
+                strMenuType = FnChkDBNull(drTopMenu.Item("MnuType"), "String").Trim
 
                 ' Menu type "M" links to the bare page; any other type gets ACR, MID, SCR and MPT
                 ' appended.

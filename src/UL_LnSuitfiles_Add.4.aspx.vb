@@ -139,12 +139,12 @@ Partial Public Class UL_LnSuitfiles_Add
             If dsMenu.Tables.Count > 0 Then
                 With dsMenu.Tables(0).Rows(0)
                     strTmp = HdnPageQryStrVal.Value
-                    HdnPageQryStrVal.Value = fnChkDBNull(.Item("MId").Trim(), "String") + "|"
-                    HdnPageQryStrVal.Value += fnChkDBNull(.Item("ScrId").Trim(), "String") + "|"
-                    HdnPageQryStrVal.Value += fnChkDBNull(.Item("MenuPath").Trim(), "String") + "|"
-                    HdnPageQryStrVal.Value += fnChkDBNull(.Item("AccessRights").Trim(), "String")
-                    strurl = fnChkDBNull(.Item("link").Trim(), "String")
-                    strMnuType = fnChkDBNull(.Item("MnuType").Trim(), "String")
+                    HdnPageQryStrVal.Value = fnChkDBNull(.Item("MId"), "String").Trim() + "|"
+                    HdnPageQryStrVal.Value += fnChkDBNull(.Item("ScrId"), "String").Trim() + "|"
+                    HdnPageQryStrVal.Value += fnChkDBNull(.Item("MenuPath"), "String").Trim() + "|"
+                    HdnPageQryStrVal.Value += fnChkDBNull(.Item("AccessRights"), "String").Trim()
+                    strurl = fnChkDBNull(.Item("link"), "String").Trim()
+                    strMnuType = fnChkDBNull(.Item("MnuType"), "String").Trim()
                     If strMnuType = "M" Then
                         strurl = strurl
                     Else
@@ -178,9 +178,9 @@ Partial Public Class UL_LnSuitfiles_Add
             strParams = "FnOpenWindow("
             For i = 0 To arrParams.Length - 1
                 If i = arrParams.Length - 1 Then
-                    strParams = strParams + "'" + arrParams(i) + "')"
+                    strParams = strParams + "'" + HttpUtility.JavaScriptStringEncode(arrParams(i)) + "')"
                 Else
-                    strParams = strParams + "'" + arrParams(i) + "',"
+                    strParams = strParams + "'" + HttpUtility.JavaScriptStringEncode(arrParams(i)) + "',"
                 End If
             Next
             Me.HDNCommon.Value = ""
