@@ -463,9 +463,12 @@ Partial Public Class UL_LnSuitfiles_Add
                 End If
                 dtbl = Nothing
             End If
-            ' The earlier selection is restored by value, so that value must still be in the
+            ' The earlier selection is restored by value when that value is still in the
             ' reloaded list. An empty value reselects the "<Select>" placeholder.
-            ctrlName.Items.FindByValue(FnChkDBNull(strCodeDesc, "String")).Selected = True
+            Dim objSelItem As System.Web.UI.WebControls.ListItem = ctrlName.Items.FindByValue(FnChkDBNull(strCodeDesc, "String"))
+            If Not IsNothing(objSelItem) Then
+                objSelItem.Selected = True
+            End If
 
         Catch
             Throw
@@ -544,7 +547,7 @@ Partial Public Class UL_LnSuitfiles_Add
                 End Select
             Next
             Dim strAction As String
-            If arrfld.Length > 1 Then
+            If arrfld.Length > 2 Then
                 strAction = arrfld(2)
                 ' Action "C" runs the toolbar as "M", but ToolTxt keeps "C". An empty action
                 ' becomes "Z".
