@@ -42,7 +42,8 @@ Partial Public Class UL_LnSuitfiles_Add
             ' The stamp is today's date in Global_asax.DateFormat, then two spaces, then the
             ' TimeSpan text of the time of day, e.g. "<date>  14:05:09.1234567". It is set after
             ' FnAssignToDataset has refreshed the dataset from the page.
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) + "  " + (Now.TimeOfDay.ToString), False) 'Except Date Coltypes other colvalue passed in format.
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) + "  " + (dtNow.TimeOfDay.ToString), False) 'Except Date Coltypes other colvalue passed in format.
             ' FnSetToDB returns an array. Element 1 is the reply XML that is loaded back into
             ' dsFlds, and element 0 is the result handed to the caller. If the array has fewer
             ' than two elements, the next line throws IndexOutOfRangeException.
@@ -71,7 +72,8 @@ Partial Public Class UL_LnSuitfiles_Add
         Try
             Dim strArrValues() As String
             FnAssignToDataset()
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) + "  " + (Now.TimeOfDay.ToString), False) 'Except Date Coltypes other colvalue passed in format.
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) + "  " + (dtNow.TimeOfDay.ToString), False) 'Except Date Coltypes other colvalue passed in format.
             strArrValues = objOMan.FnFetchFrmDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
             objXmlMsg.FuncGetXMLString(strArrValues(1), ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema)
             FnRetValues = strArrValues(0)
@@ -93,7 +95,8 @@ Partial Public Class UL_LnSuitfiles_Add
         Try
             Dim strArrValues() As String
             FnAssignToDataset()
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) + "  " + (Now.TimeOfDay.ToString), False) 'Except Date Coltypes other colvalue passed in format.
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) + "  " + (dtNow.TimeOfDay.ToString), False) 'Except Date Coltypes other colvalue passed in format.
             strArrValues = objOMan.FnFetchFrmDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
             objXmlMsg.FuncGetXMLString(strArrValues(1), ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema)
             FnGetUnauthorised = strArrValues(0)
@@ -115,7 +118,8 @@ Partial Public Class UL_LnSuitfiles_Add
         Try
             Dim strArrValues() As String
             FnAssignToDataset()
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) + "  " + (Now.TimeOfDay.ToString), False) 'Except Date Coltypes other colvalue passed in format.
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) + "  " + (dtNow.TimeOfDay.ToString), False) 'Except Date Coltypes other colvalue passed in format.
             strArrValues = objOMan.FnFetchFrmDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
             objXmlMsg.FuncGetXMLString(strArrValues(1), ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema)
             FnGetHistoryValues = strArrValues(0)
@@ -138,7 +142,8 @@ Partial Public Class UL_LnSuitfiles_Add
         Try
             Dim strArrValues() As String
             FnAssignToDataset()
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) + "  " + (Now.TimeOfDay.ToString), False) 'Except Date Coltypes other colvalue passed in format.
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) + "  " + (dtNow.TimeOfDay.ToString), False) 'Except Date Coltypes other colvalue passed in format.
             strArrValues = objOMan.FnFetchFrmDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
             objXmlMsg.FuncGetXMLString(strArrValues(1), ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema)
             FnGetDraftValues = strArrValues(0)
@@ -160,7 +165,8 @@ Partial Public Class UL_LnSuitfiles_Add
         Try
             Dim strArrValues() As String
             FnAssignToDataset()
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) + "  " + (Now.TimeOfDay.ToString), False) 'Except Date Coltypes other colvalue passed in format.
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) + "  " + (dtNow.TimeOfDay.ToString), False) 'Except Date Coltypes other colvalue passed in format.
             strArrValues = objOMan.FnDeleteFrmDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
             objXmlMsg.FuncGetXMLString(strArrValues(1), ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema)
             FnDeleteValues = strArrValues(0)
