@@ -190,9 +190,9 @@ Partial Class UL_LoanMort_Add
             Dim StrCommonFunctions As String = "FnOpenWindow("
             For i = 0 To strreturnval.Length - 1
                 If i <> strreturnval.Length - 1 Then
-                    StrCommonFunctions = StrCommonFunctions & "'" & strreturnval(i) & "',"
+                    StrCommonFunctions = StrCommonFunctions & "'" & HttpUtility.JavaScriptStringEncode(strreturnval(i)) & "',"
                 Else
-                    StrCommonFunctions = StrCommonFunctions & "'" & strreturnval(i) & "')"
+                    StrCommonFunctions = StrCommonFunctions & "'" & HttpUtility.JavaScriptStringEncode(strreturnval(i)) & "')"
                 End If
             Next
             HDNCommon.Value = ""
