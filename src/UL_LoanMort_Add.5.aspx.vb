@@ -41,7 +41,7 @@ Partial Class UL_LoanMort_Add
             ' The first argument joins the screen id, the user id and the current time of day, so
             ' its value differs on every call.
             dsTp = ObjOmMgr.FnGetUpMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Session("evUsrId") + (System.DateTime.Now.TimeOfDay.ToString), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Session.Item("evUsrId"), Session("evJobRole"))
-            If dsTp.Tables.Count > 0 Then
+            If dsTp.Tables.Count > 0 AndAlso dsTp.Tables(0).Rows.Count > 0 Then
                 Dim DRTp As DataRow
                 ' Only the first row of the first table is read. Any further rows returned for the
                 ' menu are ignored.
@@ -50,12 +50,12 @@ Partial Class UL_LoanMort_Add
                 ' overwritten with the target menu's values only so that FnRetPageHdnVal can read
                 ' them. It must be put back afterwards.
                 StrTabToLoad = HdnPageQryStrVal.Value
-                HdnPageQryStrVal.Value = FnChkDBNull(DRTp("MId").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(DRTp("ScrId").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(DRTp("MenuPath").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(DRTp("AccessRights").Trim, "String")
-                StrBrLink = FnChkDBNull(DRTp("link").Trim, "String")
-                StrMnuTyp = FnChkDBNull(DRTp("MnuType").Trim, "String")
+                HdnPageQryStrVal.Value = FnChkDBNull(DRTp("MId"), "String").Trim + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(DRTp("ScrId"), "String").Trim + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(DRTp("MenuPath"), "String").Trim + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(DRTp("AccessRights"), "String").Trim
+                StrBrLink = FnChkDBNull(DRTp("link"), "String").Trim
+                StrMnuTyp = FnChkDBNull(DRTp("MnuType"), "String").Trim
                 ' Menu type "M" uses the link unchanged. Any other type gets the four fields as a
                 ' query string. For example, "12|345|Loans|RW" gives
                 ' link?ACR=RW&MID=12&SCR=345&MPT=Loans.
@@ -95,12 +95,12 @@ Partial Class UL_LoanMort_Add
                 Dim DRTp As DataRow
                 DRTp = dsTp.Tables(0).Rows(0)
                 StrTabToLoad = HdnPageQryStrVal.Value
-                HdnPageQryStrVal.Value = FnChkDBNull(DRTp("MId").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(DRTp("ScrId").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(DRTp("MenuPath").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(DRTp("AccessRights").Trim, "String")
-                StrBrLink = FnChkDBNull(DRTp("link").Trim, "String")
-                StrMnuTyp = FnChkDBNull(DRTp("MnuType").Trim, "String")
+                HdnPageQryStrVal.Value = FnChkDBNull(DRTp("MId"), "String").Trim + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(DRTp("ScrId"), "String").Trim + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(DRTp("MenuPath"), "String").Trim + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(DRTp("AccessRights"), "String").Trim
+                StrBrLink = FnChkDBNull(DRTp("link"), "String").Trim
+                StrMnuTyp = FnChkDBNull(DRTp("MnuType"), "String").Trim
                 If StrMnuTyp = "M" Then
                     StrLink = StrBrLink
                 Else
