@@ -111,6 +111,7 @@ Partial Public Class UL_LoanMort_Add
             Dim xmlNode As XmlNode
             Dim strFilter As String
 
+            strCtlNm = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
             For IntOMCap = 0 To DView.Count - 1
                 strFilter = "DETAIL/Table[PageCtlName='" & _
                             Mid(DView(IntOMCap)("Name"), strCtlNm.Length + 2) & "']/PageCtlName"
@@ -267,7 +268,7 @@ Partial Public Class UL_LoanMort_Add
             LTTDDOMDt_TEXT.Text = FnAsgnCaptn(xmlDoc, "Date of Mortgage", "DOMDt", objTdll.FNReadResource(strPageid & "_DOMDt", strlang, "CAPTION"))
             LTTDDOMDt1_TEXT.Text = FnAsgnCaptn(xmlDoc, "Date of Further MortgageI", "DOMDt1", objTdll.FNReadResource(strPageid & "_DOMDt1", strlang, "CAPTION"))
             LTTDDOMDt2_TEXT.Text = FnAsgnCaptn(xmlDoc, "Date of Further MortgageII", "DOMDt2", objTdll.FNReadResource(strPageid & "_DOMDt2", strlang, "CAPTION"))
-            LTTDDOMDt3_TEXT.Text = FnAsgnCaptn(xmlDoc, "Date of Further MortgageIII", "DOMDt3", objTdll.FNReadResource(strPageid & "_DOMDt2", strlang, "CAPTION"))
+            LTTDDOMDt3_TEXT.Text = FnAsgnCaptn(xmlDoc, "Date of Further MortgageIII", "DOMDt3", objTdll.FNReadResource(strPageid & "_DOMDt3", strlang, "CAPTION"))
             LTTDEcumFrmDt_TEXT.Text = FnAsgnCaptn(xmlDoc, "Encumberance certificate previously obtained From", "EcumFrmDt", objTdll.FNReadResource(strPageid & "_EcumFrmDt", strlang, "CAPTION"))
             LTTDEcumToDt_TEXT.Text = FnAsgnCaptn(xmlDoc, "Encumberance certificate previously obtained TO", "EcumToDt", objTdll.FNReadResource(strPageid & "_EcumToDt", strlang, "CAPTION"))
             LTTDFurEcumFrmDt_TEXT.Text = FnAsgnCaptn(xmlDoc, "Further Encumberance Certificate obtained From", "FurEcumFrmDt", objTdll.FNReadResource(strPageid & "_FurEcumFrmDt", strlang, "CAPTION"))
