@@ -504,7 +504,7 @@ Partial Public Class UL_LoanOnCashCertificate_Add
                         CType(TXTAcctID, TextBox).Text = lastrKeySplit(5).ToString
                 End Select
             Next lacntr
-            If lastrKeySplit.Length > 1 Then
+            If lastrKeySplit.Length > 2 Then
                 Select Case lastrKeySplit(2)
                     ' Code "C" stays "C" in ToolTxt, but the toolbar is driven in mode "M".
                     Case "C"
@@ -519,7 +519,7 @@ Partial Public Class UL_LoanOnCashCertificate_Add
                         FnToolbarActions(ToolTxt.Value, True)
                 End Select
             Else
-                ' With no separator in KeyWords, only ToolTxt is set and FnToolbarActions is not
+                ' With fewer than two separators in KeyWords, only ToolTxt is set and FnToolbarActions is not
                 ' called.
                 ToolTxt.Value = "Z"
             End If
