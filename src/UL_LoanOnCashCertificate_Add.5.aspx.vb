@@ -291,7 +291,7 @@ Partial Public Class UL_LoanOnCashCertificate_Add
             dsUpMnu = ObjOmMgr.FnGetUpMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Session.Item("evUsrId") _
                                                + Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), _
                                                Session.Item("evUsrId"), Session.Item("evJobRole"))
-            If dsUpMnu.Tables.Count > 0 Then
+            If dsUpMnu.Tables.Count > 0 AndAlso dsUpMnu.Tables(0).Rows.Count > 0 Then
                 Dim Row As DataRow
                 Dim Wn As String
                 Dim UpFullStr As String
@@ -301,13 +301,13 @@ Partial Public Class UL_LoanOnCashCertificate_Add
 
                 Row = dsUpMnu.Tables(0).Rows(0)
                 TmpStr = HdnPageQryStrVal.Value
-                HdnPageQryStrVal.Value = FnChkDBNull(Row.Item("MId").Trim(), "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(Row.Item("ScrId").Trim(), "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(Row.Item("MenuPath").Trim(), "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(Row.Item("AccessRights").Trim(), "String")
+                HdnPageQryStrVal.Value = Trim(FnChkDBNull(Row.Item("MId"), "String")) + "|"
+                HdnPageQryStrVal.Value += Trim(FnChkDBNull(Row.Item("ScrId"), "String")) + "|"
+                HdnPageQryStrVal.Value += Trim(FnChkDBNull(Row.Item("MenuPath"), "String")) + "|"
+                HdnPageQryStrVal.Value += Trim(FnChkDBNull(Row.Item("AccessRights"), "String"))
 
-                Wn = FnChkDBNull(Row.Item("link").Trim(), "String")
-                UpMnuType = FnChkDBNull(Row.Item("MnuType").Trim(), "String")
+                Wn = Trim(FnChkDBNull(Row.Item("link"), "String"))
+                UpMnuType = Trim(FnChkDBNull(Row.Item("MnuType"), "String"))
                 If UpMnuType = "M" Then
                     UpFullStr = Wn
                 Else
@@ -334,7 +334,7 @@ Partial Public Class UL_LoanOnCashCertificate_Add
             dsUpMnu = ObjOmMgr.FnGetTopMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Session.Item("evUsrId") _
                                             + Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), _
                                             Session.Item("evUsrId"), Session.Item("evJobRole"))
-            If dsUpMnu.Tables.Count > 0 Then
+            If dsUpMnu.Tables.Count > 0 AndAlso dsUpMnu.Tables(0).Rows.Count > 0 Then
                 Dim Row As DataRow
                 Dim Wn As String
                 Dim UpFullStr As String
@@ -344,13 +344,13 @@ Partial Public Class UL_LoanOnCashCertificate_Add
 
                 Row = dsUpMnu.Tables(0).Rows(0)
                 TmpStr = HdnPageQryStrVal.Value
-                HdnPageQryStrVal.Value = FnChkDBNull(Row.Item("MId").Trim(), "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(Row.Item("ScrId").Trim(), "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(Row.Item("MenuPath").Trim(), "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(Row.Item("AccessRights").Trim(), "String")
+                HdnPageQryStrVal.Value = Trim(FnChkDBNull(Row.Item("MId"), "String")) + "|"
+                HdnPageQryStrVal.Value += Trim(FnChkDBNull(Row.Item("ScrId"), "String")) + "|"
+                HdnPageQryStrVal.Value += Trim(FnChkDBNull(Row.Item("MenuPath"), "String")) + "|"
+                HdnPageQryStrVal.Value += Trim(FnChkDBNull(Row.Item("AccessRights"), "String"))
 
-                Wn = FnChkDBNull(Row.Item("link").Trim(), "String")
-                UpMnuType = FnChkDBNull(Row.Item("MnuType").Trim(), "String")
+                Wn = Trim(FnChkDBNull(Row.Item("link"), "String"))
+                UpMnuType = Trim(FnChkDBNull(Row.Item("MnuType"), "String"))
                 If UpMnuType = "M" Then
                     UpFullStr = Wn
                 Else
