@@ -736,7 +736,7 @@ Partial Public Class UL_LoanOnCashCertificate_Add
     '=====================================================================================================
     Private Sub ProcAsgnCaptn(ByRef xmlDoc As XmlDocument, ByVal DView As DataView)
         Try
-            Dim strTableName As String
+            Dim strTableName As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
             Dim ctr As Integer
             Dim NodeList As XmlNodeList
             Dim Node As XmlNode
