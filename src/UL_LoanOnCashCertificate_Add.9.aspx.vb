@@ -328,7 +328,7 @@ Partial Public Class UL_LoanOnCashCertificate_Add
                 FnRetriveFromDs()
             Else
                 StrMsg = "<SCRIPT language='javascript'>" & _
-                "FnDispMsg('" & StrRtnErrMsg & "','','','" & StrBtnType & "', 'Alert',true,'" & DefFocus & "','" & DefEv & "','" & sScrType & "');"
+                "FnDispMsg('" & StrRtnErrMsg.Replace("\", "\\").Replace("'", "\'").Replace(vbCr, "\r").Replace(vbLf, "\n") & "','','','" & StrBtnType & "', 'Alert',true,'" & DefFocus & "','" & DefEv & "','" & sScrType & "');"
                 'To call function FnAfterTBaction() after the toolbar action ends.
                 If AfterTbAction And FnIsMsgTypeExist(UCase(StrRtnErrMsg), UCase("Process")) Then
                     Dim strScrtyp As String
