@@ -59,6 +59,7 @@ Partial Public Class UL_LoanOnCashCertificate_View
     End Sub
     Private Sub btnGHUHidden_ServerClick(sender As Object, e As System.EventArgs) Handles btnGHUHidden.ServerClick
         Try
+            If blnStopPageActions Then Exit Sub
             If HdnErrMsgvalue.Value = "1" Then
                 ToolTxt.Value = "Z"
                 PrevToolTxt.Value = "Z"

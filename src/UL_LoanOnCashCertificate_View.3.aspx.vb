@@ -17,6 +17,9 @@ Imports System.Configuration.ConfigurationManager
 Partial Public Class UL_LoanOnCashCertificate_View
     Inherits System.Web.UI.Page
 
+    'Set When Page_Load Stops Early, So Toolbar Actions And Tasks Do Not Run For This Request.
+    Private blnStopPageActions As Boolean = False
+
     Private Sub Page_Init(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Init
         Try
             InitializeComponent()
@@ -40,6 +43,7 @@ Partial Public Class UL_LoanOnCashCertificate_View
             If Session("evUsrId") = "" Then
                 Dim strLogin As String = "<SCRIPT language='javascript'>FnLinkUp('/UI_login.aspx')</SCRIPT>"
                 RegisterStartupScript("Login", strLogin)
+                blnStopPageActions = True
                 ' The login redirect runs in the browser, so the server-side load has to stop
                 ' here.
                 Exit Sub
@@ -61,6 +65,7 @@ Partial Public Class UL_LoanOnCashCertificate_View
             ' shows StrAppRes(1) on the message page and sets IsFromPostBack; once that flag is in
             ' view state, later failures call ProcBtnUp instead.
             If StrAppRes(0) <> "-1" Then
+                blnStopPageActions = True
                 If ViewState.Item("IsFromPostBack") = "True" Then
                     ProcBtnUp()
                     Exit Sub
@@ -276,12 +281,12 @@ Partial Public Class UL_LoanOnCashCertificate_View
 
             ' This is skipped when a startup script keyed ExecuteTask is already registered for
             ' this request, so the task is not run twice.
-            If Not Page.IsStartupScriptRegistered("ExecuteTask") Then
+            If Not blnStopPageActions AndAlso Not Page.IsStartupScriptRegistered("ExecuteTask") Then
                 FnExecuteTask(True)
             End If
 
             'This Is Work Flow Process Defining Part. Defining work flow task to do page audit trail only after page level
-            If ViewState.Item("OMTaskGroup") <> Nothing Then
+            If Not blnStopPageActions AndAlso ViewState.Item("OMTaskGroup") <> Nothing Then
                 'Registering The OM Task 
                 ProcRegStartOMTask(CStr(ViewState("OMTaskGroup")), False)
             End If
@@ -308,6 +313,9 @@ Partial Public Class UL_LoanOnCashCertificate_View
     Private Sub btnToolHidden_ServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnToolHidden.ServerClick
         Try
             'The Following Code Is To Raise The Corresponding Action Based On The Toolbar Button Clicked.
+            If blnStopPageActions Then
+                Exit Sub
+            End If
             FnToolbarActions(ToolTxt.Value.Trim, False)
         Catch ex As Exception
             ExceptionManager.Publish(ex)
