@@ -31,7 +31,7 @@ Partial Public Class UL_LoanOnCashCertificate_View
             ' differs on every call.
             ds = ObjOmMgr.FnGetUpMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, TypOMPgSSSQryStr.ScrId) + Session("evUsrId") + Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, TypOMPgSSSQryStr.MId), Session("evUsrId"), Session("evJobRole"))
 
-            If ds.Tables.Count > 0 Then
+            If ds.Tables.Count > 0 AndAlso ds.Tables(0).Rows.Count > 0 Then
                 ' Only the first row of the first table is read.
                 Dim dtrow As DataRow = ds.Tables(0).Rows(0)
 
@@ -39,13 +39,13 @@ Partial Public Class UL_LoanOnCashCertificate_View
                 ' "MId|ScrId|MenuPath|AccessRights" so FnRetPageHdnVal can split it for the URL.
                 ' The saved value is put back below.
                 ScreenName = HdnPageQryStrVal.Value
-                HdnPageQryStrVal.Value = FnChkDBNull(dtrow("MId").Trim(), "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(dtrow("ScrId").Trim(), "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(dtrow("MenuPath").Trim(), "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(dtrow("AccessRights").Trim(), "String")
+                HdnPageQryStrVal.Value = FnChkDBNull(dtrow("MId"), "String").Trim() + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(dtrow("ScrId"), "String").Trim() + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(dtrow("MenuPath"), "String").Trim() + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(dtrow("AccessRights"), "String").Trim()
 
-                Url = FnChkDBNull(dtrow("link").Trim(), "String")
-                PageAction = FnChkDBNull(dtrow("MnuType").Trim, "String")
+                Url = FnChkDBNull(dtrow("link"), "String").Trim()
+                PageAction = FnChkDBNull(dtrow("MnuType"), "String").Trim()
 
                 ' Menu type "M" uses the link as it stands. Any other type gets ACR, MID, SCR and
                 ' MPT from the parent row appended as a query string.
@@ -85,17 +85,17 @@ Partial Public Class UL_LoanOnCashCertificate_View
             Dim Url, PopUpUrl, parenturl, PageAction, ScreenName As String
             ds = ObjOmMgr.FnGetTopMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, TypOMPgSSSQryStr.ScrId) + Session("evUsrId") + Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, TypOMPgSSSQryStr.MId), Session("evUsrId"), Session("evJobRole"))
 
-            If ds.Tables.Count > 0 Then
+            If ds.Tables.Count > 0 AndAlso ds.Tables(0).Rows.Count > 0 Then
                 Dim dtrow As DataRow = ds.Tables(0).Rows(0)
 
                 ScreenName = HdnPageQryStrVal.Value
-                HdnPageQryStrVal.Value = FnChkDBNull(dtrow("MId").Trim(), "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(dtrow("ScrId").Trim(), "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(dtrow("MenuPath").Trim(), "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(dtrow("AccessRights").Trim(), "String")
+                HdnPageQryStrVal.Value = FnChkDBNull(dtrow("MId"), "String").Trim() + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(dtrow("ScrId"), "String").Trim() + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(dtrow("MenuPath"), "String").Trim() + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(dtrow("AccessRights"), "String").Trim()
 
-                Url = FnChkDBNull(dtrow("link").Trim(), "String")
-                PageAction = FnChkDBNull(dtrow("MnuType").Trim, "String")
+                Url = FnChkDBNull(dtrow("link"), "String").Trim()
+                PageAction = FnChkDBNull(dtrow("MnuType"), "String").Trim()
 
                 If PageAction = "M" Then
                     parenturl = Url
@@ -687,12 +687,12 @@ Partial Public Class UL_LoanOnCashCertificate_View
                     ' ThreadAbortException reaches the Catch. The rest of the page cycle still
                     ' runs. Child pages add CHILD=YES.
                     Response.Redirect(StrOpenPageName & "?ACR=" & _
-                                              strAccRights & "&MID=" & MenuID & "&SCR=" & ScreenID & "&MPT=" & strMenuPath & _
-                                              "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                                              strAccRights & "&MID=" & MenuID & "&SCR=" & ScreenID & "&MPT=" & Server.UrlEncode(strMenuPath) & _
+                                              "&SCRTYP=" & Server.UrlEncode(StrScrType) & "&CHILD=YES", False)
                 Else
                     Response.Redirect(StrOpenPageName & "?ACR=" & _
-                                            strAccRights & "&MID=" & MenuID & "&SCR=" & ScreenID & "&MPT=" & strMenuPath & _
-                                              "&SCRTYP=" & StrScrType, False)
+                                            strAccRights & "&MID=" & MenuID & "&SCR=" & ScreenID & "&MPT=" & Server.UrlEncode(strMenuPath) & _
+                                              "&SCRTYP=" & Server.UrlEncode(StrScrType), False)
                 End If
 
             End If
