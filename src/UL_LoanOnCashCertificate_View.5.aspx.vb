@@ -118,7 +118,7 @@ Partial Public Class UL_LoanOnCashCertificate_View
     Private Sub ProcAsgnCaptn(ByRef xmlDoc As XmlDocument, ByVal DView As DataView)
         Try
             Dim XMLNote As XmlNodeList
-            Dim strSchemeCode As String
+            Dim strSchemeCode As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
             Dim Xpath As String
             Dim Node As XmlNode
             Dim i As Integer
