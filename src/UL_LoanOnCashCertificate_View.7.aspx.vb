@@ -268,7 +268,7 @@ Partial Class UL_LoanOnCashCertificate_View
             If (Action = "E" And FnGetTagValue(StrRtnErrMsg, "MSGVALUE") = "") Then
                 FnRetriveFromDs()
             Else
-                StrShowMsg = "<SCRIPT language='javascript'>FnDispMsg('" + StrRtnErrMsg + "','','','" + StrBtnType + "', 'Alert',true,'" + StrDefFocus + "','" + StrDefEvent + "','" + strChildPgeMsg + "');"
+                StrShowMsg = "<SCRIPT language='javascript'>FnDispMsg('" + StrRtnErrMsg.Replace("\", "\\").Replace("'", "\'").Replace(vbCr, "\r").Replace(vbLf, "\n") + "','','','" + StrBtnType + "', 'Alert',true,'" + StrDefFocus + "','" + StrDefEvent + "','" + strChildPgeMsg + "');"
                 If AfterTbAction = True And FnIsMsgTypeExist(UCase(StrRtnErrMsg), UCase("Process")) Then 'If the after toolbar action is true and the message is a process message.
                     If ViewState.Item("ScrType") <> Nothing Then
                         StrScrType = ViewState.Item("ScrType")
