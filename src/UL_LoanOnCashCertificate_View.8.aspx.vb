@@ -347,7 +347,9 @@ Partial Public Class UL_LoanOnCashCertificate_View
                 dtTble = Nothing
             End If
 
-            ctrlName.Items.FindByValue(FnChkDBNull(DDSelectedVal, "String")).Selected() = True
+            If Not IsNothing(ctrlName.Items.FindByValue(FnChkDBNull(DDSelectedVal, "String"))) Then
+                ctrlName.Items.FindByValue(FnChkDBNull(DDSelectedVal, "String")).Selected() = True
+            End If
         Catch
             Throw
         End Try
@@ -407,7 +409,7 @@ Partial Public Class UL_LoanOnCashCertificate_View
                 End Select
             Next
 
-            If strSessionVlu.Length > 1 Then
+            If strSessionVlu.Length > 2 Then
                 Select Case strSessionVlu(2)
                     Case "C"
                         ToolTxt.Value = strSessionVlu(2)
