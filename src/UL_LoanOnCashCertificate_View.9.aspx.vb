@@ -326,6 +326,10 @@ Partial Public Class UL_LoanOnCashCertificate_View
 
       VLBSanctionAmt.Text = ""
       VLBLnAmt.Text = ""
+      VLBSanctionDt.Text = ""
+      VLBOpeningDt.Text = ""
+      HDNValueDt.Value = ""
+      HDNProcessingDt.Value = ""
       VLBExpiryDt.Text = ""
       VLBCyID.Text = ""
 
