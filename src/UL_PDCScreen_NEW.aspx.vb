@@ -302,7 +302,7 @@ Partial Public Class UL_PDCScreen_NEW_EMP
 
     End Sub
     Private Sub ProcAsgnCaptn(ByRef xmlDoc As XmlDocument, ByVal DView As DataView)
-        Dim AppName As String
+        Dim AppName As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
         Try
             Dim XmlNdLst As XmlNodeList
             Dim XmlNd As XmlNode
