@@ -52,10 +52,11 @@ Partial Public Class UL_PDCScreen_NEW_EMP
             Dim rowCount2 As Integer
             If ds1.Tables.Count <> 0 Then
                 If ds1.Tables(0).Rows.Count > 0 Then
+                    CType(Me.datagrid1.Items(rowCount).Cells(9).FindControl("Dropdownlist3"), System.Web.UI.WebControls.DropDownList).Items.Clear()
                     For rowCount2 = 0 To ds1.Tables(0).Rows.Count - 1
-                        ' Names are appended without clearing and without values, so each pass
-                        ' adds the full company list again to every row.
-                        CType(Me.datagrid1.Items(rowCount).Cells(9).FindControl("Dropdownlist3"), System.Web.UI.WebControls.DropDownList).Items.Add(ds1.Tables(0).Rows(rowCount2).Item("cmpname"))
+                        ' Each row's list is cleared first, then filled with company names as
+                        ' text and company ids as values.
+                        CType(Me.datagrid1.Items(rowCount).Cells(9).FindControl("Dropdownlist3"), System.Web.UI.WebControls.DropDownList).Items.Add(New ListItem(ds1.Tables(0).Rows(rowCount2).Item("cmpname").ToString(), ds1.Tables(0).Rows(rowCount2).Item("CmpId").ToString()))
                     Next
                 End If
             End If
