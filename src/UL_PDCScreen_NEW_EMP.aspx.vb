@@ -158,13 +158,13 @@ Partial Public Class UL_PDCScreen_NEW_EMP
             If dsDetl.Tables.Count > 0 Then
                 With dsDetl.Tables(0).Rows(0)
                     StrQryStr = HdnPageQryStrVal.Value
-                    HdnPageQryStrVal.Value = FnChkDBNull(.Item("MId").Trim(), "String") + "|"
-                    HdnPageQryStrVal.Value += FnChkDBNull(.Item("ScrId").Trim(), "String") + "|"
-                    HdnPageQryStrVal.Value += FnChkDBNull(.Item("MenuPath").Trim(), "String") + "|"
-                    HdnPageQryStrVal.Value += FnChkDBNull(.Item("AccessRights").Trim(), "String")
+                    HdnPageQryStrVal.Value = FnChkDBNull(.Item("MId"), "String").Trim() + "|"
+                    HdnPageQryStrVal.Value += FnChkDBNull(.Item("ScrId"), "String").Trim() + "|"
+                    HdnPageQryStrVal.Value += FnChkDBNull(.Item("MenuPath"), "String").Trim() + "|"
+                    HdnPageQryStrVal.Value += FnChkDBNull(.Item("AccessRights"), "String").Trim()
 
-                    StrLocLink = FnChkDBNull(.Item("link").Trim(), "String")
-                    StrScrtyp = FnChkDBNull(.Item("MnuType").Trim(), "String")
+                    StrLocLink = FnChkDBNull(.Item("link"), "String").Trim()
+                    StrScrtyp = FnChkDBNull(.Item("MnuType"), "String").Trim()
                     If StrScrtyp = "M" Then
                         StrBtnJS = StrLocLink
                     Else
@@ -198,13 +198,13 @@ Partial Public Class UL_PDCScreen_NEW_EMP
                 'Dataset will return only one row
                 With dsDetl.Tables(0).Rows(0)
                     StrQryStr = HdnPageQryStrVal.Value
-                    HdnPageQryStrVal.Value = FnChkDBNull(.Item("MId").Trim(), "String") + "|"
-                    HdnPageQryStrVal.Value += FnChkDBNull(.Item("ScrId").Trim(), "String") + "|"
-                    HdnPageQryStrVal.Value += FnChkDBNull(.Item("MenuPath").Trim(), "String") + "|"
-                    HdnPageQryStrVal.Value += FnChkDBNull(.Item("AccessRights").Trim(), "String")
+                    HdnPageQryStrVal.Value = FnChkDBNull(.Item("MId"), "String").Trim() + "|"
+                    HdnPageQryStrVal.Value += FnChkDBNull(.Item("ScrId"), "String").Trim() + "|"
+                    HdnPageQryStrVal.Value += FnChkDBNull(.Item("MenuPath"), "String").Trim() + "|"
+                    HdnPageQryStrVal.Value += FnChkDBNull(.Item("AccessRights"), "String").Trim()
 
-                    StrLocLink = FnChkDBNull(.Item("link").Trim(), "String")
-                    StrScrtyp = FnChkDBNull(.Item("MnuType").Trim(), "String")
+                    StrLocLink = FnChkDBNull(.Item("link"), "String").Trim()
+                    StrScrtyp = FnChkDBNull(.Item("MnuType"), "String").Trim()
                     If StrScrtyp = "M" Then
                         StrBtnJS = StrLocLink
                     Else
