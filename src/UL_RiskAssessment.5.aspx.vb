@@ -346,10 +346,12 @@ Partial Public Class UL_RiskAssessment
             If RetVal <> "-1" Then
                 FnShowMsgPage(ToolTxt.Value.Trim, False)
             Else
-                ' The clear flags are not set here, so clearing follows whatever values an earlier
-                ' action left.
+                ' Both clear flags are set, so the deleted record's key and non-key fields are
+                ' cleared.
                 FnRetriveFromDs()
                 HDNDynTlBrChange.Value = ToolTxt.Value & cTBrButDelim & HDNDynTlBrChange.Value
+                ViewState("ClrKeyFlds") = True
+                ViewState("ClrNonKeyFlds") = True
                 HdnErrMsgTxt.Value = "-1"
                 FnShowMsgPage("D", True)
             End If
