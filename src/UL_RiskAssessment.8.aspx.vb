@@ -308,7 +308,7 @@ EndFn:
             If Action = "E" And FnGetTagValue(StrRtnErrMsg, "MSGVALUE") = "" Then
                 FnRetriveFromDs()
             Else
-                Dim StrJSFn As String = "<SCRIPT language='javascript'>FnDispMsg('" + StrRtnErrMsg + "','','','" + OnCmpltClick + "', 'Alert',true,'" + OnYesClick + "','" + OnOkClick + "','" + Str + "');"
+                Dim StrJSFn As String = "<SCRIPT language='javascript'>FnDispMsg('" + HttpUtility.JavaScriptStringEncode(StrRtnErrMsg) + "','','','" + OnCmpltClick + "', 'Alert',true,'" + OnYesClick + "','" + OnOkClick + "','" + HttpUtility.JavaScriptStringEncode(Str) + "');"
 
                 'Call js for asynchronise record deletion
                 If AfterTbAction And FnIsMsgTypeExist(UCase(StrRtnErrMsg), UCase("Process")) Then
