@@ -368,9 +368,12 @@ Partial Public Class UL_RiskAssessment
                 End If
                 dtList = Nothing
             End If
-            ' The previously selected value must still be in the refilled list. A blank selection
-            ' always matches the placeholder added above.
-            ctrlName.Items.FindByValue(FnChkDBNull(StrSelVal, "String")).Selected = True
+            ' A previously selected value that is not in the refilled list is not reselected. A blank
+            ' selection always matches the placeholder added above.
+            Dim itmSel As ListItem = ctrlName.Items.FindByValue(FnChkDBNull(StrSelVal, "String"))
+            If Not IsNothing(itmSel) Then
+                itmSel.Selected = True
+            End If
         Catch
             Throw
         End Try
