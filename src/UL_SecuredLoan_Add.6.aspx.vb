@@ -131,7 +131,7 @@ Partial Public Class UL_SecuredLoan_Add
 #Region " Procedure to Assign Caption "
 
     Private Sub ProcAsgnCaptn(ByRef xmlDoc As XmlDocument, ByVal DView As DataView)
-        Dim strPageName As String
+        Dim strPageName As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
         Try
             Dim node As XmlNode
             Dim lStrCtlCaptn As XmlNodeList
