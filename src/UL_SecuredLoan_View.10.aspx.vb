@@ -503,7 +503,7 @@ Partial Public Class UL_SecuredLoan_View
                 End Select
             Next
 
-            If ArrKeyWrds.Length > 1 Then
+            If ArrKeyWrds.Length > 2 Then
                 Select Case ArrKeyWrds(2)
                     Case "C"
                         ToolTxt.Value = ArrKeyWrds(2)
