@@ -517,7 +517,7 @@ Partial Public Class UL_SecuredLoan_View
             BTNADDRESS.Attributes.Add("OnServerClick", "fnOnProcessStart();")
             EventRtn = FnUIEventRtnFuncs("BTNADDRESS", "ServerClick")
             If EventRtn <> "-1" Then
-                Me.ViewState("IsFromEvent") = "True#BTNAddress"
+                Me.ViewState("IsFromEvent") = "True#BTNADDRESS"
                 FnShowMsgPage(ToolTxt.Value.Trim, False)
                 FnGetOMTaskGroup(dsFlds)
                 Exit Sub
