@@ -232,7 +232,7 @@ Partial Public Class UL_SecuredLoan_View
         Try
             Dim dsGetMenu As New DataSet
             dsGetMenu = ObjOmMgr.FnGetUpMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Session("evUsrId") + Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Session("evUsrId"), Session("evJobRole"))
-            If dsGetMenu.Tables.Count > 0 Then
+            If dsGetMenu.Tables.Count > 0 AndAlso dsGetMenu.Tables(0).Rows.Count > 0 Then
                 Dim dtrGetMenu As DataRow
                 Dim StrScriptBlock As String
                 Dim strNavUrl As String
@@ -241,12 +241,12 @@ Partial Public Class UL_SecuredLoan_View
                 Dim strHdnPgeQyStr As String
                 dtrGetMenu = dsGetMenu.Tables(0).Rows(0)
                 strHdnPgeQyStr = HdnPageQryStrVal.Value
-                HdnPageQryStrVal.Value = FnChkDBNull(dtrGetMenu.Item("MId").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(dtrGetMenu.Item("ScrId").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(dtrGetMenu.Item("MenuPath").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(dtrGetMenu.Item("AccessRights").Trim, "String")
-                strLnk = FnChkDBNull(dtrGetMenu.Item("link").Trim, "String")
-                strMnuTyp = FnChkDBNull(dtrGetMenu.Item("MnuType").Trim, "String")
+                HdnPageQryStrVal.Value = FnChkDBNull(dtrGetMenu.Item("MId"), "String").Trim + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(dtrGetMenu.Item("ScrId"), "String").Trim + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(dtrGetMenu.Item("MenuPath"), "String").Trim + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(dtrGetMenu.Item("AccessRights"), "String").Trim
+                strLnk = FnChkDBNull(dtrGetMenu.Item("link"), "String").Trim
+                strMnuTyp = FnChkDBNull(dtrGetMenu.Item("MnuType"), "String").Trim
                 If strMnuTyp = "M" Then
                     strNavUrl = strLnk
                 Else
@@ -275,12 +275,12 @@ Partial Public Class UL_SecuredLoan_View
                 Dim strHdnPgeQyStr As String
                 dtrGetMenu = dsGetMenu.Tables(0).Rows(0)
                 strHdnPgeQyStr = HdnPageQryStrVal.Value
-                HdnPageQryStrVal.Value = FnChkDBNull(dtrGetMenu.Item("MId").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(dtrGetMenu.Item("ScrId").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(dtrGetMenu.Item("MenuPath").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(dtrGetMenu.Item("AccessRights").Trim, "String")
-                strLnk = FnChkDBNull(dtrGetMenu.Item("link").Trim, "String")
-                strMnuTyp = FnChkDBNull(dtrGetMenu.Item("MnuType").Trim, "String")
+                HdnPageQryStrVal.Value = FnChkDBNull(dtrGetMenu.Item("MId"), "String").Trim + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(dtrGetMenu.Item("ScrId"), "String").Trim + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(dtrGetMenu.Item("MenuPath"), "String").Trim + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(dtrGetMenu.Item("AccessRights"), "String").Trim
+                strLnk = FnChkDBNull(dtrGetMenu.Item("link"), "String").Trim
+                strMnuTyp = FnChkDBNull(dtrGetMenu.Item("MnuType"), "String").Trim
                 If strMnuTyp = "M" Then
                     strNavUrl = strLnk
                 Else
