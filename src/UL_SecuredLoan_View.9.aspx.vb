@@ -345,7 +345,7 @@ Partial Class UL_SecuredLoan_View
             If Action = "E" And FnGetTagValue(StrRtnErrMsg, "MSGVALUE") = "" Then
                 FnRetriveFromDs()
             Else
-                StrMsgscript = "<SCRIPT language='javascript'>FnDispMsg('" & StrRtnErrMsg & "','','','" & StrBtnTyp & "', '" & "Alert" & "',true,'" & StrDefFocus & "','" & StrDefEvent & "','" & CustomMessage & "');"
+                StrMsgscript = "<SCRIPT language='javascript'>FnDispMsg('" & HttpUtility.JavaScriptStringEncode(StrRtnErrMsg) & "','','','" & StrBtnTyp & "', '" & "Alert" & "',true,'" & StrDefFocus & "','" & StrDefEvent & "','" & CustomMessage & "');"
 
                 ' The screen type comes from ViewState first. Otherwise it is Y when child pages
                 ' exist and N when they do not.
