@@ -42,13 +42,13 @@ Partial Class UL_SecuredLoan_Add
                 ' ScrId, MenuPath, AccessRights, which is the order positions 1 to 4 are read
                 ' back.
                 TempStr = HdnPageQryStrVal.Value
-                HdnPageQryStrVal.Value = FnChkDBNull(DRv.Item("MId").Trim, "String") + "|"
-                HdnPageQryStrVal.Value = HdnPageQryStrVal.Value + FnChkDBNull(DRv.Item("ScrId").Trim, "String") + "|"
-                HdnPageQryStrVal.Value = HdnPageQryStrVal.Value + FnChkDBNull(DRv.Item("MenuPath").Trim, "String") + "|"
-                HdnPageQryStrVal.Value = HdnPageQryStrVal.Value + FnChkDBNull(DRv.Item("AccessRights").Trim, "String")
+                HdnPageQryStrVal.Value = FnChkDBNull(DRv.Item("MId"), "String").Trim + "|"
+                HdnPageQryStrVal.Value = HdnPageQryStrVal.Value + FnChkDBNull(DRv.Item("ScrId"), "String").Trim + "|"
+                HdnPageQryStrVal.Value = HdnPageQryStrVal.Value + FnChkDBNull(DRv.Item("MenuPath"), "String").Trim + "|"
+                HdnPageQryStrVal.Value = HdnPageQryStrVal.Value + FnChkDBNull(DRv.Item("AccessRights"), "String").Trim
 
-                Link = FnChkDBNull(DRv.Item("link").Trim, "String")
-                MnuType = FnChkDBNull(DRv.Item("MnuType").Trim, "String")
+                Link = FnChkDBNull(DRv.Item("link"), "String").Trim
+                MnuType = FnChkDBNull(DRv.Item("MnuType"), "String").Trim
 
                 If MnuType = "M" Then
                     LinkRef = Link
@@ -96,13 +96,13 @@ Partial Class UL_SecuredLoan_Add
                 DRv = ds.Tables(0).Rows.Item(0)
 
                 TempStr = HdnPageQryStrVal.Value
-                HdnPageQryStrVal.Value = FnChkDBNull(DRv.Item("MId").Trim, "String") + "|"
-                HdnPageQryStrVal.Value = HdnPageQryStrVal.Value + FnChkDBNull(DRv.Item("ScrId").Trim, "String") + "|"
-                HdnPageQryStrVal.Value = HdnPageQryStrVal.Value + FnChkDBNull(DRv.Item("MenuPath").Trim, "String") + "|"
-                HdnPageQryStrVal.Value = HdnPageQryStrVal.Value + FnChkDBNull(DRv.Item("AccessRights").Trim, "String")
+                HdnPageQryStrVal.Value = FnChkDBNull(DRv.Item("MId"), "String").Trim + "|"
+                HdnPageQryStrVal.Value = HdnPageQryStrVal.Value + FnChkDBNull(DRv.Item("ScrId"), "String").Trim + "|"
+                HdnPageQryStrVal.Value = HdnPageQryStrVal.Value + FnChkDBNull(DRv.Item("MenuPath"), "String").Trim + "|"
+                HdnPageQryStrVal.Value = HdnPageQryStrVal.Value + FnChkDBNull(DRv.Item("AccessRights"), "String").Trim
 
-                Link = FnChkDBNull(DRv.Item("link").Trim, "String")
-                MnuType = FnChkDBNull(DRv.Item("MnuType").Trim, "String")
+                Link = FnChkDBNull(DRv.Item("link"), "String").Trim
+                MnuType = FnChkDBNull(DRv.Item("MnuType"), "String").Trim
 
                 If MnuType = "M" Then
                     LinkRef = Link
