@@ -498,7 +498,7 @@ Partial Public Class UL_SecuredLoan_View : Inherits System.Web.UI.Page
     End Sub
 
     Private Sub ProcAsgnCaptn(ByRef xmlDoc As XmlDocument, ByVal DView As DataView)
-        Dim StrPageCtlPref As String
+        Dim StrPageCtlPref As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
         Dim XmlNdL As XmlNode
         Dim introwcount As Integer
         Dim StrPageCtlName As String
