@@ -481,8 +481,11 @@ Partial Class UL_SecuredLoan_Add
 
             ' The earlier value is looked up in the reloaded list; an empty value matches the
             ' "<Select>" entry, and a value no longer in the list makes FindByValue return
-            ' Nothing, so setting Selected raises an exception.
-            ctrlName.Items.FindByValue(FnChkDBNull(CtrlValValue, "String")).Selected = True
+            ' Nothing, so nothing is selected.
+            Dim itmSelected As ListItem = ctrlName.Items.FindByValue(FnChkDBNull(CtrlValValue, "String"))
+            If Not itmSelected Is Nothing Then
+                itmSelected.Selected = True
+            End If
 
         Catch
             Throw
