@@ -539,10 +539,9 @@ Partial Public Class UL_LON_SecTDS
                         TXTAcctid.Text = StrArr(5).ToString
                 End Select
             Next
-            ' Element 2 is the mode, so any split with two or more elements needs at least three
-            ' fields. A string with no separator gives one element and falls to mode "Z" without
-            ' driving the toolbar.
-            If StrArr.Length > 1 Then
+            ' Element 2 is the mode, so it is read only from a split with three or more elements.
+            ' A shorter string falls to mode "Z" without driving the toolbar.
+            If StrArr.Length > 2 Then
                 strtooltext = StrArr(2)
                 Select Case strtooltext
                     ' Mode "C" is shown in ToolTxt as "C" but drives the toolbar as "M". An empty
