@@ -127,6 +127,15 @@ Public Class Screens06Tests
     End Sub
 
     <Fact>
+    Public Sub ClearAfterASaveEmptiesTheDatesAndCustomerBranch()
+        Dim dates() As String = {"TXTCusBrID", "001", "TTDSanctionDt", "20/12/2025", "TTDValueDt", "02/01/2026", "TTCLnAmt", "100000"}
+        Dim page As WebPage = Act(Act(New Browser().Get(AddUrl), "N").Post("TXTCusID", "C001"), "C", dates).Post("ToolTxt", "L", "btnToolHidden", "")
+        Assert.Equal("||", String.Join("|", page.Value("TXTCusBrID"), page.Value("TTDSanctionDt"), page.Value("TTDValueDt")))
+        page = ActTds(ActTds(New Browser().Get(TdsUrl), "N").Post("TXTCusID", "C002"), "C", dates).Post("ToolTxt", "L", "btnToolHidden", "")
+        Assert.Equal("||", String.Join("|", page.Value("TXTCusBrID"), page.Value("TTDSanctionDt"), page.Value("TTDValueDt")))
+    End Sub
+
+    <Fact>
     Public Sub ChildMenuOpensTheChosenScreen()
         Dim child As String = "/UL_AcctSchDetl_Add.aspx?MID=LON02&SCR=SCR02&MPT=Loans/AcctSchDetl&ACR=NMVDFCARGHUEPL&CHILD=YES"
         Dim page As WebPage = Act(Opened(), "M").Post("HDNCommon", child, "btnChildMnu", "")
@@ -210,6 +219,15 @@ Public Class Screens06Tests
         page = page.Post("BTNRepaymentCalc", "")
         Assert.Equal("8814.86", page.Value("VLBRestMonthInst"))
         Assert.Contains("Rate of interest: 10.50", page.Post("BTNInterestRate", "").Html)
+    End Sub
+
+    <Fact>
+    Public Sub ViewPageCancelEmptiesTheSanctionAndValueDates()
+        Act(Act(New Browser().Get(AddUrl), "N").Post("TXTCusID", "C001"), "C", "TTCLnAmt", "100000", "TTDSanctionDt", "20/12/2025", "TTDValueDt", "02/01/2026")
+        Dim page As WebPage = New Browser().Get(ViewUrl).Post("ToolTxt", "U", "btnToolHidden", "", "TXTBrID", "001", "LBLPrdID", "SL01", "TXTAcctID", AcctID)
+        Assert.Equal("20/12/2025", page.Value("VLBSanctionDt"))
+        page = page.Post("ToolTxt", "Z", "btnToolHidden", "")
+        Assert.Equal("|", page.Value("VLBSanctionDt") & "|" & page.Value("VLBValueDt"))
     End Sub
 
     <Fact>
