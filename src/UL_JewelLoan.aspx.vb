@@ -19,22 +19,21 @@ Partial Public Class UL_JewelLoan_Add
             ' The first argument joins the screen id, the user id and the current time of day, so
             ' it differs on every call.
             ds = ObjOmMgr.FnGetUpMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Session("evUsrId") + Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Session("evUsrId"), Session("evJobRole"))
-            If ds.Tables.Count > 0 Then
+            If ds.Tables.Count > 0 AndAlso ds.Tables(0).Rows.Count > 0 Then
                 Dim dr As DataRow
                 Dim strLinkVal, strMnuType, strTmp, strPopupQryStr As String
-                ' Only the first row is read. A table with no rows throws here, and the exception
-                ' is rethrown to the caller.
+                ' Only the first row is read.
                 dr = ds.Tables(0).Rows(0)
                 strTmp = HdnPageQryStrVal.Value
                 ' The layout is pipe-delimited in the order MId|ScrId|MenuPath|AccessRights,
                 ' matching positions 1 to 4 of FnRetPageHdnVal. For example, "M1|S1|P|A" gives
                 ' position 2 = "S1".
-                HdnPageQryStrVal.Value = FnChkDBNull(dr("MId").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(dr("ScrId").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(dr("MenuPath").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(dr("AccessRights").Trim, "String")
-                strLinkVal = FnChkDBNull(dr("link").Trim, "String")
-                strMnuType = FnChkDBNull(dr("MnuType").Trim, "String")
+                HdnPageQryStrVal.Value = FnChkDBNull(dr("MId"), "String").Trim + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(dr("ScrId"), "String").Trim + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(dr("MenuPath"), "String").Trim + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(dr("AccessRights"), "String").Trim
+                strLinkVal = FnChkDBNull(dr("link"), "String").Trim
+                strMnuType = FnChkDBNull(dr("MnuType"), "String").Trim
                 ' A menu of type "M" uses its link unchanged. Any other type gets ACR, MID, SCR
                 ' and MPT appended from the row just stored.
                 If strMnuType = "M" Then
@@ -63,17 +62,17 @@ Partial Public Class UL_JewelLoan_Add
             ' This is the same flow as ProcBtnUp, but the menu row comes from the top-menu lookup
             ' instead of the up-menu lookup.
             ds = ObjOmMgr.FnGetTopMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Session("evUsrId") + Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Session("evUsrId"), Session("evJobRole"))
-            If ds.Tables.Count > 0 Then
+            If ds.Tables.Count > 0 AndAlso ds.Tables(0).Rows.Count > 0 Then
                 Dim dr As DataRow
                 Dim strLinkVal, strMnuType, strTmp, strPopupQryStr As String
                 dr = ds.Tables(0).Rows(0)
                 strTmp = HdnPageQryStrVal.Value
-                HdnPageQryStrVal.Value = FnChkDBNull(dr("MId").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(dr("ScrId").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(dr("MenuPath").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(dr("AccessRights").Trim, "String")
-                strLinkVal = FnChkDBNull(dr("link").Trim, "String")
-                strMnuType = FnChkDBNull(dr("MnuType").Trim, "String")
+                HdnPageQryStrVal.Value = FnChkDBNull(dr("MId"), "String").Trim + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(dr("ScrId"), "String").Trim + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(dr("MenuPath"), "String").Trim + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(dr("AccessRights"), "String").Trim
+                strLinkVal = FnChkDBNull(dr("link"), "String").Trim
+                strMnuType = FnChkDBNull(dr("MnuType"), "String").Trim
                 If strMnuType = "M" Then
                     strPopupQryStr = strLinkVal
                 Else
