@@ -428,7 +428,8 @@ Partial Public Class UL_LoanOnCashCertificate_Add
             End If
             ' The earlier choice is restored by value. When nothing was selected, lStrSelVal is ""
             ' and the "<Select>" placeholder is chosen again.
-            ctrlName.Items.FindByValue(FnChkDBNull(lStrSelVal, "String")).Selected = True
+            Dim lItmSel As ListItem = ctrlName.Items.FindByValue(FnChkDBNull(lStrSelVal, "String"))
+            If Not IsNothing(lItmSel) Then lItmSel.Selected = True
         Catch
             Throw
         End Try
