@@ -310,6 +310,10 @@ Partial Public Class UL_LoanOnCashCertificate_Add
             LBLTotEligibleAmt.Text = ""
             TTCSanctionAmt.Text = ""
             TTCLnAmt.Text = ""
+            TTDSanctionDt.Text = ""
+            TTDOpeningDt.Text = ""
+            HDNValueDt.Value = ""
+            HDNProcessingDt.Value = ""
             LBLExpiryDt.Text = ""
             ' On a DropDownList, SelectedIndex reads as 0 after ClearSelection when items exist,
             ' so the first item shows as chosen.
