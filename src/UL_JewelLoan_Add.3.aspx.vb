@@ -7,6 +7,9 @@ Imports System.Xml
 Partial Public Class UL_JewelLoan_Add
     Inherits System.Web.UI.Page
 
+    ' Set when Page_Load stops early, so toolbar actions and tasks do not run for this request.
+    Private blnStopPageActions As Boolean = False
+
     Private Sub Page_Init(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Init
         Try
             InitializeComponent()
@@ -36,6 +39,7 @@ Partial Public Class UL_JewelLoan_Add
             If (Session("evUsrId") = "") Then
                 StrSescript = "<SCRIPT language='javascript'>FnLinkUp('/UI_login.aspx')</SCRIPT>"
                 Page.RegisterStartupScript("Login", StrSescript)
+                blnStopPageActions = True
                 Exit Sub
             End If
             ' FnVerifyChildPage runs only on the first load. On postbacks the child-page flag is
@@ -56,6 +60,7 @@ Partial Public Class UL_JewelLoan_Add
             ' refusal shows the message in MnuChk(1). A later request on the same page calls
             ' ProcBtnUp instead.
             If Not MnuChk(0) = "-1" Then
+                blnStopPageActions = True
                 If Me.ViewState("IsFromPostBack") = "True" Then
                     ProcBtnUp()
                     Exit Sub
@@ -258,10 +263,10 @@ Partial Public Class UL_JewelLoan_Add
 
             ' FnExecuteTask runs here only if no ExecuteTask script has been registered yet on
             ' this request.
-            If Not IsStartupScriptRegistered("ExecuteTask") Then
+            If Not blnStopPageActions AndAlso Not IsStartupScriptRegistered("ExecuteTask") Then
                 FnExecuteTask(True)
             End If
-            If Me.ViewState("OMTaskGroup") <> Nothing Then
+            If Not blnStopPageActions AndAlso Me.ViewState("OMTaskGroup") <> Nothing Then
                 ProcRegStartOMTask(Me.ViewState("OMTaskGroup"), False)
             End If
 
@@ -280,6 +285,7 @@ Partial Public Class UL_JewelLoan_Add
     Private Sub btnToolHidden_ServerClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnToolHidden.ServerClick
         Try
 
+            If blnStopPageActions Then Exit Sub
             FnToolbarActions(ToolTxt.Value.Trim(), False)
 
         Catch ex As Exception
@@ -320,6 +326,7 @@ Partial Public Class UL_JewelLoan_Add
 
     Private Sub btnGHUHidden_ServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGHUHidden.ServerClick
         Try
+            If blnStopPageActions Then Exit Sub
             ' A value of "1" sets both toolbar fields to "Z" and returns to the previous toolbar
             ' action, instead of running the GHU action.
             If HdnErrMsgvalue.Value = "1" Then
