@@ -12,6 +12,9 @@ Imports TTDB = System.Data
 Partial Public Class UL_JewelLoan_View
     Inherits System.Web.UI.Page
 
+    ' Set when Page_Load stops early, so toolbar actions and tasks do not run for this request.
+    Private blnStopPageActions As Boolean = False
+
 #Region " Web Form Designer Generated Code "
 
     Private Sub Page_Init(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Init
@@ -46,6 +49,7 @@ Partial Public Class UL_JewelLoan_View
             If Session("evUsrId") = "" Then
                 Dim strScript As String = "<SCRIPT language='javascript'>FnLinkUp('/UI_login.aspx')</SCRIPT>"
                 Page.RegisterStartupScript("Login", strScript)
+                blnStopPageActions = True
                 Exit Sub
             End If
 
@@ -67,6 +71,7 @@ Partial Public Class UL_JewelLoan_View
             ' Any result other than "-1" means the menu check failed, and arrSession(1) carries
             ' the message to show.
             If arrSession(0) <> "-1" Then
+                blnStopPageActions = True
                 ' The first failure shows the message page and sets the flag. The next request
                 ' that fails again while the flag is set goes up a level instead of showing the
                 ' message again.
@@ -236,11 +241,11 @@ Partial Public Class UL_JewelLoan_View
 
             ' This runs FnExecuteTask only when no earlier step registered the ExecuteTask script,
             ' so the task is not registered twice.
-            If Not IsStartupScriptRegistered("ExecuteTask") Then
+            If Not blnStopPageActions AndAlso Not IsStartupScriptRegistered("ExecuteTask") Then
                 FnExecuteTask(True)
             End If
 
-            If ViewState("OMTaskGroup") <> Nothing Then
+            If Not blnStopPageActions AndAlso ViewState("OMTaskGroup") <> Nothing Then
                 ProcRegStartOMTask(ViewState("OMTaskGroup"), False)
             End If
             StrScrStartupScript = "<script language=JavaScript>"
@@ -260,6 +265,7 @@ Partial Public Class UL_JewelLoan_View
         Try
             ' Every toolbar click comes through here. The value is trimmed, unlike the parent or
             ' up path in Page_Load, which passes ToolTxt.Value untrimmed with True.
+            If blnStopPageActions Then Exit Sub
             FnToolbarActions(ToolTxt.Value.Trim(), False)
         Catch Exc As Exception              ' Report Error to Event Viewer
             ExceptionManager.Publish(Exc)

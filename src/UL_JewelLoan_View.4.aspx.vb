@@ -68,6 +68,7 @@ Partial Public Class UL_JewelLoan_View
     End Sub
     Private Sub btnGHUHidden_ServerClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnGHUHidden.ServerClick
         Try
+            If blnStopPageActions Then Exit Sub
             'TO Handle GHU on Form Load
             If HdnErrMsgvalue.Value = "1" Then
                 ToolTxt.Value = "Z"
