@@ -15,6 +15,9 @@ Imports System.Web.UI
 Partial Public Class UL_LoanOnCashCertificate_Add
     Inherits System.Web.UI.Page
 
+    ' Set when Page_Load stops early, so toolbar actions and tasks do not run for this request.
+    Private blnStopPageActions As Boolean = False
+
 
 #Region " Page Events "
 
@@ -30,6 +33,7 @@ Partial Public Class UL_LoanOnCashCertificate_Add
             If Session("evUsrId") = "" Then
                 Dim strlink As String = "<SCRIPT language='javascript'>FnLinkUp('/UI_login.aspx')</SCRIPT>"
                 RegisterStartupScript("Login", strlink)
+                blnStopPageActions = True
                 Exit Sub
             End If
             If Not IsPostBack Then
@@ -47,6 +51,7 @@ Partial Public Class UL_LoanOnCashCertificate_Add
             ' "-1" means the menu is valid for this user, branch, role and time. Any other value
             ' makes element 1 the message to show.
             If strMnuValidity(0) <> "-1" Then
+                blnStopPageActions = True
                 ' The first failure shows the message and sets the flag. Once the flag is set, a
                 ' later failed check goes straight up to the parent without showing the message
                 ' again.
@@ -241,11 +246,11 @@ Partial Public Class UL_LoanOnCashCertificate_Add
 
             ' Skip the task when an earlier step has already registered the ExecuteTask script, so
             ' it does not run twice.
-            If Not IsStartupScriptRegistered("ExecuteTask") Then
+            If Not blnStopPageActions AndAlso Not IsStartupScriptRegistered("ExecuteTask") Then
                 FnExecuteTask(True)
             End If
 
-            If ViewState("OMTaskGroup") <> Nothing Then
+            If Not blnStopPageActions AndAlso ViewState("OMTaskGroup") <> Nothing Then
                 ProcRegStartOMTask(ViewState("OMTaskGroup"), False)
             End If
 
@@ -264,6 +269,7 @@ Partial Public Class UL_LoanOnCashCertificate_Add
 
     Private Sub btnToolHidden_ServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnToolHidden.ServerClick
         Try
+            If blnStopPageActions Then Exit Sub
             FnToolbarActions(ToolTxt.Value.Trim, False)
         Catch ex As Exception
             ExceptionManager.Publish(ex)
@@ -303,6 +309,7 @@ Partial Public Class UL_LoanOnCashCertificate_Add
 
     Private Sub btnGHUHidden_ServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGHUHidden.ServerClick
         Try
+            If blnStopPageActions Then Exit Sub
             ' A value of "1" drops the pending action and returns the toolbar to "Z".
             If HdnErrMsgvalue.Value = "1" Then
                 ToolTxt.Value = "Z"
