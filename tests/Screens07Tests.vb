@@ -127,6 +127,16 @@ Public Class Screens07Tests
         Assert.Equal("", p.Value("TXTCusID"))
     End Sub
 
+    ' Cancel over an opened account empties its jewel option and its dates too
+    <Fact>
+    Public Sub JewelLoanCancelEmptiesTheOptionAndTheDates()
+        Dim acct As String = Saved(JL, "TXTCusID", "C001", "CBOJLOptionChg", "Cons", "TTDSanctionDt", "02/01/2025", "TTDOpeningDt", "03/01/2025")
+        Dim p As WebPage = Tool(Keys(New Browser().Get(JL), "M", acct), "Z")
+        Assert.Equal("", p.Value("CBOJLOptionChg"))
+        Assert.Equal("", p.Value("TTDSanctionDt"))
+        Assert.Equal("", p.Value("TTDOpeningDt"))
+    End Sub
+
     <Fact>
     Public Sub JewelLoanModifyOfAnUnknownAccountAnswersWithAMessage()
         Assert.Contains("No record found for the key 001|JL01|NOSUCH", Keys(New Browser().Get(JL), "M", "NOSUCH").Html)
@@ -274,6 +284,12 @@ Public Class Screens07Tests
         Assert.Contains("window.open('/stubs/OMReport.aspx?OM=OM_AcctCreation", Keys(New Browser().Get(LC), "P", acct).Html)
         Assert.Equal("", Tool(Keys(New Browser().Get(LC), "M", acct), "Z").Value("LBLCusID"))
         Assert.Equal("", Tool(Keys(New Browser().Get(LC), "N", ""), "L", "LBLCusID", "C001").Value("LBLCusID"))
+    End Sub
+
+    <Fact>
+    Public Sub CashCertificateLoanCancelEmptiesTheDates()
+        Dim acct As String = Saved(LC, "LBLCusID", "C001", "TTDSanctionDt", "02/01/2025")
+        Assert.Equal("", Tool(Keys(New Browser().Get(LC), "M", acct), "Z").Value("TTDSanctionDt"))
     End Sub
 #End Region
 
