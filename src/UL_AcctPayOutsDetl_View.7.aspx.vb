@@ -604,6 +604,8 @@ Partial Public Class UL_AcctPayOutsDetl_View
             HDNIsOwnBank.Value = ""
             DVLBPayOutBrID.Text = ""
             VLBPayOutBrID.Text = ""
+            DVLBPayOutPrdID.Text = ""
+            VLBPayOutPrdID.Text = ""
             VLBPayOutAcctID.Text = ""
             VLBPayoutAcctName.Text = ""
             FnSetBlnValue(CHKExcessAmtCredit, CStr(False))
