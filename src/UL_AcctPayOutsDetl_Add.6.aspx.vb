@@ -244,7 +244,7 @@ Partial Public Class UL_AcctPayOutsDetl_Add
             If Action = "E" And FnGetTagValue(StrRtnErrMsg, "MSGVALUE") = "" Then
                 FnRetriveFromDs()
             Else
-                StrScript = "<SCRIPT language='javascript'>FnDispMsg('" & StrRtnErrMsg & "','','','" & StrOkButton & "', " &
+                StrScript = "<SCRIPT language='javascript'>FnDispMsg('" & HttpUtility.JavaScriptStringEncode(StrRtnErrMsg) & "','','','" & StrOkButton & "', " &
                "'Alert',true,'" & StrYesButton & "','" & StrNoButton & "','" & StrChildMsg & "');"
 
                 If AfterTbAction And (FnIsMsgTypeExist(UCase(StrRtnErrMsg), UCase("Process"))) Then
