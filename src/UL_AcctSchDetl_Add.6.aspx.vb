@@ -257,7 +257,7 @@ Partial Public Class UL_AcctSchDetl_Add
             If Action = "E" And FnGetTagValue(StrRtnErrMsg, "MSGVALUE") = "" Then
                 FnRetriveFromDs()
             Else
-                StrShwMsgScr = "<SCRIPT language='javascript'>FnDispMsg('" & StrRtnErrMsg & "','','','" & StrCnclBtnVal & "', 'Alert',true,'" & StrNoBtnVal & "','" & StrYesBtnVal & "','" & NextScr & "');"
+                StrShwMsgScr = "<SCRIPT language='javascript'>FnDispMsg('" & Replace(Replace(Replace(Replace(StrRtnErrMsg, "\", "\\"), "'", "\'"), vbCr, "\r"), vbLf, "\n") & "','','','" & StrCnclBtnVal & "', 'Alert',true,'" & StrNoBtnVal & "','" & StrYesBtnVal & "','" & NextScr & "');"
                 If AfterTbAction = True And FnIsMsgTypeExist(UCase(StrRtnErrMsg), UCase("Process")) = True Then
 
 
