@@ -366,7 +366,7 @@ Partial Public Class UL_EMICalculator_MW_Add
             End If
 
 
-            StrRtnScript = "<SCRIPT language='javascript'>FnDispMsg('" & StrRtnErrMsg & "','" & "" & "','" & "" & "','" & StrBtnType & "', 'Alert',true,'" & StrDefFocus & "','" & StrDefEvent & "');"
+            StrRtnScript = "<SCRIPT language='javascript'>FnDispMsg('" & HttpUtility.JavaScriptStringEncode(StrRtnErrMsg) & "','" & "" & "','" & "" & "','" & StrBtnType & "', 'Alert',true,'" & StrDefFocus & "','" & StrDefEvent & "');"
 
             ' A "Process" message shown after a toolbar action hands control to FnAfterTBaction
             ' with the screen type.
