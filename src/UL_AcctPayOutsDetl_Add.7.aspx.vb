@@ -375,7 +375,7 @@ Partial Public Class UL_AcctPayOutsDetl_Add
                     Case 5 : TXTAcctID.Text = ArrKeyVal(5).ToString
                 End Select
             Next
-            If ArrKeyVal.Length > 1 Then
+            If ArrKeyVal.Length > 2 Then
                 Select Case ArrKeyVal(2)
                     ' Action "C" runs the toolbar as "M" while ToolTxt keeps "C".
                     Case "C"
@@ -389,7 +389,7 @@ Partial Public Class UL_AcctPayOutsDetl_Add
                         FnToolbarActions(ToolTxt.Value, True)
                 End Select
             Else
-                ' A key with no separator sets "Z" but runs no toolbar action.
+                ' A key with no action part sets "Z" but runs no toolbar action.
                 ToolTxt.Value = "Z"
             End If
         Catch
