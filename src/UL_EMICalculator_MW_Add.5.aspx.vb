@@ -325,7 +325,7 @@ Partial Public Class UL_EMICalculator_MW_Add
                 End Select
             Next
 
-            If strKeySplit.Length > 1 Then
+            If strKeySplit.Length > 2 Then
                 Select Case strKeySplit(2)
                     ' "C" is kept in ToolTxt, but the toolbar is driven as "M".
                     Case "C"
