@@ -14,6 +14,7 @@ Partial Class UL_AcctPayOutsDetl_Add
     Private Sub Page_Init(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Init
         Try
             InitializeComponent()
+            btnHidden.Attributes.Add("onclick", "fnOnProcessStart();")
         Catch ex As Exception
             ' Publish the error, leave the message in session for the error page, then redirect
             ' there.
@@ -228,7 +229,6 @@ Partial Class UL_AcctPayOutsDetl_Add
     Private Sub btnHidden_ServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHidden.ServerClick
         Try
             '/* This is a dummy control which was kept hidden and in order to cause a post back from JavaScript functions - if required */
-            btnHidden.Attributes.Add("OnServerClick", "fnOnProcessStart();")
             ' "-1" means continue normally. Otherwise record btnHidden as the event source, show
             ' the message page and reload the task group.
             Dim SplvalueFn = FnUIEventRtnFuncs("btnHidden", "ServerClick")
