@@ -8,6 +8,7 @@ Partial Public Class UL_AcctPayOutsDetl_View
     Private Sub Page_Init(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Init
         Try
             InitializeComponent()
+            btnHidden.Attributes.Add("onclick", "fnOnProcessStart();")
         Catch ex As Exception
             ' Publish the error, leave the message in session for the error page, then redirect
             ' there.
@@ -216,7 +217,6 @@ Partial Public Class UL_AcctPayOutsDetl_View
     Private Sub btnHidden_ServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHidden.ServerClick
         Try
             '/* This is a dummy control which was kept hidden and in order to cause a post back from JavaScript functions - if required */
-            btnHidden.Attributes.Add("OnServerClick", "fnOnProcessStart();")
             ' "-1" means continue normally. Otherwise record btnHidden as the event source, show
             ' the message page and reload the task group.
             Dim SplvalueFn = FnUIEventRtnFuncs("btnHidden", "ServerClick")
