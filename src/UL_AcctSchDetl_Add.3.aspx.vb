@@ -306,7 +306,6 @@ Partial Public Class UL_AcctSchDetl_Add
         Try
             Dim ErrStatus As Object
             Dim strMsg As String
-            btnHidden.Attributes.Add("OnServerClick", "fnOnProcessStart();")
             ErrStatus = FnUIEventRtnFuncs("btnHidden", "ServerClick")
             ' The "True#control" value lets btnHdnErrMsg split out the control name and return
             ' focus to it once the message is closed.

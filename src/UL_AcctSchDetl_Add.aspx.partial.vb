@@ -23,6 +23,7 @@ Partial Public Class UL_AcctSchDetl_Add
         ' an unhandled server error.
         Try
             InitializeComponent()
+            btnHidden.Attributes.Add("onclick", "fnOnProcessStart();")
         Catch ex As Exception
             ' The exception is logged first, so it is recorded even if building the message or
             ' redirecting fails afterwards.
