@@ -10,6 +10,7 @@ Partial Public Class UL_AcctSchDetl_View
     Private Sub Page_Init(sender As Object, e As EventArgs) Handles Me.Init
         Try
             InitializeComponent()
+            btnHidden.Attributes.Add("onclick", "fnOnProcessStart();")
         Catch Excpn As Exception
             ' Publishing comes first so the exception is logged even if building the user message
             ' below throws.

@@ -256,7 +256,6 @@ Partial Public Class UL_AcctSchDetl_View
     Private Sub btnHidden_ServerClick(ByVal sender As Object, ByVal e As EventArgs) Handles btnHidden.ServerClick
         Try
             Dim strFunRtn As String
-            btnHidden.Attributes.Add("OnServerClick", "fnOnProcessStart();")
 
             Dim FunRtnObj As Object
             FunRtnObj = FnUIEventRtnFuncs("btnHidden", "ServerClick")
