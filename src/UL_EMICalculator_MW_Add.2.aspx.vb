@@ -28,6 +28,7 @@ Partial Public Class UL_EMICalculator_MW_Add
         'Do not modify it using the code editor.
         Try
             InitializeComponent()
+            btnHidden.Attributes.Add("onclick", "fnOnProcessStart();")
 
         Catch Ex As Exception
             'Handle Session TimeOut Condition
@@ -248,7 +249,6 @@ Partial Public Class UL_EMICalculator_MW_Add
 
     Private Sub btnHidden_ServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHidden.ServerClick
         Try
-            btnHidden.Attributes.Add("OnServerClick", "fnOnProcessStart();")
             Dim StrOMSplValue As Object
             StrOMSplValue = FnUIEventRtnFuncs("btnHidden", "ServerClick")
             ' Any value other than "-1" shows the message page. "True#btnHidden" makes the
