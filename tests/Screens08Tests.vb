@@ -71,6 +71,13 @@ Public Class Screens08Tests
     End Sub
 
     <Fact>
+    Public Sub PayOutClearEmptiesThePayOutProduct()
+        Dim page As WebPage = Act(Act(New Browser().Get(PayUrl), "N", AcctID), "L", AcctID, "LBLPayOutPrdID", "SB01", "DLBLPayOutPrdID", "Savings")
+        Assert.Equal("", page.Value("LBLPayOutPrdID"))
+        Assert.Equal("", page.Value("DLBLPayOutPrdID"))
+    End Sub
+
+    <Fact>
     Public Sub PayOutViewShowsTheSavedInstruction()
         PayOutSaved()
         Dim page As WebPage = Act(New Browser().Get(PayViewUrl), "V", AcctID)
@@ -176,6 +183,13 @@ Public Class Screens08Tests
         Dim unauth As String = Act(New Browser().Get(ErtUrl), "U", AcctID).Html
         Assert.Contains("id=""PanelROI""", unauth)
         Assert.DoesNotContain("id=""PanelEMI""", unauth)
+    End Sub
+
+    <Fact>
+    Public Sub ErtAddWithNoPurposeHidesTheCurrentTerms()
+        Dim page As WebPage = Act(New Browser().Get(ErtUrl), "N", AcctID, "CBOPurpose", "ROI Change")
+        Assert.Contains("id=""SubPanel1""", page.Html)
+        Assert.DoesNotContain("id=""SubPanel1""", Act(page, "N", AcctID, "CBOPurpose", "").Html)
     End Sub
 
     <Fact>
