@@ -137,12 +137,12 @@ Partial Public Class UL_LON_Insurance
             If dsMenu.Tables.Count > 0 Then
                 drow = dsMenu.Tables(0).Rows(0)
                 strScrName = HdnPageQryStrVal.Value
-                HdnPageQryStrVal.Value = FnChkDBNull(drow("MId").Trim, TypeName("String")) + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(drow("ScrId").Trim, TypeName("String")) + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(drow("MenuPath").Trim, TypeName("String")) + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(drow("AccessRights").Trim, TypeName("String"))
-                strLink = FnChkDBNull(drow("link").Trim, TypeName("String"))
-                strMnuType = FnChkDBNull(drow("MnuType").Trim, TypeName("String"))
+                HdnPageQryStrVal.Value = FnChkDBNull(drow("MId"), TypeName("String")).Trim + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(drow("ScrId"), TypeName("String")).Trim + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(drow("MenuPath"), TypeName("String")).Trim + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(drow("AccessRights"), TypeName("String")).Trim
+                strLink = FnChkDBNull(drow("link"), TypeName("String")).Trim
+                strMnuType = FnChkDBNull(drow("MnuType"), TypeName("String")).Trim
                 If strMnuType = "M" Then
                     strDispLink = strLink
                 Else
@@ -174,12 +174,12 @@ Partial Public Class UL_LON_Insurance
             If dsMenu.Tables.Count > 0 Then
                 drow = dsMenu.Tables(0).Rows(0)
                 strScrName = HdnPageQryStrVal.Value
-                HdnPageQryStrVal.Value = FnChkDBNull(drow("MId").Trim, TypeName("String")) + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(drow("ScrId").Trim, TypeName("String")) + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(drow("MenuPath").Trim, TypeName("String")) + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(drow("AccessRights").Trim, TypeName("String"))
-                strLink = FnChkDBNull(drow("link").Trim, TypeName("String"))
-                strMnuType = FnChkDBNull(drow("MnuType").Trim, TypeName("String"))
+                HdnPageQryStrVal.Value = FnChkDBNull(drow("MId"), TypeName("String")).Trim + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(drow("ScrId"), TypeName("String")).Trim + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(drow("MenuPath"), TypeName("String")).Trim + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(drow("AccessRights"), TypeName("String")).Trim
+                strLink = FnChkDBNull(drow("link"), TypeName("String")).Trim
+                strMnuType = FnChkDBNull(drow("MnuType"), TypeName("String")).Trim
                 If strMnuType = "M" Then
                     strDispLink = strLink
                 Else
