@@ -581,6 +581,7 @@ Partial Public Class UL_ColtRltDetls_Add
     Private Sub ProcAsgnCaptn(ByRef xmlDoc As XmlDocument, ByVal DView As DataView)
         Dim NODvCtlName As String
         Try
+            NODvCtlName = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
 
             Dim NoOfCtls As Integer = DView.Count - 1
             Dim CtlInd As Integer = 0
