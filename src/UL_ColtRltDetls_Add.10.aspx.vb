@@ -360,10 +360,9 @@ Partial Public Class UL_ColtRltDetls_Add
                 End Select
             Next
 
-            ' With more than one segment, index 2 is read, so keywords must have either one
-            ' segment or at least three. Segment 2 is the action; segments 3 to 5 are branch,
-            ' product and account.
-            If strSplit.Length > 1 Then
+            ' With at least three segments, index 2 is read. Segment 2 is the action; segments 3
+            ' to 5 are branch, product and account.
+            If strSplit.Length > 2 Then
                 StrTemp = strSplit(2)
 
                 Select Case StrTemp
@@ -383,7 +382,7 @@ Partial Public Class UL_ColtRltDetls_Add
                 End Select
 
             Else
-                ' A single segment sets "Z" without running any toolbar action.
+                ' Fewer than three segments set "Z" without running any toolbar action.
                 ToolTxt.Value = "Z"
             End If
 
