@@ -419,9 +419,9 @@ Partial Class UL_LoanMort_Add
             End If
 
             ' The earlier value is looked up in the reloaded list; an empty value matches the
-            ' "<Select>" entry, and a value no longer in the list makes FindByValue return
-            ' Nothing, so setting Selected raises an exception.
-            ctrlName.Items.FindByValue(FnChkDBNull(CtrlValValue, "String")).Selected = True
+            ' "<Select>" entry, and a value no longer in the list leaves nothing selected.
+            Dim LstSelItem As ListItem = ctrlName.Items.FindByValue(FnChkDBNull(CtrlValValue, "String"))
+            If Not IsNothing(LstSelItem) Then LstSelItem.Selected = True
 
         Catch
             Throw
