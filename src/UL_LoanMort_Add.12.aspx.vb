@@ -457,7 +457,7 @@ Partial Class UL_LoanMort_Add
                 End Select
             Next
             Dim strTemp As String
-            If Sores.Length > 1 Then
+            If Sores.Length > 2 Then
                 strTemp = Sores(2)
                 ' Action "C" is shown as "C" but runs the "M" toolbar actions. An empty action
                 ' becomes "Z".
@@ -472,7 +472,7 @@ Partial Class UL_LoanMort_Add
                     FnToolbarActions(ToolTxt.Value, True)
                 End If
             Else
-                ' With fewer than two parts only ToolTxt is set; no toolbar action runs.
+                ' With fewer than three parts only ToolTxt is set; no toolbar action runs.
                 ToolTxt.Value = "Z"
             End If
         Catch
