@@ -57,7 +57,7 @@ Partial Class UL_ColtRltDetls_Add
 
                 If ViewState("IsFromEvent") <> "True" Then
                     If ToolTxt.Value = "C" Then
-                        If FnIsMsgTypeExist(UCase(ViewState("StrRtnErrMsg")), UCase("Process")) Then
+                        If FnIsMsgTypeExist(ViewState("StrRtnErrMsg"), "Process") Then
                             If blnHasChildPage Then
                                 ' With a Process message on a C action and a child page, the
                                 ' current operation tag is kept and the action becomes M.
