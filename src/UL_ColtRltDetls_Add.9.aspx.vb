@@ -163,7 +163,7 @@ Partial Public Class UL_ColtRltDetls_Add
                         StrDefFocus = "ok"
                         StrDefEvent = "ok"
                     Case "C", "A"
-                        If FnIsMsgTypeExist(UCase(StrRtnErrMsg), UCase("BRExceptions")) Then
+                        If FnIsMsgTypeExist(StrRtnErrMsg, "BRExceptions") Then
                             StrRtnErrMsg = FnSetTagValue(StrRtnErrMsg, "MSGVALUE", " Do You Want to Continue? ")
                             StrBtnType = "yesno"
                             StrDefFocus = "yes"
@@ -179,7 +179,7 @@ Partial Public Class UL_ColtRltDetls_Add
                 FnRetriveFromDs()
             Else
                 StrClientScript = "<SCRIPT language='javascript'>FnDispMsg('" + StrRtnErrMsg + "','','','" + StrBtnType + "', 'Alert',true,'" + StrDefFocus + "','" + StrDefEvent + "');"
-                If AfterTbAction And (FnIsMsgTypeExist(UCase(StrRtnErrMsg), UCase("Process"))) Then
+                If AfterTbAction And (FnIsMsgTypeExist(StrRtnErrMsg, "Process")) Then
                     If Me.ViewState("ScrType") <> Nothing Then
                         StrScrType = Me.ViewState("ScrType")
                     Else
@@ -191,7 +191,7 @@ Partial Public Class UL_ColtRltDetls_Add
                     End If
                     HdnScrType.Value = Trim(StrScrType)
                     StrClientScript += "FnAfterTBaction('" + Trim(StrScrType) + "');"
-                ElseIf FnIsMsgTypeExist(UCase(StrRtnErrMsg), UCase("Validations")) Then
+                ElseIf FnIsMsgTypeExist(StrRtnErrMsg, "Validations") Then
                     ToolTxt.Value = Me.ViewState("PreTBAction")
                     If Me.ViewState("ScrType") <> Nothing Then
                         StrScrType = Me.ViewState("ScrType")
