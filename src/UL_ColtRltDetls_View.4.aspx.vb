@@ -368,10 +368,9 @@ Partial Public Class UL_ColtRltDetls_View
                     If ViewState("IsFromEvent") <> "True" Then
 
                         If ToolTxt.Value = "C" Then
-                            ' Both sides are upper-cased, so the "Process" check ignores case.
                             ' With a child page, the previous action becomes "M" and the current
                             ' tag is kept in OprtnTagTemp.
-                            If FnIsMsgTypeExist(UCase(ViewState("StrRtnErrMsg")), UCase("Process")) Then
+                            If FnIsMsgTypeExist(ViewState("StrRtnErrMsg"), "Process") Then
                                 If blnHasChildPage = True Then
                                     ViewState("OprtnTagTemp") = FnRtnColValue("evOprtnTag")
                                     ViewState("PreTBAction") = "M"
