@@ -322,7 +322,7 @@ Partial Public Class UL_ColtRltDetls_View
                         StrDefFocus = "ok"
                         StrDefEvent = "ok"
                     Case "C", "A"
-                        If FnIsMsgTypeExist(UCase(StrRtnErrMsg), UCase("BRExceptions")) Then
+                        If FnIsMsgTypeExist(StrRtnErrMsg, "BRExceptions") Then
                             StrRtnErrMsg = FnSetTagValue(StrRtnErrMsg, "MSGVALUE", " Do You Want to Continue? ")
                             StrBtnType = "yesno"
                             StrDefFocus = "yes"
@@ -339,7 +339,7 @@ Partial Public Class UL_ColtRltDetls_View
                 FnRetriveFromDs()
             Else
                 strScript = "<SCRIPT language='javascript'>FnDispMsg('" & HttpUtility.JavaScriptStringEncode(StrRtnErrMsg) & "','','','" & HttpUtility.JavaScriptStringEncode(StrBtnType) & "', 'Alert',true,'" & HttpUtility.JavaScriptStringEncode(StrDefFocus) & "','" & HttpUtility.JavaScriptStringEncode(StrDefEvent) & "');"
-                If AfterTbAction And FnIsMsgTypeExist(UCase(StrRtnErrMsg), UCase("Process")) Then
+                If AfterTbAction And FnIsMsgTypeExist(StrRtnErrMsg, "Process") Then
                     If Me.ViewState("ScrType") <> Nothing Then
                         StrScrType = Me.ViewState("ScrType")
                     Else
@@ -352,7 +352,7 @@ Partial Public Class UL_ColtRltDetls_View
                     HdnScrType.Value = Trim(StrScrType)
                     strScript = strScript & "FnAfterTBaction('" & HttpUtility.JavaScriptStringEncode(Trim(StrScrType)) & "');"
                 Else
-                    If FnIsMsgTypeExist(UCase(StrRtnErrMsg), UCase("Validations")) Then
+                    If FnIsMsgTypeExist(StrRtnErrMsg, "Validations") Then
                         ToolTxt.Value = Me.ViewState("PreTBAction")
                         If Me.ViewState("ScrType") <> Nothing Then
                             StrScrType = Me.ViewState("ScrType")
