@@ -284,7 +284,7 @@ Partial Public Class UL_LON_Insurance
                         StrDefEvent = "ok"
 
                     Case "C", "A", "E"
-                        If FnIsMsgTypeExist(UCase(StrRtnErrMsg), UCase("BRExceptions")) = True Then
+                        If FnIsMsgTypeExist(StrRtnErrMsg, "BRExceptions") = True Then
                             StrRtnErrMsg = FnSetTagValue(StrRtnErrMsg, "MSGVALUE", " Do You Want to Continue? ")
                             StrBtnType = "yesno"
                             StrDefFocus = "yes"
@@ -301,7 +301,7 @@ Partial Public Class UL_LON_Insurance
                 FnRetriveFromDs()
             Else
                 ClientScript = "<SCRIPT language='javascript'>FnDispMsg('" + HttpUtility.JavaScriptStringEncode(StrRtnErrMsg) + "','','','" + StrBtnType + "', 'Alert',true,'" + StrDefFocus + "','" + StrDefEvent + "');"
-                If AfterTbAction = True And FnIsMsgTypeExist(UCase(StrRtnErrMsg), UCase("Process")) = True Then
+                If AfterTbAction = True And FnIsMsgTypeExist(StrRtnErrMsg, "Process") = True Then
 
                     If ViewState("ScrType") <> Nothing Then
                         strScrTyp = ViewState("ScrType")
@@ -316,7 +316,7 @@ Partial Public Class UL_LON_Insurance
                     ClientScript += "FnAfterTBaction('" + Trim(strScrTyp) + "');"
                 Else
 
-                    If FnIsMsgTypeExist(UCase(StrRtnErrMsg), UCase("Validations")) = True Then
+                    If FnIsMsgTypeExist(StrRtnErrMsg, "Validations") = True Then
                         ToolTxt.Value = ViewState("PreTBAction")
                         If ViewState("ScrType") <> Nothing Then
                             strScrTyp = ViewState("ScrType")
