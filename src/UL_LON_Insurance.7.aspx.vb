@@ -426,7 +426,7 @@ Partial Public Class UL_LON_Insurance
                     ' the operation tag is kept and the previous action becomes "M", so the page
                     ' returns in modify mode.
                     If ToolTxt.Value = "C" Then
-                        If FnIsMsgTypeExist(UCase(ViewState("StrRtnErrMsg")), UCase("Process")) Then
+                        If FnIsMsgTypeExist(ViewState("StrRtnErrMsg"), "Process") Then
                             If blnHasChildPage = True Then
                                 ViewState("OprtnTagTemp") = FnRtnColValue("evOprtnTag")
                                 ViewState("PreTBAction") = "M"
