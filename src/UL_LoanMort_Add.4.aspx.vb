@@ -70,7 +70,7 @@ Partial Class UL_LoanMort_Add
         Try
             Dim blnStayOnThePage As Boolean = False, StrHdnErrMsg As String = HdnErrMsgvalue.Value
             Dim strRetPageHdnvaluesArr() As String
-            If StrHdnErrMsg = "Y" And FnIsMsgTypeExist(UCase(ViewState("StrRtnErrMsg")), UCase("BRExceptions")) = True Then
+            If StrHdnErrMsg = "Y" And FnIsMsgTypeExist(ViewState("StrRtnErrMsg"), "BRExceptions") = True Then
                 blnAllowOverride = True
                 FnChangeColValues("evOprtnTag", ViewState("PreTBAction"), False)
                 FnToolbarActions((ToolTxt.Value).Trim, True)
@@ -103,7 +103,7 @@ Partial Class UL_LoanMort_Add
             If ViewState("IsFromEvent") <> "True" Then
                 If ToolTxt.Value = "C" Then
                     ''Function of Opening Process is to be called.
-                    If FnIsMsgTypeExist(UCase(ViewState("StrRtnErrMsg")), UCase("Process")) = True Then
+                    If FnIsMsgTypeExist(ViewState("StrRtnErrMsg"), "Process") = True Then
                         If StrHdnErrMsg = "N" Then
                             blnStayOnThePage = True
                         Else
