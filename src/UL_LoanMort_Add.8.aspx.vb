@@ -282,9 +282,8 @@ Partial Public Class UL_LoanMort_Add
             ' Keeps loading from fetching external DTDs or entities.
             xmlDoc.XmlResolver = Nothing
             xmlDoc.LoadXml(StrXML)
-            ' Callers pass upper-cased XML and type, and XPath names are case-sensitive. The root
-            ' must therefore be ERRMSG in upper case, or objNode is Nothing and the next line
-            ' throws.
+            ' XPath names are case-sensitive: the root must be ERRMSG and the type spelt as the
+            ' message's element, or objNode is Nothing and the next line throws.
             objNode = xmlDoc.SelectSingleNode("ERRMSG")
           
             ' Counts only direct children of ERRMSG. With none, the function returns the default
@@ -355,7 +354,7 @@ Partial Public Class UL_LoanMort_Add
                     Case "C", "A", "E"
                         ' Business-rule exceptions on C, A or E become a yes/no question. Resource
                         ' P038 is appended to the message text, and the default event is "no".
-                        If FnIsMsgTypeExist(UCase(StrRtnErrMsg), UCase("BRExceptions")) = True Then
+                        If FnIsMsgTypeExist(StrRtnErrMsg, "BRExceptions") = True Then
                             StrRtnErrMsg = FnSetTagValue(StrRtnErrMsg, "MSGVALUE", objTdll.FNReadResource("P038", strlang, "MSG"))
                             StrBtnType = "yesno"
                             StrDefFocus = "yes"
@@ -389,7 +388,7 @@ Partial Public Class UL_LoanMort_Add
             Else
                 StrErrMsg = "<SCRIPT language='javascript'>FnDispMsg('" + HttpUtility.JavaScriptStringEncode(StrRtnErrMsg) + "','','','" + StrBtnType + "', 'Alert',true,'" + StrDefFocus + "','" + StrDefEvent + "','" + StrBtnFish + "');"
 
-                If AfterTbAction = True And FnIsMsgTypeExist(UCase(StrRtnErrMsg), UCase("Process")) = True Then
+                If AfterTbAction = True And FnIsMsgTypeExist(StrRtnErrMsg, "Process") = True Then
                     ' Screen type comes first from ViewState, then "Y" when the page has child
                     ' blocks, else "N".
                     If Not Me.ViewState("ScrType") = Nothing Then
@@ -401,7 +400,7 @@ Partial Public Class UL_LoanMort_Add
                     End If
                     HdnScrType.Value = Trim(StrTypeDtls)
                     StrErrMsg += "FnAfterTBaction('" + Trim(StrTypeDtls) + "');"
-                ElseIf FnIsMsgTypeExist(UCase(StrRtnErrMsg), UCase("Validations")) = True Then
+                ElseIf FnIsMsgTypeExist(StrRtnErrMsg, "Validations") = True Then
                     ' On validation errors the toolbar goes back to the previous action and is
                     ' rebuilt, so the failed action is not left selected.
                     ToolTxt.Value = Me.ViewState("PreTBAction")
