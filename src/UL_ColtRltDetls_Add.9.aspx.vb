@@ -178,7 +178,7 @@ Partial Public Class UL_ColtRltDetls_Add
             If (Action = "E" And (FnGetTagValue(StrRtnErrMsg, "MSGVALUE")) = "") Then
                 FnRetriveFromDs()
             Else
-                StrClientScript = "<SCRIPT language='javascript'>FnDispMsg('" + StrRtnErrMsg + "','','','" + StrBtnType + "', 'Alert',true,'" + StrDefFocus + "','" + StrDefEvent + "');"
+                StrClientScript = "<SCRIPT language='javascript'>FnDispMsg('" + HttpUtility.JavaScriptStringEncode(StrRtnErrMsg) + "','','','" + StrBtnType + "', 'Alert',true,'" + StrDefFocus + "','" + StrDefEvent + "');"
                 If AfterTbAction And (FnIsMsgTypeExist(StrRtnErrMsg, "Process")) Then
                     If Me.ViewState("ScrType") <> Nothing Then
                         StrScrType = Me.ViewState("ScrType")
