@@ -93,6 +93,23 @@ Public Class Screens09Tests
         p = Act(p, "P")
         Assert.Contains("/stubs/OMReport.aspx?OM=OM_LON_SecValue", p.Html)
     End Sub
+
+    ' The last approver comes back with the record viewed
+    <Fact>
+    Public Sub SecValueShowsItsLastApprover()
+        Dim strAcct As String = NewAcct()
+        AddRecord(cSecValue, strAcct, "Txtlstappr", "MGR1")
+        Dim p As WebPage = Act(New Browser().Get(cSecValue), "V", "TXTBrID", "001", "TXTPrdID", "HL", "TXTAcctID", strAcct)
+        Assert.Equal("MGR1", p.Value("Txtlstappr"))
+    End Sub
+
+    ' A message that echoes a key holding an ampersand is shown, not the error page
+    <Fact>
+    Public Sub SecValueMessageWithAnAmpersandIsShown()
+        Dim p As WebPage = Act(New Browser().Get(cSecValue), "V", "TXTBrID", "001", "TXTPrdID", "HL", "TXTAcctID", "R&D" & NewAcct())
+        Assert.Contains("UL_LON_SecValue.aspx", p.Url)
+        Assert.Contains("No record found for the key 001|HL|R", p.Html)
+    End Sub
 #End Region
 
 #Region "Collateral"
