@@ -672,7 +672,7 @@ Partial Public Class UL_LnApplnReg_Add
     End Sub
 
     Private Sub ProcAsgnCaptn(ByRef xmlDoc As XmlDocument, ByVal DView As DataView)
-        Dim stmpXml As String
+        Dim stmpXml As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
         Try
 
             Dim ctrl As String
