@@ -940,15 +940,15 @@ Partial Public Class UL_InPrincipal
         Try
             Dim objDs As New DataSet, strParentlink As String, StrScript As String, StrType As String, strLinkPath As String, StrMnuId As String
             objDs = ObjOmMgr.FnGetUpMenuDetl((FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Session("evUsrId") + Now.TimeOfDay.ToString), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Session("evUsrId"), Session("evJobRole"))
-            If objDs.Tables.Count > 0 Then
+            If objDs.Tables.Count > 0 AndAlso objDs.Tables(0).Rows.Count > 0 Then
                 With objDs.Tables(0).Rows(0)
                     StrMnuId = HdnPageQryStrVal.Value
-                    HdnPageQryStrVal.Value = FnChkDBNull(.Item("MId").Trim, "String") + "|"
-                    HdnPageQryStrVal.Value += FnChkDBNull(.Item("ScrId").Trim, "String") + "|"
-                    HdnPageQryStrVal.Value += FnChkDBNull(.Item("MenuPath").Trim, "String") + "|"
-                    HdnPageQryStrVal.Value += FnChkDBNull(.Item("AccessRights").Trim, "String")
+                    HdnPageQryStrVal.Value = FnChkDBNull(.Item("MId"), "String").Trim + "|"
+                    HdnPageQryStrVal.Value += FnChkDBNull(.Item("ScrId"), "String").Trim + "|"
+                    HdnPageQryStrVal.Value += FnChkDBNull(.Item("MenuPath"), "String").Trim + "|"
+                    HdnPageQryStrVal.Value += FnChkDBNull(.Item("AccessRights"), "String").Trim
 
-                    strLinkPath = FnChkDBNull(.Item("link").Trim, "String") : StrType = FnChkDBNull(.Item("MnuType").Trim, "String")
+                    strLinkPath = FnChkDBNull(.Item("link"), "String").Trim : StrType = FnChkDBNull(.Item("MnuType"), "String").Trim
 
                     If StrType = "M" Then
                         StrParentLink = strLinkPath
