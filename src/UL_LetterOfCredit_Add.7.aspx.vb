@@ -472,15 +472,15 @@ Partial Public Class UL_LetterOfCredit_Add
         Try
             dsMt = New DataSet
             dsMt = ObjOmMgr.FnGetUpMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Session("evUsrId") + System.DateTime.Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Session("evUsrId"), Session("evJobRole"))
-            If dsMt.Tables.Count > 0 Then
+            If dsMt.Tables.Count > 0 AndAlso dsMt.Tables(0).Rows.Count > 0 Then
                 dsMtRow = dsMt.Tables(0).Rows(0)
                 strTemp = HdnPageQryStrVal.Value
-                HdnPageQryStrVal.Value = FnChkDBNull(dsMtRow.Item("MId").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(dsMtRow.Item("ScrId").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(dsMtRow.Item("MenuPath").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(dsMtRow.Item("AccessRights").Trim, "String")
-                strArgs = FnChkDBNull(dsMtRow.Item("link").Trim, "String")
-                LinkType = FnChkDBNull(dsMtRow.Item("MnuType").Trim, "String")
+                HdnPageQryStrVal.Value = FnChkDBNull(dsMtRow.Item("MId"), "String").Trim + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(dsMtRow.Item("ScrId"), "String").Trim + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(dsMtRow.Item("MenuPath"), "String").Trim + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(dsMtRow.Item("AccessRights"), "String").Trim
+                strArgs = FnChkDBNull(dsMtRow.Item("link"), "String").Trim
+                LinkType = FnChkDBNull(dsMtRow.Item("MnuType"), "String").Trim
                 If LinkType = "M" Then
                     strArgsNew = strArgs
                 Else
@@ -513,12 +513,12 @@ Partial Public Class UL_LetterOfCredit_Add
             If dsMt.Tables.Count > 0 Then
                 dsMtRow = dsMt.Tables(0).Rows(0)
                 strTemp = HdnPageQryStrVal.Value
-                HdnPageQryStrVal.Value = FnChkDBNull(dsMtRow.Item("MId").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(dsMtRow.Item("ScrId").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(dsMtRow.Item("MenuPath").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(dsMtRow.Item("AccessRights").Trim, "String")
-                strArgs = FnChkDBNull(dsMtRow.Item("link").Trim, "String")
-                LinkType = FnChkDBNull(dsMtRow.Item("MnuType").Trim, "String")
+                HdnPageQryStrVal.Value = FnChkDBNull(dsMtRow.Item("MId"), "String").Trim + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(dsMtRow.Item("ScrId"), "String").Trim + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(dsMtRow.Item("MenuPath"), "String").Trim + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(dsMtRow.Item("AccessRights"), "String").Trim
+                strArgs = FnChkDBNull(dsMtRow.Item("link"), "String").Trim
+                LinkType = FnChkDBNull(dsMtRow.Item("MnuType"), "String").Trim
                 If LinkType = "M" Then
                     strArgsNew = strArgs
 
