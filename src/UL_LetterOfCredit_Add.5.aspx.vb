@@ -332,7 +332,7 @@ Partial Public Class UL_LetterOfCredit_Add
                         TXTAcctID.Text = StrKeyWords(5).ToString()
                 End Select
             Next
-            If StrKeyWords.Length > 1 Then
+            If StrKeyWords.Length > 2 Then
                 Select Case StrKeyWords(2)
                     Case "C"
                         ToolTxt.Value = StrKeyWords(2)
