@@ -794,7 +794,7 @@ Partial Public Class UL_LnApplnReg_Add
                         TXTLANo.Text = SpaceStrArr(5).ToString
                 End Select
             Next
-            If SpaceStrArr.Length > 1 Then
+            If SpaceStrArr.Length > 2 Then
                 StrMathod = SpaceStrArr(2)
                 Select Case StrMathod
                     Case "C"
