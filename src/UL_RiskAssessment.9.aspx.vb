@@ -420,9 +420,8 @@ Partial Public Class UL_RiskAssessment
                 End Select
             Next
 
-            ' Once the separator appears, the string needs at least three fields, as field 2 is
-            ' read unconditionally.
-            If StrPurp.Length > 1 Then
+            ' Field 2 is the action; a string of fewer fields, such as "ACR|", sets "Z".
+            If StrPurp.Length > 2 Then
                 Select Case StrPurp(2)
                     ' "C" stays shown in ToolTxt, but the toolbar is run as "M".
                     Case "C"
@@ -437,7 +436,7 @@ Partial Public Class UL_RiskAssessment
                 End Select
 
             Else
-                ' A string without the separator sets "Z" without running any toolbar action.
+                ' A string without the action field sets "Z" without running any toolbar action.
                 ToolTxt.Value = "Z"
             End If
         Catch
