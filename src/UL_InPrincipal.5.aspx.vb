@@ -291,7 +291,9 @@ Partial Public Class UL_InPrincipal
 
             XDoc.LoadXml(StrXML)
             XtrnNode = XDoc.SelectSingleNode("ERRMSG")
-            intCnt = XtrnNode.SelectNodes(MsgType).Count
+            For Each XChild As XmlNode In XtrnNode.ChildNodes
+                If UCase(XChild.Name) = UCase(MsgType) Then intCnt += 1
+            Next
 
             If intCnt > 0 Then
                 FnIsMsgTypeExist = True
@@ -358,7 +360,7 @@ Partial Public Class UL_InPrincipal
                     Case "C", "A", "E"
 
                         'The Error message is directly show in screen if no Validation or Process
-                        If FnIsMsgTypeExist(UCase(StrRtnErrMsg), UCase("BRExceptions")) Then
+                        If FnIsMsgTypeExist(StrRtnErrMsg, UCase("BRExceptions")) Then
 
                             StrRtnErrMsg = FnSetTagValue(StrRtnErrMsg, "MSGVALUE", objTdll.FNReadResource("P038", strlang, "MSG"))
                             StrBtnType = "yesno"
@@ -406,7 +408,7 @@ Partial Public Class UL_InPrincipal
 
                 'If After performing the ToolBar action error messages occured then else part will execute 
                 'the child post events to update the screen controls to the current action which performed before PostBack 
-                If AfterTbAction And FnIsMsgTypeExist(UCase(StrRtnErrMsg), UCase("Process")) Then
+                If AfterTbAction And FnIsMsgTypeExist(StrRtnErrMsg, UCase("Process")) Then
 
                     'To Move Previous Tool Bar Action to Screen in Process Error Throws
                     If Not (ViewState("ScrType") = Nothing) Then
@@ -423,7 +425,7 @@ Partial Public Class UL_InPrincipal
 
                     StrScript = StrScript & "FnAfterTBaction('" & Trim(StrTBScrType) & "');"
 
-                ElseIf FnIsMsgTypeExist(UCase(StrRtnErrMsg), UCase("Validations")) Then
+                ElseIf FnIsMsgTypeExist(StrRtnErrMsg, UCase("Validations")) Then
 
                     'Then only special toolbar actions like vie and Edit will cause an onstart so the ToolBar Action has reset to the Previous ToolBar Action
                     'in case of error occured in Configured validation
