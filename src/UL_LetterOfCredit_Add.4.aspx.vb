@@ -206,7 +206,9 @@ Partial Public Class UL_LetterOfCredit_Add
             XDoc.LoadXml(StrXML)
             objXMLNd = XDoc.SelectSingleNode("ERRMSG")
             ' The root must be ERRMSG. The result is False when it has no child of the given name.
-            Cnt = objXMLNd.SelectNodes(MsgType).Count
+            For Each XChild As XmlNode In objXMLNd.ChildNodes
+                If UCase(XChild.Name) = UCase(MsgType) Then Cnt += 1
+            Next
             If Cnt > 0 Then
                 Return True
             End If
@@ -253,9 +255,9 @@ Partial Public Class UL_LetterOfCredit_Add
                     Case "N", "M", "R", "H", "G", "U", "PB", "Z", "AP", "P"
                         StrBtnTyp = "ok" : StrDefFocus = "ok" : StrDefEvent = "ok"
                     Case "C", "A", "E"
-                        ' The XML and the tag name are both upper-cased, so the tag match does not
+                        ' The tag names are compared upper-cased, so the tag match does not
                         ' depend on case.
-                        blnMsgExists = FnIsMsgTypeExist(UCase(StrRtnErrMsg), UCase("BRExceptions"))
+                        blnMsgExists = FnIsMsgTypeExist(StrRtnErrMsg, UCase("BRExceptions"))
                         If blnMsgExists Then
                             ' With business-rule exceptions, resource text P038 is appended to the
                             ' message and the user is asked yes or no. Focus is on yes and the
@@ -284,7 +286,7 @@ Partial Public Class UL_LetterOfCredit_Add
                 FnRetriveFromDs()
             Else
                 StrMsg = "<SCRIPT language='javascript'>FnDispMsg('" + StrRtnErrMsg + "','','','" + StrBtnTyp + "', 'Alert',true,'" + StrDefFocus + "','" + StrDefEvent + "','" + StrChildYes + "');"
-                If AfterTbAction And FnIsMsgTypeExist(UCase(StrRtnErrMsg), UCase("Process")) Then
+                If AfterTbAction And FnIsMsgTypeExist(StrRtnErrMsg, UCase("Process")) Then
                     '''Set the strCurScrType After Process
                     If Not ViewState("ScrType") = Nothing Then
                         strCurScrType = ViewState("ScrType")
@@ -295,7 +297,7 @@ Partial Public Class UL_LetterOfCredit_Add
                     End If
                     HdnScrType.Value = Trim(strCurScrType)
                     StrMsg += "FnAfterTBaction('" + Trim(strCurScrType) + "');"
-                ElseIf FnIsMsgTypeExist(UCase(StrRtnErrMsg), UCase("Validations")) Then
+                ElseIf FnIsMsgTypeExist(StrRtnErrMsg, UCase("Validations")) Then
                     ' After validation messages the toolbar value goes back to the action held
                     ' before the last toolbar press, and the toolbar is rebuilt for the screen
                     ' type.
