@@ -202,7 +202,9 @@ Partial Public Class UL_LnApplnReg_Add
             XDoc.LoadXml(StrXML)
             XRoot = XDoc.SelectSingleNode("ERRMSG")
 
-            IntTagCnt = XRoot.SelectNodes(MsgType).Count
+            For Each XChild As Xml.XmlNode In XRoot.ChildNodes
+                If UCase(XChild.Name) = UCase(MsgType) Then IntTagCnt += 1
+            Next
 
             If IntTagCnt > 0 Then Return True
         Catch
@@ -247,7 +249,7 @@ Partial Public Class UL_LnApplnReg_Add
                 strYesBtnText = "ok"
                 strNo = "ok"
             ElseIf (Action = "C") Or (Action = "A") Or (Action = "E") = True Then
-                If FnIsMsgTypeExist(UCase(StrRtnErrMsg), UCase("BRExceptions")) Then
+                If FnIsMsgTypeExist(StrRtnErrMsg, UCase("BRExceptions")) Then
                     StrRtnErrMsg = FnSetTagValue(StrRtnErrMsg, "MSGVALUE", objTdll.FNReadResource("P038", strlang, "MSG"))
                     strType = "yesno"
                     strYesBtnText = "yes"
@@ -276,7 +278,7 @@ Partial Public Class UL_LnApplnReg_Add
                 StrScript = "<SCRIPT language='javascript'>FnDispMsg('" & StrRtnErrMsg & "','','','" & strType & "', 'Alert',true,'" & strYesBtnText & "','" & strNo & "','" & strCnlBtnText & "');"
             End If
             Dim strNavType As String
-            If AfterTbAction = True And FnIsMsgTypeExist(UCase(StrRtnErrMsg), UCase("Process")) Then
+            If AfterTbAction = True And FnIsMsgTypeExist(StrRtnErrMsg, UCase("Process")) Then
                 If ViewState("ScrType") <> Nothing Then
                     strNavType = ViewState("ScrType")
                 Else
@@ -288,7 +290,7 @@ Partial Public Class UL_LnApplnReg_Add
                 End If
                 HdnScrType.Value = Trim(strNavType)
                 StrScript = StrScript + "FnAfterTBaction('" & Trim(strNavType) & "');"
-            ElseIf FnIsMsgTypeExist(UCase(StrRtnErrMsg), UCase("Validations")) Then
+            ElseIf FnIsMsgTypeExist(StrRtnErrMsg, UCase("Validations")) Then
                 ToolTxt.Value = ViewState("PreTBAction")
                 If ViewState("ScrType") <> Nothing Then
                     strNavType = ViewState("ScrType")

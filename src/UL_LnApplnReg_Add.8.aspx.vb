@@ -281,7 +281,7 @@ Partial Public Class UL_LnApplnReg_Add
         Dim strFetchVal() As String
         Try
             strTempErrMsgType = HdnErrMsgvalue.Value
-            If strTempErrMsgType = "Y" And FnIsMsgTypeExist(UCase(Me.ViewState("StrRtnErrMsg")), UCase("BRExceptions")) = True Then
+            If strTempErrMsgType = "Y" And FnIsMsgTypeExist(Me.ViewState("StrRtnErrMsg"), UCase("BRExceptions")) = True Then
                 blnAllowOverride = True
                 FnChangeColValues("evOprtnTag", Me.ViewState("PreTBAction"), False)
                 FnToolbarActions(ToolTxt.Value.Trim, True)
@@ -314,7 +314,7 @@ Partial Public Class UL_LnApplnReg_Add
 
                 If Me.ViewState("IsFromEvent") <> "True" Then		'It is not return from UIEvents->CheckUIEvents
                     If ToolTxt.Value = "C" Then
-                        If FnIsMsgTypeExist(UCase(Me.ViewState("StrRtnErrMsg")), UCase("Process")) Then
+                        If FnIsMsgTypeExist(Me.ViewState("StrRtnErrMsg"), UCase("Process")) Then
                             If strTempErrMsgType = "N" Then
                                 fnsplit = True
                             ElseIf blnHasChildPage Then
