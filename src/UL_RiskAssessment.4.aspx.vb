@@ -144,7 +144,7 @@ Partial Public Class UL_RiskAssessment
             Dim blnIsServerCallFrmPB As Boolean = False, StrRtnMsg As String
             Dim Myarray() As String
             StrRtnMsg = HdnErrMsgvalue.Value
-            If StrRtnMsg = "Y" And FnIsMsgTypeExist(UCase(Me.ViewState("StrRtnErrMsg")), UCase("BRExceptions")) Then
+            If StrRtnMsg = "Y" And FnIsMsgTypeExist(Me.ViewState("StrRtnErrMsg"), UCase("BRExceptions")) Then
                 blnAllowOverride = True
                 FnChangeColValues("evOprtnTag", Me.ViewState("PreTBAction"), False)
                 FnToolbarActions(Me.ToolTxt.Value.Trim, True)
@@ -168,7 +168,7 @@ Partial Public Class UL_RiskAssessment
                 End If
                 If Me.ViewState("IsFromEvent") <> "True" Then
                     If ToolTxt.Value = "C" Then
-                        If FnIsMsgTypeExist(UCase(Me.ViewState("StrRtnErrMsg")), UCase("Process")) Then
+                        If FnIsMsgTypeExist(Me.ViewState("StrRtnErrMsg"), UCase("Process")) Then
                             If StrRtnMsg = "N" Then
                                 blnIsServerCallFrmPB = True
                             ElseIf blnHasChildPage Then

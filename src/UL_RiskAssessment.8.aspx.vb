@@ -216,7 +216,9 @@ EndFn:
             Dim XDoc As New System.Xml.XmlDocument
             XDoc.LoadXml(StrXML)
             Dim XNdeERRMSG As System.Xml.XmlNode = XDoc.SelectSingleNode("ERRMSG")
-            count = XNdeERRMSG.SelectNodes(MsgType).Count
+            For Each XChild As System.Xml.XmlNode In XNdeERRMSG.ChildNodes
+                If UCase(XChild.Name) = UCase(MsgType) Then count += 1
+            Next
             If count > 0 Then
                 Return True
             End If
@@ -274,11 +276,11 @@ EndFn:
                     Case "C", "A", "E"
 
                         'Temparory fix
-                        Dim Blnisexists As Boolean = FnIsMsgTypeExist(UCase(StrRtnErrMsg), UCase("BRExceptions"))
+                        Dim Blnisexists As Boolean = FnIsMsgTypeExist(StrRtnErrMsg, UCase("BRExceptions"))
                         If Blnisexists = True Then
                             ' Adds resource text P038 to the message and switches the dialog to
-                            ' yes/no. The XML is uppercased first, so the check only matches
-                            ' uppercase element names.
+                            ' yes/no. Element names are compared upper-cased, so the check matches
+                            ' them in any case.
                             StrRtnErrMsg = FnSetTagValue(StrRtnErrMsg, "MSGVALUE", objTdll.FNReadResource("P038", strlang, "MSG"))
                             OnCmpltClick = "yesno"
                             OnYesClick = "yes"
@@ -311,7 +313,7 @@ EndFn:
                 Dim StrJSFn As String = "<SCRIPT language='javascript'>FnDispMsg('" + HttpUtility.JavaScriptStringEncode(StrRtnErrMsg) + "','','','" + OnCmpltClick + "', 'Alert',true,'" + OnYesClick + "','" + OnOkClick + "','" + HttpUtility.JavaScriptStringEncode(Str) + "');"
 
                 'Call js for asynchronise record deletion
-                If AfterTbAction And FnIsMsgTypeExist(UCase(StrRtnErrMsg), UCase("Process")) Then
+                If AfterTbAction And FnIsMsgTypeExist(StrRtnErrMsg, UCase("Process")) Then
                     ' The screen type saved in ViewState comes first. Without it, a page with a
                     ' child page counts as "Y", else "N".
                     If ViewState("ScrType") <> Nothing Then
@@ -325,7 +327,7 @@ EndFn:
                     End If
                     HdnScrType.Value = Trim(ScrType)
                     StrJSFn = StrJSFn + "FnAfterTBaction('" & Trim(ScrType) & "');"
-                ElseIf FnIsMsgTypeExist(UCase(StrRtnErrMsg), UCase("Validations")) Then
+                ElseIf FnIsMsgTypeExist(StrRtnErrMsg, UCase("Validations")) Then
                     ToolTxt.Value = ViewState("PreTBAction")
                     If ViewState("ScrType") <> Nothing Then
                         ScrType = ViewState("ScrType")
