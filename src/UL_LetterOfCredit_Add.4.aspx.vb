@@ -285,7 +285,7 @@ Partial Public Class UL_LetterOfCredit_Add
                 ' the data set instead.
                 FnRetriveFromDs()
             Else
-                StrMsg = "<SCRIPT language='javascript'>FnDispMsg('" + StrRtnErrMsg + "','','','" + StrBtnTyp + "', 'Alert',true,'" + StrDefFocus + "','" + StrDefEvent + "','" + StrChildYes + "');"
+                StrMsg = "<SCRIPT language='javascript'>FnDispMsg('" + HttpUtility.JavaScriptStringEncode(StrRtnErrMsg) + "','','','" + StrBtnTyp + "', 'Alert',true,'" + StrDefFocus + "','" + StrDefEvent + "','" + StrChildYes + "');"
                 If AfterTbAction And FnIsMsgTypeExist(StrRtnErrMsg, UCase("Process")) Then
                     '''Set the strCurScrType After Process
                     If Not ViewState("ScrType") = Nothing Then
