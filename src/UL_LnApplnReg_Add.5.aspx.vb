@@ -275,7 +275,7 @@ Partial Public Class UL_LnApplnReg_Add
                 Call FnRetriveFromDs()
                 Exit Function
             Else
-                StrScript = "<SCRIPT language='javascript'>FnDispMsg('" & StrRtnErrMsg & "','','','" & strType & "', 'Alert',true,'" & strYesBtnText & "','" & strNo & "','" & strCnlBtnText & "');"
+                StrScript = "<SCRIPT language='javascript'>FnDispMsg('" & HttpUtility.JavaScriptStringEncode(StrRtnErrMsg) & "','','','" & strType & "', 'Alert',true,'" & strYesBtnText & "','" & strNo & "','" & strCnlBtnText & "');"
             End If
             Dim strNavType As String
             If AfterTbAction = True And FnIsMsgTypeExist(StrRtnErrMsg, UCase("Process")) Then
