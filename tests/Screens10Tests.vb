@@ -46,7 +46,7 @@ Public Class Screens10Tests
     End Function
 
     Private Shared Function Message(ByVal page As WebPage) As String
-        Return Regex.Match(page.Html, "<MSGVALUE>(.*?)</MSGVALUE>").Groups(1).Value
+        Return Regex.Match(page.Html.Replace("\u003c", "<").Replace("\u003e", ">"), "<MSGVALUE>(.*?)</MSGVALUE>").Groups(1).Value
     End Function
 
 #Region "The toolbar of each record screen"
@@ -81,6 +81,14 @@ Public Class Screens10Tests
         Assert.Equal("Record deleted", Message(Act(s, Act(s, Saved(s), "M"), "D")))
         Assert.Null(Stored(s))
         Assert.Equal("No record found for the key 001|P10|" & Key, Message(Act(s, New Browser().Get(s(0)), "M")))
+    End Sub
+
+    ' The ampersand of the key comes back as an entity in the message XML, which the page still reads
+    <Theory, InlineData("LnApplnReg", "M"), InlineData("LnApplnReg", "V"), InlineData("InPrincipal", "M"), InlineData("RiskAssessment", "M"), InlineData("LetterOfCredit", "M")>
+    Public Sub MessageOfAKeyWithAnAmpersandIsShown(ByVal name As String, ByVal tag As String)
+        Dim s() As String = Screen(name)
+        Dim page As WebPage = New Browser().Get(If(tag = "V", LnViewUrl, s(0)))
+        Assert.StartsWith("No record found for the key 001|P10|A", Message(Act(s, page, tag, s(3), "A&B")))
     End Sub
 
     <Theory, InlineData("LnApplnReg"), InlineData("InPrincipal"), InlineData("RiskAssessment"), InlineData("LetterOfCredit")>
@@ -233,6 +241,14 @@ Public Class Screens10Tests
         Dim page As WebPage = Act(s, New Browser().Get(s(0)), "M")
         Assert.Equal("6", page.Value("LCBOOCC1"))
         Assert.Equal("2", page.Value("LcboGood1"))
+    End Sub
+
+    <Fact>
+    Public Sub RiskAssessmentClearsTheDeletedRecord()
+        Dim s() As String = Screen("RiskAssessment")
+        Dim page As WebPage = Act(s, Act(s, Saved(s), "M"), "D").Post("ToolTxt", "L", "btnToolHidden", "")
+        Assert.Equal("", page.Value(s(3)))
+        Assert.Equal("", page.Value(s(9)))
     End Sub
 
     <Fact>
