@@ -147,6 +147,8 @@ Partial Public Class UL_InPrincipal
             End If
             FnRetriveFromDs()                               ' Calling Function For Retrive Value From dataset
             HDNDynTlBrChange.Value = ToolTxt.Value & "#" & HDNDynTlBrChange.Value
+            Me.ViewState("ClrKeyFlds") = True
+            Me.ViewState("ClrNonKeyFlds") = True
             HdnErrMsgTxt.Value = "-1"
             fnShowMsgPage("D", True)                        ' Calling The Message Page
         Catch
