@@ -48,6 +48,8 @@ Partial Public Class UL_LetterOfCredit_Add
             Else
                 Me.FnRetriveFromDs()
                 HdnDynTlBrChange.Value = ToolTxt.Value & "#" & HdnDynTlBrChange.Value
+                Me.ViewState("ClrKeyFlds") = True
+                Me.ViewState("ClrNonKeyFlds") = True
                 ' The "-1" error text goes out with the delete message so the page treats the
                 ' delete as successful.
                 HdnErrMsgTxt.Value = "-1"
