@@ -386,6 +386,8 @@ Partial Public Class UL_LnApplnReg_Add
             Else
                 FnRetriveFromDs()
                 HdnDynTlBrChange.Value = ToolTxt.Value & "#" & HdnDynTlBrChange.Value
+                Me.ViewState("ClrKeyFlds") = True
+                Me.ViewState("ClrNonKeyFlds") = True
                 HdnErrMsgTxt.Value = "-1"
                 FnShowMsgPage("D", True)
             End If
