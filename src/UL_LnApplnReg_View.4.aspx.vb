@@ -46,6 +46,8 @@ Partial Public Class UL_LnApplnReg_View
                 ' Each action is put in front of the previous toolbar string, so the newest
                 ' comes first; a Delete after a View gives "D#V#...".
                 HdnDynTlBrChange.Value = ToolTxt.Value & "#" & HdnDynTlBrChange.Value
+                ViewState("ClrKeyFlds") = True
+                ViewState("ClrNonKeyFlds") = True
                 HdnErrMsgTxt.Value = "-1" 'Set Error message to default,i.e no error
                 FnShowMsgPage("D", True)
             End If
