@@ -83,6 +83,14 @@ Public Class Screens10Tests
         Assert.Equal("No record found for the key 001|P10|" & Key, Message(Act(s, New Browser().Get(s(0)), "M")))
     End Sub
 
+    <Theory, InlineData("LnApplnReg"), InlineData("InPrincipal"), InlineData("RiskAssessment"), InlineData("LetterOfCredit")>
+    Public Sub ClearAfterDeleteEmptiesTheDeletedRecord(ByVal name As String)
+        Dim s() As String = Screen(name)
+        Dim page As WebPage = Act(s, Act(s, Saved(s), "M"), "D").Post("ToolTxt", "L", "btnToolHidden", "")
+        Assert.Equal("", page.Value(s(3)))
+        Assert.Equal("", page.Value(s(4)))
+    End Sub
+
     ' The ampersand of the key comes back as an entity in the message XML, which the page still reads
     <Theory, InlineData("LnApplnReg", "M"), InlineData("LnApplnReg", "V"), InlineData("InPrincipal", "M"), InlineData("RiskAssessment", "M"), InlineData("LetterOfCredit", "M")>
     Public Sub MessageOfAKeyWithAnAmpersandIsShown(ByVal name As String, ByVal tag As String)
@@ -241,14 +249,6 @@ Public Class Screens10Tests
         Dim page As WebPage = Act(s, New Browser().Get(s(0)), "M")
         Assert.Equal("6", page.Value("LCBOOCC1"))
         Assert.Equal("2", page.Value("LcboGood1"))
-    End Sub
-
-    <Fact>
-    Public Sub RiskAssessmentClearsTheDeletedRecord()
-        Dim s() As String = Screen("RiskAssessment")
-        Dim page As WebPage = Act(s, Act(s, Saved(s), "M"), "D").Post("ToolTxt", "L", "btnToolHidden", "")
-        Assert.Equal("", page.Value(s(3)))
-        Assert.Equal("", page.Value(s(9)))
     End Sub
 
     <Fact>
