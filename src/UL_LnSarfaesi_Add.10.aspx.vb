@@ -544,12 +544,12 @@ Partial Public Class UL_LnSarfaesi_Add
             If dsMenu.Tables.Count > 0 Then
                 With dsMenu.Tables(0).Rows(0)
                     strTmp = HdnPageQryStrVal.Value
-                    HdnPageQryStrVal.Value = fnChkDBNull(.Item("MId").Trim(), "String") + "|"
-                    HdnPageQryStrVal.Value += fnChkDBNull(.Item("ScrId").Trim(), "String") + "|"
-                    HdnPageQryStrVal.Value += fnChkDBNull(.Item("MenuPath").Trim(), "String") + "|"
-                    HdnPageQryStrVal.Value += fnChkDBNull(.Item("AccessRights").Trim(), "String")
-                    strurl = fnChkDBNull(.Item("link").Trim(), "String")
-                    strMnuType = fnChkDBNull(.Item("MnuType").Trim(), "String")
+                    HdnPageQryStrVal.Value = fnChkDBNull(.Item("MId"), "String").Trim() + "|"
+                    HdnPageQryStrVal.Value += fnChkDBNull(.Item("ScrId"), "String").Trim() + "|"
+                    HdnPageQryStrVal.Value += fnChkDBNull(.Item("MenuPath"), "String").Trim() + "|"
+                    HdnPageQryStrVal.Value += fnChkDBNull(.Item("AccessRights"), "String").Trim()
+                    strurl = fnChkDBNull(.Item("link"), "String").Trim()
+                    strMnuType = fnChkDBNull(.Item("MnuType"), "String").Trim()
                     If strMnuType = "M" Then
                         strurl = strurl
                     Else
@@ -1230,12 +1230,12 @@ Partial Public Class UL_LnSarfaesi_Add
                 drTopMenu = dsTopMenu.Tables(0).Rows(0)
                 ChildPageState = HdnPageQryStrVal.Value
 
-                HdnPageQryStrVal.Value = FnChkDBNull(drTopMenu.Item("MId").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(drTopMenu.Item("ScrId").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(drTopMenu.Item("MenuPath").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(drTopMenu.Item("AccessRights").Trim, "String")
-                strMenuLinkName = FnChkDBNull(drTopMenu.Item("link").Trim, "String")
-                strMenuType = FnChkDBNull(drTopMenu.Item("MnuType").Trim, "String")
+                HdnPageQryStrVal.Value = FnChkDBNull(drTopMenu.Item("MId"), "String").Trim + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(drTopMenu.Item("ScrId"), "String").Trim + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(drTopMenu.Item("MenuPath"), "String").Trim + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(drTopMenu.Item("AccessRights"), "String").Trim
+                strMenuLinkName = FnChkDBNull(drTopMenu.Item("link"), "String").Trim
+                strMenuType = FnChkDBNull(drTopMenu.Item("MnuType"), "String").Trim
 
                 ' Menu type "M" links to the bare page; any other type gets ACR, MID, SCR and MPT
                 ' appended.
