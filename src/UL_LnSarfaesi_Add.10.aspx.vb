@@ -583,9 +583,9 @@ Partial Public Class UL_LnSarfaesi_Add
             strParams = "FnOpenWindow("
             For i = 0 To arrParams.Length - 1
                 If i = arrParams.Length - 1 Then
-                    strParams = strParams + "'" + arrParams(i) + "')"
+                    strParams = strParams + "'" + HttpUtility.JavaScriptStringEncode(arrParams(i)) + "')"
                 Else
-                    strParams = strParams + "'" + arrParams(i) + "',"
+                    strParams = strParams + "'" + HttpUtility.JavaScriptStringEncode(arrParams(i)) + "',"
                 End If
             Next
             Me.HDNCommon.Value = ""
