@@ -578,6 +578,7 @@ Partial Public Class UL_LnSarfaesi_Add
                 .Item("TTBID3") = ""
                 .Item("TTNO3") = ""
                 .Item("TTName3") = ""
+                .Item("TTDcert3") = ""
                 .Item("TTDEM1") = ""
                 .Item("TTDEM2") = ""
                 .Item("TTDEM3") = ""
