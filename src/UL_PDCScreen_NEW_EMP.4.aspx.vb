@@ -411,9 +411,10 @@ Partial Public Class UL_PDCScreen_NEW_EMP
                 End If
                 CodeDescDt = Nothing
             End If
-            ' The previously selected value must still be in the rebuilt list, or be empty so the
-            ' "<Select>" item matches. Otherwise FindByValue returns Nothing and this line throws.
-            ctrlName.Items.FindByValue(FnChkDBNull(LstVal, "String")).Selected = True
+            ' The previously selected value is reselected when it is still in the rebuilt list; an
+            ' empty value reselects the "<Select>" item.
+            Dim SelItem As ListItem = ctrlName.Items.FindByValue(FnChkDBNull(LstVal, "String"))
+            If Not IsNothing(SelItem) Then SelItem.Selected = True
 
         Catch ex As Exception
             Throw
