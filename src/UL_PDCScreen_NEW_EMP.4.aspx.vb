@@ -446,7 +446,7 @@ Partial Public Class UL_PDCScreen_NEW_EMP
                 End Select
             Next
             Dim StrVal As String
-            If schemaAr.Length > 1 Then
+            If schemaAr.Length > 2 Then
                 StrVal = schemaAr(2)
                 Select Case StrVal
                     ' Action "C" keeps "C" in ToolTxt but drives the toolbar as "M". An empty
