@@ -520,7 +520,8 @@ Partial Public Class UL_PDCScreen_NEW_EMP
             ' The timestamp is written just before the request is serialised. It is the date in
             ' Global_asax.DateFormat, two spaces, then the time of day, for example
             ' "14:05:09.1234567".
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) + "  " + Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString, False)
             ' ReturnValues(0) is the message returned to the caller. ReturnValues(1) is the
             ' response XML, which is loaded back into dsFlds before FnExecuteTask runs.
             ReturnValues = objOMan.FnSetToDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
@@ -536,7 +537,8 @@ Partial Public Class UL_PDCScreen_NEW_EMP
         Dim ReturnValues() As String
         Try
             FnAssignToDataset() '•••Fill dsFld DataSet From Form Data
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) + "  " + Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString, False)
             ReturnValues = objOMan.FnFetchFrmDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
             objXmlMsg.FuncGetXMLString(ReturnValues(1), ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema) '•••Fill Form Data From dsFld DataSet. 
             FnRetValues = ReturnValues(0) 'RETURN THE MESSAGE
@@ -550,7 +552,8 @@ Partial Public Class UL_PDCScreen_NEW_EMP
         Dim ReturnValues() As String
         Try
             FnAssignToDataset() '•••Fill dsFld DataSet From Form Data
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) + "  " + Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString, False)
             ' This is the same fetch call as FnRetValues. Which records come back depends only on
             ' what is serialised from dsFlds and on blnAllowOverride.
             ReturnValues = objOMan.FnFetchFrmDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
@@ -566,7 +569,8 @@ Partial Public Class UL_PDCScreen_NEW_EMP
         Dim ReturnValues() As String
         Try
             FnAssignToDataset() '•••Fill dsFld DataSet From Form Data
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) + "  " + Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString, False)
             ' As with the unauthorised fetch, only the dataset contents distinguish this request.
             ReturnValues = objOMan.FnFetchFrmDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
             objXmlMsg.FuncGetXMLString(ReturnValues(1), ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema) '•••Fill Form Data From dsFld DataSet. 
@@ -581,7 +585,8 @@ Partial Public Class UL_PDCScreen_NEW_EMP
         Dim ReturnValues() As String
         Try
             FnAssignToDataset() '•••Fill dsFld DataSet From Form Data
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) + "  " + Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString, False)
 
             ' As with the unauthorised fetch, only the dataset contents distinguish this request.
             ReturnValues = objOMan.FnFetchFrmDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)

@@ -30,7 +30,8 @@ Partial Public Class UL_PDCScreen_NEW_EMP
             FnAssignToDataset()
 
             '''''''''Hidden field capture is null and events get lost in Delete: to overcome that, date and time will be taken to append it to hidden field
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
 
             ' Call to Delete values from database
             arrRtn = objOMan.FnDeleteFrmDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, strErrMsg), blnAllowOverride)
