@@ -170,7 +170,8 @@ Partial Public Class UL_JewelLoan_Add
             ' The first argument joins the session user, the second hidden page value, today's
             ' date, two spaces and the current time of day. Changing its format changes the string
             ' the manager receives.
-            ds_ChildMenu = ObjOmMgr.FnGetChildMnuDetl(Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Format(Now.Date, Global_asax.DateFormat) + "  " + Now.TimeOfDay.ToString, StrToolTxt, Session("evUsrId"), strUsrId, Session("evJobRole"))
+            Dim dtNow As DateTime = Now
+            ds_ChildMenu = ObjOmMgr.FnGetChildMnuDetl(Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString, StrToolTxt, Session("evUsrId"), strUsrId, Session("evJobRole"))
             ds_ChildMenu.DataSetName = "menubars"
 
             '''For Checking Exit ModeIn "MENU" Table

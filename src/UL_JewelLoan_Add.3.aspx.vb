@@ -54,7 +54,8 @@ Partial Public Class UL_JewelLoan_Add
             ' UNQID is set before the rights check and the audit entry, because both receive it.
             Session("UNQID") = Session.SessionID
 
-            MnuChk = objSecurity.FuncisMnuValid(Session("UNQID"), Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString(), Session("evBrId"), Session("evJobRole"), StrErrMsg)
+            Dim dtNow As DateTime = Now
+            MnuChk = objSecurity.FuncisMnuValid(Session("UNQID"), Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString(), Session("evBrId"), Session("evJobRole"), StrErrMsg)
 
             ' Any first element other than "-1" means the menu right was refused. The first
             ' refusal shows the message in MnuChk(1). A later request on the same page calls

@@ -379,7 +379,8 @@ Partial Public Class UL_JewelLoan_Add
             SelectedItems = FnGetFromChkLst(ctrlName)
 
             'Get the Combo details from Middle tier 
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) + "  " + Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString, False)
             Dim dsList As DataSet = objTdll.FnXMLToDS(objOMan.FnRtnListItem(strPurpose, objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg)), "")
             If dsList.Tables.Count > 0 Then
                 With dsList.Tables(0)
@@ -440,7 +441,8 @@ Partial Public Class UL_JewelLoan_Add
             Dim strvalue As String = ""
 
             'Get the Combo details from Middle tier 
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) + "  " + Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString, False)
             Dim dsList As DataSet = objTdll.FnXMLToDS(objOMan.FnRtnListItem(strPurpose, objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg)), "")
             ' The current selection is read before the list is cleared so it can be reselected
             ' after refilling.

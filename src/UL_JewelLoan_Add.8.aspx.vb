@@ -73,7 +73,8 @@ Partial Public Class UL_JewelLoan_Add : Inherits System.Web.UI.Page
             ' The timestamp is the date in Global_asax.DateFormat, then two spaces, then the time
             ' of day. The time part looks like "14:05:09.1234567", and TimeSpan.ToString drops the
             ' fraction when it is zero.
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
 
             ' FnSetToDB returns at least two entries. Entry 0 goes back to the caller, and entry 1
             ' is the reply XML for the dataset.
@@ -106,7 +107,8 @@ Partial Public Class UL_JewelLoan_Add : Inherits System.Web.UI.Page
         Try
             FnAssignToDataset()
 
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
 
             ' This is the same FnFetchFrmDB call, with the same arguments, as in
             ' FnGetUnauthorised, FnGetHistoryValues and FnGetDraftValues. Which records come back
@@ -132,7 +134,8 @@ Partial Public Class UL_JewelLoan_Add : Inherits System.Web.UI.Page
         Try
             FnAssignToDataset()
 
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
 
             Dim StrOPXML = objOMan.FnFetchFrmDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
             Call objXmlMsg.FuncGetXMLString(StrOPXML(1), ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema)
@@ -156,7 +159,8 @@ Partial Public Class UL_JewelLoan_Add : Inherits System.Web.UI.Page
         Try
             FnAssignToDataset()
 
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
 
             Dim StrOPXML = objOMan.FnFetchFrmDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
             Call objXmlMsg.FuncGetXMLString(StrOPXML(1), ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema)
@@ -178,7 +182,8 @@ Partial Public Class UL_JewelLoan_Add : Inherits System.Web.UI.Page
         Try
             FnAssignToDataset()
 
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
 
             Dim StrOPXML = objOMan.FnFetchFrmDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
             Call objXmlMsg.FuncGetXMLString(StrOPXML(1), ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema)
@@ -202,7 +207,8 @@ Partial Public Class UL_JewelLoan_Add : Inherits System.Web.UI.Page
         Try
             FnAssignToDataset()
 
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
 
             ' The delete request is built from the whole dataset, since FnAssignToDataset fills
             ' every table first, not from the key fields alone.
