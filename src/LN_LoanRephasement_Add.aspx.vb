@@ -526,7 +526,8 @@ Partial Public Class UL_AcctSchDetl_Add
 
             ' The first argument joins the user id, the second field of HdnPageQryStrVal, the
             ' current date, two spaces and the time of day.
-            ds = ObjOmMgr.FnGetChildMnuDetl(Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Format(Now.Date, Global_asax.DateFormat) + "  " + Now.TimeOfDay.ToString, StrToolTxt, Session("evUsrId"), strMID, Session("evJobRole"))
+            Dim dtNow As DateTime = Now
+            ds = ObjOmMgr.FnGetChildMnuDetl(Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString, StrToolTxt, Session("evUsrId"), strMID, Session("evJobRole"))
             ds.DataSetName = "menubars"
 
             If ds.Tables.Count > 0 Then

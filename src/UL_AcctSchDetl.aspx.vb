@@ -79,7 +79,8 @@ Partial Class UL_AcctSchDetl_Add
             ' Stamps the request with the date in Global_asax.DateFormat, then two spaces, then
             ' the time of day as TimeSpan text. That time text carries fractional seconds, e.g.
             ' 14:05:09.1234567.
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString(), False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString(), False)
 
             ' The request XML is built from ColnEntVar and dsFlds after the evDateTime stamp, so
             ' the stamp must be set first. strStat must hold at least two entries. Index 0 is

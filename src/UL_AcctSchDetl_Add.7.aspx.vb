@@ -363,7 +363,8 @@ Partial Public Class UL_AcctSchDetl_Add
             Dim strSelCode As String = ""
             ' The time stamp is refreshed before the request XML is built, so each list request
             ' carries the current time.
-            FnChangeColValues("evDateTime", Format(System.DateTime.Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             Dim DsDataCD As DataSet = objTdll.FnXMLToDS(objOMan.FnRtnListItem(strPurpose, objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg)), "")
             If Not IsNothing(ctrlName.SelectedItem) Then
                 strSelVal = ctrlName.SelectedItem.Text
@@ -526,7 +527,8 @@ Partial Public Class UL_AcctSchDetl_Add
             ' Screen values go into the dataset before the request XML is built, so the save
             ' carries current input.
             FnAssignToDataset()
-            FnChangeColValues("evDateTime", Format(System.DateTime.Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             ' Element 0 is returned to the caller. Element 1 is the returned XML, loaded back into
             ' ColnEntVar and dsFlds before the next framework task runs.
             Dim StrFnName As String() = objOMan.FnSetToDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
@@ -544,7 +546,8 @@ Partial Public Class UL_AcctSchDetl_Add
     Public Function FnRetValues() As String
         Try
             FnAssignToDataset()
-            FnChangeColValues("evDateTime", Format(System.DateTime.Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             ' This uses the same sequence as the save, but through FnFetchFrmDB. The unauthorised,
             ' history and draft fetches below follow it too.
             Dim StrFnName As String() = objOMan.FnFetchFrmDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
@@ -562,7 +565,8 @@ Partial Public Class UL_AcctSchDetl_Add
     Public Function FnGetUnauthorised() As String
         Try
             FnAssignToDataset()
-            FnChangeColValues("evDateTime", Format(System.DateTime.Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             Dim StrFnName As String() = objOMan.FnFetchFrmDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
             'Gets the Return Data
             objXmlMsg.FuncGetXMLString(StrFnName(1), ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema)
@@ -579,7 +583,8 @@ Partial Public Class UL_AcctSchDetl_Add
         Try
 
             FnAssignToDataset()
-            FnChangeColValues("evDateTime", Format(System.DateTime.Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             Dim StrFnName As String() = objOMan.FnFetchFrmDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
             'Gets the Return Data
             objXmlMsg.FuncGetXMLString(StrFnName(1), ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema)
@@ -596,7 +601,8 @@ Partial Public Class UL_AcctSchDetl_Add
         Try
             'Call the Function to Assign Values to the DataTable
             FnAssignToDataset()
-            FnChangeColValues("evDateTime", Format(System.DateTime.Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             Dim StrFnName As String() = objOMan.FnFetchFrmDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
             'Gets the Return Data
             objXmlMsg.FuncGetXMLString(StrFnName(1), ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema)
