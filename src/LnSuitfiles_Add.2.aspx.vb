@@ -437,7 +437,8 @@ Partial Public Class UL_LnSuitfiles_Add
             FnAssignToDataset()
             ' Date and time are joined by two spaces: the date in Global_asax.DateFormat, then a
             ' time such as 14:07:09.1234567. TimeSpan shows the fraction only when it is nonzero.
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString(), False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString(), False)
             Dim arrstr() As String
             ' Element 0 of the reply is this function's return value, and element 1 is the XML
             ' read back into dsFlds. The reply must have at least two elements.
@@ -461,7 +462,8 @@ Partial Public Class UL_LnSuitfiles_Add
         Try
 
             FnAssignToDataset()
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString(), False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString(), False)
             Dim arrstr() As String
             arrstr = objOMan.FnSetToDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
             objXmlMsg.FuncGetXMLString(arrstr(1), ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema)
@@ -480,7 +482,8 @@ Partial Public Class UL_LnSuitfiles_Add
         Try
             
             FnAssignToDataset()
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString(), False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString(), False)
             Dim arrstr() As String
             arrstr = objOMan.FnCallFrmUIEvent(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), CtlName, EventName, blnAllowOverride)
             objXmlMsg.FuncGetXMLString(arrstr(1), ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema)
@@ -498,7 +501,8 @@ Partial Public Class UL_LnSuitfiles_Add
     Public Function FnPageInitFuncs() As String
         Try
             
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString(), False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString(), False)
             Dim arrstr() As String
             arrstr = objOMan.FnInitPage(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
             objXmlMsg.FuncGetXMLString(arrstr(1), ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema)

@@ -41,7 +41,8 @@ Partial Public Class UL_LnSuitfiles_Add
             Else
                 iX = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
             End If
-            TmStmp = Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Format(Now.Date, Global_asax.DateFormat) + "  " + Now.TimeOfDay.ToString
+            Dim dtNow As DateTime = Now
+            TmStmp = Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString
             'pass type,date properties to gets the corresponding child menu details
             ODSGetChildren = ObjOmMgr.FnGetChildMnuDetl(TmStmp, StrToolTxt, Session("evUsrId"), iX, Session("evJobRole"))
             ODSGetChildren.DataSetName = "menubars"
