@@ -45,7 +45,8 @@ Partial Public Class UL_LoanOnCashCertificate_Add
             ' text of the time of day. For example, a call at 14:05:09 gives the formatted date
             ' followed by "  14:05:09.1234567". It is written after FnAssignToDataset, which does
             ' not touch evDateTime.
-            Me.FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            Me.FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             '-- Call OManExe function to save field values ---------------
             Dim MsgArgs() As String
             ' The reply must hold at least two elements. Index 0 is returned to the caller, and
@@ -79,7 +80,8 @@ Partial Public Class UL_LoanOnCashCertificate_Add
 
 
             Me.FnAssignToDataset()
-            Me.FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            Me.FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             '-- Call OManExe function to fetch field values from the database ---------------
             Dim MsgArgs() As String
             ' The request is built from the dataset just refreshed from the controls, so what gets
@@ -107,7 +109,8 @@ Partial Public Class UL_LoanOnCashCertificate_Add
 
 
             Me.FnAssignToDataset()
-            Me.FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            Me.FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             'Call OManExe function to fetch field values from the database ---------------
             Dim MsgArgs() As String
             ' Same request shape and same reply indexing as FnRetValues. The reply needs at least
@@ -131,7 +134,8 @@ Partial Public Class UL_LoanOnCashCertificate_Add
         Try
 
             Me.FnAssignToDataset()
-            Me.FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            Me.FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             '-- Call OManExe function to fetch field values from the database ---------------
             Dim MsgArgs() As String
             MsgArgs = objOMan.FnFetchFrmDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
@@ -152,7 +156,8 @@ Partial Public Class UL_LoanOnCashCertificate_Add
     Public Function FnGetDraftValues() As String
         Try
             Me.FnAssignToDataset()
-            Me.FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            Me.FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             '-- Call OManExe function to fetch field values from the database ---------------
             Dim MsgArgs() As String
             MsgArgs = objOMan.FnFetchFrmDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
@@ -176,7 +181,8 @@ Partial Public Class UL_LoanOnCashCertificate_Add
         Try
 
             Me.FnAssignToDataset()
-            Me.FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            Me.FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             '-- Call OManExe function to delete field values from the database ---------------
             Dim strArgsOut() As String
             strArgsOut = objOMan.FnDeleteFrmDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)

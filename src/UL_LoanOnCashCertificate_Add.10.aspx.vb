@@ -342,7 +342,8 @@ Partial Public Class UL_LoanOnCashCertificate_Add
             ' The selection must be read before the items are cleared so it can be reapplied after
             ' rebinding.
             lStrSelVal = FnGetFromChkLst(ctrlName) ' For maintaining the previous selction after control data binding
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             MydataSet = objTdll.FnXMLToDS(objOMan.FnRtnListItem(strPurpose, objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg)), "")
             If MydataSet.Tables.Count > 0 Then
                 Dim dtTable As DataTable
@@ -401,7 +402,8 @@ Partial Public Class UL_LoanOnCashCertificate_Add
             Dim j As Integer
             Dim lStrSelText As String = "<Select>"
             Dim lStrSelVal As String = ""
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             MydataSet = objTdll.FnXMLToDS(objOMan.FnRtnListItem(strPurpose, objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg)), "")
             If Not IsNothing(ctrlName.SelectedItem) Then
                 lStrSelText = ctrlName.SelectedItem.Text

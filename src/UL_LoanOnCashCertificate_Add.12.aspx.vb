@@ -411,7 +411,8 @@ Partial Public Class UL_LoanOnCashCertificate_Add
             FnAssignToDataset()
             ' evDateTime is today's date in Global_asax.DateFormat, two spaces, then the time of
             ' day with fractional seconds.
-            FnChangeColValues("evDateTime", Format(Now.Date(), Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date(), Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             Dim StrRtn() As String = objOMan.FnSetToDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
             ' The reply is loaded back into dsFlds, so values set by the server replace what was
             ' on screen. Any error text goes to StrRtnErrMsg, not an exception.
@@ -428,7 +429,8 @@ Partial Public Class UL_LoanOnCashCertificate_Add
     Function FnPrintValues()
         Try
             FnAssignToDataset()
-            FnChangeColValues("evDateTime", Format(Now.Date(), Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date(), Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             Dim StrRtn() As String = objOMan.FnSetToDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
             objXmlMsg.FuncGetXMLString(StrRtn(1), ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema)
             Return StrRtn(0)
@@ -445,7 +447,8 @@ Partial Public Class UL_LoanOnCashCertificate_Add
     Function FnUIEventRtnFuncs(ByVal CtlName As String, ByVal EventName As String) As String
         Try
             FnAssignToDataset()
-            FnChangeColValues("evDateTime", Format(Now.Date(), Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date(), Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             Dim StrRtn() As String = objOMan.FnCallFrmUIEvent(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), CtlName, EventName, blnAllowOverride)
             objXmlMsg.FuncGetXMLString(StrRtn(1), ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema)
             Return StrRtn(0)
@@ -460,7 +463,8 @@ Partial Public Class UL_LoanOnCashCertificate_Add
     ''' </summary>
     Function FnPageInitFuncs() As String
         Try
-            FnChangeColValues("evDateTime", Format(Now.Date(), Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date(), Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             Dim StrRtn() As String = objOMan.FnInitPage(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
             objXmlMsg.FuncGetXMLString(StrRtn(1), ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema)
             Return StrRtn(0)

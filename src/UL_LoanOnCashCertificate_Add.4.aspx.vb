@@ -47,7 +47,8 @@ Partial Public Class UL_LoanOnCashCertificate_Add
             ' UNQID must be set before the validity check and audit calls, which both pass it.
             Session("UNQID") = Session.SessionID
             'Validity Check for the screen starts here
-            strMnuValidity = objSecurity.FuncisMnuValid(Session("UNQID"), Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString(), Session("evBrId"), Session("evJobRole"), StrErrMsg)
+            Dim dtNow As DateTime = Now
+            strMnuValidity = objSecurity.FuncisMnuValid(Session("UNQID"), Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString(), Session("evBrId"), Session("evJobRole"), StrErrMsg)
             ' "-1" means the menu is valid for this user, branch, role and time. Any other value
             ' makes element 1 the message to show.
             If strMnuValidity(0) <> "-1" Then
