@@ -675,7 +675,8 @@ Partial Class UL_SecuredLoan_Add
             ' evDateTime is the date in Global_asax.DateFormat, two spaces, then the time of day,
             ' e.g. "<date>  14:05:09.1234567". The fraction is dropped when it is zero, giving
             ' "14:05:09".
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) + "  " + Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString, False)
             Dim retval() As String
             ' retval must hold at least two entries. retval(0) is the result message returned to
             ' the caller and retval(1) is the reply XML.
@@ -699,7 +700,8 @@ Partial Class UL_SecuredLoan_Add
     Function FnPrintValues() '// DBMan Function call to Print.
         Try
             FnAssignToDataset()
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) + "  " + Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString, False)
             Dim retval() As String
             retval = objOMan.FnSetToDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
             objXmlMsg.FuncGetXMLString(retval(1), ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema)
@@ -719,7 +721,8 @@ Partial Class UL_SecuredLoan_Add
         Try
             FnAssignToDataset()
 
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) + "  " + Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString, False)
 
             Dim retval() As String
             ' The same blnAllowOverride flag is passed here as in the save and print calls.

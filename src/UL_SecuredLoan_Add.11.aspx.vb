@@ -18,7 +18,8 @@ Partial Public Class UL_SecuredLoan_Add
             ' Global_asax.DateFormat, then two spaces, then TimeOfDay, e.g. "<date>
             ' 14:05:09.1234567". The seconds fraction appears whenever the time is not a whole
             ' second.
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) + "  " + Now.TimeOfDay.ToString(), False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString(), False)
             ' The entity collection and dataset are sent to the business layer as XML. The reply
             ' must hold at least two entries. Entry 1 is the XML loaded back into ColnEntVar and
             ' dsFlds, and entry 0 becomes the return value. A shorter reply raises

@@ -183,7 +183,8 @@ Partial Public Class UL_SecuredLoan_Add
             ' in Global_asax.DateFormat, two spaces and the time of day. For example, user "U1",
             ' value "P" and 10:15:30 give "U1P", then the date, then "  10:15:30", with fractional
             ' seconds added when they are not zero.
-            dsChildTable = ObjOmMgr.FnGetChildMnuDetl(Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Format(Now.Date, Global_asax.DateFormat) + "  " + Now.TimeOfDay.ToString, StrToolTxt, Session("evUsrId"), strMnuId, Session("evJobRole"))
+            Dim dtNow As DateTime = Now
+            dsChildTable = ObjOmMgr.FnGetChildMnuDetl(Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString, StrToolTxt, Session("evUsrId"), strMnuId, Session("evJobRole"))
             ' DataSetName becomes the root element and the table name becomes the row element in
             ' GetXml, so these names shape the menu XML.
             dsChildTable.DataSetName = "menubars"

@@ -382,7 +382,8 @@ Partial Class UL_SecuredLoan_Add
             ' The checked values are read before the list is rebuilt, so they can be checked again
             ' afterwards.
             CtrlVal = FnGetFromChkLst(ctrlName)
-            FnChangeColValues("evDateTime", Format(Now.Date, global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             dsListDB = objTdll.FnXMLToDS(objOMan.FnRtnListItem(strPurpose, objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg)), "")
             If dsListDB.Tables.Count > 0 Then
                 dt1 = dsListDB.Tables(0)
@@ -452,7 +453,8 @@ Partial Class UL_SecuredLoan_Add
         Dim CtrlVal As String = "<Select>"
         Dim CtrlValValue As String = ""
         Try
-            FnChangeColValues("evDateTime", Format(Now.Date, global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
 
             dsListDB = objTdll.FnXMLToDS(objOMan.FnRtnListItem(strPurpose, objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg)), "")
             ' The selection is read before Items.Clear, which would drop it.

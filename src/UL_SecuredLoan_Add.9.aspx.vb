@@ -29,7 +29,8 @@ Partial Class UL_SecuredLoan_Add
             ' "hh:mm:ss.fffffff", for example "14:05:09.1234567"; the fraction is dropped when it
             ' is zero. It is taken after the page values are copied, so each request carries the
             ' server time of this call.
-            Me.FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            Me.FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
 
             ' The page values are copied in and time-stamped first, then the whole record set goes
             ' out as one XML message. The reply is a string array: element 0 is returned to the
@@ -51,7 +52,8 @@ Partial Class UL_SecuredLoan_Add
     Public Function FnRetValues() As String
         Try
             FnAssignToDataset()
-            Me.FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            Me.FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
 
             Dim FuncFetchValues As String() = objOMan.FnFetchFrmDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
             objXmlMsg.FuncGetXMLString(FuncFetchValues(1), ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema)
@@ -64,7 +66,8 @@ Partial Class UL_SecuredLoan_Add
     Public Function FnGetUnauthorised() As String
         Try
             FnAssignToDataset()
-            Me.FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            Me.FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
 
             ' This is the same call as FnRetValues. The method name alone does not select pending
             ' records, so what comes back depends only on what dsFlds and ColnEntVar hold when
@@ -80,7 +83,8 @@ Partial Class UL_SecuredLoan_Add
     Public Function FnGetHistoryValues() As String
         Try
             FnAssignToDataset()
-            Me.FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            Me.FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
 
             ' The request is built exactly as in FnRetValues, so history is told apart only by the
             ' state already held in dsFlds and ColnEntVar.
@@ -95,7 +99,8 @@ Partial Class UL_SecuredLoan_Add
     Public Function FnGetDraftValues() As String
         Try
             FnAssignToDataset()
-            Me.FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            Me.FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
 
             ' The request is built exactly as in FnRetValues, so drafts are told apart only by the
             ' state already held in dsFlds and ColnEntVar.
@@ -110,7 +115,8 @@ Partial Class UL_SecuredLoan_Add
     Public Function FnDeleteValues() As String
         Try
             FnAssignToDataset()
-            Me.FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            Me.FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
 
             ' The full record is sent for deletion, not only the key fields, so every control read
             ' by FnAssignToDataset must be readable even when only deleting.
