@@ -502,7 +502,8 @@ Partial Public Class UL_AcctPayOutsDetl_View
             ' The first argument joins the user id, screen segment 2 of HdnPageQryStrVal, today's
             ' date and the time of day, so the string differs on every call. The toolbar code,
             ' user, menu id and job role follow as separate arguments.
-            dsChild = ObjOmMgr.FnGetChildMnuDetl(Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Format(Now.Date, Global_asax.DateFormat) + "  " + Now.TimeOfDay.ToString, StrToolTxt, Session("evUsrId"), mid, Session("evJobRole"))
+            Dim dtNow As DateTime = Now
+            dsChild = ObjOmMgr.FnGetChildMnuDetl(Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString, StrToolTxt, Session("evUsrId"), mid, Session("evJobRole"))
             dsChild.DataSetName = "menubars"
             If dsChild.Tables.Count > 0 Then
                 dsChild.Tables(0).TableName = "menus"

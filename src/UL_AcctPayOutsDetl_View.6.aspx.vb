@@ -460,7 +460,8 @@ Partial Public Class UL_AcctPayOutsDetl_View : Inherits System.Web.UI.Page
             FnAssignToDataset()
             ' The time stamp is the date in Global_asax.DateFormat, two spaces, then the time of
             ' day, for example 14:05:09.1234567.
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             Dim strSaveRes() As String
             ' Element 1 of the result is XML that is read back into ColnEntVar and dsFlds. Element
             ' 0 is returned to the caller. FnExecuteTask runs only after the dataset has been
@@ -477,7 +478,8 @@ Partial Public Class UL_AcctPayOutsDetl_View : Inherits System.Web.UI.Page
     Public Function FnRetValues() As String
         Try
             FnAssignToDataset()
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             Dim strRetVals() As String
             strRetVals = objOMan.FnFetchFrmDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
             objXmlMsg.FuncGetXMLString(strRetVals(1), ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema)
@@ -491,7 +493,8 @@ Partial Public Class UL_AcctPayOutsDetl_View : Inherits System.Web.UI.Page
     Public Function FnGetUnauthorised() As String
         Try
             FnAssignToDataset()
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             Dim strRetVals() As String
             ' This call matches FnRetValues, FnGetHistoryValues and FnGetDraftValues. Which
             ' records come back depends only on the values already in the dataset, such as
@@ -508,7 +511,8 @@ Partial Public Class UL_AcctPayOutsDetl_View : Inherits System.Web.UI.Page
     Public Function FnGetHistoryValues() As String
         Try
             FnAssignToDataset()
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             Dim strRetVals() As String
             strRetVals = objOMan.FnFetchFrmDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
             objXmlMsg.FuncGetXMLString(strRetVals(1), ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema)
@@ -522,7 +526,8 @@ Partial Public Class UL_AcctPayOutsDetl_View : Inherits System.Web.UI.Page
     Public Function FnGetDraftValues() As String
         Try
             FnAssignToDataset()
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             Dim strRetVals() As String
             strRetVals = objOMan.FnFetchFrmDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
             objXmlMsg.FuncGetXMLString(strRetVals(1), ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema)
@@ -536,7 +541,8 @@ Partial Public Class UL_AcctPayOutsDetl_View : Inherits System.Web.UI.Page
     Public Function FnDeleteValues() As String
         Try
             FnAssignToDataset()
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             Dim strDelRes() As String
             ' Same order as saving: refresh the dataset, stamp the time, call the business layer,
             ' read its XML back, then run the tasks.
