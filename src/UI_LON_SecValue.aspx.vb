@@ -70,7 +70,8 @@ Partial Public Class UL_LON_SecValue
 
             Session("UNQID") = Session.SessionID()
             Dim StrMnuValidty() As String
-            StrMnuValidty = objSecurity.FuncisMnuValid(Session("UNQID"), Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, Session("evBrId"), Session("evJobRole"), StrErrMsg)
+            Dim dtNow As DateTime = Now
+            StrMnuValidty = objSecurity.FuncisMnuValid(Session("UNQID"), Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, Session("evBrId"), Session("evJobRole"), StrErrMsg)
 
             ' Any first element other than "-1" means the menu check failed. The first time, the
             ' message in the second element is shown and the flag is set; after the message is

@@ -250,7 +250,8 @@ Partial Public Class UL_LON_SecValue : Inherits System.Web.UI.Page
             ' evDateTime is the date in Global_asax.DateFormat, two spaces, then TimeSpan.ToString
             ' of the time of day, e.g. "...  14:05:09.1234567". When the fraction is zero it has
             ' no fractional part.
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             strMsg = objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg)
             ' Element 0 is the result handed back to the caller. Element 1 is the reply XML, which
             ' overwrites dsFlds before FnExecuteTask reads the task list from it.
@@ -271,7 +272,8 @@ Partial Public Class UL_LON_SecValue : Inherits System.Web.UI.Page
             Dim strMsg As String
             Dim ArrFnRtn() As String
             FnAssignToDataset()
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             strMsg = objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg)
             ArrFnRtn = objOMan.FnSetToDB(strMsg, blnAllowOverride)
             Call objXmlMsg.FuncGetXMLString(ArrFnRtn(1), ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema)
@@ -290,7 +292,8 @@ Partial Public Class UL_LON_SecValue : Inherits System.Web.UI.Page
             Dim strMsg As String
             Dim ArrFnRtn() As String
             FnAssignToDataset()
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             strMsg = objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg)
             ArrFnRtn = objOMan.FnCallFrmUIEvent(strMsg, CtlName, EventName, blnAllowOverride)
             Call objXmlMsg.FuncGetXMLString(ArrFnRtn(1), ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema)
@@ -308,7 +311,8 @@ Partial Public Class UL_LON_SecValue : Inherits System.Web.UI.Page
         Try
             Dim strMsg As String
             Dim ArrFnRtn() As String
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             strMsg = objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg)
             ArrFnRtn = objOMan.FnInitPage(strMsg, blnAllowOverride)
             Call objXmlMsg.FuncGetXMLString(ArrFnRtn(1), ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema)
