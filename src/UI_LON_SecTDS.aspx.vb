@@ -114,7 +114,8 @@ Partial Public Class UL_LON_SecTDS
 
             Session("UNQID") = Session.SessionID
             ' Menu rights are checked again on every request, postbacks included.
-            ArrUserAuth = objSecurity.FuncisMnuValid(CStr(Session("UNQID")), CStr(Session("evUsrId")), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), (Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString), CStr(Session("evBrId")), CStr(Session("evJobRole")), StrErrMsg)
+            Dim dtNow As DateTime = Now
+            ArrUserAuth = objSecurity.FuncisMnuValid(CStr(Session("UNQID")), CStr(Session("evUsrId")), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), (Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString), CStr(Session("evBrId")), CStr(Session("evJobRole")), StrErrMsg)
 
             ' Any value other than "-1" means access was refused. The first refusal shows the
             ' message page and sets the flag, so a later refused request goes up a level

@@ -27,7 +27,8 @@ Partial Class UL_LON_SecTDS
             FnAssignToDataset()
             ' The stamp is the current date in DateFormat, two spaces, then TimeOfDay.ToString.
             ' For 14:05:09.25 the time part reads 14:05:09.2500000.
-            FnChangeColValues("evDateTime", Format(Now.Date, DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             ' FuncSetXMLString serializes dsFlds with ColnEntVar. The result of the business-layer
             ' call is indexed as a two-part array.
             arrParam = objOMan.FnSetToDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, strErrMsg))
@@ -47,7 +48,8 @@ Partial Class UL_LON_SecTDS
     Public Function FnRetValues() As String
         Try
             FnAssignToDataset()
-            FnChangeColValues("evDateTime", Format(Now.Date, DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             ' The request is built the same way as in the save path, but it is sent to
             ' FnFetchFrmDB.
             arrParam = objOMan.FnFetchFrmDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, strErrMsg))
@@ -67,7 +69,8 @@ Partial Class UL_LON_SecTDS
     Public Function FnGetUnauthorised() As String
         Try
             FnAssignToDataset()
-            FnChangeColValues("evDateTime", Format(Now.Date, DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             arrParam = objOMan.FnFetchFrmDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, strErrMsg))
             objXmlMsg.FuncGetXMLString(arrParam(1), ColnEntVar, dsFlds, StrRtnErrMsg, strDetXmlSchema)
             FnGetUnauthorised = arrParam(0)
@@ -84,7 +87,8 @@ Partial Class UL_LON_SecTDS
     Public Function FnGetHistoryValues() As String
         Try
             FnAssignToDataset()
-            FnChangeColValues("evDateTime", Format(Now.Date, DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             arrParam = objOMan.FnFetchFrmDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, strErrMsg))
             objXmlMsg.FuncGetXMLString(arrParam(1), ColnEntVar, dsFlds, StrRtnErrMsg, strDetXmlSchema)
             FnGetHistoryValues = arrParam(0)
@@ -102,7 +106,8 @@ Partial Class UL_LON_SecTDS
     Public Function FnGetDraftValues() As String
         Try
             FnAssignToDataset()
-            FnChangeColValues("evDateTime", Format(Now.Date, DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             arrParam = objOMan.FnFetchFrmDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, strErrMsg))
             objXmlMsg.FuncGetXMLString(arrParam(1), ColnEntVar, dsFlds, StrRtnErrMsg, strDetXmlSchema)
             FnGetDraftValues = arrParam(0)
@@ -117,7 +122,8 @@ Partial Class UL_LON_SecTDS
     Public Function FnDeleteValues() As String
         Try
             FnAssignToDataset()
-            FnChangeColValues("evDateTime", Format(Now.Date, DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             ' The whole form goes to FnDeleteFrmDB, not only the key. BrID, PrdID and AcctID sit
             ' in the same row as every other field.
             arrParam = objOMan.FnDeleteFrmDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, strErrMsg))

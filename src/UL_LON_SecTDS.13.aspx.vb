@@ -16,7 +16,8 @@ Partial Public Class UL_LON_SecTDS
             Dim StrRtnXml() As String
             ' Gives the date in Global_asax.DateFormat, two spaces, then the TimeSpan text, e.g.
             ' "<date>  14:05:09.1234567" including the fraction of a second.
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             ' FnInitPage returns an array: element 0 is handed back to the caller, and element 1
             ' is the XML that refreshes ColnEntVar and dsFlds.
             StrRtnXml = objOMan.FnInitPage(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)

@@ -371,7 +371,8 @@ Partial Public Class UL_LON_SecTDS
             StrPreviousSelection = FnGetFromChkLst(ctrlName)
             ' The request timestamp is the date in Global_asax.DateFormat, two spaces, then the
             ' time of day. It is set before the request message is built.
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             ObjDataSet = objTdll.FnXMLToDS(objOMan.FnRtnListItem(strPurpose, objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg)), "")
             If ObjDataSet.Tables.Count > 0 Then
                 ObjDataTable = ObjDataSet.Tables(0)
@@ -429,7 +430,8 @@ Partial Public Class UL_LON_SecTDS
         Dim intLoopCount As Integer
         Dim intLoopMax As Integer
         Try
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             ObjDataSet = objTdll.FnXMLToDS(objOMan.FnRtnListItem(strPurpose, objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg)), "")
             If Not IsNothing(ctrlName.SelectedItem) Then
                 StrSelectedText = ctrlName.SelectedItem.Text
