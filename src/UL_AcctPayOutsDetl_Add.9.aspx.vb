@@ -272,7 +272,8 @@ Partial Public Class UL_AcctPayOutsDetl_Add
 
             FnAssignToDataset()
             'Calling Chng in Col Names
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             Dim arrStrOutput() As String
 
             ' The XML must be built after FnAssignToDataset and the evDateTime stamp, or the stale
@@ -303,7 +304,8 @@ Partial Public Class UL_AcctPayOutsDetl_Add
             ' This follows the same sequence and the same FnSetToDB call as FnExecuteValues.
             FnAssignToDataset()
             'Calling Chng in Col Names
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             Dim arrStrOutput() As String
 
             arrStrOutput = objOMan.FnSetToDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
@@ -327,7 +329,8 @@ Partial Public Class UL_AcctPayOutsDetl_Add
         Try
             FnAssignToDataset()
 
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             Dim arrStrOutput() As String
 
             ' CtlName and EventName tell the business layer which field fired. The rest of the
@@ -359,7 +362,8 @@ Partial Public Class UL_AcctPayOutsDetl_Add
 
             ' No FnAssignToDataset here: page start sends dsFlds as it stands, so FnClearDataset
             ' or an earlier load must have filled it.
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             Dim arrStrOutput() As String
 
             arrStrOutput = objOMan.FnInitPage(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
