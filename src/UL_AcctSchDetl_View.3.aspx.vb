@@ -58,7 +58,8 @@ Partial Public Class UL_AcctSchDetl_View
             Session("UNQID") = Session.SessionID
             ' The menu check returns "-1" in element 0 when access is allowed. Otherwise
             ' element 1 holds the message shown on the "PB" message page.
-            StrMnuRtnMsg = objSecurity.FuncisMnuValid(Session("UNQID"), Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay().ToString(), Session("evBrId"), Session("evJobRole"), StrErrMsg)
+            Dim dtNow As DateTime = Now
+            StrMnuRtnMsg = objSecurity.FuncisMnuValid(Session("UNQID"), Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay().ToString(), Session("evBrId"), Session("evJobRole"), StrErrMsg)
 
             If StrMnuRtnMsg(0) <> "-1" Then
                 ' This marks the message as raised during load, so its return in

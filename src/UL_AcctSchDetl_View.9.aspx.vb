@@ -184,7 +184,8 @@ Partial Public Class UL_AcctSchDetl_View
             ' The stamp is the date in Global_asax.DateFormat, two spaces, then the time of day.
             ' The time part looks like "14:05:09.1234567", and the fraction appears whenever it is
             ' nonzero.
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             ' The returned array replaces the one declared above. Index 0 is this function's
             ' result, and index 1 is the reply XML loaded back into dsFlds.
             MyReqstVals = objOMan.FnSetToDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
@@ -206,7 +207,8 @@ Partial Public Class UL_AcctSchDetl_View
         Try
             Dim MyReqstVals(0) As String
             FnAssignToDataset() 'To Assign the Data from Page to Dataset
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             ' The returned array must have at least two elements, because index 1 is read below
             ' even though the local was declared with one.
             MyReqstVals = objOMan.FnCallFrmUIEvent(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), CtlName, EventName, False)
@@ -227,7 +229,8 @@ Partial Public Class UL_AcctSchDetl_View
             Dim MyReqstVals(1) As String
             ' Page controls are not copied into the dataset here, so initialisation sends the
             ' dataset exactly as it stands.
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             MyReqstVals = objOMan.FnInitPage(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), False)
             objXmlMsg.FuncGetXMLString(MyReqstVals(1), ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema)
             FnPageInitFuncs = MyReqstVals(0)
