@@ -290,7 +290,8 @@ Partial Public Class UL_ColtRltDetls_Add
 
             StrSelected = "<Select>"
             StrSelValue = ""
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
 
             ' evDateTime is set first so the list request carries the current time, written as the
             ' date in Global_asax.DateFormat, two spaces, then the time of day.
@@ -499,7 +500,8 @@ Partial Public Class UL_ColtRltDetls_Add
 
             ' The dataset was synced from the screen just before this, so the request XML built
             ' below holds the values being saved.
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             StrSerMsg = objOMan.FnSetToDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
             ' The reply in element 1 is merged back into ColnEntVar and dsFlds before the control
             ' tasks run, so those tasks see the saved state. Element 0 is returned as the row tag.
@@ -529,7 +531,8 @@ Partial Public Class UL_ColtRltDetls_Add
             '--------- change thru Spread - sync the data set  
             FnAssignToDataset()
 
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
 
             ' The reply is merged into ColnEntVar and dsFlds before FnExecuteTask, so the control
             ' tasks act on the fetched record.
@@ -561,7 +564,8 @@ Partial Public Class UL_ColtRltDetls_Add
             '--------- change thru Spread - sync the data set  
             FnAssignToDataset()
 
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
 
             ' This is the same fetch call as FnRetValues, so whatever makes it return
             ' pending-approval records must already be held in ColnEntVar or dsFlds.
@@ -593,7 +597,8 @@ Partial Public Class UL_ColtRltDetls_Add
             '--------- change thru Spread - sync the data set  
             FnAssignToDataset()
 
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
 
             ' This is the same fetch call as FnRetValues; history is selected only by the values
             ' already held in ColnEntVar or dsFlds.
@@ -625,7 +630,8 @@ Partial Public Class UL_ColtRltDetls_Add
             '--------- change thru Spread - sync the data set  
             FnAssignToDataset()
 
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
 
             ' This is the same fetch call as FnRetValues; drafts are selected only by the values
             ' already held in ColnEntVar or dsFlds.
@@ -657,7 +663,8 @@ Partial Public Class UL_ColtRltDetls_Add
             '--------- change thru Spread - sync the data set  
             FnAssignToDataset()
 
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
 
             ' The delete reply is merged back like a fetch, so the fields show what the server
             ' returned.
