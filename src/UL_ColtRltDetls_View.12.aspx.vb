@@ -685,7 +685,8 @@ Partial Public Class UL_ColtRltDetls_View
             ' TimeSpan.ToString of the time of day. For example, at 14:05:09.1234567 the value
             ' is the formatted date followed by "  14:05:09.1234567", with fractional seconds
             ' whenever they are nonzero.
-            FnChangeColValues("evDateTime", Format(Now.Date, gprop.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, gprop.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             Dim strXmlRtnVal() As String
             ' blnAllowOverride is passed only on save, not on UI events or page init. The
             ' returned array must have at least two entries, or the reads below throw
@@ -710,7 +711,8 @@ Partial Public Class UL_ColtRltDetls_View
     Public Function FnUIEventRtnFuncs(ByVal CtlName As String, ByVal EventName As String) As String
         Try
             FnAssignToDataset()
-            FnChangeColValues("evDateTime", Format(Now.Date, gprop.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, gprop.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             Dim strXmlRtnVal() As String
             strXmlRtnVal = objOMan.FnCallFrmUIEvent(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), CtlName, EventName)
             objXmlMsg.FuncGetXMLString(strXmlRtnVal(1), ColnEntVar, dsFlds, StrRtnErrMsg, _
@@ -728,7 +730,8 @@ Partial Public Class UL_ColtRltDetls_View
     ''' </summary>
     Public Function FnPageInitFuncs() As String
         Try
-            FnChangeColValues("evDateTime", Format(Now.Date, gprop.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, gprop.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             Dim strXmlRtnVal() As String
             strXmlRtnVal = objOMan.FnInitPage(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg))
             objXmlMsg.FuncGetXMLString(strXmlRtnVal(1), ColnEntVar, dsFlds, StrRtnErrMsg, _

@@ -49,7 +49,8 @@ Partial Public Class UL_ColtRltDetls_View
             Session("UNQID") = Session.SessionID
             ' The date and time are joined with two spaces. A first element of "-1" means the menu
             ' right is valid.
-            Dim strTempArr() As String = objSecurity.FuncisMnuValid(Session("UNQID"), Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format$(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, Session("evBrId"), Session("evJobRole"), StrErrMsg)
+            Dim dtNow As DateTime = Now
+            Dim strTempArr() As String = objSecurity.FuncisMnuValid(Session("UNQID"), Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format$(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, Session("evBrId"), Session("evJobRole"), StrErrMsg)
 
             If strTempArr(0) <> "-1" Then
                 ' This flag makes the user's answer to this message go up a screen in

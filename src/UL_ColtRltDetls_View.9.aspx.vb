@@ -442,7 +442,8 @@ Partial Public Class UL_ColtRltDetls_View
             FnAssignToDataset()
             'This is intentionally kept before the OMs are invoked as it cannot be determined as
             'to which OM needs the value and which doesn't.
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
 
             'Initializing business logic
             objOMan = New OM_CollDetl
@@ -469,7 +470,8 @@ Partial Public Class UL_ColtRltDetls_View
             FnAssignToDataset()
             'This is intentionally kept before the OMs are invoked as it cannot be determined as
             'to which OM needs the value and which doesn't.
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
 
             'Initializing business logic
             objOMan = New OM_CollDetl
@@ -497,7 +499,8 @@ Partial Public Class UL_ColtRltDetls_View
             FnAssignToDataset()
             'This is intentionally kept before the OMs are invoked as it cannot be determined as
             'to which OM needs the value and which doesn't.
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             'Initializing business logic
             objOMan = New OM_CollDetl
 
@@ -525,7 +528,8 @@ Partial Public Class UL_ColtRltDetls_View
             FnAssignToDataset()
             'This is intentionally kept before the OMs are invoked as it cannot be determined as
             'to which OM needs the value and which doesn't.
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             'Initializing business logic
             objOMan = New OM_CollDetl
             Dim strXml As String()
@@ -551,7 +555,8 @@ Partial Public Class UL_ColtRltDetls_View
             FnAssignToDataset()
             'This is intentionally kept before the OMs are invoked as it cannot be determined as
             'to which OM needs the value and which doesn't.
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             'Initializing business logic
             objOMan = New OM_CollDetl
             Dim strXml As String()
@@ -577,7 +582,8 @@ Partial Public Class UL_ColtRltDetls_View
             FnAssignToDataset()
             'This is intentionally kept before the OMs are invoked as it cannot be determined as
             'to which OM needs the value and which doesn't.
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             'Initializing business logic
             objOMan = New OM_CollDetl
             Dim strXml As String()
