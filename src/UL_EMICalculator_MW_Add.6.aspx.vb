@@ -392,7 +392,8 @@ Partial Public Class UL_EMICalculator_MW_Add
             Call FnAssignToDataset()
             ' The stamp is the date in Global_asax.DateFormat, then two spaces, then the time of
             ' day, for example "<date>  14:05:09.1234567".
-            Call FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            Call FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             strXmlReturn = objOMan.FnSetToDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
             Call objXmlMsg.FuncGetXMLString(strXmlReturn(1), ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema)
             FnExecuteValues = strXmlReturn(0)
@@ -405,7 +406,8 @@ Partial Public Class UL_EMICalculator_MW_Add
         Dim strXmlReturn() As String
         Try
             Call FnAssignToDataset()
-            Call FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            Call FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             strXmlReturn = objOMan.FnCallFrmUIEvent(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), CtlName, EventName, blnAllowOverride)
             Call objXmlMsg.FuncGetXMLString(strXmlReturn(1), ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema)
             FnUIEventRtnFuncs = strXmlReturn(0)
@@ -420,7 +422,8 @@ Partial Public Class UL_EMICalculator_MW_Add
 
             ' Page init copies no controls and builds no message. It only stamps the time and runs
             ' any returned tasks.
-            Call FnChangeColValues("evDateTime", Format(Now.Date(), Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            Call FnChangeColValues("evDateTime", Format(dtNow.Date(), Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
 
             Call FnExecuteTask()
         Catch
