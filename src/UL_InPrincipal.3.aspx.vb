@@ -446,7 +446,8 @@ Partial Public Class UL_InPrincipal
             End If
             ' The first argument joins user ID, screen name, the current date in
             ' Global_asax.DateFormat, two spaces and the time of day.
-            XmDs = ObjOmMgr.FnGetChildMnuDetl(Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Format(Now.Date, Global_asax.DateFormat) + "  " + Now.TimeOfDay.ToString, StrToolTxt, Session("evUsrId"), StrMId, Session("evJobRole"))
+            Dim dtNow As DateTime = Now
+            XmDs = ObjOmMgr.FnGetChildMnuDetl(Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString, StrToolTxt, Session("evUsrId"), StrMId, Session("evJobRole"))
             XmDs.DataSetName = "menubars"
             If XmDs.Tables.Count > 0 Then
                 XmDs.Tables(0).TableName = "menus"

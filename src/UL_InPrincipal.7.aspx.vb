@@ -175,7 +175,8 @@ Partial Public Class UL_InPrincipal
             ' The evDateTime value is the date in Global_asax.DateFormat, two spaces, then the
             ' time of day as hh:mm:ss with a seven-digit fraction when it is non-zero, for example
             ' "  14:05:09.1234567" after the date.
-            Me.FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            Me.FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             Dim XmlReturnValue(1) As String
             ' The business layer must return at least two strings. Element 0 goes back to the
             ' caller and element 1 is the XML reply loaded into dsFlds. A shorter array throws
@@ -192,7 +193,8 @@ Partial Public Class UL_InPrincipal
     Public Function FnPrintValues() As Object
         Try
             Me.FnAssignToDataset()
-            Me.FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            Me.FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             Dim XmlReturnValue(1) As String
             XmlReturnValue = objOMan.FnSetToDB(Me.objXmlMsg.FuncSetXMLString(Me.ColnEntVar, Me.dsFlds, StrErrMsg), blnAllowOverride)
             Me.objXmlMsg.FuncGetXMLString(XmlReturnValue(1), Me.ColnEntVar, Me.dsFlds, StrRtnErrMsg, StrDetXmlSchema)
@@ -206,7 +208,8 @@ Partial Public Class UL_InPrincipal
     Public Function FnUIEventRtnFuncs(ByVal CtlName As String, ByVal EventName As String) As String
         Try
             Me.FnAssignToDataset()
-            Me.FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            Me.FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             Dim XmlReturnValue(1) As String
             XmlReturnValue = objOMan.FnCallFrmUIEvent(Me.objXmlMsg.FuncSetXMLString(Me.ColnEntVar, Me.dsFlds, StrErrMsg), CtlName, EventName, blnAllowOverride)
             Me.objXmlMsg.FuncGetXMLString(XmlReturnValue(1), Me.ColnEntVar, Me.dsFlds, StrRtnErrMsg, StrDetXmlSchema)
@@ -221,7 +224,8 @@ Partial Public Class UL_InPrincipal
         Try
             ' Unlike the other business-layer calls, control values are not copied into the
             ' dataset first, so the dataset is sent as it stands.
-            Me.FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            Me.FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             Dim XmlReturnValue(1) As String
             XmlReturnValue = objOMan.FnInitPage(Me.objXmlMsg.FuncSetXMLString(Me.ColnEntVar, Me.dsFlds, StrErrMsg), blnAllowOverride)
             Me.objXmlMsg.FuncGetXMLString(XmlReturnValue(1), Me.ColnEntVar, Me.dsFlds, StrRtnErrMsg, StrDetXmlSchema)
