@@ -426,7 +426,8 @@ Partial Public Class UL_JewelLoan_View : Inherits System.Web.UI.Page
 
             ' The timestamp is the date in Global_asax.DateFormat, then two spaces, then the time
             ' of day as a TimeSpan string, for example "14:05:09.1234567".
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
 
             ' FnSetToDB returns at least two strings. Element 0 is the result handed back to the
             ' caller. Element 1 is the reply XML, which is loaded back into ColnEntVar and dsFlds
@@ -456,7 +457,8 @@ Partial Public Class UL_JewelLoan_View : Inherits System.Web.UI.Page
             Dim ErrPos() As String
             FnAssignToDataset()
 
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
 
             ErrPos = objOMan.FnSetToDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
             objXmlMsg.FuncGetXMLString(ErrPos(1), ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema)
@@ -475,7 +477,8 @@ Partial Public Class UL_JewelLoan_View : Inherits System.Web.UI.Page
             Dim ErrPos() As String
             FnAssignToDataset()
 
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
 
             ' The control and event names are passed along with the dataset, so the business layer
             ' can tell which page event fired.
@@ -497,7 +500,8 @@ Partial Public Class UL_JewelLoan_View : Inherits System.Web.UI.Page
 
             Dim ErrPos() As String
 
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
 
             ErrPos = objOMan.FnInitPage(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
             objXmlMsg.FuncGetXMLString(ErrPos(1), ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema)

@@ -33,7 +33,8 @@ Partial Class UL_JewelLoan_View
             ' Stamps the request with the server clock: the date formatted by
             ' Global_asax.DateFormat, two spaces, then the time of day with fractional
             ' seconds, for example "14:05:09.1234567" after the date.
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             Dim objOTsk(1) As String
             ' The record goes out as XML built from dsFlds. The reply is a string array:
             ' element 1 is XML loaded back into dsFlds, and element 0 is the result returned
@@ -63,7 +64,8 @@ Partial Class UL_JewelLoan_View
     Public Function FnRetValues() As String
         Try
             FnAssignToDataset()
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             Dim objOTsk(1) As String
             objOTsk = objOMan.FnFetchFrmDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
             objXmlMsg.FuncGetXMLString(objOTsk(1), ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema)
@@ -78,7 +80,8 @@ Partial Class UL_JewelLoan_View
     Public Function FnGetUnauthorised() As String
         Try
             FnAssignToDataset()
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             Dim objOTsk(1) As String
             ' Sent exactly as in FnRetValues. What comes back depends only on the field values
             ' already on the page, not on anything in this method.
@@ -95,7 +98,8 @@ Partial Class UL_JewelLoan_View
     Public Function FnGetHistoryValues() As String
         Try
             FnAssignToDataset()
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             Dim objOTsk(1) As String
             ' Identical request to FnRetValues. Any difference in the reply comes from the
             ' page values gathered into dsFlds.
@@ -113,7 +117,8 @@ Partial Class UL_JewelLoan_View
     Public Function FnGetDraftValues() As String
         Try
             FnAssignToDataset()
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
 
             Dim objOTsk(1) As String
             ' Identical request to FnRetValues. Any difference in the reply comes from the
@@ -133,7 +138,8 @@ Partial Class UL_JewelLoan_View
     Public Function FnDeleteValues() As String
         Try
             FnAssignToDataset()
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             Dim objOTsk(1) As String
             ' The delete request carries the whole record gathered from the page, not only the
             ' key fields.

@@ -66,7 +66,8 @@ Partial Public Class UL_JewelLoan_View
             ' as its first argument.
             Session("UNQID") = Session.SessionID
 
-            Dim arrSession() As String = objSecurity.FuncisMnuValid(Session("UNQID"), Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), (Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString), Session("evBrId"), Session("evJobRole"), StrErrMsg)
+            Dim dtNow As DateTime = Now
+            Dim arrSession() As String = objSecurity.FuncisMnuValid(Session("UNQID"), Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), (Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString), Session("evBrId"), Session("evJobRole"), StrErrMsg)
 
             ' Any result other than "-1" means the menu check failed, and arrSession(1) carries
             ' the message to show.

@@ -163,7 +163,8 @@ Partial Public Class UL_JewelLoan_View
 
             ' The first argument joins the user id, hidden slot 2, the current date and the time
             ' of day, so it differs on each call.
-            MainDataset = ObjOmMgr.FnGetChildMnuDetl(Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Format(Now.Date, Global_asax.DateFormat) + "  " + Now.TimeOfDay.ToString, StrToolTxt, Session("evUsrId"), StrMnuId, Session("evJobRole"))
+            Dim dtNow As DateTime = Now
+            MainDataset = ObjOmMgr.FnGetChildMnuDetl(Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString, StrToolTxt, Session("evUsrId"), StrMnuId, Session("evJobRole"))
 
             ' The dataset and table names become the element names in GetXml, giving the
             ' menubars/menus/items structure that Xml2 renders.

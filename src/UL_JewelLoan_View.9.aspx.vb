@@ -348,7 +348,8 @@ Partial Public Class UL_JewelLoan_View
             Dim strSelectedItems As String = ""
 
             strSelectedItems = FnGetFromChkLst(ctrlName)
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             dsReturn = objTdll.FnXMLToDS(objOMan.FnRtnListItem(strPurpose, objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg)), "")
             If dsReturn.Tables.Count > 0 Then
                 Dim dtTbl As DataTable
@@ -410,7 +411,8 @@ Partial Public Class UL_JewelLoan_View
             strCodeList = ""
 
 
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             dsReturn = objTdll.FnXMLToDS(objOMan.FnRtnListItem(strPurpose, objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg)), "")
             If Not (IsNothing(ctrlName.SelectedItem)) Then
                 strDescList = ctrlName.SelectedItem.Text
