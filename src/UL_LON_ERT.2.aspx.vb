@@ -64,7 +64,8 @@ Partial Public Class UL_LON_ERT
 
             Session("UNQID") = Session.SessionID
 
-            Dim StrRtnVal() As String = objSecurity.FuncisMnuValid(Session("UNQID"), Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString(), Session("evBrId"), Session("evJobRole"), StrErrMsg)
+            Dim dtNow As DateTime = Now
+            Dim StrRtnVal() As String = objSecurity.FuncisMnuValid(Session("UNQID"), Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString(), Session("evBrId"), Session("evJobRole"), StrErrMsg)
 
             ' FuncisMnuValid returns "-1" in its first element when the menu is allowed. On the
             ' first refusal the message page is shown and IsFromPostBack is set. When that page
