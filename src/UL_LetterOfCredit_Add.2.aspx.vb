@@ -362,7 +362,8 @@ Partial Public Class UL_LetterOfCredit_Add
             ' Global_asax.DateFormat, two spaces and the time of day. It therefore differs on
             ' every call, e.g. user U1 on screen S5 gives "U1S5" + date + "  " +
             ' "10:15:30.1234567".
-            ds = ObjOmMgr.FnGetChildMnuDetl(Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, TBWPQS.SCR) + Format(Now.Date, Global_asax.DateFormat) + "  " + Now.TimeOfDay.ToString, StrToolTxt, Session("evUsrId"), strMenuId, Session("evJobRole"))
+            Dim dtNow As DateTime = Now
+            ds = ObjOmMgr.FnGetChildMnuDetl(Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, TBWPQS.SCR) + Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString, StrToolTxt, Session("evUsrId"), strMenuId, Session("evJobRole"))
 
 
             '2 Tables- Menus & Items

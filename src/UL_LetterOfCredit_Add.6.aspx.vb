@@ -370,7 +370,8 @@ Partial Public Class UL_LetterOfCredit_Add
             FnAssignToDataset()
             ' evDateTime is the date in Global_asax.DateFormat, then two spaces, then the time of
             ' day as hh:mm:ss, with fractional seconds when they are not zero.
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             ' Element 0 of the reply is the message handed back to the caller, and element 1 is
             ' the XML that refreshes dsFlds. blnAllowOverride is sent as the text "True" or
             ' "False".
@@ -396,7 +397,8 @@ Partial Public Class UL_LetterOfCredit_Add
 
         Try
             FnAssignToDataset()
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             strMessage = objOMan.FnSetToDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), CStr(blnAllowOverride))
 
             objXmlMsg.FuncGetXMLString(strMessage(1), ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema)
@@ -420,7 +422,8 @@ Partial Public Class UL_LetterOfCredit_Add
 
         Try
             FnAssignToDataset()
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             strMessage = objOMan.FnCallFrmUIEvent(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), CtlName, EventName, (blnAllowOverride))
             objXmlMsg.FuncGetXMLString(strMessage(1), ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema)
             FnUIEventRtnFuncs = strMessage(0)
@@ -440,7 +443,8 @@ Partial Public Class UL_LetterOfCredit_Add
         Dim strMessage() As String
 
         Try
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             strMessage = objOMan.FnInitPage(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), CStr(blnAllowOverride))
             objXmlMsg.FuncGetXMLString(strMessage(1), ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema)
             FnPageInitFuncs = strMessage(0)
