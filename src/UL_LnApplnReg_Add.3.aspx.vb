@@ -34,7 +34,8 @@ Partial Public Class UL_LnApplnReg_Add
             Else
                 StrMnuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
             End If
-            XmlDocMnuDet = ObjOmMgr.FnGetChildMnuDetl(Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Format(Now.Date, Global_asax.DateFormat) + "  " + Now.TimeOfDay.ToString, StrToolTxt, CStr(Session("evUsrId")), StrMnuId, CStr(Session("evJobRole")))
+            Dim dtNow As DateTime = Now
+            XmlDocMnuDet = ObjOmMgr.FnGetChildMnuDetl(Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString, StrToolTxt, CStr(Session("evUsrId")), StrMnuId, CStr(Session("evJobRole")))
             XmlDocMnuDet.DataSetName = "menubars"
             If XmlDocMnuDet.Tables.Count > 0 Then
                 XmlDocMnuDet.Tables(0).TableName = "menus"

@@ -211,7 +211,8 @@ Partial Public Class UL_LnApplnReg_Add
             Call FnAssignToDataset()
             ' The stamp is the formatted date, two spaces and the time of day, e.g. the date
             ' string followed by "  14:05:09.1234567".
-            Call FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            Call FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             StrRtnXmlStr = objOMan.FnSetToDB(objXmlMsg.FuncSetXMLString(Me.ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
 
             ' Element 1 of the result is XML that overwrites dsFlds, so the evTaskName read later
@@ -237,7 +238,8 @@ Partial Public Class UL_LnApplnReg_Add
         Try
             Dim StrRtnXmlStr() As String
             Call FnAssignToDataset()
-            Call FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            Call FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             StrRtnXmlStr = objOMan.FnSetToDB(objXmlMsg.FuncSetXMLString(Me.ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
 
             objXmlMsg.FuncGetXMLString(StrRtnXmlStr(1), Me.ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema)
@@ -260,7 +262,8 @@ Partial Public Class UL_LnApplnReg_Add
         Try
             Dim StrRtnXmlStr() As String
             Call FnAssignToDataset()
-            Call FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            Call FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             StrRtnXmlStr = objOMan.FnCallFrmUIEvent(objXmlMsg.FuncSetXMLString(Me.ColnEntVar, dsFlds, StrErrMsg), CtlName, EventName, blnAllowOverride)
             objXmlMsg.FuncGetXMLString(StrRtnXmlStr(1), Me.ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema)
             FnUIEventRtnFuncs = StrRtnXmlStr(0)
@@ -281,7 +284,8 @@ Partial Public Class UL_LnApplnReg_Add
     Public Function FnPageInitFuncs() As String
         Try
             Dim StrRtnXmlStr() As String
-            Call FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            Call FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             StrRtnXmlStr = objOMan.FnInitPage(objXmlMsg.FuncSetXMLString(Me.ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
             objXmlMsg.FuncGetXMLString(StrRtnXmlStr(1), Me.ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema)
             FnPageInitFuncs = StrRtnXmlStr(0)
