@@ -399,7 +399,8 @@ Partial Public Class UL_LnApplnReg_View
                 StrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
             End If
             '1.Get Child Menu
-            dstchildmnu = ObjOmMgr.FnGetChildMnuDetl(Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Format(Now.Date, Global_asax.DateFormat) + "  " + Now.TimeOfDay.ToString(), StrToolTxt, Session("evUsrId"), StrId, Session("evJobRole"))
+            Dim dtNow As DateTime = Now
+            dstchildmnu = ObjOmMgr.FnGetChildMnuDetl(Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString(), StrToolTxt, Session("evUsrId"), StrId, Session("evJobRole"))
             dstchildmnu.DataSetName = "menubars"
             '2.Fill Ds in ChildMenu Normal Form
             If dstchildmnu.Tables.Count > 0 Then

@@ -418,7 +418,8 @@ Partial Public Class UL_LnApplnReg_View
             FnAssignToDataset()
             ' The event time is the date in gDateFormat, then two spaces, then the TimeSpan text
             ' of the time of day, such as "14:05:09.1234567".
-            FnChangeColValues("evDateTime", Format(Now.Date, OMLogic.ConstFormat.gDateFormat) + "  " + Now.TimeOfDay.ToString, OMLogic.ConstFormat.gChange)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, OMLogic.ConstFormat.gDateFormat) + "  " + dtNow.TimeOfDay.ToString, OMLogic.ConstFormat.gChange)
             ' The dataset is serialised to XML together with ColnEntVar and sent to the business
             ' layer. RtnArray(0) is this function's result and RtnArray(1) is the reply XML, so
             ' the reply must hold at least two elements.
@@ -441,7 +442,8 @@ Partial Public Class UL_LnApplnReg_View
     Public Function FnPrintValues()
         Try
             FnAssignToDataset()
-            FnChangeColValues("evDateTime", Format(Now.Date, OMLogic.ConstFormat.gDateFormat) + "  " + Now.TimeOfDay.ToString, OMLogic.ConstFormat.gChange)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, OMLogic.ConstFormat.gDateFormat) + "  " + dtNow.TimeOfDay.ToString, OMLogic.ConstFormat.gChange)
             Dim RtnArray() As String = objOMan.FnSetToDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
             objXmlMsg.FuncGetXMLString(RtnArray(1), ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema)
             FnPrintValues = RtnArray(0)
@@ -461,7 +463,8 @@ Partial Public Class UL_LnApplnReg_View
                                      ByVal EventName As String) As String
         Try
             FnAssignToDataset()
-            FnChangeColValues("evDateTime", Format(Now.Date, OMLogic.ConstFormat.gDateFormat) + "  " + Now.TimeOfDay.ToString, OMLogic.ConstFormat.gChange)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, OMLogic.ConstFormat.gDateFormat) + "  " + dtNow.TimeOfDay.ToString, OMLogic.ConstFormat.gChange)
             ' As in FnExecuteValues, but the business layer is also told which control raised
             ' which event.
             Dim RtnArray() As String = objOMan.FnCallFrmUIEvent(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), _
@@ -482,7 +485,8 @@ Partial Public Class UL_LnApplnReg_View
     ''' </summary>
     Public Function FnPageInitFuncs() As String
         Try
-            FnChangeColValues("evDateTime", Format(Now.Date, OMLogic.ConstFormat.gDateFormat) + "  " + Now.TimeOfDay.ToString, OMLogic.ConstFormat.gChange)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, OMLogic.ConstFormat.gDateFormat) + "  " + dtNow.TimeOfDay.ToString, OMLogic.ConstFormat.gChange)
             ' No FnAssignToDataset call here, so the business layer receives dsFlds exactly as it
             ' stands, with no values read from the controls.
             Dim RtnArray() As String = objOMan.FnInitPage(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
