@@ -33,7 +33,8 @@ Partial Public Class UL_LnSarfaesi_Add
             Dim StrMenu As String()
             ' The session id serves as the key for both the menu check and the audit entry.
             Session("UNQID") = Session.SessionID
-            StrMenu = objSecurity.FuncisMnuValid(CStr(Session("UNQID")), CStr(Session("evUsrId")), FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, CStr(Session("evBrId")), CStr(Session("evJobRole")), StrErrMsg)
+            Dim dtNow As DateTime = Now
+            StrMenu = objSecurity.FuncisMnuValid(CStr(Session("UNQID")), CStr(Session("evUsrId")), FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 1), Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, CStr(Session("evBrId")), CStr(Session("evJobRole")), StrErrMsg)
             ' Any result other than "-1" stops the normal load. The first time, it shows the
             ' message page with StrMenu(1) and marks IsFromPostBack. The next load with that mark
             ' calls ProcBtnUp instead.
@@ -776,7 +777,8 @@ Partial Public Class UL_LnSarfaesi_Add
             Else
                 iX = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
             End If
-            TmStmp = Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Format(Now.Date, Global_asax.DateFormat) + "  " + Now.TimeOfDay.ToString
+            Dim dtNow As DateTime = Now
+            TmStmp = Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString
             'pass type,date properties to gets the corresponding child menu details
             ODSGetChildren = ObjOmMgr.FnGetChildMnuDetl(TmStmp, StrToolTxt, Session("evUsrId"), iX, Session("evJobRole"))
             ODSGetChildren.DataSetName = "menubars"

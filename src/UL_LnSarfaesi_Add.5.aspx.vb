@@ -381,7 +381,8 @@ Partial Public Class UL_LnSarfaesi_Add
             ' The selection is read before the items are cleared so it can be reapplied to the
             ' reloaded list.
             strSelected = FnGetFromChkLst(ctrlName)
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString(), False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString(), False)
             ds = objTdll.FnXMLToDS(objOMan.FnRtnListItem(strPurpose, objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg)), "")
             If ds.Tables.Count > 0 Then
                 With ds.Tables(0)
@@ -439,7 +440,8 @@ Partial Public Class UL_LnSarfaesi_Add
             Dim strText As String = "<Select>"
             Dim strValue As String = ""
             Dim loopV As Integer
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString(), False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString(), False)
             ds = objTdll.FnXMLToDS(objOMan.FnRtnListItem(strPurpose, objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg)), "")
 
             ' The current selection is kept. The "<Select>" entry with value "" added below is
