@@ -343,7 +343,8 @@ Partial Public Class UL_LoanMort_Add
             FnAssignToDataset()
             ' The stamp is the date in Global_asax.DateFormat, two spaces, then the time of day,
             ' such as 14:05:09.1234567.
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString(), False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString(), False)
             Dim arrMsg() As String  'PRB0044597
             ' The reply needs at least two elements: arrMsg(1) is read next, and a shorter array
             ' throws.
@@ -364,7 +365,8 @@ Partial Public Class UL_LoanMort_Add
     Function FnPrintValues()
         Try
             FnAssignToDataset()
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString(), False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString(), False)
             Dim arrMsg() As String  'PRB0044597
             arrMsg = objOMan.FnSetToDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
             objXmlMsg.FuncGetXMLString(arrMsg(1), ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema)
@@ -383,7 +385,8 @@ Partial Public Class UL_LoanMort_Add
     Function FnUIEventRtnFuncs(ByVal CtlName As String, ByVal EventName As String) As String
         Try
             FnAssignToDataset()
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString(), False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString(), False)
             Dim arrMsg() As String  'PRB0044597
             arrMsg = objOMan.FnCallFrmUIEvent(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), CtlName, EventName, blnAllowOverride)
             objXmlMsg.FuncGetXMLString(arrMsg(1), ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema)
@@ -400,7 +403,8 @@ Partial Public Class UL_LoanMort_Add
     ''' </summary>
     Function FnPageInitFuncs() As String
         Try
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString(), False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString(), False)
             Dim arrMsg() As String  'PRB0044597
             arrMsg = objOMan.FnInitPage(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
             objXmlMsg.FuncGetXMLString(arrMsg(1), ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema)

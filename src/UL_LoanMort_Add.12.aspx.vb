@@ -391,7 +391,8 @@ Partial Class UL_LoanMort_Add
         Dim CtrlVal As String = "<Select>"
         Dim CtrlValValue As String = ""
         Try
-            FnChangeColValues("evDateTime", Format(Now.Date, global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
 
             dsListDB = objTdll.FnXMLToDS(objOMan.FnRtnListItem(strPurpose, objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg)), "")
             ' The selection is read before Items.Clear, which would drop it.

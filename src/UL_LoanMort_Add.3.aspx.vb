@@ -67,7 +67,8 @@ Partial Public Class UL_LoanMort_Add
             End If
 
             Session("UNQID") = Session.SessionID
-            arrSc = objSecurity.FuncisMnuValid(CStr(Session("UNQID")), CStr(Session("evUsrId")), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, Session("evBrId"), Session("evJobRole"), StrErrMsg)
+            Dim dtNow As DateTime = Now
+            arrSc = objSecurity.FuncisMnuValid(CStr(Session("UNQID")), CStr(Session("evUsrId")), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, Session("evBrId"), Session("evJobRole"), StrErrMsg)
             ' FuncisMnuValid returns "-1" in the first element when access is allowed. Any
             ' other value is a refusal, and the second element holds the message to show.
             If arrSc(0) <> "-1" Then

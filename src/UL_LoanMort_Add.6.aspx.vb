@@ -152,7 +152,8 @@ Partial Public Class UL_LoanMort_Add
             Else
                 strmenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
             End If
-            DtSet = ObjOmMgr.FnGetChildMnuDetl(Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Format(Now.Date, Global_asax.DateFormat) + "  " + Now.TimeOfDay.ToString, StrToolTxt, Session("evUsrId"), strmenuId, Session("evJobRole"))
+            Dim dtNow As DateTime = Now
+            DtSet = ObjOmMgr.FnGetChildMnuDetl(Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString, StrToolTxt, Session("evUsrId"), strmenuId, Session("evJobRole"))
             DtSet.DataSetName = "menubars"
 
             If DtSet.Tables.Count > 0 Then

@@ -36,7 +36,8 @@ Partial Public Class UL_LoanMort_Add : Inherits System.Web.UI.Page
             Call FnAssignToDataset()
             ' The stamp is the current date in Global_asax.DateFormat, two spaces, then the time
             ' of day as "hh:mm:ss.fffffff".
-            Call FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString(), False)
+            Dim dtNow As DateTime = Now
+            Call FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString(), False)
             Dim arrXmlMsg() As String = objOMan.FnSetToDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
             ' Element 1 of the reply is XML that overwrites dsFlds. The return value is taken only
             ' after this parse, so a malformed reply throws before anything is returned.
@@ -54,7 +55,8 @@ Partial Public Class UL_LoanMort_Add : Inherits System.Web.UI.Page
     Public Function FnRetValues() As String
         Try
             Call FnAssignToDataset()
-            Call FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString(), False)
+            Dim dtNow As DateTime = Now
+            Call FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString(), False)
             Dim arrRtnMsg() As String = objOMan.FnFetchFrmDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
             objXmlMsg.FuncGetXMLString(arrRtnMsg(1), ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema)
             FnRetValues = arrRtnMsg(0)
@@ -72,7 +74,8 @@ Partial Public Class UL_LoanMort_Add : Inherits System.Web.UI.Page
     Public Function FnGetUnauthorised() As String
         Try
             Call FnAssignToDataset()
-            Call FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString(), False)
+            Dim dtNow As DateTime = Now
+            Call FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString(), False)
             Dim arrRtnMsg() As String = objOMan.FnFetchFrmDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
             objXmlMsg.FuncGetXMLString(arrRtnMsg(1), ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema)
             FnGetUnauthorised = arrRtnMsg(0)
@@ -89,7 +92,8 @@ Partial Public Class UL_LoanMort_Add : Inherits System.Web.UI.Page
     Public Function FnGetHistoryValues() As String
         Try
             Call FnAssignToDataset()
-            Call FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString(), False)
+            Dim dtNow As DateTime = Now
+            Call FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString(), False)
             Dim arrRtnMsg() As String = objOMan.FnFetchFrmDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
             objXmlMsg.FuncGetXMLString(arrRtnMsg(1), ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema)
             FnGetHistoryValues = arrRtnMsg(0)
@@ -106,7 +110,8 @@ Partial Public Class UL_LoanMort_Add : Inherits System.Web.UI.Page
     Public Function FnGetDraftValues() As String
         Try
             Call FnAssignToDataset()
-            Call FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString(), False)
+            Dim dtNow As DateTime = Now
+            Call FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString(), False)
             Dim arrRtnMsg() As String = objOMan.FnFetchFrmDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
             objXmlMsg.FuncGetXMLString(arrRtnMsg(1), ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema)
             FnGetDraftValues = arrRtnMsg(0)
@@ -121,7 +126,8 @@ Partial Public Class UL_LoanMort_Add : Inherits System.Web.UI.Page
     Public Function FnDeleteValues() As String
         Try
             Call FnAssignToDataset()
-            Call FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString(), False)
+            Dim dtNow As DateTime = Now
+            Call FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString(), False)
             Dim arrDelMsg() As String = objOMan.FnDeleteFrmDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
             objXmlMsg.FuncGetXMLString(arrDelMsg(1), ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema)
             FnDeleteValues = arrDelMsg(0)
