@@ -160,7 +160,8 @@ Partial Public Class UL_LoanOnCashCertificate_View
 
             ' The first argument joins the user id, field 2 of the hidden value, today's date in
             ' the application date format, two spaces and the time of day.
-            dsMenu = ObjOmMgr.FnGetChildMnuDetl(Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Format(Now.Date, Global_asax.DateFormat) + "  " + Now.TimeOfDay.ToString, StrToolTxt, Session("evUsrId"), StrPageId, Session("evJobRole"))
+            Dim dtNow As DateTime = Now
+            dsMenu = ObjOmMgr.FnGetChildMnuDetl(Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString, StrToolTxt, Session("evUsrId"), StrPageId, Session("evJobRole"))
 
             'ADD DATA RELATIONS FOR ALL TABLES
             dsMenu.DataSetName = "menubars"

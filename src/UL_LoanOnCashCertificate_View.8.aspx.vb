@@ -268,7 +268,8 @@ Partial Public Class UL_LoanOnCashCertificate_View
             Dim rowUpBound As Integer
             Dim strList As String = ""
             strList = FnGetFromChkLst(ctrlName)
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             dsList = objTdll.FnXMLToDS(objOMan.FnRtnListItem(strPurpose, objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg)), "")
             If dsList.Tables.Count > 0 Then
                 dtTble = dsList.Tables(0)
@@ -322,7 +323,8 @@ Partial Public Class UL_LoanOnCashCertificate_View
             Dim rowUpBound As Integer
             Dim DDSelectedTxt As String = "<Select>"
             Dim DDSelectedVal As String = ""
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             dsList = objTdll.FnXMLToDS(objOMan.FnRtnListItem(strPurpose, objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg)), "")
             If Not IsNothing(ctrlName.SelectedItem) Then
                 DDSelectedTxt = ctrlName.SelectedItem.Text
