@@ -341,7 +341,8 @@ Partial Public Class UL_PDCScreen_NEW_EMP
             End If
             ' The first argument joins the user id, the page key, today's date, two spaces and the
             ' time of day. It differs on every call.
-            objDs = ObjOmMgr.FnGetChildMnuDetl(Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Format(Now.Date, Global_asax.DateFormat) + "  " + Now.TimeOfDay.ToString, StrToolTxt, Session("evUsrId"), strGrpName, Session("evJobRole"))
+            Dim dtNow As DateTime = Now
+            objDs = ObjOmMgr.FnGetChildMnuDetl(Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString, StrToolTxt, Session("evUsrId"), strGrpName, Session("evJobRole"))
             objDs.DataSetName = "menubars"
             If objDs.Tables.Count > 0 Then
                 objDs.Tables(0).TableName = "menus"

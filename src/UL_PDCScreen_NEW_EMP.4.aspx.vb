@@ -381,7 +381,8 @@ Partial Public Class UL_PDCScreen_NEW_EMP
             Dim LstVal As String = ""
             ' The current time is stamped into the entity fields before they are serialised for
             ' the list request.
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) + "  " + Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString, False)
             DsCodeDesc = objTdll.FnXMLToDS(objOMan.FnRtnListItem(StrPurpose, objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg)), "")
 
             If Not IsNothing(ctrlName.SelectedItem) Then

@@ -397,7 +397,8 @@ Partial Public Class UL_PDCScreen_NEW_EMP
 
             ' The event stamp is the date in Global_asax.DateFormat, two spaces, then the time of
             ' day, for example "<date>  14:05:09.1234567".
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
 
             Dim StrXmlStr() As String
 
@@ -428,7 +429,8 @@ Partial Public Class UL_PDCScreen_NEW_EMP
 
             FnAssignToDataset()
 
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
 
             Dim StrXmlStr() As String
 
@@ -458,7 +460,8 @@ Partial Public Class UL_PDCScreen_NEW_EMP
         Try
             FnAssignToDataset()
 
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
 
             Dim StrXmlStr() As String
 
@@ -484,7 +487,8 @@ Partial Public Class UL_PDCScreen_NEW_EMP
         Try
             ' Unlike the event paths, this sends dsFlds as it stands, without calling
             ' FnAssignToDataset first.
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
 
             Dim StrXmlStr() As String
 
