@@ -23,7 +23,8 @@ Partial Public Class UL_RiskAssessment
             ' The deletion is stamped with the server's local date and time of day, separated by
             ' two spaces. The date part follows Global_asax.DateFormat, and TimeOfDay.ToString
             ' gives a form like 14:05:09.1234567.
-            Call FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            Call FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
 
             ' The whole dataset, with ColnEntVar, is turned into one XML string for the delete
             ' call. blnAllowOverride is passed unchanged, and this method never sets it.

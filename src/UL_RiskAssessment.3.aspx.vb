@@ -66,7 +66,8 @@ Partial Public Class UL_RiskAssessment
             ' which both pass it.
             Session("UNQID") = Session.SessionID
 
-            objMnuEvt = objSecurity.FuncisMnuValid(Session("UNQID"), Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString(), Session("evBrId"), Session("evJobRole"), StrErrMsg)
+            Dim dtNow As DateTime = Now
+            objMnuEvt = objSecurity.FuncisMnuValid(Session("UNQID"), Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString(), Session("evBrId"), Session("evJobRole"), StrErrMsg)
 
             ' Only "-1" in the first element means the menu right is valid; otherwise the second
             ' element holds the message.
