@@ -35,7 +35,8 @@ Partial Public Class UL_SecuredLoan_View
             ' The stamp is the date in Global_asax.DateFormat, two spaces, then TimeSpan.ToString
             ' of the time of day, for example "<date>  14:05:09.1234567". The fraction is dropped
             ' when it is zero, so the time part does not have a fixed length.
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) + "  " + Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString, False)
             ' The reply must hold at least two elements. Element 0 is returned to the caller and
             ' element 1 is XML read back into dsFlds. A shorter array throws
             ' IndexOutOfRangeException.
@@ -60,7 +61,8 @@ Partial Public Class UL_SecuredLoan_View
     Public Function FnRetValues() As String
         Try
             FnAssignToDataset()
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) + "  " + Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString, False)
 
             Dim ReqString() As String = objOMan.FnFetchFrmDB((objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg)), blnAllowOverride)
             objXmlMsg.FuncGetXMLString(ReqString(1), ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema)
@@ -78,7 +80,8 @@ Partial Public Class UL_SecuredLoan_View
     Public Function FnGetUnauthorised() As String
         Try
             FnAssignToDataset()
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) + "  " + Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString, False)
 
             Dim ReqString() As String = objOMan.FnFetchFrmDB((objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg)), blnAllowOverride)
             objXmlMsg.FuncGetXMLString(ReqString(1), ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema)
@@ -95,7 +98,8 @@ Partial Public Class UL_SecuredLoan_View
     Public Function FnGetHistoryValues() As String
         Try
             FnAssignToDataset()
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) + "  " + Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString, False)
 
             Dim ReqString() As String = objOMan.FnFetchFrmDB((objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg)), blnAllowOverride)
             objXmlMsg.FuncGetXMLString(ReqString(1), ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema)
@@ -112,7 +116,8 @@ Partial Public Class UL_SecuredLoan_View
     Public Function FnGetDraftValues() As String
         Try
             FnAssignToDataset()
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) + "  " + Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString, False)
 
             Dim ReqString() As String = objOMan.FnFetchFrmDB((objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg)), blnAllowOverride)
             objXmlMsg.FuncGetXMLString(ReqString(1), ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema)
@@ -130,7 +135,8 @@ Partial Public Class UL_SecuredLoan_View
     Public Function FnDeleteValues() As String
         Try
             FnAssignToDataset()
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) + "  " + Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString, False)
 
             Dim ReqString() As String = objOMan.FnDeleteFrmDB((objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg)), blnAllowOverride)
             objXmlMsg.FuncGetXMLString(ReqString(1), ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema)

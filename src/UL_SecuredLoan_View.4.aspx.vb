@@ -45,8 +45,9 @@ Partial Public Class UL_SecuredLoan_View
             Dim UsrMnuAuth() As String
 
             'Check whether the User is Right to perform a particular action
+            Dim dtNow As DateTime = Now
             UsrMnuAuth = objSecurity.FuncisMnuValid(Session("UNQID"), Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), _
-                                                    Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, Session("evBrId"), _
+                                                    Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, Session("evBrId"), _
                                                     Session("evJobRole"), StrErrMsg)
 
             ' FuncisMnuValid returns "-1" in its first element when the user may use this menu;
