@@ -14,6 +14,9 @@ Imports WELNONOFRW.FRW.TTErrorHandler
 Partial Public Class UL_SecuredLoan_Add
     Inherits System.Web.UI.Page
 
+    ' Set when Page_Load stops early, so toolbar actions and tasks do not run for this request.
+    Private blnStopPageActions As Boolean = False
+
     Private Sub Page_Init(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Init
         Try
             '
@@ -41,6 +44,7 @@ Partial Public Class UL_SecuredLoan_Add
             If Session("evUsrId") = "" Then
                 Dim StrLogin As String = "<SCRIPT language='javascript'>FnLinkUp('/UI_login.aspx')</SCRIPT>"
                 RegisterStartupScript("Login", StrLogin)
+                blnStopPageActions = True
                 Exit Sub
             End If
 
@@ -61,6 +65,7 @@ Partial Public Class UL_SecuredLoan_Add
             ' message page is shown; a later request that fails again with the flag set goes to
             ' ProcBtnUp instead.
             If ValidPage(0) <> "-1" Then
+                blnStopPageActions = True
                 If Me.ViewState("IsFromPostBack") = "True" Then
                     ProcBtnUp()
                     Exit Sub
@@ -254,11 +259,11 @@ Partial Public Class UL_SecuredLoan_Add
 
             ' FnExecuteTask(True) runs only if no script under the "ExecuteTask" key has been
             ' registered earlier in this request.
-            If Not IsStartupScriptRegistered("ExecuteTask") Then
+            If Not blnStopPageActions AndAlso Not IsStartupScriptRegistered("ExecuteTask") Then
                 FnExecuteTask(True)
             End If
 
-            If Me.ViewState("OMTaskGroup") <> Nothing Then
+            If Not blnStopPageActions AndAlso Me.ViewState("OMTaskGroup") <> Nothing Then
                 ProcRegStartOMTask(Me.ViewState("OMTaskGroup"), False)
             End If
 
@@ -278,6 +283,7 @@ Partial Public Class UL_SecuredLoan_Add
     Private Sub btnToolHidden_ServerClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnToolHidden.ServerClick
 
         Try
+            If blnStopPageActions Then Exit Sub
             FnToolbarActions(ToolTxt.Value.Trim(), False)
         Catch excp As Exception
             ExceptionManager.Publish(excp)
@@ -318,6 +324,7 @@ Partial Public Class UL_SecuredLoan_Add
 
     Private Sub btnGHUHidden_ServerClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnGHUHidden.ServerClick
         Try
+            If blnStopPageActions Then Exit Sub
             ' An error value of "1" resets both toolbar tags to "Z" before reverting to the
             ' previous toolbar action.
             If HdnErrMsgvalue.Value = "1" Then
