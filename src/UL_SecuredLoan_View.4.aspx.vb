@@ -14,6 +14,9 @@ Imports TTODManagerUI.ODManagerUI
 Partial Public Class UL_SecuredLoan_View
     Inherits System.Web.UI.Page
 
+    ' Set when Page_Load stops early, so toolbar actions and tasks do not run for this request.
+    Private blnStopPageActions As Boolean = False
+
     Private Sub Page_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         Try
             Dim MsgStr As String
@@ -28,6 +31,7 @@ Partial Public Class UL_SecuredLoan_View
             If Session("evUsrId") = "" Then
                 LogOutUrl = "<SCRIPT language='javascript'>FnLinkUp('/UI_login.aspx')</SCRIPT>"
                 RegisterStartupScript("Login", LogOutUrl)
+                blnStopPageActions = True
                 Exit Sub
             End If
 
@@ -53,6 +57,7 @@ Partial Public Class UL_SecuredLoan_View
             ' FuncisMnuValid returns "-1" in its first element when the user may use this menu;
             ' anything else is a denial, with the message text in the second element.
             If UsrMnuAuth(0) <> "-1" Then
+                blnStopPageActions = True
                 ' The first denial shows the message and sets IsFromPostBack, so the next post
                 ' back after the message closes goes straight to ProcBtnUp and leaves the screen.
                 If Me.ViewState("IsFromPostBack") = "True" Then
@@ -237,11 +242,11 @@ Partial Public Class UL_SecuredLoan_View
             End If
             ' Skipped when a script under the key "ExecuteTask" is already registered in this
             ' request.
-            If Not IsStartupScriptRegistered("ExecuteTask") Then
+            If Not blnStopPageActions AndAlso Not IsStartupScriptRegistered("ExecuteTask") Then
                 FnExecuteTask(True)
             End If
 
-            If Me.ViewState("OMTaskGroup") <> Nothing Then
+            If Not blnStopPageActions AndAlso Me.ViewState("OMTaskGroup") <> Nothing Then
                 ProcRegStartOMTask(Me.ViewState("OMTaskGroup"), False)
             End If
 
@@ -259,6 +264,7 @@ Partial Public Class UL_SecuredLoan_View
 
     Private Sub btnToolHidden_ServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnToolHidden.ServerClick
         Try
+            If blnStopPageActions Then Exit Sub
             FnToolbarActions(ToolTxt.Value.Trim, False)
         Catch ex As Exception
             ExceptionManager.Publish(ex)
@@ -297,6 +303,7 @@ Partial Public Class UL_SecuredLoan_View
 
     Private Sub btnGHUHidden_ServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGHUHidden.ServerClick
         Try
+            If blnStopPageActions Then Exit Sub
             ' An answer of "1" resets both the current and previous toolbar actions to "Z" before
             ' going back.
             If HdnErrMsgvalue.Value = "1" Then
