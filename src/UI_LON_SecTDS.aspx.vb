@@ -32,6 +32,9 @@ Imports OM_LOANS.CFLoanEntities
 Partial Public Class UL_LON_SecTDS
     Inherits System.Web.UI.Page
 
+    ' Set when Page_Load stops early, so toolbar actions and tasks do not run for this request.
+    Private blnStopPageActions As Boolean = False
+
     Protected WithEvents LTTDAOFSALEDT_TEXT As Global.System.Web.UI.WebControls.Label
     Protected WithEvents VTTDAOFSALEDT_TEXT As Global.System.Web.UI.WebControls.Label
     Protected WithEvents TTDAOFSALEDT As Global.TTDateWeb.TTControl.TTDateWeb
@@ -98,6 +101,7 @@ Partial Public Class UL_LON_SecTDS
             If Session("evUsrId") = "" Then
                 strmsg = "<SCRIPT language='javascript'>FnLinkUp('/UI_login.aspx')</SCRIPT>"
                 RegisterStartupScript("Login", strmsg)
+                blnStopPageActions = True
                 Exit Sub
             End If
 
@@ -121,6 +125,7 @@ Partial Public Class UL_LON_SecTDS
             ' message page and sets the flag, so a later refused request goes up a level
             ' through ProcBtnUp instead of showing the message again.
             If ArrUserAuth(0) <> "-1" Then
+                blnStopPageActions = True
                 If Me.ViewState("IsFromPostBack") = "True" Then
                     ProcBtnUp()
                     Exit Sub
@@ -331,9 +336,9 @@ Partial Public Class UL_LON_SecTDS
 
             ' Only runs the task when a handler has not already registered the ExecuteTask
             ' script.
-            If Not IsStartupScriptRegistered("ExecuteTask") Then FnExecuteTask(True)
+            If Not blnStopPageActions AndAlso Not IsStartupScriptRegistered("ExecuteTask") Then FnExecuteTask(True)
 
-            If Me.ViewState("OMTaskGroup") <> Nothing Then
+            If Not blnStopPageActions AndAlso Me.ViewState("OMTaskGroup") <> Nothing Then
                 ProcRegStartOMTask(CStr(Me.ViewState("OMTaskGroup")), False)
             End If
 
@@ -357,6 +362,7 @@ Partial Public Class UL_LON_SecTDS
     ''' </summary>
     Private Sub btnToolHidden_ServerClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnToolHidden.ServerClick
         Try
+            If blnStopPageActions Then Exit Sub
             FnToolbarActions(ToolTxt.Value.Trim, False)
         Catch ex As Exception
             WELNONOFRW.FRW.TTErrorHandler.ExceptionManager.Publish(ex)
@@ -411,6 +417,7 @@ Partial Public Class UL_LON_SecTDS
     ''' </summary>
     Private Sub btnGHUHidden_ServerClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnGHUHidden.ServerClick
         Try
+            If blnStopPageActions Then Exit Sub
             ' This is for sending the error message to the user. After proper validation, toolbar functions need to be called
             If HdnErrMsgvalue.Value = "1" Then
                 ' Both the current and the previous toolbar value are reset to "Z", the
