@@ -11,6 +11,9 @@ Imports WELNONOFRW.FRW.TTErrorHandler
 Partial Class UL_AcctPayOutsDetl_Add
     Inherits System.Web.UI.Page
 
+    ' Set when Page_Load stops early, so toolbar actions and tasks do not run for this request.
+    Private blnStopPageActions As Boolean = False
+
     Private Sub Page_Init(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Init
         Try
             InitializeComponent()
@@ -37,6 +40,7 @@ Partial Class UL_AcctPayOutsDetl_Add
             If Session("evUsrId") = "" Then
                 Dim strLogin As String = "<SCRIPT language='javascript'>FnLinkUp('/UI_login.aspx')</SCRIPT>"
                 RegisterStartupScript("Login", strLogin)
+                blnStopPageActions = True
                 Exit Sub
             End If
             If Not Page.IsPostBack Then
@@ -54,6 +58,7 @@ Partial Class UL_AcctPayOutsDetl_Add
             ' "-1" in the first element means the menu is valid. Otherwise the second element
             ' holds the message.
             If strErr(0) <> "-1" Then
+                blnStopPageActions = True
                 ' On the first failed menu check, set the flag and show the message page. A later
                 ' request carrying the flag in ViewState goes to ProcBtnUp instead, so the message
                 ' appears once per page instance.
@@ -202,8 +207,8 @@ Partial Class UL_AcctPayOutsDetl_Add
             End If
             '/* If URL is having multiple tasks to be executed with Subsequent Load of form ,The following block of */
             '/* code will execute each task defined one by one */
-            If Not IsStartupScriptRegistered("ExecuteTask") Then FnExecuteTask(True)
-            If Me.ViewState("OMTaskGroup") <> Nothing Then ProcRegStartOMTask(Me.ViewState("OMTaskGroup"), False)
+            If Not blnStopPageActions AndAlso Not IsStartupScriptRegistered("ExecuteTask") Then FnExecuteTask(True)
+            If Not blnStopPageActions AndAlso Me.ViewState("OMTaskGroup") <> Nothing Then ProcRegStartOMTask(Me.ViewState("OMTaskGroup"), False)
             Dim strRegScript As String
             ' This is registered after the task scripts above.
             strRegScript = "<script language=JavaScript>"
@@ -219,6 +224,7 @@ Partial Class UL_AcctPayOutsDetl_Add
 
     Private Sub btnToolHidden_ServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnToolHidden.ServerClick
         Try
+            If blnStopPageActions Then Exit Sub
             FnToolbarActions(ToolTxt.Value.Trim, False)             '/* If Server Click, Determine the action based on ToolText variable */
         Catch ex As Exception
             TTErrorHandler.ExceptionManager.Publish(ex)

@@ -21,6 +21,7 @@ Partial Public Class UL_AcctPayOutsDetl_Add
 
     Private Sub btnGHUHidden_ServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGHUHidden.ServerClick
         Try
+            If blnStopPageActions Then Exit Sub
             'If Button Pressed equals 1 then a valid error is there
             If HdnErrMsgvalue.Value = "1" Then
                 ToolTxt.Value = "Z"
