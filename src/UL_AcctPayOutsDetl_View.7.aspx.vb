@@ -5,6 +5,9 @@ Imports WELNONOFRW.FRW.TTErrorHandler
 Partial Public Class UL_AcctPayOutsDetl_View
     Inherits System.Web.UI.Page
 
+    ' Set when Page_Load stops early, so toolbar actions and tasks do not run for this request.
+    Private blnStopPageActions As Boolean = False
+
     Private Sub Page_Init(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Init
         Try
             InitializeComponent()
@@ -31,6 +34,7 @@ Partial Public Class UL_AcctPayOutsDetl_View
             If Session("evUsrId") = "" Then
                 Dim strLogin As String = "<SCRIPT language='javascript'>FnLinkUp('/UI_login.aspx')</SCRIPT>"
                 RegisterStartupScript("Login", strLogin)
+                blnStopPageActions = True
                 Exit Sub
             End If
             If Not Page.IsPostBack Then
@@ -48,6 +52,7 @@ Partial Public Class UL_AcctPayOutsDetl_View
             ' "-1" in the first element means the menu is valid. Otherwise the second element
             ' holds the message.
             If strErr(0) <> "-1" Then
+                blnStopPageActions = True
                 ' On the first failed menu check, set the flag and show the message page. A later
                 ' request carrying the flag in ViewState goes to ProcBtnUp instead, so the message
                 ' appears once per page instance.
@@ -189,8 +194,8 @@ Partial Public Class UL_AcctPayOutsDetl_View
             End If
             '/* If URL is having multiple tasks to be executed with Subsequent Load of form ,The following block of */
             '/* code will execute each task defined one by one */
-            If Not IsStartupScriptRegistered("ExecuteTask") Then FnExecuteTask(True)
-            If Me.ViewState("OMTaskGroup") <> Nothing Then ProcRegStartOMTask(Me.ViewState("OMTaskGroup"), False)
+            If Not blnStopPageActions AndAlso Not IsStartupScriptRegistered("ExecuteTask") Then FnExecuteTask(True)
+            If Not blnStopPageActions AndAlso Me.ViewState("OMTaskGroup") <> Nothing Then ProcRegStartOMTask(Me.ViewState("OMTaskGroup"), False)
             Dim strRegScript As String
             ' This is registered after the task scripts above.
             strRegScript = "<script language=JavaScript>"
@@ -206,6 +211,7 @@ Partial Public Class UL_AcctPayOutsDetl_View
 
     Private Sub btnToolHidden_ServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnToolHidden.ServerClick
         Try
+            If blnStopPageActions Then Exit Sub
             FnToolbarActions(ToolTxt.Value.Trim, False)             '/* If Server Click, Determine the action based on ToolText variable */
         Catch ex As Exception
             TTErrorHandler.ExceptionManager.Publish(ex)
@@ -244,6 +250,7 @@ Partial Public Class UL_AcctPayOutsDetl_View
 
     Private Sub btnGHUHidden_ServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGHUHidden.ServerClick
         Try
+            If blnStopPageActions Then Exit Sub
             'If Button Pressed equals 1 then a valid error is there
             If HdnErrMsgvalue.Value = "1" Then
                 ToolTxt.Value = "Z"
