@@ -3,6 +3,9 @@ Imports System.Xml
 Partial Public Class UL_AcctSchDetl_Add
     Inherits System.Web.UI.Page
 
+    ' Set when Page_Load stops early, so toolbar actions and tasks do not run for this request.
+    Private blnStopPageActions As Boolean = False
+
 #Region "UI EVENTS"
     Private Sub Page_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
 
@@ -23,6 +26,7 @@ Partial Public Class UL_AcctSchDetl_Add
             If Session("evUsrId") = "" Then
                 StrScriptLogin = "<SCRIPT language='javascript'>FnLinkUp('/UI_login.aspx')</SCRIPT>"
                 RegisterStartupScript("Login", StrScriptLogin)
+                blnStopPageActions = True
                 Exit Sub
             End If
             If Not IsPostBack Then
@@ -42,6 +46,7 @@ Partial Public Class UL_AcctSchDetl_Add
             ' "-1" in the first element means access is granted. Any other value is a denial, and
             ' its message is in the second element.
             If SMSIds(0) <> "-1" Then
+                blnStopPageActions = True
                 ' The first denial shows the message page and sets IsFromPostBack. When that
                 ' message is acknowledged, btnHdnErrMsg sees the flag and moves up to the parent.
                 If Me.ViewState("IsFromPostBack") = "True" Then
@@ -271,13 +276,13 @@ Partial Public Class UL_AcctSchDetl_Add
 
             ' The task is run only if no ExecuteTask script is registered yet, so it is not
             ' registered twice in one request.
-            If Not IsStartupScriptRegistered("ExecuteTask") Then
+            If Not blnStopPageActions AndAlso Not IsStartupScriptRegistered("ExecuteTask") Then
                 FnExecuteTask(True)
             End If
 
             'If Any ToolBar Action is valid and not completed ,that is being Reset after PostBack.
             'Then this line will execute automatically OMTaskGroup Processing
-            If Me.ViewState("OMTaskGroup") <> Nothing Then
+            If Not blnStopPageActions AndAlso Me.ViewState("OMTaskGroup") <> Nothing Then
                 ProcRegStartOMTask(Me.ViewState("OMTaskGroup"), False)
             End If
 
@@ -294,6 +299,7 @@ Partial Public Class UL_AcctSchDetl_Add
 
     Private Sub btnToolHidden_ServerClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnToolHidden.ServerClick
         Try
+            If blnStopPageActions Then Exit Sub
             FnToolbarActions(ToolTxt.Value.Trim(), False)
         Catch ex As Exception
             WELNONOFRW.FRW.TTErrorHandler.ExceptionManager.Publish(ex)
@@ -331,6 +337,7 @@ Partial Public Class UL_AcctSchDetl_Add
 
     Private Sub btnGHUHidden_ServerClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnGHUHidden.ServerClick
         Try
+            If blnStopPageActions Then Exit Sub
             ' "1" in the error hidden field resets both the current and previous toolbar actions
             ' to "Z" before going back to the previous action.
             If HdnErrMsgvalue.Value = "1" Then
