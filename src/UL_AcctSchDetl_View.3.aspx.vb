@@ -20,6 +20,8 @@ Partial Public Class UL_AcctSchDetl_View
     Inherits System.Web.UI.Page
 
 #Region "--- Variable declarations ---"
+    ' Set when Page_Load stops early, so toolbar actions and tasks do not run for this request.
+    Private blnStopPageActions As Boolean = False
 #End Region
 
 #Region "--- Controls ---"
@@ -41,6 +43,7 @@ Partial Public Class UL_AcctSchDetl_View
             If Session("evUsrId") = "" Then
                 Dim strScriptRedirLogin As String = "<SCRIPT language='javascript'>FnLinkUp('/UI_login.aspx')</SCRIPT>"
                 RegisterStartupScript("Login", strScriptRedirLogin)
+                blnStopPageActions = True
                 Exit Sub
             End If
 
@@ -62,6 +65,7 @@ Partial Public Class UL_AcctSchDetl_View
             StrMnuRtnMsg = objSecurity.FuncisMnuValid(Session("UNQID"), Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay().ToString(), Session("evBrId"), Session("evJobRole"), StrErrMsg)
 
             If StrMnuRtnMsg(0) <> "-1" Then
+                blnStopPageActions = True
                 ' This marks the message as raised during load, so its return in
                 ' btnHdnErrMsg_ServerClick goes up to the parent.
                 Me.ViewState("IsFromPostBack") = "True"
@@ -224,7 +228,7 @@ Partial Public Class UL_AcctSchDetl_View
             End If
 
             'Register ExecuteTask as Startup Script
-            If Not IsStartupScriptRegistered("ExecuteTask") Then FnExecuteTask(True)
+            If Not blnStopPageActions AndAlso Not IsStartupScriptRegistered("ExecuteTask") Then FnExecuteTask(True)
 
             ' Emits a single script block that calls fnOnProcessEnd on the client after every
             ' request.
@@ -244,6 +248,7 @@ Partial Public Class UL_AcctSchDetl_View
 #Region "--- Toolbar Tool Click event ---"
     Private Sub btnToolHidden_ServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnToolHidden.ServerClick
         Try
+            If blnStopPageActions Then Exit Sub
             FnToolbarActions(ToolTxt.Value.Trim(), False)
         Catch ex As Exception
             ExceptionManager.Publish(ex)
@@ -289,6 +294,7 @@ Partial Public Class UL_AcctSchDetl_View
 #Region "--- From GHU Event ---"
     Private Sub btnGHUHidden_ServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGHUHidden.ServerClick
         Try
+            If blnStopPageActions Then Exit Sub
             ' A value of "1" resets the current and previous toolbar values to "Z" instead of
             ' running the GHU action.
             If HdnErrMsgvalue.Value = "1" Then
