@@ -22,6 +22,9 @@ Imports WELNONO.ConstsNMsgs
 Partial Public Class UL_LON_ERT
     Inherits System.Web.UI.Page
 
+    ' Set when Page_Load stops early, so toolbar actions and tasks do not run for this request.
+    Private blnStopPageActions As Boolean = False
+
     Private Sub Page_Init(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Init
         'CODEGEN: This method call is required by the Web Form Designer
         'Do not modify it using the code editor.
@@ -50,6 +53,7 @@ Partial Public Class UL_LON_ERT
             If Session("evUsrId") = "" Then
                 Dim StrLink As String = "<SCRIPT language='javascript'>FnLinkUp('/UI_login.aspx')</SCRIPT>"
                 RegisterStartupScript("Login", StrLink)
+                blnStopPageActions = True
                 Exit Sub
             End If
 
@@ -72,6 +76,7 @@ Partial Public Class UL_LON_ERT
             ' posts back, the refusal leads straight to ProcBtnUp instead, so the same message is
             ' never shown twice.
             If StrRtnVal(0) <> "-1" Then
+                blnStopPageActions = True
                 If Me.ViewState("IsFromPostBack") = "True" Then
                     ProcBtnUp()
                     Exit Sub
@@ -239,7 +244,7 @@ Partial Public Class UL_LON_ERT
 
             ' The task runs here only if no "ExecuteTask" startup script has been registered yet
             ' in this request.
-            If Not IsStartupScriptRegistered("ExecuteTask") Then
+            If Not blnStopPageActions AndAlso Not IsStartupScriptRegistered("ExecuteTask") Then
                 FnExecuteTask(True)
             End If
 
@@ -256,6 +261,7 @@ Partial Public Class UL_LON_ERT
     End Sub
     Private Sub btnToolHidden_ServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnToolHidden.ServerClick
         Try
+            If blnStopPageActions Then Exit Sub
             FnToolbarActions(ToolTxt.Value.Trim, False)
         Catch Ex As Exception
             FRW.TTErrorHandler.ExceptionManager.Publish(Ex)
@@ -292,6 +298,7 @@ Partial Public Class UL_LON_ERT
     End Sub
     Private Sub btnGHUHidden_ServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGHUHidden.ServerClick
         Try
+            If blnStopPageActions Then Exit Sub
             ' An error flag of "1" resets both the current and previous toolbar values to "Z" and
             ' goes back to the earlier toolbar action.
             If HdnErrMsgvalue.Value = "1" Then
