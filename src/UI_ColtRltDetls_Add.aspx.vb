@@ -23,6 +23,9 @@ Imports System.Web.Services
 Partial Public Class UL_ColtRltDetls_Add
     Inherits System.Web.UI.Page
 
+    ' Set when Page_Load stops early, so toolbar actions and tasks do not run for this request.
+    Private blnStopPageActions As Boolean = False
+
     Protected WithEvents VTXTColDetail As Global.System.Web.UI.WebControls.Label
     Protected WithEvents VTXTPrdID As Global.System.Web.UI.WebControls.Label
     Protected WithEvents VTXTSecCode As Global.System.Web.UI.WebControls.Label
@@ -69,6 +72,7 @@ Partial Public Class UL_ColtRltDetls_Add
             If CStr(Session("evUsrId")) = "" Then
                 SerJavaScript = "<SCRIPT language='javascript'>FnLinkUp('/UI_login.aspx')</SCRIPT>"
                 RegisterStartupScript("Login", SerJavaScript)
+                blnStopPageActions = True
                 Exit Sub
             End If
             If Not IsPostBack Then
@@ -85,6 +89,7 @@ Partial Public Class UL_ColtRltDetls_Add
             ' its message is shown; on the next load, IsFromPostBack is already "True" and
             ' ProcBtnUp runs instead.
             If arrValidateMnu(0) <> "-1" Then
+                blnStopPageActions = True
                 If CType(ViewState("IsFromPostBack"), String) = "True" Then
                     ProcBtnUp()
                     Exit Sub
@@ -296,7 +301,7 @@ Partial Public Class UL_ColtRltDetls_Add
             End If
             ' Skipped when the script was already registered during this request, so the task
             ' script is written only once.
-            If Not IsStartupScriptRegistered("ExecuteTask") Then FnExecuteTask(True)
+            If Not blnStopPageActions AndAlso Not IsStartupScriptRegistered("ExecuteTask") Then FnExecuteTask(True)
 
             'Client Sript Manager writes the script in the html file
             strOnStart = "<script language=JavaScript>"
@@ -314,6 +319,7 @@ Partial Public Class UL_ColtRltDetls_Add
 
     Private Sub btnToolHidden_ServerClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnToolHidden.ServerClick
         Try
+            If blnStopPageActions Then Exit Sub
             FnToolbarActions(ToolTxt.Value.Trim, False)
         Catch ex As Exception
             ExceptionManager.Publish(ex)
@@ -353,6 +359,7 @@ Partial Public Class UL_ColtRltDetls_Add
 
     Private Sub btnGHUHidden_ServerClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnGHUHidden.ServerClick
         Try
+            If blnStopPageActions Then Exit Sub
             ' A value of "1" drops the current toolbar action: both toolbar fields are set to "Z"
             ' and the previous action is restored.
             If HdnErrMsgvalue.Value = "1" Then
