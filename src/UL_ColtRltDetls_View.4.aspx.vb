@@ -16,7 +16,8 @@ Imports WELNONO.OM_Loans
 Partial Public Class UL_ColtRltDetls_View
     Inherits System.Web.UI.Page
 #Region "Variable Declarations"
-
+    ' Set when Page_Load stops early, so toolbar actions and tasks do not run for this request.
+    Private blnStopPageActions As Boolean = False
 #End Region
 
 #Region "Page_Load"
@@ -34,6 +35,7 @@ Partial Public Class UL_ColtRltDetls_View
             If Session("evUsrId") = "" Then
                 strKey = "<SCRIPT language='javascript'>FnLinkUp('/UI_login.aspx')</SCRIPT>"
                 RegisterStartupScript("Login", strKey)
+                blnStopPageActions = True
                 Exit Sub
             End If
 
@@ -53,6 +55,7 @@ Partial Public Class UL_ColtRltDetls_View
             Dim strTempArr() As String = objSecurity.FuncisMnuValid(Session("UNQID"), Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format$(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, Session("evBrId"), Session("evJobRole"), StrErrMsg)
 
             If strTempArr(0) <> "-1" Then
+                blnStopPageActions = True
                 ' This flag makes the user's answer to this message go up a screen in
                 ' btnHdnErrMsg_ServerClick rather than back to the toolbar action.
                 ViewState("IsFromPostBack") = "True"
@@ -206,7 +209,7 @@ Partial Public Class UL_ColtRltDetls_View
 
             ' The check keeps FnExecuteTask from running twice if a handler has already registered
             ' its script in this request.
-            If Not IsStartupScriptRegistered("ExecuteTask") Then
+            If Not blnStopPageActions AndAlso Not IsStartupScriptRegistered("ExecuteTask") Then
                 FnExecuteTask(True)
             End If
             ' Registered on every response so the client's end-of-process handler always runs.
@@ -226,6 +229,7 @@ Partial Public Class UL_ColtRltDetls_View
 #Region "btnToolHidden_ServerClick"
     Private Sub btnToolHidden_ServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnToolHidden.ServerClick
         Try
+            If blnStopPageActions Then Exit Sub
             FnToolbarActions(ToolTxt.Value.Trim(), False)
         Catch ex As Exception
             ExceptionManager.Publish(ex)
@@ -272,6 +276,7 @@ Partial Public Class UL_ColtRltDetls_View
 #Region "btnGHUHidden_ServerClick"
     Private Sub btnGHUHidden_ServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGHUHidden.ServerClick
         Try
+            If blnStopPageActions Then Exit Sub
             ' "1" means the user declined. Both toolbar values are reset to "Z" and the screen
             ' goes back to its previous action.
             If HdnErrMsgvalue.Value = "1" Then
