@@ -13,6 +13,9 @@ Imports System.Data.SqlClient
 Partial Public Class UL_LON_SecValue
     Inherits System.Web.UI.Page
 
+    ' Set when Page_Load stops early, so toolbar actions and tasks do not run for this request.
+    Private blnStopPageActions As Boolean = False
+
     Protected WithEvents BtnParent As Global.System.Web.UI.HtmlControls.HtmlInputButton
     Protected WithEvents BtnClose As Global.System.Web.UI.HtmlControls.HtmlInputButton
     Protected WithEvents btnGetIt As Global.System.Web.UI.HtmlControls.HtmlInputButton
@@ -55,6 +58,7 @@ Partial Public Class UL_LON_SecValue
                 Dim StrAlterScript As String
                 StrAlterScript = "<SCRIPT language='javascript'>FnLinkUp('/UI_login.aspx')</SCRIPT>"
                 RegisterStartupScript("Login", StrAlterScript)
+                blnStopPageActions = True
                 Exit Sub
             End If
 
@@ -77,6 +81,7 @@ Partial Public Class UL_LON_SecValue
             ' message in the second element is shown and the flag is set; after the message is
             ' answered, the next load moves up to the parent.
             If Not StrMnuValidty(0) = "-1" Then
+                blnStopPageActions = True
                 If ViewState("IsFromPostBack") = "True" Then
                     ProcBtnUp()
                     Exit Sub
@@ -268,7 +273,7 @@ Partial Public Class UL_LON_SecValue
                 End If
             End If
             'Execute the task
-            If IsStartupScriptRegistered("ExecuteTask") = False Then
+            If Not blnStopPageActions AndAlso IsStartupScriptRegistered("ExecuteTask") = False Then
                 FnExecuteTask(True)
             End If
 
@@ -325,6 +330,7 @@ Partial Public Class UL_LON_SecValue
     'This event will occur on the server's tool bar buttons click
     Private Sub btnToolHidden_ServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnToolHidden.ServerClick
         Try
+            If blnStopPageActions Then Exit Sub
             'calling the procedure for toolbar buttons events
             FnToolbarActions(ToolTxt.Value.Trim, False)
         Catch ex As Exception
@@ -368,6 +374,7 @@ Partial Public Class UL_LON_SecValue
     'This event will occur on the server's GUH button's click
     Private Sub btnGHUHidden_ServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGHUHidden.ServerClick
         Try
+            If blnStopPageActions Then Exit Sub
             'This function will perform all the neccessary action after the GHU button is clicked
             If HdnErrMsgvalue.Value = "1" Then
                 ToolTxt.Value = "Z"
