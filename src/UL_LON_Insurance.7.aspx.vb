@@ -1,6 +1,8 @@
 Partial Public Class UL_LON_Insurance
     Inherits System.Web.UI.Page
     Dim wrkdr As DataRow
+    ' Set when Page_Load stops early, so toolbar actions and tasks do not run for this request.
+    Private blnStopPageActions As Boolean = False
 
 #Region "Events"
     Private Sub Page_Init(sender As Object, e As System.EventArgs) Handles Me.Init
@@ -28,6 +30,7 @@ Partial Public Class UL_LON_Insurance
                 Dim StrAlterScript As String
                 StrAlterScript = "<SCRIPT language='javascript'>FnLinkUp('/UI_login.aspx')</SCRIPT>"
                 RegisterStartupScript("Login", StrAlterScript)
+                blnStopPageActions = True
                 Exit Sub
             End If
 
@@ -50,6 +53,7 @@ Partial Public Class UL_LON_Insurance
             ' message in the second element is shown and the flag is set; after the message is
             ' answered, the next load moves up to the parent.
             If Not StrMnuValidty(0) = "-1" Then
+                blnStopPageActions = True
                 If ViewState("IsFromPostBack") = "True" Then
                     ProcBtnUp()
                     Exit Sub
@@ -231,7 +235,7 @@ Partial Public Class UL_LON_Insurance
                 End If
             End If
             'Execute the task
-            If IsStartupScriptRegistered("ExecuteTask") = False Then
+            If Not blnStopPageActions AndAlso IsStartupScriptRegistered("ExecuteTask") = False Then
                 FnExecuteTask(True)
             End If
 
@@ -288,6 +292,7 @@ Partial Public Class UL_LON_Insurance
     'This event will occur on the server's tool bar buttons click
     Private Sub btnToolHidden_ServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnToolHidden.ServerClick
         Try
+            If blnStopPageActions Then Exit Sub
             'calling the procedure for toolbar buttons events
             FnToolbarActions(ToolTxt.Value.Trim, False)
         Catch ex As Exception
@@ -331,6 +336,7 @@ Partial Public Class UL_LON_Insurance
     'This event will occur on the server's GUH button's click
     Private Sub btnGHUHidden_ServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGHUHidden.ServerClick
         Try
+            If blnStopPageActions Then Exit Sub
             'This function will perform all the neccessary action after the GHU button is clicked
             If HdnErrMsgvalue.Value = "1" Then
                 ToolTxt.Value = "Z"
