@@ -14,6 +14,9 @@ Imports TTActivityLog
 Partial Public Class UL_LoanMort_Add
     Inherits System.Web.UI.Page
 
+    ' Set when Page_Load stops early, so toolbar actions and tasks do not run for this request.
+    Private blnStopPageActions As Boolean = False
+
 #Region "Page Events"
     '************************************************************************************************
     'Procedure:         Page_Init
@@ -53,6 +56,7 @@ Partial Public Class UL_LoanMort_Add
             If Session("evUsrId") = "" Then
                 strLogin = "<SCRIPT language='javascript'>FnLinkUp('/UI_login.aspx')</SCRIPT>"
                 RegisterStartupScript("Login", strLogin)
+                blnStopPageActions = True
                 Exit Sub
             End If
 
@@ -72,6 +76,7 @@ Partial Public Class UL_LoanMort_Add
             ' FuncisMnuValid returns "-1" in the first element when access is allowed. Any
             ' other value is a refusal, and the second element holds the message to show.
             If arrSc(0) <> "-1" Then
+                blnStopPageActions = True
                 ' A refused menu check shows its message page once and sets IsFromPostBack.
                 ' The next request that is still refused calls ProcBtnUp instead of showing
                 ' the message again.
@@ -267,12 +272,12 @@ Partial Public Class UL_LoanMort_Add
             ' FnExecuteTask(True) runs only when nothing earlier in this request has
             ' registered the "ExecuteTask" startup script. This keeps the task from being
             ' emitted twice.
-            If Not IsStartupScriptRegistered("ExecuteTask") Then
+            If Not blnStopPageActions AndAlso Not IsStartupScriptRegistered("ExecuteTask") Then
                 FnExecuteTask(True)
             End If
             ' The OM task group is registered again here because event handlers that run after
             ' Page_Load may have changed ViewState("OMTaskGroup").
-            If ViewState("OMTaskGroup") <> Nothing Then
+            If Not blnStopPageActions AndAlso ViewState("OMTaskGroup") <> Nothing Then
                 ProcRegStartOMTask(ViewState("OMTaskGroup"), False)
             End If
             strScript = "<script language=JavaScript>"
@@ -295,6 +300,7 @@ Partial Public Class UL_LoanMort_Add
     '************************************************************************************************
     Private Sub btnToolHidden_ServerClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnToolHidden.ServerClick
         Try
+            If blnStopPageActions Then Exit Sub
             FnToolbarActions(ToolTxt.Value.Trim, False)
         Catch Excep As Exception
             'Hoping that the custom error page is properly set in the web.config , this line should redirect
@@ -357,6 +363,7 @@ Partial Public Class UL_LoanMort_Add
     '************************************************************************************************
     Private Sub btnGHUHidden_ServerClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnGHUHidden.ServerClick
         Try
+            If blnStopPageActions Then Exit Sub
             ' When HdnErrMsgvalue is "1", both toolbar fields are reset to "Z" and the
             ' previous toolbar action is restored. FnGHUToolBarAction is not called in that
             ' case.
