@@ -3,6 +3,9 @@ Imports WELNONOFRW.FRW.TTErrorHandler
 
 Partial Public Class UL_InPrincipal
 
+    ' Set when Page_Load stops early, so toolbar actions and tasks do not run for this request.
+    Private blnStopPageActions As Boolean = False
+
     Private Sub ADDAddress_ServerClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles ADDAddress.ServerClick
         Try
             HDNHAddTr.Value = FnChangeAttrib(HDNHAddTr.Value)
@@ -67,6 +70,7 @@ Partial Public Class UL_InPrincipal
 
     Private Sub btnGHUHidden_ServerClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnGHUHidden.ServerClick
         Try
+            If blnStopPageActions Then Exit Sub
             If HdnErrMsgvalue.Value = "1" Then
                 ToolTxt.Value = "Z"
                 PrevToolTxt.Value = "Z"
@@ -175,6 +179,7 @@ Partial Public Class UL_InPrincipal
 
     Private Sub btnToolHidden_ServerClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnToolHidden.ServerClick
         Try
+            If blnStopPageActions Then Exit Sub
             FnToolbarActions(ToolTxt.Value.Trim, False)
 
         Catch ex As Exception
@@ -677,6 +682,7 @@ Partial Public Class UL_InPrincipal
             If Session("evUsrId") = "" Then
                 StrScrLogin = "<SCRIPT language='javascript'>FnLinkUp('/UI_login.aspx')</SCRIPT>"
                 RegisterStartupScript("Login", StrScrLogin)
+                blnStopPageActions = True
                 Exit Sub
             End If
 
@@ -694,6 +700,7 @@ Partial Public Class UL_InPrincipal
             objMnuEvt = objSecurity.FuncisMnuValid(Session("UNQID"), Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString(), Session("evBrId"), Session("evJobRole"), StrErrMsg)
 
             If Not objMnuEvt(0) = "-1" Then
+                blnStopPageActions = True
                 If ViewState("IsFromPostBack") = "True" Then
                     ProcBtnUp()
                     Exit Sub
@@ -832,8 +839,8 @@ Partial Public Class UL_InPrincipal
                 End If
                 If Not (Session(StrPageName & "CALLED") Is Nothing) Then Session.Remove(StrPageName & "CALLED")
             End If
-            If Not Me.IsStartupScriptRegistered("ExecuteTask") Then FnExecuteTask(True)
-            If Me.ViewState("OMTaskGroup") <> Nothing Then ProcRegStartOMTask(ViewState("OMTaskGroup"), False)
+            If Not blnStopPageActions AndAlso Not Me.IsStartupScriptRegistered("ExecuteTask") Then FnExecuteTask(True)
+            If Not blnStopPageActions AndAlso Me.ViewState("OMTaskGroup") <> Nothing Then ProcRegStartOMTask(ViewState("OMTaskGroup"), False)
             StrScript = "<script language=JavaScript>"
             StrScript = StrScript & "fnOnProcessEnd();<"
             StrScript = StrScript & "/script>"
