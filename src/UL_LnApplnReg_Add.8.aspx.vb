@@ -2,6 +2,9 @@ Imports WELNONOFRW.FRW
 
 Partial Public Class UL_LnApplnReg_Add
 
+    ' Set when Page_Load stops early, so toolbar actions and tasks do not run for this request.
+    Private blnStopPageActions As Boolean = False
+
     Private Sub Page_Init(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Init
         Try
             InitializeComponent()
@@ -24,6 +27,7 @@ Partial Public Class UL_LnApplnReg_Add
             If Session("evUsrId") = "" Then
                 strXmlMsg = "<SCRIPT language='javascript'>FnLinkUp('/UI_login.aspx')</SCRIPT>"
                 RegisterStartupScript("Login", strXmlMsg)
+                blnStopPageActions = True
                 Return
             End If
 
@@ -37,6 +41,7 @@ Partial Public Class UL_LnApplnReg_Add
             Session("UNQID") = Session.SessionID
             strArrRetGrpAXN = objSecurity.FuncisMnuValid(Session("UNQID"), Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now().Date, Global_asax.DateFormat) & "  " & Now().TimeOfDay.ToString, Session("evBrId"), Session("evJobRole"), StrErrMsg)
             If strArrRetGrpAXN(0) <> "-1" Then
+                blnStopPageActions = True
                 If Me.ViewState("IsFromPostBack") = "True" Then	'To avoid loop since the checking for ruleset fncall is in POSTBACK
                     ProcBtnUp() : Return
                 End If
@@ -174,9 +179,9 @@ Partial Public Class UL_LnApplnReg_Add
                 If Session.Item(strPrntWndName & "CALLED") IsNot Nothing Then Session.Remove(strPrntWndName & "CALLED")
             End If
 
-            If Not IsStartupScriptRegistered("ExecuteTask") Then FnExecuteTask(True)
+            If Not blnStopPageActions AndAlso Not IsStartupScriptRegistered("ExecuteTask") Then FnExecuteTask(True)
 
-            If Me.ViewState("OMTaskGroup") <> Nothing Then ProcRegStartOMTask(Me.ViewState("OMTaskGroup"), False)
+            If Not blnStopPageActions AndAlso Me.ViewState("OMTaskGroup") <> Nothing Then ProcRegStartOMTask(Me.ViewState("OMTaskGroup"), False)
 
             strStartScprt = "<script language=JavaScript>"
             strStartScprt = strStartScprt & "fnOnProcessEnd();<"
@@ -192,6 +197,7 @@ Partial Public Class UL_LnApplnReg_Add
 
     Private Sub btnToolHidden_ServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnToolHidden.ServerClick
         Try
+            If blnStopPageActions Then Exit Sub
             FnToolbarActions(ToolTxt.Value.Trim, False)
         Catch Exp As Exception
             WELNONOFRW.FRW.TTErrorHandler.ExceptionManager.Publish(Exp)
@@ -229,6 +235,7 @@ Partial Public Class UL_LnApplnReg_Add
 
     Private Sub btnGHUHidden_ServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGHUHidden.ServerClick
         Try
+            If blnStopPageActions Then Exit Sub
             If HdnErrMsgvalue.Value = "1" Then
                 ToolTxt.Value = "Z"
                 PrevToolTxt.Value = "Z"
