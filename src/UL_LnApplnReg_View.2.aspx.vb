@@ -1,6 +1,10 @@
 Imports System
 Partial Public Class UL_LnApplnReg_View
     Inherits System.Web.UI.Page
+
+    ' Set when Page_Load stops early, so toolbar actions and tasks do not run for this request.
+    Private blnStopPageActions As Boolean = False
+
 #Region " Web Form Designer Generated Code "
 
     Private Sub Page_Init(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Init
@@ -32,6 +36,7 @@ Partial Public Class UL_LnApplnReg_View
             If Session("evUsrId") = "" Then
                 strXmlMsg = "<SCRIPT language='javascript'>FnLinkUp('/UI_login.aspx')</SCRIPT>"
                 RegisterStartupScript("Login", strXmlMsg)
+                blnStopPageActions = True
                 Return
             End If
 
@@ -50,6 +55,7 @@ Partial Public Class UL_LnApplnReg_View
             ' holds the message to show.
             strArrRetGrpAXN = objSecurity.FuncisMnuValid(Session("UNQID"), Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now().Date, Global_asax.DateFormat) & "  " & Now().TimeOfDay.ToString, Session("evBrId"), Session("evJobRole"), StrErrMsg)
             If strArrRetGrpAXN(0) <> "-1" Then
+                blnStopPageActions = True
                 If Me.ViewState("IsFromPostBack") = "True" Then	'To avoid loop since the checking for ruleset fncall is in POSTBACK
                     ' This is the second pass after the rights message was confirmed. The page
                     ' goes up instead of showing the message again.
@@ -218,9 +224,9 @@ Partial Public Class UL_LnApplnReg_View
             End If
 
             ' This check stops the ExecuteTask script from being registered twice in one request.
-            If Not IsStartupScriptRegistered("ExecuteTask") Then FnExecuteTask(True)
+            If Not blnStopPageActions AndAlso Not IsStartupScriptRegistered("ExecuteTask") Then FnExecuteTask(True)
 
-            If Me.ViewState("OMTaskGroup") <> Nothing Then ProcRegStartOMTask(Me.ViewState("OMTaskGroup"), False)
+            If Not blnStopPageActions AndAlso Me.ViewState("OMTaskGroup") <> Nothing Then ProcRegStartOMTask(Me.ViewState("OMTaskGroup"), False)
 
             strStartScprt = "<script language=JavaScript>"
             strStartScprt = strStartScprt & "fnOnProcessEnd();<"
@@ -236,6 +242,7 @@ Partial Public Class UL_LnApplnReg_View
 
     Private Sub btnToolHidden_ServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnToolHidden.ServerClick
         Try
+            If blnStopPageActions Then Exit Sub
             FnToolbarActions(ToolTxt.Value.Trim, False)
         Catch Exp As Exception
             WELNONOFRW.FRW.TTErrorHandler.ExceptionManager.Publish(Exp)
@@ -276,6 +283,7 @@ Partial Public Class UL_LnApplnReg_View
 
     Private Sub btnGHUHidden_ServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGHUHidden.ServerClick
         Try
+            If blnStopPageActions Then Exit Sub
             ' The value "1" resets both the current and the previous toolbar action to "Z". The
             ' page load treats "Z" the same as an empty action and cancels.
             If HdnErrMsgvalue.Value = "1" Then
