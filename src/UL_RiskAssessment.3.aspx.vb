@@ -20,6 +20,9 @@ Imports WELNONO.ReportSrv
 Partial Public Class UL_RiskAssessment
     Inherits System.Web.UI.Page
 
+    ' Set when Page_Load stops early, so toolbar actions and tasks do not run for this request.
+    Private blnStopPageActions As Boolean = False
+
     Private Sub Page_Init(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Init
         Try
             InitializeComponent()
@@ -48,6 +51,7 @@ Partial Public Class UL_RiskAssessment
                 ' the storage writes at the end of Page_Load are skipped.
                 StrScrLogin = "<SCRIPT language='javascript'>FnLinkUp('/UI_login.aspx')</SCRIPT>"
                 RegisterStartupScript("Login", StrScrLogin)
+                blnStopPageActions = True
                 Exit Sub
             End If
 
@@ -72,6 +76,7 @@ Partial Public Class UL_RiskAssessment
             ' Only "-1" in the first element means the menu right is valid; otherwise the second
             ' element holds the message.
             If Not objMnuEvt(0) = "-1" Then
+                blnStopPageActions = True
                 'Session expired.....redirect to login page
                 If ViewState("IsFromPostBack") = "True" Then
                     ' The first failure shows the message page and sets IsFromPostBack, so a

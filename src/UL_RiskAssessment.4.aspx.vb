@@ -36,8 +36,8 @@ Partial Public Class UL_RiskAssessment
                 End If
                 If Not (Session(StrPageName & "CALLED") Is Nothing) Then Session.Remove(StrPageName & "CALLED")
             End If
-            If Not Me.IsStartupScriptRegistered("ExecuteTask") Then FnExecuteTask(True)
-            If Me.ViewState("OMTaskGroup") <> Nothing Then ProcRegStartOMTask(ViewState("OMTaskGroup"), False)
+            If Not blnStopPageActions AndAlso Not Me.IsStartupScriptRegistered("ExecuteTask") Then FnExecuteTask(True)
+            If Not blnStopPageActions AndAlso Me.ViewState("OMTaskGroup") <> Nothing Then ProcRegStartOMTask(ViewState("OMTaskGroup"), False)
             StrScript = "<script language=JavaScript>"
             StrScript = StrScript & "fnOnProcessEnd();<"
             StrScript = StrScript & "/script>"
@@ -54,6 +54,7 @@ Partial Public Class UL_RiskAssessment
 #Region "Tool Bar Button Events"
     Private Sub btnToolHidden_ServerClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnToolHidden.ServerClick
         Try
+            If blnStopPageActions Then Exit Sub
             FnToolbarActions(ToolTxt.Value.Trim, False)
 
         Catch ex As Exception
@@ -86,6 +87,7 @@ Partial Public Class UL_RiskAssessment
 
     Private Sub btnGHUHidden_ServerClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnGHUHidden.ServerClick
         Try
+            If blnStopPageActions Then Exit Sub
             If HdnErrMsgvalue.Value = "1" Then
                 ToolTxt.Value = "Z"
                 PrevToolTxt.Value = "Z"
