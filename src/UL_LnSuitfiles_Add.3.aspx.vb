@@ -17,6 +17,9 @@ Imports WELNONOFRW.FRW
 Partial Public Class UL_LnSuitfiles_Add
     Inherits System.Web.UI.Page
 
+    ' Set when Page_Load stops early, so toolbar actions and tasks do not run for this request.
+    Private blnStopPageActions As Boolean = False
+
     Private Sub Page_Init(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Init
         Try
             InitializeComponent()
@@ -41,6 +44,7 @@ Partial Public Class UL_LnSuitfiles_Add
             If Session("evUsrId") = "" Then
                 Dim StrScript As String = "<SCRIPT language='javascript'>FnLinkUp('/UI_login.aspx')</SCRIPT>"
                 Page.RegisterStartupScript("Login", StrScript)
+                blnStopPageActions = True
                 Exit Sub
             End If
 
@@ -61,6 +65,7 @@ Partial Public Class UL_LnSuitfiles_Add
             ' message page with StrMenu(1) and marks IsFromPostBack. The next load with that mark
             ' calls ProcBtnUp instead.
             If StrMenu(0) <> "-1" Then
+                blnStopPageActions = True
                 If Me.ViewState("IsFromPostBack") = "True" Then
                     ProcBtnUp()
                     Exit Sub
@@ -246,11 +251,11 @@ Partial Public Class UL_LnSuitfiles_Add
             End If
             ' FnExecuteTask(True) is skipped when a script under the key "ExecuteTask" is already
             ' registered in this request.
-            If IsStartupScriptRegistered("ExecuteTask") = False Then
+            If Not blnStopPageActions AndAlso IsStartupScriptRegistered("ExecuteTask") = False Then
                 Call FnExecuteTask(True)
             End If
 
-            If Me.ViewState("OMTaskGroup") <> Nothing Then
+            If Not blnStopPageActions AndAlso Me.ViewState("OMTaskGroup") <> Nothing Then
                 Call ProcRegStartOMTask(Me.ViewState("OMTaskGroup"), False)
             End If
             ' fnOnProcessEnd runs after every render; fnOnProcessStart is set on btnHidden.
@@ -267,6 +272,7 @@ Partial Public Class UL_LnSuitfiles_Add
     Private Sub btnToolHidden_ServerClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnToolHidden.ServerClick
         'ToolBar Action Processing
         Try
+            If blnStopPageActions Then Exit Sub
             FnToolbarActions(ToolTxt.Value.Trim, False)
         Catch ex As Exception
             Call TTErrorHandler.ExceptionManager.Publish(ex)
@@ -307,6 +313,7 @@ Partial Public Class UL_LnSuitfiles_Add
 
     Private Sub btnGHUHidden_ServerClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnGHUHidden.ServerClick
         Try
+            If blnStopPageActions Then Exit Sub
             ' A value of "1" drops the pending action and returns the toolbar to "Z".
             If HdnErrMsgvalue.Value = "1" Then
                 ToolTxt.Value = "Z"
