@@ -54,6 +54,8 @@ Partial Public Class UL_PDCScreen_NEW_EMP
     Dim objErr As New ErrorHandler
     Dim StrOpenPageName As String = "UL_PDCScreen_NEW_EMP.aspx"
     Dim StrAddPageName As String = "UL_PDCScreen_NEW_EMP.aspx"
+    ' Set when Page_Load stops early, so toolbar actions and tasks do not run for this request.
+    Private blnStopPageActions As Boolean = False
 
 #End Region
 
@@ -76,6 +78,7 @@ Partial Public Class UL_PDCScreen_NEW_EMP
             If Session("evUsrId") = "" Then
                 strLogin = "<SCRIPT language='javascript'>FnLinkUp('/UI_login.aspx')</SCRIPT>"
                 RegisterStartupScript("Login", strLogin)
+                blnStopPageActions = True
                 Exit Sub
             End If
 
@@ -107,6 +110,7 @@ Partial Public Class UL_PDCScreen_NEW_EMP
             ' from element 1 and marks IsFromPostBack. A later request that arrives with that mark
             ' goes up a level instead of showing the message again.
             If strarrOptCons(0) <> "-1" Then
+                blnStopPageActions = True
                 If ViewState("IsFromPostBack") = "True" Then
                     ProcBtnUp()
                     Exit Sub
@@ -299,11 +303,11 @@ Partial Public Class UL_PDCScreen_NEW_EMP
 
             ' This is skipped when a script under the key ExecuteTask is already registered in
             ' this request.
-            If Not IsStartupScriptRegistered("ExecuteTask") Then
+            If Not blnStopPageActions AndAlso Not IsStartupScriptRegistered("ExecuteTask") Then
                 FnExecuteTask(True)
             End If
 
-            If ViewState.Item("OMTaskGroup") <> Nothing Then
+            If Not blnStopPageActions AndAlso ViewState.Item("OMTaskGroup") <> Nothing Then
                 ProcRegStartOMTask(ViewState.Item("OMTaskGroup"), False)
             End If
 
@@ -324,6 +328,7 @@ Partial Public Class UL_PDCScreen_NEW_EMP
 #Region "-------- Button name:btnToolHidden(Hidden Button on toolbar) --------"
     Private Sub btnToolHidden_ServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnToolHidden.ServerClick
         Try
+            If blnStopPageActions Then Exit Sub
             FnToolbarActions(ToolTxt.Value.Trim, False)
         Catch ex As Exception
             ExceptionManager.Publish(ex)
@@ -373,6 +378,7 @@ Partial Public Class UL_PDCScreen_NEW_EMP
 #Region "-------- Button name:btnGHUHidden(Hidden Button For Toolbar actions after GHU On Master) --------"
     Private Sub btnGHUHidden_ServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGHUHidden.ServerClick
         Try
+            If blnStopPageActions Then Exit Sub
             ' A "1" value resets both the current and previous tool text to "Z" and restores the
             ' previous toolbar state instead of running the action.
             If HdnErrMsgvalue.Value = "1" Then
