@@ -59,6 +59,7 @@ Partial Public Class UL_LoanOnCashCertificate_View
     End Sub
     Private Sub btnGHUHidden_ServerClick(sender As Object, e As System.EventArgs) Handles btnGHUHidden.ServerClick
         Try
+            If blnStopPageActions Then Exit Sub
             If HdnErrMsgvalue.Value = "1" Then
                 ToolTxt.Value = "Z"
                 PrevToolTxt.Value = "Z"
@@ -228,9 +229,9 @@ Partial Public Class UL_LoanOnCashCertificate_View
             Dim strScript As String = "FnOpenWindow("
             For IntCnt As Integer = 0 To strChildPgs.Length - 1
                 If Not IntCnt = (strChildPgs.Length - 1) Then
-                    strScript = strScript & "'" & strChildPgs(IntCnt) & "',"
+                    strScript = strScript & "'" & HttpUtility.JavaScriptStringEncode(strChildPgs(IntCnt)) & "',"
                 Else
-                    strScript = strScript & "'" & strChildPgs(IntCnt) & "')"
+                    strScript = strScript & "'" & HttpUtility.JavaScriptStringEncode(strChildPgs(IntCnt)) & "')"
                 End If
             Next
             HDNCommon.Value = ""

@@ -475,6 +475,7 @@ Partial Public Class UL_AcctSchDetl_Add
             Dim NdList As XmlNodeList
             Dim Cnt As Integer
             Dim strDS As String
+            strDS = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
 
             ' With an empty view, Cnt is -1 and the loop does not run.
             Cnt = DView.Count - 1
@@ -525,7 +526,8 @@ Partial Public Class UL_AcctSchDetl_Add
 
             ' The first argument joins the user id, the second field of HdnPageQryStrVal, the
             ' current date, two spaces and the time of day.
-            ds = ObjOmMgr.FnGetChildMnuDetl(Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Format(Now.Date, Global_asax.DateFormat) + "  " + Now.TimeOfDay.ToString, StrToolTxt, Session("evUsrId"), strMID, Session("evJobRole"))
+            Dim dtNow As DateTime = Now
+            ds = ObjOmMgr.FnGetChildMnuDetl(Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString, StrToolTxt, Session("evUsrId"), strMID, Session("evJobRole"))
             ds.DataSetName = "menubars"
 
             If ds.Tables.Count > 0 Then

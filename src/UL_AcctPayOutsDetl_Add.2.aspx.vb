@@ -21,6 +21,7 @@ Partial Public Class UL_AcctPayOutsDetl_Add
 
     Private Sub btnGHUHidden_ServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGHUHidden.ServerClick
         Try
+            If blnStopPageActions Then Exit Sub
             'If Button Pressed equals 1 then a valid error is there
             If HdnErrMsgvalue.Value = "1" Then
                 ToolTxt.Value = "Z"
@@ -372,16 +373,16 @@ Partial Public Class UL_AcctPayOutsDetl_Add
         Try
             dsUpMenu = New DataSet
             dsUpMenu = ObjOmMgr.FnGetUpMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Session("evUsrId") + Now.TimeOfDay.ToString(), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Session("evUsrId"), Session("evJobRole"))
-            If dsUpMenu.Tables.Count > 0 Then
+            If dsUpMenu.Tables.Count > 0 AndAlso dsUpMenu.Tables(0).Rows.Count > 0 Then
                 Dim dr As DataRow = dsUpMenu.Tables(0).Rows(0)
                 strHdnPageQryStrVal = HdnPageQryStrVal.Value
 
-                HdnPageQryStrVal.Value = FnChkDBNull(dr("MId").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(dr("ScrId").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(dr("MenuPath").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(dr("AccessRights").Trim, "String")
-                StrLinkPage = FnChkDBNull(dr("link").Trim, "String")
-                BtnType = FnChkDBNull(dr("MnuType").Trim, "String")
+                HdnPageQryStrVal.Value = Trim(FnChkDBNull(dr("MId"), "String")) + "|"
+                HdnPageQryStrVal.Value += Trim(FnChkDBNull(dr("ScrId"), "String")) + "|"
+                HdnPageQryStrVal.Value += Trim(FnChkDBNull(dr("MenuPath"), "String")) + "|"
+                HdnPageQryStrVal.Value += Trim(FnChkDBNull(dr("AccessRights"), "String"))
+                StrLinkPage = Trim(FnChkDBNull(dr("link"), "String"))
+                BtnType = Trim(FnChkDBNull(dr("MnuType"), "String"))
                 If BtnType = "M" Then
                     StrUpLink = StrLinkPage
                 Else

@@ -363,7 +363,8 @@ Partial Public Class UL_AcctSchDetl_Add
             Dim strSelCode As String = ""
             ' The time stamp is refreshed before the request XML is built, so each list request
             ' carries the current time.
-            FnChangeColValues("evDateTime", Format(System.DateTime.Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             Dim DsDataCD As DataSet = objTdll.FnXMLToDS(objOMan.FnRtnListItem(strPurpose, objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg)), "")
             If Not IsNothing(ctrlName.SelectedItem) Then
                 strSelVal = ctrlName.SelectedItem.Text
@@ -390,7 +391,10 @@ Partial Public Class UL_AcctSchDetl_Add
             ' The earlier selection is restored by value. With nothing selected, the code is ""
             ' and matches the "<Select>" entry added above. FindByValue returns Nothing when the
             ' earlier code is missing from the new list.
-            ctrlName.Items.FindByValue(FnChkDBNull(strSelCode, "String")).Selected() = True
+            Dim LstSelItem As ListItem = ctrlName.Items.FindByValue(FnChkDBNull(strSelCode, "String"))
+            If Not IsNothing(LstSelItem) Then
+                LstSelItem.Selected() = True
+            End If
         Catch
 
             Throw
@@ -447,7 +451,7 @@ Partial Public Class UL_AcctSchDetl_Add
             Next
 
             'Default the Operation to Modify Mode
-            If KeyWordsSplit.Length > 1 Then
+            If KeyWordsSplit.Length > 2 Then
                 ' Position 2 holds the mode. "C" is kept in ToolTxt, but the toolbar is driven as
                 ' "M". Empty becomes "Z".
                 Select Case KeyWordsSplit(2)
@@ -462,7 +466,7 @@ Partial Public Class UL_AcctSchDetl_Add
                         FnToolbarActions(ToolTxt.Value, True)
                 End Select
             Else
-                ' With a single element, the mode is set to "Z" without calling the toolbar.
+                ' With fewer than three elements, the mode is set to "Z" without calling the toolbar.
                 ToolTxt.Value = "Z"
             End If
         Catch
@@ -523,7 +527,8 @@ Partial Public Class UL_AcctSchDetl_Add
             ' Screen values go into the dataset before the request XML is built, so the save
             ' carries current input.
             FnAssignToDataset()
-            FnChangeColValues("evDateTime", Format(System.DateTime.Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             ' Element 0 is returned to the caller. Element 1 is the returned XML, loaded back into
             ' ColnEntVar and dsFlds before the next framework task runs.
             Dim StrFnName As String() = objOMan.FnSetToDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
@@ -541,7 +546,8 @@ Partial Public Class UL_AcctSchDetl_Add
     Public Function FnRetValues() As String
         Try
             FnAssignToDataset()
-            FnChangeColValues("evDateTime", Format(System.DateTime.Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             ' This uses the same sequence as the save, but through FnFetchFrmDB. The unauthorised,
             ' history and draft fetches below follow it too.
             Dim StrFnName As String() = objOMan.FnFetchFrmDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
@@ -559,7 +565,8 @@ Partial Public Class UL_AcctSchDetl_Add
     Public Function FnGetUnauthorised() As String
         Try
             FnAssignToDataset()
-            FnChangeColValues("evDateTime", Format(System.DateTime.Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             Dim StrFnName As String() = objOMan.FnFetchFrmDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
             'Gets the Return Data
             objXmlMsg.FuncGetXMLString(StrFnName(1), ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema)
@@ -576,7 +583,8 @@ Partial Public Class UL_AcctSchDetl_Add
         Try
 
             FnAssignToDataset()
-            FnChangeColValues("evDateTime", Format(System.DateTime.Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             Dim StrFnName As String() = objOMan.FnFetchFrmDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
             'Gets the Return Data
             objXmlMsg.FuncGetXMLString(StrFnName(1), ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema)
@@ -593,7 +601,8 @@ Partial Public Class UL_AcctSchDetl_Add
         Try
             'Call the Function to Assign Values to the DataTable
             FnAssignToDataset()
-            FnChangeColValues("evDateTime", Format(System.DateTime.Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             Dim StrFnName As String() = objOMan.FnFetchFrmDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
             'Gets the Return Data
             objXmlMsg.FuncGetXMLString(StrFnName(1), ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema)

@@ -290,7 +290,8 @@ Partial Public Class UL_ColtRltDetls_Add
 
             StrSelected = "<Select>"
             StrSelValue = ""
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
 
             ' evDateTime is set first so the list request carries the current time, written as the
             ' date in Global_asax.DateFormat, two spaces, then the time of day.
@@ -323,9 +324,10 @@ Partial Public Class UL_ColtRltDetls_Add
             End If
 
             ' FindByValue returns Nothing when the previously selected value is not in the
-            ' reloaded list, and setting Selected then throws. The empty value always matches the
+            ' reloaded list, and then no item is marked selected. The empty value always matches the
             ' "<Select>" entry added above.
-            ctrlName.Items.FindByValue(FnChkDBNull(StrSelValue, TypeName(""))).Selected = True
+            Dim LstSelItem As System.Web.UI.WebControls.ListItem = ctrlName.Items.FindByValue(FnChkDBNull(StrSelValue, TypeName("")))
+            If Not IsNothing(LstSelItem) Then LstSelItem.Selected = True
 
         Catch ex As Exception
             Throw
@@ -359,10 +361,9 @@ Partial Public Class UL_ColtRltDetls_Add
                 End Select
             Next
 
-            ' With more than one segment, index 2 is read, so keywords must have either one
-            ' segment or at least three. Segment 2 is the action; segments 3 to 5 are branch,
-            ' product and account.
-            If strSplit.Length > 1 Then
+            ' With at least three segments, index 2 is read. Segment 2 is the action; segments 3
+            ' to 5 are branch, product and account.
+            If strSplit.Length > 2 Then
                 StrTemp = strSplit(2)
 
                 Select Case StrTemp
@@ -382,7 +383,7 @@ Partial Public Class UL_ColtRltDetls_Add
                 End Select
 
             Else
-                ' A single segment sets "Z" without running any toolbar action.
+                ' Fewer than three segments set "Z" without running any toolbar action.
                 ToolTxt.Value = "Z"
             End If
 
@@ -499,7 +500,8 @@ Partial Public Class UL_ColtRltDetls_Add
 
             ' The dataset was synced from the screen just before this, so the request XML built
             ' below holds the values being saved.
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             StrSerMsg = objOMan.FnSetToDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
             ' The reply in element 1 is merged back into ColnEntVar and dsFlds before the control
             ' tasks run, so those tasks see the saved state. Element 0 is returned as the row tag.
@@ -529,7 +531,8 @@ Partial Public Class UL_ColtRltDetls_Add
             '--------- change thru Spread - sync the data set  
             FnAssignToDataset()
 
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
 
             ' The reply is merged into ColnEntVar and dsFlds before FnExecuteTask, so the control
             ' tasks act on the fetched record.
@@ -561,7 +564,8 @@ Partial Public Class UL_ColtRltDetls_Add
             '--------- change thru Spread - sync the data set  
             FnAssignToDataset()
 
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
 
             ' This is the same fetch call as FnRetValues, so whatever makes it return
             ' pending-approval records must already be held in ColnEntVar or dsFlds.
@@ -593,7 +597,8 @@ Partial Public Class UL_ColtRltDetls_Add
             '--------- change thru Spread - sync the data set  
             FnAssignToDataset()
 
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
 
             ' This is the same fetch call as FnRetValues; history is selected only by the values
             ' already held in ColnEntVar or dsFlds.
@@ -625,7 +630,8 @@ Partial Public Class UL_ColtRltDetls_Add
             '--------- change thru Spread - sync the data set  
             FnAssignToDataset()
 
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
 
             ' This is the same fetch call as FnRetValues; drafts are selected only by the values
             ' already held in ColnEntVar or dsFlds.
@@ -657,7 +663,8 @@ Partial Public Class UL_ColtRltDetls_Add
             '--------- change thru Spread - sync the data set  
             FnAssignToDataset()
 
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
 
             ' The delete reply is merged back like a fetch, so the fields show what the server
             ' returned.

@@ -323,7 +323,7 @@ Partial Public Class UL_ColtRltDetls_View
 
                 End Select
             Next
-            If StrArrVar.Length > 1 Then
+            If StrArrVar.Length > 2 Then
                 Select Case StrArrVar(2)
                     ' Action "C" stays "C" in ToolTxt, but the toolbar is driven in "M" mode.
                     Case "C"
@@ -338,7 +338,7 @@ Partial Public Class UL_ColtRltDetls_View
                         FnToolbarActions(ToolTxt.Value, True)
                 End Select
             Else
-                ' With fewer than two parts, only ToolTxt is set to "Z" and no toolbar action
+                ' With fewer than three parts, only ToolTxt is set to "Z" and no toolbar action
                 ' runs.
                 ToolTxt.Value = "Z"
             End If
@@ -442,7 +442,8 @@ Partial Public Class UL_ColtRltDetls_View
             FnAssignToDataset()
             'This is intentionally kept before the OMs are invoked as it cannot be determined as
             'to which OM needs the value and which doesn't.
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
 
             'Initializing business logic
             objOMan = New OM_CollDetl
@@ -469,7 +470,8 @@ Partial Public Class UL_ColtRltDetls_View
             FnAssignToDataset()
             'This is intentionally kept before the OMs are invoked as it cannot be determined as
             'to which OM needs the value and which doesn't.
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
 
             'Initializing business logic
             objOMan = New OM_CollDetl
@@ -497,7 +499,8 @@ Partial Public Class UL_ColtRltDetls_View
             FnAssignToDataset()
             'This is intentionally kept before the OMs are invoked as it cannot be determined as
             'to which OM needs the value and which doesn't.
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             'Initializing business logic
             objOMan = New OM_CollDetl
 
@@ -525,7 +528,8 @@ Partial Public Class UL_ColtRltDetls_View
             FnAssignToDataset()
             'This is intentionally kept before the OMs are invoked as it cannot be determined as
             'to which OM needs the value and which doesn't.
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             'Initializing business logic
             objOMan = New OM_CollDetl
             Dim strXml As String()
@@ -551,7 +555,8 @@ Partial Public Class UL_ColtRltDetls_View
             FnAssignToDataset()
             'This is intentionally kept before the OMs are invoked as it cannot be determined as
             'to which OM needs the value and which doesn't.
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             'Initializing business logic
             objOMan = New OM_CollDetl
             Dim strXml As String()
@@ -577,7 +582,8 @@ Partial Public Class UL_ColtRltDetls_View
             FnAssignToDataset()
             'This is intentionally kept before the OMs are invoked as it cannot be determined as
             'to which OM needs the value and which doesn't.
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             'Initializing business logic
             objOMan = New OM_CollDetl
             Dim strXml As String()

@@ -147,6 +147,8 @@ Partial Public Class UL_InPrincipal
             End If
             FnRetriveFromDs()                               ' Calling Function For Retrive Value From dataset
             HDNDynTlBrChange.Value = ToolTxt.Value & "#" & HDNDynTlBrChange.Value
+            Me.ViewState("ClrKeyFlds") = True
+            Me.ViewState("ClrNonKeyFlds") = True
             HdnErrMsgTxt.Value = "-1"
             fnShowMsgPage("D", True)                        ' Calling The Message Page
         Catch
@@ -444,7 +446,8 @@ Partial Public Class UL_InPrincipal
             End If
             ' The first argument joins user ID, screen name, the current date in
             ' Global_asax.DateFormat, two spaces and the time of day.
-            XmDs = ObjOmMgr.FnGetChildMnuDetl(Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Format(Now.Date, Global_asax.DateFormat) + "  " + Now.TimeOfDay.ToString, StrToolTxt, Session("evUsrId"), StrMId, Session("evJobRole"))
+            Dim dtNow As DateTime = Now
+            XmDs = ObjOmMgr.FnGetChildMnuDetl(Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString, StrToolTxt, Session("evUsrId"), StrMId, Session("evJobRole"))
             XmDs.DataSetName = "menubars"
             If XmDs.Tables.Count > 0 Then
                 XmDs.Tables(0).TableName = "menus"
@@ -532,7 +535,7 @@ Partial Public Class UL_InPrincipal
             LTXTCusName.Text = FnAsgnCaptn(xmlDoc, "Customer Name", "LTXTCusName", objTdll.FNReadResource(StrSbLanCod & "_LTXTCusName", strlang, "CAPTION"))
             LTXTCoapp.Text = FnAsgnCaptn(xmlDoc, "Number Of Coapplicant(s)", "LTXTCoapp", objTdll.FNReadResource(StrSbLanCod & "_LTXTCoapp", strlang, "CAPTION"))
 
-            LTXTTotMonInc.Text = FnAsgnCaptn(xmlDoc, "Total monthly income", "LTXTTotMonInc", objTdll.FNReadResource(StrSbLanCod & "_PrdID", strlang, "CAPTION"))
+            LTXTTotMonInc.Text = FnAsgnCaptn(xmlDoc, "Total monthly income", "LTXTTotMonInc", objTdll.FNReadResource(StrSbLanCod & "_LTXTTotMonInc", strlang, "CAPTION"))
             LTXTTotMonDed.Text = FnAsgnCaptn(xmlDoc, "Total monthly deduction", "LTXTTotMonDed", objTdll.FNReadResource(StrSbLanCod & "_LTXTTotMonDed", strlang, "CAPTION"))
             LTXTProjCost.Text = FnAsgnCaptn(xmlDoc, "Project cost", "LTXTProjCost", objTdll.FNReadResource(StrSbLanCod & "_LTXTProjCost", strlang, "CAPTION"))
             LTXTbussenp.Text = FnAsgnCaptn(xmlDoc, "In case of Business/SE NP", "LTXTbussenp", objTdll.FNReadResource(StrSbLanCod & "_LTXTbussenp", strlang, "CAPTION"))
@@ -540,8 +543,8 @@ Partial Public Class UL_InPrincipal
             LTXTnbank.Text = FnAsgnCaptn(xmlDoc, "Nbanking transactoin", "LTXTnbank", objTdll.FNReadResource(StrSbLanCod & "_LTXTnbank", strlang, "CAPTION"))
             LTXTprimesec.Text = FnAsgnCaptn(xmlDoc, "Prime Security", "LTXTprimesec", objTdll.FNReadResource(StrSbLanCod & "_LTXTprimesec", strlang, "CAPTION"))
             LTXTperfs.Text = FnAsgnCaptn(xmlDoc, "Perfection of security", "LTXTperfs", objTdll.FNReadResource(StrSbLanCod & "_LTXTperfs", strlang, "CAPTION"))
-            LTXTmodofrepay.Text = FnAsgnCaptn(xmlDoc, "Mode of repayment", "LTXTmodofrepay", objTdll.FNReadResource(StrSbLanCod & "LTXTmodofrepay", strlang, "CAPTION"))
-            LTXTCibil.Text = FnAsgnCaptn(xmlDoc, "Risk Rate", "LTXTCibil", objTdll.FNReadResource(StrSbLanCod & "LTXTCibil", strlang, "CAPTION"))
+            LTXTmodofrepay.Text = FnAsgnCaptn(xmlDoc, "Mode of repayment", "LTXTmodofrepay", objTdll.FNReadResource(StrSbLanCod & "_LTXTmodofrepay", strlang, "CAPTION"))
+            LTXTCibil.Text = FnAsgnCaptn(xmlDoc, "Risk Rate", "LTXTCibil", objTdll.FNReadResource(StrSbLanCod & "_LTXTCibil", strlang, "CAPTION"))
             LTXTLoanPur.Text = FnAsgnCaptn(xmlDoc, "Loan Purpose", "CFPOL", objTdll.FNReadResource(StrSbLanCod & "_CFPOL", strlang, "CAPTION"))
         Catch
             Throw

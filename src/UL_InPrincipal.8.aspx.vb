@@ -3,6 +3,9 @@ Imports WELNONOFRW.FRW.TTErrorHandler
 
 Partial Public Class UL_InPrincipal
 
+    ' Set when Page_Load stops early, so toolbar actions and tasks do not run for this request.
+    Private blnStopPageActions As Boolean = False
+
     Private Sub ADDAddress_ServerClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles ADDAddress.ServerClick
         Try
             HDNHAddTr.Value = FnChangeAttrib(HDNHAddTr.Value)
@@ -67,6 +70,7 @@ Partial Public Class UL_InPrincipal
 
     Private Sub btnGHUHidden_ServerClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnGHUHidden.ServerClick
         Try
+            If blnStopPageActions Then Exit Sub
             If HdnErrMsgvalue.Value = "1" Then
                 ToolTxt.Value = "Z"
                 PrevToolTxt.Value = "Z"
@@ -87,7 +91,7 @@ Partial Public Class UL_InPrincipal
             Dim blnIsServerCallFrmPB As Boolean = False, StrRtnMsg As String
             Dim Myarray() As String
             StrRtnMsg = HdnErrMsgvalue.Value
-            If StrRtnMsg = "Y" And FnIsMsgTypeExist(UCase(Me.ViewState("StrRtnErrMsg")), UCase("BRExceptions")) Then
+            If StrRtnMsg = "Y" And FnIsMsgTypeExist(Me.ViewState("StrRtnErrMsg"), UCase("BRExceptions")) Then
                 blnAllowOverride = True
                 FnChangeColValues("evOprtnTag", Me.ViewState("PreTBAction"), False)
                 FnToolbarActions(Me.ToolTxt.Value.Trim, True)
@@ -111,7 +115,7 @@ Partial Public Class UL_InPrincipal
                 End If
                 If Me.ViewState("IsFromEvent") <> "True" Then
                     If ToolTxt.Value = "C" Then
-                        If FnIsMsgTypeExist(UCase(Me.ViewState("StrRtnErrMsg")), UCase("Process")) Then
+                        If FnIsMsgTypeExist(Me.ViewState("StrRtnErrMsg"), UCase("Process")) Then
                             If StrRtnMsg = "N" Then
                                 blnIsServerCallFrmPB = True
                             ElseIf blnHasChildPage Then
@@ -175,6 +179,7 @@ Partial Public Class UL_InPrincipal
 
     Private Sub btnToolHidden_ServerClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnToolHidden.ServerClick
         Try
+            If blnStopPageActions Then Exit Sub
             FnToolbarActions(ToolTxt.Value.Trim, False)
 
         Catch ex As Exception
@@ -366,7 +371,8 @@ Partial Public Class UL_InPrincipal
         Dim RtnValue As String
         Try
             Call FnAssignToDataset()
-            Call FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            Call FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
 
             RtnArray = objOMan.FnDeleteFrmDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
             objXmlMsg.FuncGetXMLString(RtnArray(1), ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema)
@@ -676,6 +682,7 @@ Partial Public Class UL_InPrincipal
             If Session("evUsrId") = "" Then
                 StrScrLogin = "<SCRIPT language='javascript'>FnLinkUp('/UI_login.aspx')</SCRIPT>"
                 RegisterStartupScript("Login", StrScrLogin)
+                blnStopPageActions = True
                 Exit Sub
             End If
 
@@ -689,9 +696,11 @@ Partial Public Class UL_InPrincipal
 
             Session("UNQID") = Session.SessionID
 
-            objMnuEvt = objSecurity.FuncisMnuValid(Session("UNQID"), Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString(), Session("evBrId"), Session("evJobRole"), StrErrMsg)
+            Dim dtNow As DateTime = Now
+            objMnuEvt = objSecurity.FuncisMnuValid(Session("UNQID"), Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString(), Session("evBrId"), Session("evJobRole"), StrErrMsg)
 
             If Not objMnuEvt(0) = "-1" Then
+                blnStopPageActions = True
                 If ViewState("IsFromPostBack") = "True" Then
                     ProcBtnUp()
                     Exit Sub
@@ -830,8 +839,8 @@ Partial Public Class UL_InPrincipal
                 End If
                 If Not (Session(StrPageName & "CALLED") Is Nothing) Then Session.Remove(StrPageName & "CALLED")
             End If
-            If Not Me.IsStartupScriptRegistered("ExecuteTask") Then FnExecuteTask(True)
-            If Me.ViewState("OMTaskGroup") <> Nothing Then ProcRegStartOMTask(ViewState("OMTaskGroup"), False)
+            If Not blnStopPageActions AndAlso Not Me.IsStartupScriptRegistered("ExecuteTask") Then FnExecuteTask(True)
+            If Not blnStopPageActions AndAlso Me.ViewState("OMTaskGroup") <> Nothing Then ProcRegStartOMTask(ViewState("OMTaskGroup"), False)
             StrScript = "<script language=JavaScript>"
             StrScript = StrScript & "fnOnProcessEnd();<"
             StrScript = StrScript & "/script>"
@@ -940,15 +949,15 @@ Partial Public Class UL_InPrincipal
         Try
             Dim objDs As New DataSet, strParentlink As String, StrScript As String, StrType As String, strLinkPath As String, StrMnuId As String
             objDs = ObjOmMgr.FnGetUpMenuDetl((FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Session("evUsrId") + Now.TimeOfDay.ToString), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Session("evUsrId"), Session("evJobRole"))
-            If objDs.Tables.Count > 0 Then
+            If objDs.Tables.Count > 0 AndAlso objDs.Tables(0).Rows.Count > 0 Then
                 With objDs.Tables(0).Rows(0)
                     StrMnuId = HdnPageQryStrVal.Value
-                    HdnPageQryStrVal.Value = FnChkDBNull(.Item("MId").Trim, "String") + "|"
-                    HdnPageQryStrVal.Value += FnChkDBNull(.Item("ScrId").Trim, "String") + "|"
-                    HdnPageQryStrVal.Value += FnChkDBNull(.Item("MenuPath").Trim, "String") + "|"
-                    HdnPageQryStrVal.Value += FnChkDBNull(.Item("AccessRights").Trim, "String")
+                    HdnPageQryStrVal.Value = FnChkDBNull(.Item("MId"), "String").Trim + "|"
+                    HdnPageQryStrVal.Value += FnChkDBNull(.Item("ScrId"), "String").Trim + "|"
+                    HdnPageQryStrVal.Value += FnChkDBNull(.Item("MenuPath"), "String").Trim + "|"
+                    HdnPageQryStrVal.Value += FnChkDBNull(.Item("AccessRights"), "String").Trim
 
-                    strLinkPath = FnChkDBNull(.Item("link").Trim, "String") : StrType = FnChkDBNull(.Item("MnuType").Trim, "String")
+                    strLinkPath = FnChkDBNull(.Item("link"), "String").Trim : StrType = FnChkDBNull(.Item("MnuType"), "String").Trim
 
                     If StrType = "M" Then
                         StrParentLink = strLinkPath

@@ -379,7 +379,8 @@ Partial Public Class UL_JewelLoan_Add
             SelectedItems = FnGetFromChkLst(ctrlName)
 
             'Get the Combo details from Middle tier 
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) + "  " + Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString, False)
             Dim dsList As DataSet = objTdll.FnXMLToDS(objOMan.FnRtnListItem(strPurpose, objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg)), "")
             If dsList.Tables.Count > 0 Then
                 With dsList.Tables(0)
@@ -440,7 +441,8 @@ Partial Public Class UL_JewelLoan_Add
             Dim strvalue As String = ""
 
             'Get the Combo details from Middle tier 
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) + "  " + Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString, False)
             Dim dsList As DataSet = objTdll.FnXMLToDS(objOMan.FnRtnListItem(strPurpose, objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg)), "")
             ' The current selection is read before the list is cleared so it can be reselected
             ' after refilling.
@@ -467,7 +469,8 @@ Partial Public Class UL_JewelLoan_Add
                     End If
                 End With
             End If
-            ctrlName.Items.FindByValue(FnChkDBNull(strvalue, "String")).Selected = True
+            Dim LstItm As ListItem = ctrlName.Items.FindByValue(FnChkDBNull(strvalue, "String"))
+            If Not IsNothing(LstItm) Then LstItm.Selected = True
         Catch
             Throw
         End Try
@@ -553,7 +556,7 @@ Partial Public Class UL_JewelLoan_Add
                 End Select
                 J += 1
             End While
-            If TmpArr.Length > 1 Then
+            If TmpArr.Length > 2 Then
                 Select Case TmpArr(2)
                     ' A "C" tag runs the toolbar as "M" while ToolTxt keeps "C".
                     Case "C"
@@ -570,7 +573,7 @@ Partial Public Class UL_JewelLoan_Add
                         FnToolbarActions(ToolTxt.Value, True)
                 End Select
             Else
-                ' With a single part, ToolTxt becomes "Z" but no toolbar action is run.
+                ' With fewer than three parts, ToolTxt becomes "Z" but no toolbar action is run.
                 ToolTxt.Value = "Z"
             End If
             Return Nothing

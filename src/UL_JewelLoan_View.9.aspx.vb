@@ -348,7 +348,8 @@ Partial Public Class UL_JewelLoan_View
             Dim strSelectedItems As String = ""
 
             strSelectedItems = FnGetFromChkLst(ctrlName)
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             dsReturn = objTdll.FnXMLToDS(objOMan.FnRtnListItem(strPurpose, objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg)), "")
             If dsReturn.Tables.Count > 0 Then
                 Dim dtTbl As DataTable
@@ -410,7 +411,8 @@ Partial Public Class UL_JewelLoan_View
             strCodeList = ""
 
 
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             dsReturn = objTdll.FnXMLToDS(objOMan.FnRtnListItem(strPurpose, objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg)), "")
             If Not (IsNothing(ctrlName.SelectedItem)) Then
                 strDescList = ctrlName.SelectedItem.Text
@@ -432,7 +434,8 @@ Partial Public Class UL_JewelLoan_View
                 End If
                 dtTbl = Nothing
             End If
-            ctrlName.Items.FindByValue(FnChkDBNull(strCodeList, "String")).Selected = True
+            Dim objSelItem As ListItem = ctrlName.Items.FindByValue(FnChkDBNull(strCodeList, "String"))
+            If Not IsNothing(objSelItem) Then objSelItem.Selected = True
         Catch       'Error Section
             Throw
         End Try
@@ -509,7 +512,7 @@ Partial Public Class UL_JewelLoan_View
 
             Next
 
-            If StrKyFld.Length > 1 Then
+            If StrKyFld.Length > 2 Then
                 StrActTag = StrKyFld(2)
 
                 If StrActTag = "C" Then             ''-- If It is Enquiry

@@ -371,7 +371,8 @@ Partial Public Class UL_LON_SecTDS
             StrPreviousSelection = FnGetFromChkLst(ctrlName)
             ' The request timestamp is the date in Global_asax.DateFormat, two spaces, then the
             ' time of day. It is set before the request message is built.
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             ObjDataSet = objTdll.FnXMLToDS(objOMan.FnRtnListItem(strPurpose, objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg)), "")
             If ObjDataSet.Tables.Count > 0 Then
                 ObjDataTable = ObjDataSet.Tables(0)
@@ -429,7 +430,8 @@ Partial Public Class UL_LON_SecTDS
         Dim intLoopCount As Integer
         Dim intLoopMax As Integer
         Try
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             ObjDataSet = objTdll.FnXMLToDS(objOMan.FnRtnListItem(strPurpose, objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg)), "")
             If Not IsNothing(ctrlName.SelectedItem) Then
                 StrSelectedText = ctrlName.SelectedItem.Text
@@ -453,10 +455,13 @@ Partial Public Class UL_LON_SecTDS
                 End If
                 ObjDataTable = Nothing
             End If
-            ' FindByValue returns Nothing when the earlier value is not among the new items, so
-            ' this line needs the previous selection to still exist after the reload. With no
-            ' earlier selection the empty value picks the "<Select>" entry.
-            ctrlName.Items.FindByValue(CType(FnChkDBNull(StrSelectedValue, "String"), String)).Selected = True
+            ' FindByValue returns Nothing when the earlier value is not among the new items, and
+            ' the list then keeps its default first entry. With no earlier selection the empty
+            ' value picks the "<Select>" entry.
+            Dim ObjPrevItem As ListItem = ctrlName.Items.FindByValue(CType(FnChkDBNull(StrSelectedValue, "String"), String))
+            If ObjPrevItem IsNot Nothing Then
+                ObjPrevItem.Selected = True
+            End If
 
         Catch
             Throw
@@ -536,10 +541,9 @@ Partial Public Class UL_LON_SecTDS
                         TXTAcctid.Text = StrArr(5).ToString
                 End Select
             Next
-            ' Element 2 is the mode, so any split with two or more elements needs at least three
-            ' fields. A string with no separator gives one element and falls to mode "Z" without
-            ' driving the toolbar.
-            If StrArr.Length > 1 Then
+            ' Element 2 is the mode, so it is read only from a split with three or more elements.
+            ' A shorter string falls to mode "Z" without driving the toolbar.
+            If StrArr.Length > 2 Then
                 strtooltext = StrArr(2)
                 Select Case strtooltext
                     ' Mode "C" is shown in ToolTxt as "C" but drives the toolbar as "M". An empty

@@ -48,6 +48,8 @@ Partial Public Class UL_LetterOfCredit_Add
             Else
                 Me.FnRetriveFromDs()
                 HdnDynTlBrChange.Value = ToolTxt.Value & "#" & HdnDynTlBrChange.Value
+                Me.ViewState("ClrKeyFlds") = True
+                Me.ViewState("ClrNonKeyFlds") = True
                 ' The "-1" error text goes out with the delete message so the page treats the
                 ' delete as successful.
                 HdnErrMsgTxt.Value = "-1"
@@ -326,7 +328,7 @@ Partial Public Class UL_LetterOfCredit_Add
     Private Sub ProcAsgnCaptn(ByRef xmlDoc As XmlDocument, ByVal DView As DataView)
         Try
             Dim intCnt As Integer
-            Dim strStartNamespaceDelimiterPos As String
+            Dim strStartNamespaceDelimiterPos As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
             Dim XPath As String
             Dim objNode As XmlNode
             Dim xnLst As XmlNodeList
@@ -360,7 +362,8 @@ Partial Public Class UL_LetterOfCredit_Add
             ' Global_asax.DateFormat, two spaces and the time of day. It therefore differs on
             ' every call, e.g. user U1 on screen S5 gives "U1S5" + date + "  " +
             ' "10:15:30.1234567".
-            ds = ObjOmMgr.FnGetChildMnuDetl(Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, TBWPQS.SCR) + Format(Now.Date, Global_asax.DateFormat) + "  " + Now.TimeOfDay.ToString, StrToolTxt, Session("evUsrId"), strMenuId, Session("evJobRole"))
+            Dim dtNow As DateTime = Now
+            ds = ObjOmMgr.FnGetChildMnuDetl(Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, TBWPQS.SCR) + Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString, StrToolTxt, Session("evUsrId"), strMenuId, Session("evJobRole"))
 
 
             '2 Tables- Menus & Items

@@ -46,6 +46,8 @@ Partial Public Class UL_LnApplnReg_View
                 ' Each action is put in front of the previous toolbar string, so the newest
                 ' comes first; a Delete after a View gives "D#V#...".
                 HdnDynTlBrChange.Value = ToolTxt.Value & "#" & HdnDynTlBrChange.Value
+                ViewState("ClrKeyFlds") = True
+                ViewState("ClrNonKeyFlds") = True
                 HdnErrMsgTxt.Value = "-1" 'Set Error message to default,i.e no error
                 FnShowMsgPage("D", True)
             End If
@@ -362,6 +364,7 @@ Partial Public Class UL_LnApplnReg_View
         Dim XlstCaption As System.Xml.XmlNodeList
         Dim strControlName As String
         Try
+            strControlName = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
             For intCnt = 0 To DView.Count - 1
                 strXmlPath = "DETAIL/Table[PageCtlName='" & Mid(DView(intCnt)("Name"), strControlName.Length + 2) & "']/PageCtlName"
                 xmlNode = xmlDoc.SelectSingleNode(strXmlPath)
@@ -396,7 +399,8 @@ Partial Public Class UL_LnApplnReg_View
                 StrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
             End If
             '1.Get Child Menu
-            dstchildmnu = ObjOmMgr.FnGetChildMnuDetl(Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Format(Now.Date, Global_asax.DateFormat) + "  " + Now.TimeOfDay.ToString(), StrToolTxt, Session("evUsrId"), StrId, Session("evJobRole"))
+            Dim dtNow As DateTime = Now
+            dstchildmnu = ObjOmMgr.FnGetChildMnuDetl(Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString(), StrToolTxt, Session("evUsrId"), StrId, Session("evJobRole"))
             dstchildmnu.DataSetName = "menubars"
             '2.Fill Ds in ChildMenu Normal Form
             If dstchildmnu.Tables.Count > 0 Then

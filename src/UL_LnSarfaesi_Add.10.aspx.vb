@@ -7,6 +7,10 @@ Imports WELNONO.OM_Loans
 ' UL_LnSuitfiles_Add holds them (.3, .4, .5, .6 and ULTLNINT003-Suit_files_Add), with this page's controls.
 Partial Public Class UL_LnSarfaesi_Add
     Inherits System.Web.UI.Page
+
+    ' Set when Page_Load stops early, so toolbar actions and tasks do not run for this request.
+    Private blnStopPageActions As Boolean = False
+
     Private Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Try
             ' Session.Timeout is in minutes and setTimeout takes milliseconds. A 20-minute timeout
@@ -19,6 +23,7 @@ Partial Public Class UL_LnSarfaesi_Add
             If Session("evUsrId") = "" Then
                 Dim StrScript As String = "<SCRIPT language='javascript'>FnLinkUp('/UI_login.aspx')</SCRIPT>"
                 Page.RegisterStartupScript("Login", StrScript)
+                blnStopPageActions = True
                 Exit Sub
             End If
 
@@ -33,11 +38,13 @@ Partial Public Class UL_LnSarfaesi_Add
             Dim StrMenu As String()
             ' The session id serves as the key for both the menu check and the audit entry.
             Session("UNQID") = Session.SessionID
-            StrMenu = objSecurity.FuncisMnuValid(CStr(Session("UNQID")), CStr(Session("evUsrId")), FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, CStr(Session("evBrId")), CStr(Session("evJobRole")), StrErrMsg)
+            Dim dtNow As DateTime = Now
+            StrMenu = objSecurity.FuncisMnuValid(CStr(Session("UNQID")), CStr(Session("evUsrId")), FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 1), Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, CStr(Session("evBrId")), CStr(Session("evJobRole")), StrErrMsg)
             ' Any result other than "-1" stops the normal load. The first time, it shows the
             ' message page with StrMenu(1) and marks IsFromPostBack. The next load with that mark
             ' calls ProcBtnUp instead.
             If StrMenu(0) <> "-1" Then
+                blnStopPageActions = True
                 If Me.ViewState("IsFromPostBack") = "True" Then
                     ProcBtnUp()
                     Exit Sub
@@ -222,11 +229,11 @@ Partial Public Class UL_LnSarfaesi_Add
             End If
             ' FnExecuteTask(True) is skipped when a script under the key "ExecuteTask" is already
             ' registered in this request.
-            If IsStartupScriptRegistered("ExecuteTask") = False Then
+            If Not blnStopPageActions AndAlso IsStartupScriptRegistered("ExecuteTask") = False Then
                 Call FnExecuteTask(True)
             End If
 
-            If Me.ViewState("OMTaskGroup") <> Nothing Then
+            If Not blnStopPageActions AndAlso Me.ViewState("OMTaskGroup") <> Nothing Then
                 Call ProcRegStartOMTask(Me.ViewState("OMTaskGroup"), False)
             End If
             ' fnOnProcessEnd runs after every render; fnOnProcessStart is set on btnHidden.
@@ -243,6 +250,7 @@ Partial Public Class UL_LnSarfaesi_Add
     Private Sub btnToolHidden_ServerClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnToolHidden.ServerClick
         'ToolBar Action Processing
         Try
+            If blnStopPageActions Then Exit Sub
             FnToolbarActions(ToolTxt.Value.Trim, False)
         Catch ex As Exception
             Call TTErrorHandler.ExceptionManager.Publish(ex)
@@ -283,6 +291,7 @@ Partial Public Class UL_LnSarfaesi_Add
 
     Private Sub btnGHUHidden_ServerClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnGHUHidden.ServerClick
         Try
+            If blnStopPageActions Then Exit Sub
             ' A value of "1" drops the pending action and returns the toolbar to "Z".
             If HdnErrMsgvalue.Value = "1" Then
                 ToolTxt.Value = "Z"
@@ -544,12 +553,12 @@ Partial Public Class UL_LnSarfaesi_Add
             If dsMenu.Tables.Count > 0 Then
                 With dsMenu.Tables(0).Rows(0)
                     strTmp = HdnPageQryStrVal.Value
-                    HdnPageQryStrVal.Value = fnChkDBNull(.Item("MId").Trim(), "String") + "|"
-                    HdnPageQryStrVal.Value += fnChkDBNull(.Item("ScrId").Trim(), "String") + "|"
-                    HdnPageQryStrVal.Value += fnChkDBNull(.Item("MenuPath").Trim(), "String") + "|"
-                    HdnPageQryStrVal.Value += fnChkDBNull(.Item("AccessRights").Trim(), "String")
-                    strurl = fnChkDBNull(.Item("link").Trim(), "String")
-                    strMnuType = fnChkDBNull(.Item("MnuType").Trim(), "String")
+                    HdnPageQryStrVal.Value = fnChkDBNull(.Item("MId"), "String").Trim() + "|"
+                    HdnPageQryStrVal.Value += fnChkDBNull(.Item("ScrId"), "String").Trim() + "|"
+                    HdnPageQryStrVal.Value += fnChkDBNull(.Item("MenuPath"), "String").Trim() + "|"
+                    HdnPageQryStrVal.Value += fnChkDBNull(.Item("AccessRights"), "String").Trim()
+                    strurl = fnChkDBNull(.Item("link"), "String").Trim()
+                    strMnuType = fnChkDBNull(.Item("MnuType"), "String").Trim()
                     If strMnuType = "M" Then
                         strurl = strurl
                     Else
@@ -583,9 +592,9 @@ Partial Public Class UL_LnSarfaesi_Add
             strParams = "FnOpenWindow("
             For i = 0 To arrParams.Length - 1
                 If i = arrParams.Length - 1 Then
-                    strParams = strParams + "'" + arrParams(i) + "')"
+                    strParams = strParams + "'" + HttpUtility.JavaScriptStringEncode(arrParams(i)) + "')"
                 Else
-                    strParams = strParams + "'" + arrParams(i) + "',"
+                    strParams = strParams + "'" + HttpUtility.JavaScriptStringEncode(arrParams(i)) + "',"
                 End If
             Next
             Me.HDNCommon.Value = ""
@@ -776,7 +785,8 @@ Partial Public Class UL_LnSarfaesi_Add
             Else
                 iX = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
             End If
-            TmStmp = Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Format(Now.Date, Global_asax.DateFormat) + "  " + Now.TimeOfDay.ToString
+            Dim dtNow As DateTime = Now
+            TmStmp = Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString
             'pass type,date properties to gets the corresponding child menu details
             ODSGetChildren = ObjOmMgr.FnGetChildMnuDetl(TmStmp, StrToolTxt, Session("evUsrId"), iX, Session("evJobRole"))
             ODSGetChildren.DataSetName = "menubars"
@@ -1230,12 +1240,12 @@ Partial Public Class UL_LnSarfaesi_Add
                 drTopMenu = dsTopMenu.Tables(0).Rows(0)
                 ChildPageState = HdnPageQryStrVal.Value
 
-                HdnPageQryStrVal.Value = FnChkDBNull(drTopMenu.Item("MId").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(drTopMenu.Item("ScrId").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(drTopMenu.Item("MenuPath").Trim, "String") + "|"
-                HdnPageQryStrVal.Value += FnChkDBNull(drTopMenu.Item("AccessRights").Trim, "String")
-                strMenuLinkName = FnChkDBNull(drTopMenu.Item("link").Trim, "String")
-                strMenuType = FnChkDBNull(drTopMenu.Item("MnuType").Trim, "String")
+                HdnPageQryStrVal.Value = FnChkDBNull(drTopMenu.Item("MId"), "String").Trim + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(drTopMenu.Item("ScrId"), "String").Trim + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(drTopMenu.Item("MenuPath"), "String").Trim + "|"
+                HdnPageQryStrVal.Value += FnChkDBNull(drTopMenu.Item("AccessRights"), "String").Trim
+                strMenuLinkName = FnChkDBNull(drTopMenu.Item("link"), "String").Trim
+                strMenuType = FnChkDBNull(drTopMenu.Item("MnuType"), "String").Trim
 
                 ' Menu type "M" links to the bare page; any other type gets ACR, MID, SCR and MPT
                 ' appended.

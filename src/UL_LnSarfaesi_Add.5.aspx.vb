@@ -381,7 +381,8 @@ Partial Public Class UL_LnSarfaesi_Add
             ' The selection is read before the items are cleared so it can be reapplied to the
             ' reloaded list.
             strSelected = FnGetFromChkLst(ctrlName)
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString(), False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString(), False)
             ds = objTdll.FnXMLToDS(objOMan.FnRtnListItem(strPurpose, objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg)), "")
             If ds.Tables.Count > 0 Then
                 With ds.Tables(0)
@@ -439,7 +440,8 @@ Partial Public Class UL_LnSarfaesi_Add
             Dim strText As String = "<Select>"
             Dim strValue As String = ""
             Dim loopV As Integer
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString(), False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString(), False)
             ds = objTdll.FnXMLToDS(objOMan.FnRtnListItem(strPurpose, objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg)), "")
 
             ' The current selection is kept. The "<Select>" entry with value "" added below is
@@ -462,7 +464,8 @@ Partial Public Class UL_LnSarfaesi_Add
                     End If
                 End With
             End If
-            ctrlName.Items.FindByValue(FnChkDBNull(strValue, "String")).Selected = True
+            Dim selItem As ListItem = ctrlName.Items.FindByValue(FnChkDBNull(strValue, "String"))
+            If Not IsNothing(selItem) Then selItem.Selected = True
         Catch
             Throw
         End Try
@@ -546,9 +549,9 @@ Partial Public Class UL_LnSarfaesi_Add
                         TXTAcctID.Text = SesValueAll(5).ToString
                 End Select
             Next
-            If SesValueAll.Length > 1 Then
+            If SesValueAll.Length > 2 Then
                 ' Position 2 is the last action. "C" is shown as "C" but the toolbar is driven as
-                ' "M", and an empty action becomes "Z". With a single element only ToolTxt is set
+                ' "M", and an empty action becomes "Z". With fewer than three elements only ToolTxt is set
                 ' to "Z" and no toolbar action runs.
                 Select Case SesValueAll(2)
                     Case "C"

@@ -391,7 +391,8 @@ Partial Class UL_LoanMort_Add
         Dim CtrlVal As String = "<Select>"
         Dim CtrlValValue As String = ""
         Try
-            FnChangeColValues("evDateTime", Format(Now.Date, global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
 
             dsListDB = objTdll.FnXMLToDS(objOMan.FnRtnListItem(strPurpose, objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg)), "")
             ' The selection is read before Items.Clear, which would drop it.
@@ -419,9 +420,9 @@ Partial Class UL_LoanMort_Add
             End If
 
             ' The earlier value is looked up in the reloaded list; an empty value matches the
-            ' "<Select>" entry, and a value no longer in the list makes FindByValue return
-            ' Nothing, so setting Selected raises an exception.
-            ctrlName.Items.FindByValue(FnChkDBNull(CtrlValValue, "String")).Selected = True
+            ' "<Select>" entry, and a value no longer in the list leaves nothing selected.
+            Dim LstSelItem As ListItem = ctrlName.Items.FindByValue(FnChkDBNull(CtrlValValue, "String"))
+            If Not IsNothing(LstSelItem) Then LstSelItem.Selected = True
 
         Catch
             Throw
@@ -457,7 +458,7 @@ Partial Class UL_LoanMort_Add
                 End Select
             Next
             Dim strTemp As String
-            If Sores.Length > 1 Then
+            If Sores.Length > 2 Then
                 strTemp = Sores(2)
                 ' Action "C" is shown as "C" but runs the "M" toolbar actions. An empty action
                 ' becomes "Z".
@@ -472,7 +473,7 @@ Partial Class UL_LoanMort_Add
                     FnToolbarActions(ToolTxt.Value, True)
                 End If
             Else
-                ' With fewer than two parts only ToolTxt is set; no toolbar action runs.
+                ' With fewer than three parts only ToolTxt is set; no toolbar action runs.
                 ToolTxt.Value = "Z"
             End If
         Catch

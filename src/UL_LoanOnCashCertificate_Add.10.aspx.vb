@@ -342,7 +342,8 @@ Partial Public Class UL_LoanOnCashCertificate_Add
             ' The selection must be read before the items are cleared so it can be reapplied after
             ' rebinding.
             lStrSelVal = FnGetFromChkLst(ctrlName) ' For maintaining the previous selction after control data binding
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             MydataSet = objTdll.FnXMLToDS(objOMan.FnRtnListItem(strPurpose, objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg)), "")
             If MydataSet.Tables.Count > 0 Then
                 Dim dtTable As DataTable
@@ -401,7 +402,8 @@ Partial Public Class UL_LoanOnCashCertificate_Add
             Dim j As Integer
             Dim lStrSelText As String = "<Select>"
             Dim lStrSelVal As String = ""
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             MydataSet = objTdll.FnXMLToDS(objOMan.FnRtnListItem(strPurpose, objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg)), "")
             If Not IsNothing(ctrlName.SelectedItem) Then
                 lStrSelText = ctrlName.SelectedItem.Text
@@ -428,7 +430,8 @@ Partial Public Class UL_LoanOnCashCertificate_Add
             End If
             ' The earlier choice is restored by value. When nothing was selected, lStrSelVal is ""
             ' and the "<Select>" placeholder is chosen again.
-            ctrlName.Items.FindByValue(FnChkDBNull(lStrSelVal, "String")).Selected = True
+            Dim lItmSel As ListItem = ctrlName.Items.FindByValue(FnChkDBNull(lStrSelVal, "String"))
+            If Not IsNothing(lItmSel) Then lItmSel.Selected = True
         Catch
             Throw
         End Try
@@ -504,7 +507,7 @@ Partial Public Class UL_LoanOnCashCertificate_Add
                         CType(TXTAcctID, TextBox).Text = lastrKeySplit(5).ToString
                 End Select
             Next lacntr
-            If lastrKeySplit.Length > 1 Then
+            If lastrKeySplit.Length > 2 Then
                 Select Case lastrKeySplit(2)
                     ' Code "C" stays "C" in ToolTxt, but the toolbar is driven in mode "M".
                     Case "C"
@@ -519,7 +522,7 @@ Partial Public Class UL_LoanOnCashCertificate_Add
                         FnToolbarActions(ToolTxt.Value, True)
                 End Select
             Else
-                ' With no separator in KeyWords, only ToolTxt is set and FnToolbarActions is not
+                ' With fewer than two separators in KeyWords, only ToolTxt is set and FnToolbarActions is not
                 ' called.
                 ToolTxt.Value = "Z"
             End If

@@ -118,7 +118,7 @@ Partial Public Class UL_LoanOnCashCertificate_View
     Private Sub ProcAsgnCaptn(ByRef xmlDoc As XmlDocument, ByVal DView As DataView)
         Try
             Dim XMLNote As XmlNodeList
-            Dim strSchemeCode As String
+            Dim strSchemeCode As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
             Dim Xpath As String
             Dim Node As XmlNode
             Dim i As Integer
@@ -160,7 +160,8 @@ Partial Public Class UL_LoanOnCashCertificate_View
 
             ' The first argument joins the user id, field 2 of the hidden value, today's date in
             ' the application date format, two spaces and the time of day.
-            dsMenu = ObjOmMgr.FnGetChildMnuDetl(Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Format(Now.Date, Global_asax.DateFormat) + "  " + Now.TimeOfDay.ToString, StrToolTxt, Session("evUsrId"), StrPageId, Session("evJobRole"))
+            Dim dtNow As DateTime = Now
+            dsMenu = ObjOmMgr.FnGetChildMnuDetl(Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString, StrToolTxt, Session("evUsrId"), StrPageId, Session("evJobRole"))
 
             'ADD DATA RELATIONS FOR ALL TABLES
             dsMenu.DataSetName = "menubars"

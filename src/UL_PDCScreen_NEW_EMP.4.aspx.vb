@@ -381,7 +381,8 @@ Partial Public Class UL_PDCScreen_NEW_EMP
             Dim LstVal As String = ""
             ' The current time is stamped into the entity fields before they are serialised for
             ' the list request.
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) + "  " + Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString, False)
             DsCodeDesc = objTdll.FnXMLToDS(objOMan.FnRtnListItem(StrPurpose, objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg)), "")
 
             If Not IsNothing(ctrlName.SelectedItem) Then
@@ -411,9 +412,10 @@ Partial Public Class UL_PDCScreen_NEW_EMP
                 End If
                 CodeDescDt = Nothing
             End If
-            ' The previously selected value must still be in the rebuilt list, or be empty so the
-            ' "<Select>" item matches. Otherwise FindByValue returns Nothing and this line throws.
-            ctrlName.Items.FindByValue(FnChkDBNull(LstVal, "String")).Selected = True
+            ' The previously selected value is reselected when it is still in the rebuilt list; an
+            ' empty value reselects the "<Select>" item.
+            Dim SelItem As ListItem = ctrlName.Items.FindByValue(FnChkDBNull(LstVal, "String"))
+            If Not IsNothing(SelItem) Then SelItem.Selected = True
 
         Catch ex As Exception
             Throw
@@ -445,7 +447,7 @@ Partial Public Class UL_PDCScreen_NEW_EMP
                 End Select
             Next
             Dim StrVal As String
-            If schemaAr.Length > 1 Then
+            If schemaAr.Length > 2 Then
                 StrVal = schemaAr(2)
                 Select Case StrVal
                     ' Action "C" keeps "C" in ToolTxt but drives the toolbar as "M". An empty
@@ -519,7 +521,8 @@ Partial Public Class UL_PDCScreen_NEW_EMP
             ' The timestamp is written just before the request is serialised. It is the date in
             ' Global_asax.DateFormat, two spaces, then the time of day, for example
             ' "14:05:09.1234567".
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) + "  " + Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString, False)
             ' ReturnValues(0) is the message returned to the caller. ReturnValues(1) is the
             ' response XML, which is loaded back into dsFlds before FnExecuteTask runs.
             ReturnValues = objOMan.FnSetToDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
@@ -535,7 +538,8 @@ Partial Public Class UL_PDCScreen_NEW_EMP
         Dim ReturnValues() As String
         Try
             FnAssignToDataset() '•••Fill dsFld DataSet From Form Data
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) + "  " + Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString, False)
             ReturnValues = objOMan.FnFetchFrmDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
             objXmlMsg.FuncGetXMLString(ReturnValues(1), ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema) '•••Fill Form Data From dsFld DataSet. 
             FnRetValues = ReturnValues(0) 'RETURN THE MESSAGE
@@ -549,7 +553,8 @@ Partial Public Class UL_PDCScreen_NEW_EMP
         Dim ReturnValues() As String
         Try
             FnAssignToDataset() '•••Fill dsFld DataSet From Form Data
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) + "  " + Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString, False)
             ' This is the same fetch call as FnRetValues. Which records come back depends only on
             ' what is serialised from dsFlds and on blnAllowOverride.
             ReturnValues = objOMan.FnFetchFrmDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
@@ -565,7 +570,8 @@ Partial Public Class UL_PDCScreen_NEW_EMP
         Dim ReturnValues() As String
         Try
             FnAssignToDataset() '•••Fill dsFld DataSet From Form Data
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) + "  " + Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString, False)
             ' As with the unauthorised fetch, only the dataset contents distinguish this request.
             ReturnValues = objOMan.FnFetchFrmDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
             objXmlMsg.FuncGetXMLString(ReturnValues(1), ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema) '•••Fill Form Data From dsFld DataSet. 
@@ -580,7 +586,8 @@ Partial Public Class UL_PDCScreen_NEW_EMP
         Dim ReturnValues() As String
         Try
             FnAssignToDataset() '•••Fill dsFld DataSet From Form Data
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) + "  " + Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString, False)
 
             ' As with the unauthorised fetch, only the dataset contents distinguish this request.
             ReturnValues = objOMan.FnFetchFrmDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)

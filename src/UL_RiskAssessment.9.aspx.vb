@@ -341,7 +341,8 @@ Partial Public Class UL_RiskAssessment
             ' The time stamp is set before the list request so it is carried in the serialised
             ' message. It is the formatted date, two spaces, then a TimeSpan such as
             ' "14:05:09.1234567".
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) + "  " + Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString, False)
 
             dsList = objTdll.FnXMLToDS(objOMan.FnRtnListItem(strPurpose, objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), False), "")
             ' The selection is read before Items.Clear, which would otherwise drop it.
@@ -368,9 +369,12 @@ Partial Public Class UL_RiskAssessment
                 End If
                 dtList = Nothing
             End If
-            ' The previously selected value must still be in the refilled list. A blank selection
-            ' always matches the placeholder added above.
-            ctrlName.Items.FindByValue(FnChkDBNull(StrSelVal, "String")).Selected = True
+            ' A previously selected value that is not in the refilled list is not reselected. A blank
+            ' selection always matches the placeholder added above.
+            Dim itmSel As ListItem = ctrlName.Items.FindByValue(FnChkDBNull(StrSelVal, "String"))
+            If Not IsNothing(itmSel) Then
+                itmSel.Selected = True
+            End If
         Catch
             Throw
         End Try
@@ -417,9 +421,8 @@ Partial Public Class UL_RiskAssessment
                 End Select
             Next
 
-            ' Once the separator appears, the string needs at least three fields, as field 2 is
-            ' read unconditionally.
-            If StrPurp.Length > 1 Then
+            ' Field 2 is the action; a string of fewer fields, such as "ACR|", sets "Z".
+            If StrPurp.Length > 2 Then
                 Select Case StrPurp(2)
                     ' "C" stays shown in ToolTxt, but the toolbar is run as "M".
                     Case "C"
@@ -434,7 +437,7 @@ Partial Public Class UL_RiskAssessment
                 End Select
 
             Else
-                ' A string without the separator sets "Z" without running any toolbar action.
+                ' A string without the action field sets "Z" without running any toolbar action.
                 ToolTxt.Value = "Z"
             End If
         Catch
@@ -489,7 +492,8 @@ Partial Public Class UL_RiskAssessment
             ' screen. The override flag goes as the string "True" or "False" here, but as a
             ' Boolean to FnFetchFrmDB.
             FnAssignToDataset()
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) + "  " + Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString, False)
             StrOutBnd = objOMan.FnSetToDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), CStr(blnAllowOverride))
             ' Element 1 of the reply refills ColnEntVar and dsFlds before tasks run. Element 0 is
             ' returned.
@@ -505,7 +509,8 @@ Partial Public Class UL_RiskAssessment
         Try
             Dim StrOutBnd() As String
             FnAssignToDataset()
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) + "  " + Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString, False)
             ' The four fetch methods make the identical call. Any difference in the records
             ' returned comes from the state already in ColnEntVar and dsFlds.
             StrOutBnd = objOMan.FnFetchFrmDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
@@ -521,7 +526,8 @@ Partial Public Class UL_RiskAssessment
         Try
             Dim StrOutBnd() As String
             FnAssignToDataset()
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) + "  " + Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString, False)
             StrOutBnd = objOMan.FnFetchFrmDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
             objXmlMsg.FuncGetXMLString(StrOutBnd(1), ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema)
             FnGetUnauthorised = StrOutBnd(0)
@@ -535,7 +541,8 @@ Partial Public Class UL_RiskAssessment
         Try
             Dim StrOutBnd() As String
             FnAssignToDataset()
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) + "  " + Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString, False)
             StrOutBnd = objOMan.FnFetchFrmDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
             objXmlMsg.FuncGetXMLString(StrOutBnd(1), ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema)
             FnGetHistoryValues = StrOutBnd(0)
@@ -549,7 +556,8 @@ Partial Public Class UL_RiskAssessment
         Try
             Dim StrOutBnd() As String
             FnAssignToDataset()
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) + "  " + Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString, False)
             StrOutBnd = objOMan.FnFetchFrmDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
             objXmlMsg.FuncGetXMLString(StrOutBnd(1), ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema)
             FnGetDraftValues = StrOutBnd(0)

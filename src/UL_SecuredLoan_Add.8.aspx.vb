@@ -382,7 +382,8 @@ Partial Class UL_SecuredLoan_Add
             ' The checked values are read before the list is rebuilt, so they can be checked again
             ' afterwards.
             CtrlVal = FnGetFromChkLst(ctrlName)
-            FnChangeColValues("evDateTime", Format(Now.Date, global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             dsListDB = objTdll.FnXMLToDS(objOMan.FnRtnListItem(strPurpose, objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg)), "")
             If dsListDB.Tables.Count > 0 Then
                 dt1 = dsListDB.Tables(0)
@@ -452,7 +453,8 @@ Partial Class UL_SecuredLoan_Add
         Dim CtrlVal As String = "<Select>"
         Dim CtrlValValue As String = ""
         Try
-            FnChangeColValues("evDateTime", Format(Now.Date, global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
 
             dsListDB = objTdll.FnXMLToDS(objOMan.FnRtnListItem(strPurpose, objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg)), "")
             ' The selection is read before Items.Clear, which would drop it.
@@ -481,8 +483,11 @@ Partial Class UL_SecuredLoan_Add
 
             ' The earlier value is looked up in the reloaded list; an empty value matches the
             ' "<Select>" entry, and a value no longer in the list makes FindByValue return
-            ' Nothing, so setting Selected raises an exception.
-            ctrlName.Items.FindByValue(FnChkDBNull(CtrlValValue, "String")).Selected = True
+            ' Nothing, so nothing is selected.
+            Dim itmSelected As ListItem = ctrlName.Items.FindByValue(FnChkDBNull(CtrlValValue, "String"))
+            If Not itmSelected Is Nothing Then
+                itmSelected.Selected = True
+            End If
 
         Catch
             Throw
@@ -565,7 +570,7 @@ Partial Class UL_SecuredLoan_Add
                 End Select
             Next
             Dim strTemp As String
-            If Sores.Length > 1 Then
+            If Sores.Length > 2 Then
                 strTemp = Sores(2)
                 ' Action "C" is shown as "C" but runs the "M" toolbar actions. An empty action
                 ' becomes "Z".
@@ -580,7 +585,7 @@ Partial Class UL_SecuredLoan_Add
                     FnToolbarActions(ToolTxt.Value, True)
                 End If
             Else
-                ' With fewer than two parts only ToolTxt is set; no toolbar action runs.
+                ' With fewer than three parts only ToolTxt is set; no toolbar action runs.
                 ToolTxt.Value = "Z"
             End If
         Catch

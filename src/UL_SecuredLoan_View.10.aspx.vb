@@ -339,7 +339,8 @@ Partial Public Class UL_SecuredLoan_View
 
             StrSelCtrl = FnGetFromChkLst(ctrlName)
 
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
 
 
             DSList = objTdll.FnXMLToDS(objOMan.FnRtnListItem(strPurpose, objXmlMsg.FuncSetXMLString _
@@ -400,7 +401,8 @@ Partial Public Class UL_SecuredLoan_View
 
         Try
 
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             DSList = objTdll.FnXMLToDS(objOMan.FnRtnListItem(strPurpose, objXmlMsg.FuncSetXMLString _
                                                                 (ColnEntVar, dsFlds, StrErrMsg)), "")
             If Not IsNothing(ctrlName.SelectedItem) Then
@@ -503,7 +505,7 @@ Partial Public Class UL_SecuredLoan_View
                 End Select
             Next
 
-            If ArrKeyWrds.Length > 1 Then
+            If ArrKeyWrds.Length > 2 Then
                 Select Case ArrKeyWrds(2)
                     Case "C"
                         ToolTxt.Value = ArrKeyWrds(2)
