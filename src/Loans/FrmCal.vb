@@ -37,7 +37,7 @@ Public Class FrmCal
         ' -1 means an operator has been picked, so this digit belongs to the right operand. The
         ' whole box is reparsed with Val after each append, so "12" followed by 5 gives "125" and
         ' the value 125.
-        If Val(Num1) = -1 Then
+        If Num1 = -1 Then
             TxtRslt.Text = TxtRslt.Text & Btn1.Text
             Num2 = Val(TxtRslt.Text)
         Else
@@ -60,7 +60,7 @@ Public Class FrmCal
             EqLab.Text = ""
         End If
 
-        If Val(Num1) = -1 Then
+        If Num1 = -1 Then
             TxtRslt.Text = TxtRslt.Text & But2.Text
             Num2 = Val(TxtRslt.Text)
         Else
@@ -83,7 +83,7 @@ Public Class FrmCal
             EqLab.Text = ""
         End If
 
-        If Val(Num1) = -1 Then
+        If Num1 = -1 Then
             TxtRslt.Text = TxtRslt.Text & But3.Text
             Num2 = Val(TxtRslt.Text)
         Else
@@ -106,7 +106,7 @@ Public Class FrmCal
             EqLab.Text = ""
         End If
 
-        If Val(Num1) = -1 Then
+        If Num1 = -1 Then
             TxtRslt.Text = TxtRslt.Text & But4.Text
             Num2 = Val(TxtRslt.Text)
         Else
@@ -129,7 +129,7 @@ Public Class FrmCal
             EqLab.Text = ""
         End If
 
-        If Val(Num1) = -1 Then
+        If Num1 = -1 Then
             TxtRslt.Text = TxtRslt.Text & But5.Text
             Num2 = Val(TxtRslt.Text)
         Else
@@ -152,7 +152,7 @@ Public Class FrmCal
             EqLab.Text = ""
         End If
 
-        If Val(Num1) = -1 Then
+        If Num1 = -1 Then
             TxtRslt.Text = TxtRslt.Text & But6.Text
             Num2 = Val(TxtRslt.Text)
         Else
@@ -175,7 +175,7 @@ Public Class FrmCal
             EqLab.Text = ""
         End If
 
-        If Val(Num1) = -1 Then
+        If Num1 = -1 Then
             TxtRslt.Text = TxtRslt.Text & But7.Text
             Num2 = Val(TxtRslt.Text)
         Else
@@ -198,7 +198,7 @@ Public Class FrmCal
             EqLab.Text = ""
         End If
 
-        If Val(Num1) = -1 Then
+        If Num1 = -1 Then
             TxtRslt.Text = TxtRslt.Text & But8.Text
             Num2 = Val(TxtRslt.Text)
         Else
@@ -221,7 +221,7 @@ Public Class FrmCal
             No1Lab.Text = ""
             EqLab.Text = ""
         End If
-        If Val(Num1) = -1 Then
+        If Num1 = -1 Then
             TxtRslt.Text = TxtRslt.Text & But9.Text
             Num2 = Val(TxtRslt.Text)
         Else
@@ -244,7 +244,7 @@ Public Class FrmCal
             EqLab.Text = ""
         End If
 
-        If Val(Num1) = -1 Then
+        If Num1 = -1 Then
             TxtRslt.Text = TxtRslt.Text & But0.Text
             Num2 = Val(TxtRslt.Text)
         Else
@@ -267,7 +267,7 @@ Public Class FrmCal
     ''' </summary>
     Private Sub SecOp(ByVal SOp As String)
         Num3 = Num1
-        ' Every digit and point handler tests Val(Num1) = -1 to send input into Num2 instead of
+        ' Every digit and point handler tests Num1 = -1 to send input into Num2 instead of
         ' Num1, so this value has to match that test.
         Num1 = -1
         Num2 = 0
@@ -460,7 +460,7 @@ Public Class FrmCal
         ' Point is cleared after the first press, so a second point in the same operand adds
         ' nothing. SecOp, "=", C and CE set it back to True for the next operand.
         If Point = True Then
-            If Val(Num1) = -1 Then
+            If Num1 = -1 Then
                 TxtRslt.Text = TxtRslt.Text & ButPoint.Text
                 Num2 = Val(TxtRslt.Text)
                 Point = False
