@@ -47,15 +47,15 @@ Public Class frmEnglish
     ''' </summary>
     Sub Calculate()
 
-        Dim FinishDate, i As Integer
+        Dim MonthsSinceStart, Years As Integer
 
-        i = Val(DurTxt.Text)
+        Years = Val(DurTxt.Text)
         AllMTLab.Text = "Interest in" & "(" & DurTxt.Text & ")" & "years:"
         ' Only whole years move the date: 5 years from 2003 gives 2008. The other two parts are
         ' copied from the start boxes as typed.
         FinishDateLab.Text = Val(DurTxt.Text) + Val(SYTxt.Text) & "/" & SMoTxt.Text & "/" & SDTxt.Text
 
-        FinishDate = Int(Mo) - Val(SMoTxt.Text) + (Val(Y) - Val(SYTxt.Text)) * 12
+        MonthsSinceStart = Int(Mo) - Val(SMoTxt.Text) + (Val(Y) - Val(SYTxt.Text)) * 12
         ' These products convert the box text implicitly, not through Val. An empty or non-numeric
         ' box therefore throws here instead of counting as zero.
         MpyLab.Text = MounTxt.Text * PerTxt.Text
