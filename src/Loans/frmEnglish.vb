@@ -55,7 +55,7 @@ Public Class frmEnglish
         ' copied from the start boxes as typed.
         FinishDateLab.Text = Val(DurTxt.Text) + Val(SYTxt.Text) & "/" & SMoTxt.Text & "/" & SDTxt.Text
 
-        MonthsSinceStart = Int(Mo) - Val(SMoTxt.Text) + (Val(Y) - Val(SYTxt.Text)) * 12
+        MonthsSinceStart = Mo - Val(SMoTxt.Text) + (Y - Val(SYTxt.Text)) * 12
         ' These products convert the box text implicitly, not through Val. An empty or non-numeric
         ' box therefore throws here instead of counting as zero.
         MpyLab.Text = MounTxt.Text * PerTxt.Text

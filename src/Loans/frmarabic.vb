@@ -34,7 +34,7 @@ Public Class frmarabic
         ' 2003 plus 5 gives "2008/12/12". The month and day fields are copied as typed.
         Me.FinishDateLab.Text = Val(Me.DurTxt.Text) + Val(Me.SYTxt.Text) & "/" & Me.SMoTxt.Text & "/" & Me.SDTxt.Text
 
-        Dim MonthsSinceStart As Integer = (Int(Mo) - Val(Me.SMoTxt.Text)) + ((Val(Y) - Val(Me.SYTxt.Text)) * 12)
+        Dim MonthsSinceStart As Integer = (Mo - Val(Me.SMoTxt.Text)) + ((Y - Val(Me.SYTxt.Text)) * 12)
         ' PerTxt holds a fraction, not a percent: 120000 * 0.056 = 6720 a year.
         Me.MpyLab.Text = Val(Me.MounTxt.Text) * Val(Me.PerTxt.Text)
         ' The yearly commission is read back from MpyLab's text, so these lines depend on running
