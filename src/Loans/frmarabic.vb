@@ -126,13 +126,13 @@ Public Class frmarabic
 
     Private Sub ClaculetorPic_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ClaculetorPic.Click
         ' Each click creates and shows a new calculator form.
-        Dim Ff As New FrmCal
-        Ff.Show()
+        Dim frm As New FrmCal
+        frm.Show()
     End Sub
 
     Private Sub AboutPic_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles AboutPic.Click
-        Dim Ff As New FrmAbout
-        Ff.Show()
+        Dim frm As New FrmAbout
+        frm.Show()
     End Sub
 
     Private Sub ClosePic_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ClosePic.Click
@@ -442,8 +442,8 @@ Public Class frmarabic
 
     Private Sub LangPic_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles LangPic.Click
         ' The English form is shown while this form stays open.
-        Dim Rr As New frmEnglish
-        Rr.Show()
+        Dim frm As New frmEnglish
+        frm.Show()
     End Sub
 
 
