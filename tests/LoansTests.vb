@@ -64,7 +64,7 @@ Public Class LoansTests
         Return Ctl(cal, "TxtRslt").Text
     End Function
 
-    ' Job 1: Calculate with the designer defaults (120000 at 0.056, 5 years, 60 months, salary 6400).
+    ' Calculate with the designer defaults (120000 at 0.056, 5 years, 60 months, salary 6400).
     <Fact>
     Public Sub FlatInterestFiguresInArabicAndEnglish()
         For Each f In BothForms()
@@ -74,7 +74,6 @@ Public Class LoansTests
         Next
     End Sub
 
-    ' Job 2
     <Fact>
     Public Sub YearsAndMonthsKeepEachOtherInStep()
         For Each f In BothForms()
@@ -85,7 +84,7 @@ Public Class LoansTests
         Next
     End Sub
 
-    ' Job 3: the on-screen keypad slides open and shut and types into the focused box.
+    ' The on-screen keypad slides open and shut and types into the focused box.
     <Fact>
     Public Sub KeypadShowsTypesClearsAndHides()
         For Each f In BothForms()
@@ -110,7 +109,7 @@ Public Class LoansTests
         Next
     End Sub
 
-    ' Job 4: today's date and the running clock; language, About, calculator and Close pictures.
+    ' Today's date and the running clock; language, About, calculator and Close pictures.
     <Fact>
     Public Sub ToolbarOpensTheOtherFormsAndCloseEndsTheProgram()
         Dim ar As Form = Shown(New Global.Loans.frmarabic())
@@ -128,7 +127,7 @@ Public Class LoansTests
         Assert.True(Until(Function() Application.OpenForms.Count = 0))
     End Sub
 
-    ' Job 5: each key of FrmCal, the functions applied on "=".
+    ' Each key of FrmCal, the functions applied on "=".
     <Fact>
     Public Sub CalculatorWorksEachOperation()
         Dim cal As Form = Shown(New Global.Loans.FrmCal())
