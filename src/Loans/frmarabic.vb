@@ -25,7 +25,7 @@ Public Class frmarabic
 
     Sub Calculate()
         '---------------------------Start Calculating-----------------------............
-        Dim D As Integer = CInt(Val(Me.DurTxt.Text))
+        Dim Years As Integer = CInt(Val(Me.DurTxt.Text))
 
         ' The label shows the year field's raw text, not the parsed number.
         Me.AllMTLab.Text = "العمولة في (" & Me.DurTxt.Text & "سنوات):"
@@ -34,7 +34,7 @@ Public Class frmarabic
         ' 2003 plus 5 gives "2008/12/12". The month and day fields are copied as typed.
         Me.FinishDateLab.Text = Val(Me.DurTxt.Text) + Val(Me.SYTxt.Text) & "/" & Me.SMoTxt.Text & "/" & Me.SDTxt.Text
 
-        Dim Y_ As Integer = (Int(Mo) - Val(Me.SMoTxt.Text)) + ((Val(Y) - Val(Me.SYTxt.Text)) * 12)
+        Dim MonthsSinceStart As Integer = (Mo - Val(Me.SMoTxt.Text)) + ((Y - Val(Me.SYTxt.Text)) * 12)
         ' PerTxt holds a fraction, not a percent: 120000 * 0.056 = 6720 a year.
         Me.MpyLab.Text = Val(Me.MounTxt.Text) * Val(Me.PerTxt.Text)
         ' The yearly commission is read back from MpyLab's text, so these lines depend on running
@@ -126,13 +126,13 @@ Public Class frmarabic
 
     Private Sub ClaculetorPic_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ClaculetorPic.Click
         ' Each click creates and shows a new calculator form.
-        Dim Ff As New FrmCal
-        Ff.Show()
+        Dim frm As New FrmCal
+        frm.Show()
     End Sub
 
     Private Sub AboutPic_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles AboutPic.Click
-        Dim Ff As New FrmAbout
-        Ff.Show()
+        Dim frm As New FrmAbout
+        frm.Show()
     End Sub
 
     Private Sub ClosePic_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ClosePic.Click
@@ -442,8 +442,8 @@ Public Class frmarabic
 
     Private Sub LangPic_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles LangPic.Click
         ' The English form is shown while this form stays open.
-        Dim Rr As New frmEnglish
-        Rr.Show()
+        Dim frm As New frmEnglish
+        frm.Show()
     End Sub
 
 
