@@ -129,7 +129,7 @@ Public Class OMTests
         Assert.Contains("<th>OprBrID</th>", html)
     End Sub
 
-#Region "Grid rows, the address table, a new record's read tables (issue 14)"
+#Region "Grid rows, the address table, a new record's read tables"
     ' A toolbar action on the page at url, with the fields given
     Private Shared Function Tool(ByVal page As WebPage, ByVal tag As String, ByVal ParamArray fields() As String) As WebPage
         Dim values As New List(Of String)(fields)
