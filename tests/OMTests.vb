@@ -122,7 +122,7 @@ Public Class OMTests
     <Fact>
     Public Sub PrintOpensTheReportOfTheRecord()
         Dim page As WebPage = Act(Act(Saved("F-1"), "M"), "P")
-        Dim report As String = System.Text.RegularExpressions.Regex.Match(page.Html, "window.open\('([^']*)'").Groups(1).Value
+        Dim report As String = Regex.Match(page.Html, "window.open\('([^']*)'").Groups(1).Value
         Dim html As String = New Browser().Get(report).Html
         Assert.Contains("F-1", html)
         ' and what the screen keeps in TBLCONTROL
@@ -130,7 +130,7 @@ Public Class OMTests
     End Sub
 
 #Region "Grid rows, the address table, a new record's read tables"
-    ' A toolbar action on the page at url, with the fields given
+    ' A toolbar action on the page, with the fields given
     Private Shared Function Tool(ByVal page As WebPage, ByVal tag As String, ByVal ParamArray fields() As String) As WebPage
         Dim values As New List(Of String)(fields)
         values.AddRange({"ToolTxt", tag, "btnToolHidden", ""})
