@@ -12,7 +12,7 @@ Public Class WebPage
     Friend Browser As Browser
 
     ' Posts the form back with its own fields (view state included), the given fields changed.
-    ' A button is pressed by naming it: Post("btnToolHidden", "ToolTxt", "N").
+    ' A button is pressed by naming it: Post("ToolTxt", "N", "btnToolHidden", "").
     Public Function Post(ByVal ParamArray nameValues() As String) As WebPage
         Dim data As New Dictionary(Of String, String)(Fields)
         For i As Integer = 0 To nameValues.Length - 1 Step 2
