@@ -100,10 +100,7 @@ Public Class Browser
             Dim opts As MatchCollection = Regex.Matches(m.Groups(2).Value, "<option\b[^>]*>", RegexOptions.IgnoreCase)
             Dim chosen As String = Nothing
             For Each o As Match In opts
-                If chosen Is Nothing OrElse Regex.IsMatch(o.Value, "\sselected\b", RegexOptions.IgnoreCase) Then
-                    Dim v As String = If(Attr(o.Value, "value"), "")
-                    If chosen Is Nothing OrElse Regex.IsMatch(o.Value, "\sselected\b", RegexOptions.IgnoreCase) Then chosen = v
-                End If
+                If chosen Is Nothing OrElse Regex.IsMatch(o.Value, "\sselected\b", RegexOptions.IgnoreCase) Then chosen = If(Attr(o.Value, "value"), "")
             Next
             If chosen IsNot Nothing Then page.Fields(name) = chosen
         Next
