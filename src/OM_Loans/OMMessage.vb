@@ -46,7 +46,7 @@ Namespace OM_Loans
         Public Function Ent(ByVal strName As String) As String
             Dim col As Collection = FnEntItem(strName)
             If col Is Nothing OrElse Not col.Contains("INNERTEXT") Then Return ""
-            Return CStr(col("INNERTEXT") & "")
+            Return col("INNERTEXT") & ""
         End Function
 
         Public Sub SetEnt(ByVal strName As String, ByVal strValue As String)
@@ -65,7 +65,7 @@ Namespace OM_Loans
             If Not dsFlds.Tables.Contains(strTable) Then Return ""
             Dim tbl As DataTable = dsFlds.Tables(strTable)
             If tbl.Rows.Count = 0 OrElse Not tbl.Columns.Contains(strColumn) Then Return ""
-            Return CStr(tbl.Rows(0)(strColumn) & "")
+            Return tbl.Rows(0)(strColumn) & ""
         End Function
 
         Public Sub SetFld(ByVal strTable As String, ByVal strColumn As String, ByVal objValue As Object)
