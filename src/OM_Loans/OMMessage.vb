@@ -105,8 +105,7 @@ Namespace OM_Loans
 
         ''' <summary>The reply message: entity values, dsFlds and the ERRMSG of the messages added.</summary>
         Public Function FnReply() As String
-            Dim objXmlMsg As New WELNONOFRW.FRW.TTXMLMessage.clsXMLMessage
-            Return objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, "<ERRMSG>" & StrMsgs & "</ERRMSG>")
+            Return New WELNONOFRW.FRW.TTXMLMessage.clsXMLMessage().FuncSetXMLString(ColnEntVar, dsFlds, "<ERRMSG>" & StrMsgs & "</ERRMSG>")
         End Function
 
     End Class
