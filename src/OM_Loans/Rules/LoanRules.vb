@@ -189,7 +189,7 @@ Namespace OM_Loans
                 Dim dblInst As Double = If(i = intMonths, dblBal + dblInt, dblEMI)
                 Dim row() As Object = {i, Format(dtDue.AddMonths(i - 1), Global_asax.DateFormat), Format(dblBal, "0.00"), Format(dblInst - dblInt, "0.00"), Format(dblInt, "0.00"), Format(dblInst, "0.00"), Format(dblBal - (dblInst - dblInt), "0.00")}
                 dt.Rows.Add(row)
-                strHtml &= "<tr><td>" & String.Join("</td><td>", Array.ConvertAll(row, Function(o) CStr(o))) & "</td></tr>"
+                strHtml &= "<tr><td>" & String.Join("</td><td>", row) & "</td></tr>"
                 dblBal -= dblInst - dblInt
             Next
             Dim dsSch As New DataSet("DETAIL")
