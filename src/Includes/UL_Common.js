@@ -86,7 +86,7 @@ function FnChildMnu(link) {
 
 // Shows the MSGVALUE text of an ERRMSG message; "yesno" asks and answers Y or N, "ok" answers 1.
 // The answer goes back in HdnErrMsgvalue through a click of btnHdnErrMsg.
-function FnDispMsg(xml, a2, a3, btnType, title, modal, yesText, noText, childMsg) {
+function FnDispMsg(xml, a2, a3, btnType, title, modal, defFocus, defEvent, childMsg) {
     var doc = new DOMParser().parseFromString(xml, 'text/xml');
     var vals = doc.getElementsByTagName('MSGVALUE'), text = [];
     for (var i = 0; i < vals.length; i++) if (vals[i].textContent) text.push(vals[i].textContent);
