@@ -32,20 +32,20 @@ Partial Public Class UL_LON_SecTDS
         Try
             Dim strTempVal As String
 
-            Dim strPageName As String
+            Dim strMenuId As String
             ' The page name is read from the hidden field, not the query string, so the field must
             ' be filled before captions are assigned. It is the first part of every resource key
             ' and the argument for the product name lookup.
-            strPageName = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
 
             'Captions for Tag Names
-            strTempVal = FnAsgnCaptn(xmlDoc, "", "PGCaption", objTdll.FNReadResource(strPageName & "_" & "PGCaption", strlang, "CAPTION"))
+            strTempVal = FnAsgnCaptn(xmlDoc, "", "PGCaption", objTdll.FNReadResource(strMenuId & "_" & "PGCaption", strlang, "CAPTION"))
             ' The page caption call passes an empty English default, so this test is the only
             ' fallback for it. When neither source gives a caption, the title shows the product
             ' name that ObjDAL looks up by page name. Giving a non-empty default in the call above
             ' would mean this branch never runs.
             If strTempVal = "" Then
-                LTXTPGCaption.Text = ObjDAL.FnGetPrdName(strPageName) 'Product name
+                LTXTPGCaption.Text = ObjDAL.FnGetPrdName(strMenuId) 'Product name
             Else
                 LTXTPGCaption.Text = strTempVal 'Application caption
             End If
@@ -54,87 +54,87 @@ Partial Public Class UL_LON_SecTDS
             ' resource text found under the key page name, underscore, tag. With a page name of P1
             ' the key here is P1_BrID. The tag and the key suffix are the same literal, and both
             ' must match the stored names exactly, so renaming a field means changing both.
-            LTXTBrID.Text = FnAsgnCaptn(xmlDoc, "Branch ID", "BrID", objTdll.FNReadResource(strPageName & "_" & "BrID", strlang, "CAPTION"))
-            LLBLPrdID.Text = FnAsgnCaptn(xmlDoc, "Product ID", "PrdID", objTdll.FNReadResource(strPageName & "_" & "PrdID", strlang, "CAPTION"))
-            LTXTCusID.Text = FnAsgnCaptn(xmlDoc, "Customer/Folio NO", "CusID", objTdll.FNReadResource(strPageName & "_" & "CusID", strlang, "CAPTION"))
-            LTXTAcctID.Text = FnAsgnCaptn(xmlDoc, "Account ID", "AcctID", objTdll.FNReadResource(strPageName & "_" & "AcctID", strlang, "CAPTION"))
-            LTTCLnAmt.Text = FnAsgnCaptn(xmlDoc, "Loan Amount", "LnAmt", objTdll.FNReadResource(strPageName & "_" & "LnAmt", strlang, "CAPTION"))
-            LTTCSanctionAmt.Text = FnAsgnCaptn(xmlDoc, "Sanction Amount", "SanctionAmt", objTdll.FNReadResource(strPageName & "_" & "SanctionAmt", strlang, "CAPTION"))
-            LTTDOpeningDt_TEXT.Text = FnAsgnCaptn(xmlDoc, "First Disb Date", "OpeningDt", objTdll.FNReadResource(strPageName & "_" & "OpeningDt", strlang, "CAPTION"))
-            LTTDValueDt_TEXT.Text = FnAsgnCaptn(xmlDoc, "Value Date", "ValueDt", objTdll.FNReadResource(strPageName & "_" & "ValueDt", strlang, "CAPTION"))
-            LCBOCyID.Text = FnAsgnCaptn(xmlDoc, "Currency", "CyID", objTdll.FNReadResource(strPageName & "_" & "CyID", strlang, "CAPTION"))
-            LTTDSanctionDt_TEXT.Text = FnAsgnCaptn(xmlDoc, "Date of  Sanction", "SanctionDt", objTdll.FNReadResource(strPageName & "_" & "SanctionDt", strlang, "CAPTION"))
-            LLBLExpiryDt.Text = FnAsgnCaptn(xmlDoc, "Date of Expiry", "ExpiryDt", objTdll.FNReadResource(strPageName & "_" & "ExpiryDt", strlang, "CAPTION"))
-            LTTNTenureDays.Text = FnAsgnCaptn(xmlDoc, "Period In Days", "TenureDays", objTdll.FNReadResource(strPageName & "_" & "TenureDays", strlang, "CAPTION"))
-            LTTNTenureMonths.Text = FnAsgnCaptn(xmlDoc, "Period In Months", "TenureMonths", objTdll.FNReadResource(strPageName & "_" & "TenureMonths", strlang, "CAPTION"))
-            LLBLDOB.Text = FnAsgnCaptn(xmlDoc, "Date of Birth", "DOB", objTdll.FNReadResource(strPageName & "_" & "DOB", strlang, "CAPTION"))
-            LLBLMemFatHusLName.Text = FnAsgnCaptn(xmlDoc, "SurName", "MemFatHusLName", objTdll.FNReadResource(strPageName & "_" & "MemFatHusLName", strlang, "CAPTION"))
-            LCHKWhetherRepatriate.Text = FnAsgnCaptn(xmlDoc, "Whether Repatriate", "WhetherRepatriate", objTdll.FNReadResource(strPageName & "_" & "WhetherRepatriate", strlang, "CAPTION"))
-            LBTNADDRESS.Text = FnAsgnCaptn(xmlDoc, "Address", "ADDRESS", objTdll.FNReadResource(strPageName & "_" & "ADDRESS", strlang, "CAPTION"))
-            LLBLMemLName.Text = FnAsgnCaptn(xmlDoc, "Account Name", "MemLName", objTdll.FNReadResource(strPageName & "_" & "MemLName", strlang, "CAPTION"))
-            LTXTPurpofLn.Text = FnAsgnCaptn(xmlDoc, "Purpose of Loan", "PurpofLn", objTdll.FNReadResource(strPageName & "_" & "PurpofLn", strlang, "CAPTION"))
-            LTTCAppliedAmt.Text = FnAsgnCaptn(xmlDoc, "Applied Amount", "AppliedAmt", objTdll.FNReadResource(strPageName & "_" & "AppliedAmt", strlang, "CAPTION"))
-            LTXTAlterAcctID.Text = FnAsgnCaptn(xmlDoc, "Alternative Account ID", "AlterAcctID", objTdll.FNReadResource(strPageName & "_" & "AlterAcctID", strlang, "CAPTION"))
-            LLBLDefaulterList.Text = FnAsgnCaptn(xmlDoc, "Defaulter List", "DefaulterList", objTdll.FNReadResource(strPageName & "_" & "DefaulterList", strlang, "CAPTION"))
-            LCHKAcctLevelAdd.Text = FnAsgnCaptn(xmlDoc, "Account Level Address", "AcctLevelAdd", objTdll.FNReadResource(strPageName & "_" & "AcctLevelAdd", strlang, "CAPTION"))
-            LTXTAppRegNo.Text = FnAsgnCaptn(xmlDoc, "Application Register Number", "AppRegNo", objTdll.FNReadResource(strPageName & "_" & "AppRegNo", strlang, "CAPTION"))
-            LCBOSplRateID.Text = FnAsgnCaptn(xmlDoc, "Special Rate", "SplRateID", objTdll.FNReadResource(strPageName & "_" & "SplRateID", strlang, "CAPTION"))
-            LTXTCusBrID.Text = FnAsgnCaptn(xmlDoc, "Customer Branch ID", "CusBrID", objTdll.FNReadResource(strPageName & "_" & "CusBrID", strlang, "CAPTION"))
-            LTXTSectorCode.Text = FnAsgnCaptn(xmlDoc, "Sector ", "SectorCode", objTdll.FNReadResource(strPageName & "_" & "SectorCode", strlang, "CAPTION"))
-            LCBOIntVariance.Text = FnAsgnCaptn(xmlDoc, "Interest Variance", "IntVariance", objTdll.FNReadResource(strPageName & "_" & "IntVariance", strlang, "CAPTION"))
-            LTTNIntVarRate.Text = FnAsgnCaptn(xmlDoc, "Interest Variance Rate", "IntVarRate", objTdll.FNReadResource(strPageName & "_" & "IntVarRate", strlang, "CAPTION"))
-            LTTCTotEligibleAmt.Text = FnAsgnCaptn(xmlDoc, "Loan Eligible Amount", "TotEligibleAmt", objTdll.FNReadResource(strPageName & "_" & "TotEligibleAmt", strlang, "CAPTION"))
-            LBTNInterestParameter.Text = FnAsgnCaptn(xmlDoc, "Interest Parameter", "InterestParameter", objTdll.FNReadResource(strPageName & "_" & "InterestParameter", strlang, "CAPTION"))
-            LTTNMoratoriumMonth.Text = FnAsgnCaptn(xmlDoc, "Moratorium Months", "MoratoriumMonth", objTdll.FNReadResource(strPageName & "_" & "MoratoriumMonth", strlang, "CAPTION"))
-            LTTNBalanceDays.Text = FnAsgnCaptn(xmlDoc, "Moratorium Days", "BalanceDays", objTdll.FNReadResource(strPageName & "_" & "BalanceDays", strlang, "CAPTION"))
-            LTTDRepayStDt_TEXT.Text = FnAsgnCaptn(xmlDoc, "Prin. Repay St. Date", "RepayStDt", objTdll.FNReadResource(strPageName & "_" & "RepayStDt", strlang, "CAPTION"))
-            LBTNRepaymentCalc.Text = FnAsgnCaptn(xmlDoc, "Repayment Calculation", "RepaymentCalc", objTdll.FNReadResource(strPageName & "_" & "RepaymentCalc", strlang, "CAPTION"))
-            LLBLFirstMonInst.Text = FnAsgnCaptn(xmlDoc, "First Month Installment Amount", "FirstMonInst", objTdll.FNReadResource(strPageName & "_" & "FirstMonInst", strlang, "CAPTION"))
-            LLBLRestMonthInst.Text = FnAsgnCaptn(xmlDoc, "Rest Month Installment Amount", "RestMonthInst", objTdll.FNReadResource(strPageName & "_" & "RestMonthInst", strlang, "CAPTION"))
-            LBTNRepaymentSch.Text = FnAsgnCaptn(xmlDoc, "Repayment Schedule", "RepaymentSch", objTdll.FNReadResource(strPageName & "_" & "RepaymentSch", strlang, "CAPTION"))
-            LLBLInstallmentAmount.Text = FnAsgnCaptn(xmlDoc, "Principal Repayment Amount", "InstallmentAmount", objTdll.FNReadResource(strPageName & "_" & "InstallmentAmount", strlang, "CAPTION"))
-            LBTNInterestRate.Text = FnAsgnCaptn(xmlDoc, "Rate of Interest", "InterestRate", objTdll.FNReadResource(strPageName & "_" & "InterestRate", strlang, "CAPTION"))
-            LMULRemarks.Text = FnAsgnCaptn(xmlDoc, "Remarks", "Remarks", objTdll.FNReadResource(strPageName & "_" & "Remarks", strlang, "CAPTION"))
+            LTXTBrID.Text = FnAsgnCaptn(xmlDoc, "Branch ID", "BrID", objTdll.FNReadResource(strMenuId & "_" & "BrID", strlang, "CAPTION"))
+            LLBLPrdID.Text = FnAsgnCaptn(xmlDoc, "Product ID", "PrdID", objTdll.FNReadResource(strMenuId & "_" & "PrdID", strlang, "CAPTION"))
+            LTXTCusID.Text = FnAsgnCaptn(xmlDoc, "Customer/Folio NO", "CusID", objTdll.FNReadResource(strMenuId & "_" & "CusID", strlang, "CAPTION"))
+            LTXTAcctID.Text = FnAsgnCaptn(xmlDoc, "Account ID", "AcctID", objTdll.FNReadResource(strMenuId & "_" & "AcctID", strlang, "CAPTION"))
+            LTTCLnAmt.Text = FnAsgnCaptn(xmlDoc, "Loan Amount", "LnAmt", objTdll.FNReadResource(strMenuId & "_" & "LnAmt", strlang, "CAPTION"))
+            LTTCSanctionAmt.Text = FnAsgnCaptn(xmlDoc, "Sanction Amount", "SanctionAmt", objTdll.FNReadResource(strMenuId & "_" & "SanctionAmt", strlang, "CAPTION"))
+            LTTDOpeningDt_TEXT.Text = FnAsgnCaptn(xmlDoc, "First Disb Date", "OpeningDt", objTdll.FNReadResource(strMenuId & "_" & "OpeningDt", strlang, "CAPTION"))
+            LTTDValueDt_TEXT.Text = FnAsgnCaptn(xmlDoc, "Value Date", "ValueDt", objTdll.FNReadResource(strMenuId & "_" & "ValueDt", strlang, "CAPTION"))
+            LCBOCyID.Text = FnAsgnCaptn(xmlDoc, "Currency", "CyID", objTdll.FNReadResource(strMenuId & "_" & "CyID", strlang, "CAPTION"))
+            LTTDSanctionDt_TEXT.Text = FnAsgnCaptn(xmlDoc, "Date of  Sanction", "SanctionDt", objTdll.FNReadResource(strMenuId & "_" & "SanctionDt", strlang, "CAPTION"))
+            LLBLExpiryDt.Text = FnAsgnCaptn(xmlDoc, "Date of Expiry", "ExpiryDt", objTdll.FNReadResource(strMenuId & "_" & "ExpiryDt", strlang, "CAPTION"))
+            LTTNTenureDays.Text = FnAsgnCaptn(xmlDoc, "Period In Days", "TenureDays", objTdll.FNReadResource(strMenuId & "_" & "TenureDays", strlang, "CAPTION"))
+            LTTNTenureMonths.Text = FnAsgnCaptn(xmlDoc, "Period In Months", "TenureMonths", objTdll.FNReadResource(strMenuId & "_" & "TenureMonths", strlang, "CAPTION"))
+            LLBLDOB.Text = FnAsgnCaptn(xmlDoc, "Date of Birth", "DOB", objTdll.FNReadResource(strMenuId & "_" & "DOB", strlang, "CAPTION"))
+            LLBLMemFatHusLName.Text = FnAsgnCaptn(xmlDoc, "SurName", "MemFatHusLName", objTdll.FNReadResource(strMenuId & "_" & "MemFatHusLName", strlang, "CAPTION"))
+            LCHKWhetherRepatriate.Text = FnAsgnCaptn(xmlDoc, "Whether Repatriate", "WhetherRepatriate", objTdll.FNReadResource(strMenuId & "_" & "WhetherRepatriate", strlang, "CAPTION"))
+            LBTNADDRESS.Text = FnAsgnCaptn(xmlDoc, "Address", "ADDRESS", objTdll.FNReadResource(strMenuId & "_" & "ADDRESS", strlang, "CAPTION"))
+            LLBLMemLName.Text = FnAsgnCaptn(xmlDoc, "Account Name", "MemLName", objTdll.FNReadResource(strMenuId & "_" & "MemLName", strlang, "CAPTION"))
+            LTXTPurpofLn.Text = FnAsgnCaptn(xmlDoc, "Purpose of Loan", "PurpofLn", objTdll.FNReadResource(strMenuId & "_" & "PurpofLn", strlang, "CAPTION"))
+            LTTCAppliedAmt.Text = FnAsgnCaptn(xmlDoc, "Applied Amount", "AppliedAmt", objTdll.FNReadResource(strMenuId & "_" & "AppliedAmt", strlang, "CAPTION"))
+            LTXTAlterAcctID.Text = FnAsgnCaptn(xmlDoc, "Alternative Account ID", "AlterAcctID", objTdll.FNReadResource(strMenuId & "_" & "AlterAcctID", strlang, "CAPTION"))
+            LLBLDefaulterList.Text = FnAsgnCaptn(xmlDoc, "Defaulter List", "DefaulterList", objTdll.FNReadResource(strMenuId & "_" & "DefaulterList", strlang, "CAPTION"))
+            LCHKAcctLevelAdd.Text = FnAsgnCaptn(xmlDoc, "Account Level Address", "AcctLevelAdd", objTdll.FNReadResource(strMenuId & "_" & "AcctLevelAdd", strlang, "CAPTION"))
+            LTXTAppRegNo.Text = FnAsgnCaptn(xmlDoc, "Application Register Number", "AppRegNo", objTdll.FNReadResource(strMenuId & "_" & "AppRegNo", strlang, "CAPTION"))
+            LCBOSplRateID.Text = FnAsgnCaptn(xmlDoc, "Special Rate", "SplRateID", objTdll.FNReadResource(strMenuId & "_" & "SplRateID", strlang, "CAPTION"))
+            LTXTCusBrID.Text = FnAsgnCaptn(xmlDoc, "Customer Branch ID", "CusBrID", objTdll.FNReadResource(strMenuId & "_" & "CusBrID", strlang, "CAPTION"))
+            LTXTSectorCode.Text = FnAsgnCaptn(xmlDoc, "Sector ", "SectorCode", objTdll.FNReadResource(strMenuId & "_" & "SectorCode", strlang, "CAPTION"))
+            LCBOIntVariance.Text = FnAsgnCaptn(xmlDoc, "Interest Variance", "IntVariance", objTdll.FNReadResource(strMenuId & "_" & "IntVariance", strlang, "CAPTION"))
+            LTTNIntVarRate.Text = FnAsgnCaptn(xmlDoc, "Interest Variance Rate", "IntVarRate", objTdll.FNReadResource(strMenuId & "_" & "IntVarRate", strlang, "CAPTION"))
+            LTTCTotEligibleAmt.Text = FnAsgnCaptn(xmlDoc, "Loan Eligible Amount", "TotEligibleAmt", objTdll.FNReadResource(strMenuId & "_" & "TotEligibleAmt", strlang, "CAPTION"))
+            LBTNInterestParameter.Text = FnAsgnCaptn(xmlDoc, "Interest Parameter", "InterestParameter", objTdll.FNReadResource(strMenuId & "_" & "InterestParameter", strlang, "CAPTION"))
+            LTTNMoratoriumMonth.Text = FnAsgnCaptn(xmlDoc, "Moratorium Months", "MoratoriumMonth", objTdll.FNReadResource(strMenuId & "_" & "MoratoriumMonth", strlang, "CAPTION"))
+            LTTNBalanceDays.Text = FnAsgnCaptn(xmlDoc, "Moratorium Days", "BalanceDays", objTdll.FNReadResource(strMenuId & "_" & "BalanceDays", strlang, "CAPTION"))
+            LTTDRepayStDt_TEXT.Text = FnAsgnCaptn(xmlDoc, "Prin. Repay St. Date", "RepayStDt", objTdll.FNReadResource(strMenuId & "_" & "RepayStDt", strlang, "CAPTION"))
+            LBTNRepaymentCalc.Text = FnAsgnCaptn(xmlDoc, "Repayment Calculation", "RepaymentCalc", objTdll.FNReadResource(strMenuId & "_" & "RepaymentCalc", strlang, "CAPTION"))
+            LLBLFirstMonInst.Text = FnAsgnCaptn(xmlDoc, "First Month Installment Amount", "FirstMonInst", objTdll.FNReadResource(strMenuId & "_" & "FirstMonInst", strlang, "CAPTION"))
+            LLBLRestMonthInst.Text = FnAsgnCaptn(xmlDoc, "Rest Month Installment Amount", "RestMonthInst", objTdll.FNReadResource(strMenuId & "_" & "RestMonthInst", strlang, "CAPTION"))
+            LBTNRepaymentSch.Text = FnAsgnCaptn(xmlDoc, "Repayment Schedule", "RepaymentSch", objTdll.FNReadResource(strMenuId & "_" & "RepaymentSch", strlang, "CAPTION"))
+            LLBLInstallmentAmount.Text = FnAsgnCaptn(xmlDoc, "Principal Repayment Amount", "InstallmentAmount", objTdll.FNReadResource(strMenuId & "_" & "InstallmentAmount", strlang, "CAPTION"))
+            LBTNInterestRate.Text = FnAsgnCaptn(xmlDoc, "Rate of Interest", "InterestRate", objTdll.FNReadResource(strMenuId & "_" & "InterestRate", strlang, "CAPTION"))
+            LMULRemarks.Text = FnAsgnCaptn(xmlDoc, "Remarks", "Remarks", objTdll.FNReadResource(strMenuId & "_" & "Remarks", strlang, "CAPTION"))
             ' The A/C Charge label belongs to the charge list control; its tag is ChargeId, not
             ' the control name.
-            LCKLChargeId.Text = FnAsgnCaptn(xmlDoc, "A/C Charge", "ChargeId", objTdll.FNReadResource(strPageName & "_" & "ChargeId", strlang, "CAPTION"))
-            LLBLSurType.Text = FnAsgnCaptn(xmlDoc, "SurType", "SurType", objTdll.FNReadResource(strPageName & "_" & "SurType", strlang, "CAPTION"))
-            LLBLMemId.Text = FnAsgnCaptn(xmlDoc, "Member ID", "MemId", objTdll.FNReadResource(strPageName & "_" & "MemId", strlang, "CAPTION"))
-            LTXTEmpDgnCd.Text = FnAsgnCaptn(xmlDoc, "Designation", "EmpDgnCd", objTdll.FNReadResource(strPageName & "_" & "EmpDgnCd", strlang, "CAPTION"))
-            LTXTSanctionBy.Text = FnAsgnCaptn(xmlDoc, "Sanction Officer", "SanctionBy", objTdll.FNReadResource(strPageName & "_" & "SanctionBy", strlang, "CAPTION"))
-            LCBOSanctnAuth.Text = FnAsgnCaptn(xmlDoc, "Sanction Authority", "SanctnAuth", objTdll.FNReadResource(strPageName & "_" & "SanctnAuth", strlang, "CAPTION"))
-            LTXTLSONO.Text = FnAsgnCaptn(xmlDoc, "LSO NO", "LSONO", objTdll.FNReadResource(strPageName & "_" & "LSONO", strlang, "CAPTION"))
+            LCKLChargeId.Text = FnAsgnCaptn(xmlDoc, "A/C Charge", "ChargeId", objTdll.FNReadResource(strMenuId & "_" & "ChargeId", strlang, "CAPTION"))
+            LLBLSurType.Text = FnAsgnCaptn(xmlDoc, "SurType", "SurType", objTdll.FNReadResource(strMenuId & "_" & "SurType", strlang, "CAPTION"))
+            LLBLMemId.Text = FnAsgnCaptn(xmlDoc, "Member ID", "MemId", objTdll.FNReadResource(strMenuId & "_" & "MemId", strlang, "CAPTION"))
+            LTXTEmpDgnCd.Text = FnAsgnCaptn(xmlDoc, "Designation", "EmpDgnCd", objTdll.FNReadResource(strMenuId & "_" & "EmpDgnCd", strlang, "CAPTION"))
+            LTXTSanctionBy.Text = FnAsgnCaptn(xmlDoc, "Sanction Officer", "SanctionBy", objTdll.FNReadResource(strMenuId & "_" & "SanctionBy", strlang, "CAPTION"))
+            LCBOSanctnAuth.Text = FnAsgnCaptn(xmlDoc, "Sanction Authority", "SanctnAuth", objTdll.FNReadResource(strMenuId & "_" & "SanctnAuth", strlang, "CAPTION"))
+            LTXTLSONO.Text = FnAsgnCaptn(xmlDoc, "LSO NO", "LSONO", objTdll.FNReadResource(strMenuId & "_" & "LSONO", strlang, "CAPTION"))
             ' The group headings pass their own tag name as the English default. With no other
             ' caption this heading shows CustomerInformation as one word, with no space.
-            LTXTGN_CustomerInformation.Text = FnAsgnCaptn(xmlDoc, "CustomerInformation", "CustomerInformation", objTdll.FNReadResource(strPageName & "_" & "CustomerInformation", strlang, "CAPTION"))
-            LTXTGN_LoanInformation.Text = FnAsgnCaptn(xmlDoc, "LoanInformation", "LoanInformation", objTdll.FNReadResource(strPageName & "_" & "LoanInformation", strlang, "CAPTION"))
-            LTXTGN_AccountInformation.Text = FnAsgnCaptn(xmlDoc, "AccountInformation", "AccountInformation", objTdll.FNReadResource(strPageName & "_" & "AccountInformation", strlang, "CAPTION"))
-            LTXTGN_InterestInformation.Text = FnAsgnCaptn(xmlDoc, "InterestInformation", "InterestInformation", objTdll.FNReadResource(strPageName & "_" & "InterestInformation", strlang, "CAPTION"))
-            LTXTGN_RepaymentInformation.Text = FnAsgnCaptn(xmlDoc, "RepaymentInformation", "RepaymentInformation", objTdll.FNReadResource(strPageName & "_" & "RepaymentInformation", strlang, "CAPTION"))
-            LTXTGN_RemarkInformation.Text = FnAsgnCaptn(xmlDoc, "RemarkInformation", "RemarkInformation", objTdll.FNReadResource(strPageName & "_" & "RemarkInformation", strlang, "CAPTION"))
-            LCBOMortBy.Text = FnAsgnCaptn(xmlDoc, "Mortgage By", "MortBy", objTdll.FNReadResource(strPageName & "_" & "MortBy", strlang, "CAPTION"))
+            LTXTGN_CustomerInformation.Text = FnAsgnCaptn(xmlDoc, "CustomerInformation", "CustomerInformation", objTdll.FNReadResource(strMenuId & "_" & "CustomerInformation", strlang, "CAPTION"))
+            LTXTGN_LoanInformation.Text = FnAsgnCaptn(xmlDoc, "LoanInformation", "LoanInformation", objTdll.FNReadResource(strMenuId & "_" & "LoanInformation", strlang, "CAPTION"))
+            LTXTGN_AccountInformation.Text = FnAsgnCaptn(xmlDoc, "AccountInformation", "AccountInformation", objTdll.FNReadResource(strMenuId & "_" & "AccountInformation", strlang, "CAPTION"))
+            LTXTGN_InterestInformation.Text = FnAsgnCaptn(xmlDoc, "InterestInformation", "InterestInformation", objTdll.FNReadResource(strMenuId & "_" & "InterestInformation", strlang, "CAPTION"))
+            LTXTGN_RepaymentInformation.Text = FnAsgnCaptn(xmlDoc, "RepaymentInformation", "RepaymentInformation", objTdll.FNReadResource(strMenuId & "_" & "RepaymentInformation", strlang, "CAPTION"))
+            LTXTGN_RemarkInformation.Text = FnAsgnCaptn(xmlDoc, "RemarkInformation", "RemarkInformation", objTdll.FNReadResource(strMenuId & "_" & "RemarkInformation", strlang, "CAPTION"))
+            LCBOMortBy.Text = FnAsgnCaptn(xmlDoc, "Mortgage By", "MortBy", objTdll.FNReadResource(strMenuId & "_" & "MortBy", strlang, "CAPTION"))
             ' The tag here is DoDeedDt, which differs in case from the control name. The page
             ' definition and the resource key must use this spelling, not the control name.
-            LTTDDODeedDt_TEXT.Text = FnAsgnCaptn(xmlDoc, "Dt of dep of original title Deeds", "DoDeedDt", objTdll.FNReadResource(strPageName & "_" & "DoDeedDt", strlang, "CAPTION"))
-            LTTDDOMDt_TEXT.Text = FnAsgnCaptn(xmlDoc, "Date of Mortgage", "DOMDt", objTdll.FNReadResource(strPageName & "_" & "DOMDt", strlang, "CAPTION"))
+            LTTDDODeedDt_TEXT.Text = FnAsgnCaptn(xmlDoc, "Dt of dep of original title Deeds", "DoDeedDt", objTdll.FNReadResource(strMenuId & "_" & "DoDeedDt", strlang, "CAPTION"))
+            LTTDDOMDt_TEXT.Text = FnAsgnCaptn(xmlDoc, "Date of Mortgage", "DOMDt", objTdll.FNReadResource(strMenuId & "_" & "DOMDt", strlang, "CAPTION"))
             ' The four encumbrance certificate date labels use separate From and To tags for the
             ' earlier and the further certificate. Each pair must keep its own key, or both dates
             ' would show the same caption.
-            LTTDEcumFrmDt_TEXT.Text = FnAsgnCaptn(xmlDoc, "Encumberance certificate previously obtained From", "EcumFrmDt", objTdll.FNReadResource(strPageName & "_" & "EcumFrmDt", strlang, "CAPTION"))
-            LTTDEcumToDt_TEXT.Text = FnAsgnCaptn(xmlDoc, "Encumberance certificate previously obtained TO", "EcumToDt", objTdll.FNReadResource(strPageName & "_" & "EcumToDt", strlang, "CAPTION"))
-            LTTDFurEcumFrmDt_TEXT.Text = FnAsgnCaptn(xmlDoc, "Further Encumberance Certificate obtained From", "FurEcumFrmDt", objTdll.FNReadResource(strPageName & "_" & "FurEcumFrmDt", strlang, "CAPTION"))
-            LTTDFurEcumToDt_TEXT.Text = FnAsgnCaptn(xmlDoc, "Further Encumberance Certificate obtained TO", "FurEcumToDt", objTdll.FNReadResource(strPageName & "_" & "FurEcumToDt", strlang, "CAPTION"))
-            LTXTDocType.Text = FnAsgnCaptn(xmlDoc, "Document type", "DocType", objTdll.FNReadResource(strPageName & "_" & "DocType", strlang, "CAPTION"))
-            LTTNDocNum.Text = FnAsgnCaptn(xmlDoc, "Document number", "DocNum", objTdll.FNReadResource(strPageName & "_" & "DocNum", strlang, "CAPTION"))
+            LTTDEcumFrmDt_TEXT.Text = FnAsgnCaptn(xmlDoc, "Encumberance certificate previously obtained From", "EcumFrmDt", objTdll.FNReadResource(strMenuId & "_" & "EcumFrmDt", strlang, "CAPTION"))
+            LTTDEcumToDt_TEXT.Text = FnAsgnCaptn(xmlDoc, "Encumberance certificate previously obtained TO", "EcumToDt", objTdll.FNReadResource(strMenuId & "_" & "EcumToDt", strlang, "CAPTION"))
+            LTTDFurEcumFrmDt_TEXT.Text = FnAsgnCaptn(xmlDoc, "Further Encumberance Certificate obtained From", "FurEcumFrmDt", objTdll.FNReadResource(strMenuId & "_" & "FurEcumFrmDt", strlang, "CAPTION"))
+            LTTDFurEcumToDt_TEXT.Text = FnAsgnCaptn(xmlDoc, "Further Encumberance Certificate obtained TO", "FurEcumToDt", objTdll.FNReadResource(strMenuId & "_" & "FurEcumToDt", strlang, "CAPTION"))
+            LTXTDocType.Text = FnAsgnCaptn(xmlDoc, "Document type", "DocType", objTdll.FNReadResource(strMenuId & "_" & "DocType", strlang, "CAPTION"))
+            LTTNDocNum.Text = FnAsgnCaptn(xmlDoc, "Document number", "DocNum", objTdll.FNReadResource(strMenuId & "_" & "DocNum", strlang, "CAPTION"))
             ' The document type, number and date labels are filled in the same three-part pattern
             ' as all other fields, so a missing resource entry still leaves the English default.
-            LTTDDOCDt_TEXT.Text = FnAsgnCaptn(xmlDoc, "Document Date", "DOCDt", objTdll.FNReadResource(strPageName & "_" & "DOCDt", strlang, "CAPTION"))
-            LTXTSubReg.Text = FnAsgnCaptn(xmlDoc, "Sub Registrar", "SubReg", objTdll.FNReadResource(strPageName & "_" & "SubReg", strlang, "CAPTION"))
-            LTXTTaluka.Text = FnAsgnCaptn(xmlDoc, "Taluka", "Taluka", objTdll.FNReadResource(strPageName & "_" & "Taluka", strlang, "CAPTION"))
-            LTXTDistrict.Text = FnAsgnCaptn(xmlDoc, "District", "District", objTdll.FNReadResource(strPageName & "_" & "District", strlang, "CAPTION"))
+            LTTDDOCDt_TEXT.Text = FnAsgnCaptn(xmlDoc, "Document Date", "DOCDt", objTdll.FNReadResource(strMenuId & "_" & "DOCDt", strlang, "CAPTION"))
+            LTXTSubReg.Text = FnAsgnCaptn(xmlDoc, "Sub Registrar", "SubReg", objTdll.FNReadResource(strMenuId & "_" & "SubReg", strlang, "CAPTION"))
+            LTXTTaluka.Text = FnAsgnCaptn(xmlDoc, "Taluka", "Taluka", objTdll.FNReadResource(strMenuId & "_" & "Taluka", strlang, "CAPTION"))
+            LTXTDistrict.Text = FnAsgnCaptn(xmlDoc, "District", "District", objTdll.FNReadResource(strMenuId & "_" & "District", strlang, "CAPTION"))
             ' Pincode is the last caption set, so it is also the first to stay unset when any
             ' earlier line throws.
-            LTXTPincode.Text = FnAsgnCaptn(xmlDoc, "Pincode", "Pincode", objTdll.FNReadResource(strPageName & "_" & "Pincode", strlang, "CAPTION"))
+            LTXTPincode.Text = FnAsgnCaptn(xmlDoc, "Pincode", "Pincode", objTdll.FNReadResource(strMenuId & "_" & "Pincode", strlang, "CAPTION"))
           
         Catch
             ' A bare Throw rethrows the original exception with its stack trace. Labels assigned

@@ -88,13 +88,13 @@ Partial Public Class UL_LON_SecTDS
                     Session("BtnTriggered") = "BtnUp"
                 End If
                 ViewState("IsFromPostBack") = "False"
-                Dim strCtrlName As String
+                Dim StrScrId As String
                 ' The second field of the hidden query-string value keys this page's session
                 ' entries. Clearing them stops a stale entity collection or field dataset from
                 ' being reused on the next open.
-                strCtrlName = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-                Session(strCtrlName & "EntColl") = Nothing
-                Session(strCtrlName & "Dsflds") = Nothing
+                StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+                Session(StrScrId & "EntColl") = Nothing
+                Session(StrScrId & "Dsflds") = Nothing
                 Exit Sub
             End If
 

@@ -317,20 +317,20 @@ Partial Public Class UL_LON_SecTDS
         Try
 
             Dim StrEventScript As String
-            Dim StrPgQryStr As String
+            Dim StrScrId As String
 
-            StrPgQryStr = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
 
             If Not IsPostBack Then
 
                 ' Parent-action and call markers apply to one arrival only; removing them
                 ' keeps a later first load of this page from replaying them.
-                If Session(StrPgQryStr & "PrntTlBarAXN") IsNot Nothing Then
-                    Session.Remove(StrPgQryStr & "PrntTlBarAXN")
+                If Session(StrScrId & "PrntTlBarAXN") IsNot Nothing Then
+                    Session.Remove(StrScrId & "PrntTlBarAXN")
                 End If
 
-                If Session(StrPgQryStr & "CALLED") IsNot Nothing Then
-                    Session.Remove(StrPgQryStr & "CALLED")
+                If Session(StrScrId & "CALLED") IsNot Nothing Then
+                    Session.Remove(StrScrId & "CALLED")
                 End If
             End If
 

@@ -146,22 +146,22 @@ Partial Class UL_LON_SecTDS
     ''' field names, so fields are told apart only by position and the order must not change.
     ''' </summary>
     Public Function ProcAsgnKeyFldValToSes()
-        Dim strCalledFrom As String
+        Dim StrScrId As String
         Try
             ' The caller name returned here prefixes both the key written below and the
             ' PrntTlBarAXN key read from the session.
-            strCalledFrom = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
             ' This is plain assignment, not +=, so an earlier value under this key is replaced
             ' rather than extended.
-            Session(strCalledFrom & "CALLED") = strCalledFrom & strSeperator
+            Session(StrScrId & "CALLED") = StrScrId & strSeperator
             'Assign Called MnuID
-            Session(strCalledFrom & "CALLED") += "E" & strSeperator
+            Session(StrScrId & "CALLED") += "E" & strSeperator
             'Assign Called ParentToolBarAXN Value
-            Session(strCalledFrom & "CALLED") += Session(strCalledFrom & "PrntTlBarAXN") + strSeperator
-            Session(strCalledFrom & "CALLED") += TXTBrID.Text.ToString & strSeperator
-            Session(strCalledFrom & "CALLED") += LBLPrdID.Text.ToString + strSeperator
+            Session(StrScrId & "CALLED") += Session(StrScrId & "PrntTlBarAXN") + strSeperator
+            Session(StrScrId & "CALLED") += TXTBrID.Text.ToString & strSeperator
+            Session(StrScrId & "CALLED") += LBLPrdID.Text.ToString + strSeperator
             ' This is the last field, so no separator follows it.
-            Session(strCalledFrom & "CALLED") += TXTAcctid.Text.ToString
+            Session(StrScrId & "CALLED") += TXTAcctid.Text.ToString
         Catch
             Throw
         End Try

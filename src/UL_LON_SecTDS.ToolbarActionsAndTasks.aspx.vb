@@ -272,10 +272,10 @@ Partial Public Class UL_LON_SecTDS
             Dim ctr As Integer
             Dim XmlNodeLst As XmlNodeList
             Dim XmlEntryNode As XmlNode
-            Dim StrScrPrefix As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            Dim strMenuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
             Dim StrXPath As String
             For ctr = 0 To DView.Count - 1
-                StrXPath = "DETAIL/Table[PageCtlName='" & Mid(CStr(DView(ctr).Item("Name")), StrScrPrefix.Length + 2) & "']/PageCtlName"
+                StrXPath = "DETAIL/Table[PageCtlName='" & Mid(CStr(DView(ctr).Item("Name")), strMenuId.Length + 2) & "']/PageCtlName"
                 XmlEntryNode = xmlDoc.SelectSingleNode(StrXPath)
                 If IsNothing(XmlEntryNode) = False Then
                     ' Only the first PageCtlCaption under the matched entry is set.

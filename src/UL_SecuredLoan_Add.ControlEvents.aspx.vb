@@ -35,9 +35,9 @@ Partial Class UL_SecuredLoan_Add
                         Session("BtnTriggered") = "BtnUp"
                     End If
                     ViewState("IsFromPostBack") = "False"
-                    Dim StrkSesnIdenti As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-                    Session(StrkSesnIdenti & "EntColl") = Nothing
-                    Session(StrkSesnIdenti & "Dsflds") = Nothing
+                    Dim StrScrId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+                    Session(StrScrId & "EntColl") = Nothing
+                    Session(StrScrId & "Dsflds") = Nothing
                     Exit Sub
                 End If
                 'Temporary solution end

@@ -250,10 +250,10 @@ Partial Public Class UL_SecuredLoan_Add
         Try
 
 
-            Dim Stage As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            Dim StrScrId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
             If Not IsPostBack Then
-                If Not Session(Stage & "PrntTlBarAXN") Is Nothing Then Session.Remove(Stage & "PrntTlBarAXN")
-                If Not Session(Stage & "CALLED") Is Nothing Then Session.Remove(Stage & "CALLED")
+                If Not Session(StrScrId & "PrntTlBarAXN") Is Nothing Then Session.Remove(StrScrId & "PrntTlBarAXN")
+                If Not Session(StrScrId & "CALLED") Is Nothing Then Session.Remove(StrScrId & "CALLED")
             End If
 
 

@@ -134,21 +134,21 @@ Partial Class UL_SecuredLoan_Add
     ''' </summary>
     Public Function ProcAsgnKeyFldValToSes()
         Try
-            Dim StrKeyFldName As String
+            Dim StrScrId As String
             'Step 1 : Set the Form Key Field value
-            StrKeyFldName = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
             ' The value is six fields joined by StrSeperator: key field name, "E", the parent
             ' toolbar action kept in session, branch, product and account, with no trailing
             ' separator. With "|" as separator it reads like "name|E|action|001|HL|12345".
             ' Anything that splits it depends on field positions, so moving a field shifts every
             ' later one, and a value that contains the separator breaks the split. This line
             ' replaces any earlier entry under the same key.
-            Session(StrKeyFldName & "CALLED") = StrKeyFldName & StrSeperator
-            Session(StrKeyFldName & "CALLED") += "E" & StrSeperator
-            Session(StrKeyFldName & "CALLED") += Session(StrKeyFldName & "PrntTlBarAXN") + StrSeperator
-            Session(StrKeyFldName & "CALLED") += Me.TXTBrID.Text.ToString & StrSeperator
-            Session(StrKeyFldName & "CALLED") += LBLPrdID.Text.ToString & StrSeperator
-            Session(StrKeyFldName & "CALLED") += Me.TXTAcctID.Text.ToString
+            Session(StrScrId & "CALLED") = StrScrId & StrSeperator
+            Session(StrScrId & "CALLED") += "E" & StrSeperator
+            Session(StrScrId & "CALLED") += Session(StrScrId & "PrntTlBarAXN") + StrSeperator
+            Session(StrScrId & "CALLED") += Me.TXTBrID.Text.ToString & StrSeperator
+            Session(StrScrId & "CALLED") += LBLPrdID.Text.ToString & StrSeperator
+            Session(StrScrId & "CALLED") += Me.TXTAcctID.Text.ToString
 
         Catch
             Throw

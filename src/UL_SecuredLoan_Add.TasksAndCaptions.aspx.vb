@@ -131,7 +131,7 @@ Partial Public Class UL_SecuredLoan_Add
 #Region " Procedure to Assign Caption "
 
     Private Sub ProcAsgnCaptn(ByRef xmlDoc As XmlDocument, ByVal DView As DataView)
-        Dim strPageName As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+        Dim strMenuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
         Try
             Dim node As XmlNode
             Dim lStrCtlCaptn As XmlNodeList
@@ -141,7 +141,7 @@ Partial Public Class UL_SecuredLoan_Add
 
 
             For I = 0 To DView.Count - 1
-                strFilter = "DETAIL/Table[PageCtlName='" & Mid(DView.Item(I).Item("Name"), strPageName.Length + 2) & "']/PageCtlName"
+                strFilter = "DETAIL/Table[PageCtlName='" & Mid(DView.Item(I).Item("Name"), strMenuId.Length + 2) & "']/PageCtlName"
                 node = xmlDoc.SelectSingleNode(strFilter)
 
                 ' Rows with no matching DETAIL/Table entry are skipped. Only the first
@@ -281,92 +281,92 @@ Partial Public Class UL_SecuredLoan_Add
         Try
             Dim strCaption As String
             '---  Set caption to controls
-            Dim strPrdCode As String
+            Dim strMenuId As String
 
             ' The product code prefixes every resource key, so code "SL" reads "SL_BrID" for the
             ' branch caption. In each call below the third argument matches the resource key
             ' suffix; when adding a field, keep the two in step.
-            strPrdCode = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
 
             ' An empty default is passed here, and an empty result falls back to the product name
             ' from the data layer.
-            strCaption = FnAsgnCaptn(xmlDoc,"", "PGCaption" ,objTdll.FNReadResource(strPrdCode & "_PGCaption", strlang, "CAPTION"))
+            strCaption = FnAsgnCaptn(xmlDoc,"", "PGCaption" ,objTdll.FNReadResource(strMenuId & "_PGCaption", strlang, "CAPTION"))
             If strCaption = "" Then
-                LTXTPGCaption.Text = ObjDAL.FnGetPrdName(strPrdCode)     
+                LTXTPGCaption.Text = ObjDAL.FnGetPrdName(strMenuId)     
             Else
                 LTXTPGCaption.Text = strCaption
             End If
 
-            LTXTBrID.Text = FnAsgnCaptn(xmlDoc, "Branch ID" ,"BrID" ,objTdll.FNReadResource(strPrdCode & "_BrID", strlang, "CAPTION"))
-            LLBLPrdID.Text = FnAsgnCaptn(xmlDoc, "Product ID" ,"PrdID" ,objTdll.FNReadResource(strPrdCode & "_PrdID", strlang, "CAPTION"))
-            LTXTCusID.Text =  FnAsgnCaptn(xmlDoc, "Customer/Folio NO" ,"CusID" ,objTdll.FNReadResource(strPrdCode & "_CusID", strlang, "CAPTION"))
-            LTXTAcctID.Text = FnAsgnCaptn(xmlDoc, "Account ID" ,"AcctID" ,objTdll.FNReadResource(strPrdCode & "_AcctID", strlang, "CAPTION"))
-            LTTCLnAmt.Text = FnAsgnCaptn(xmlDoc, "Loan Amount" ,"LnAmt" ,objTdll.FNReadResource(strPrdCode & "_LnAmt", strlang, "CAPTION"))
-            LTTCSanctionAmt.Text = FnAsgnCaptn(xmlDoc, "Sanction Amount" ,"SanctionAmt" ,objTdll.FNReadResource(strPrdCode & "_SanctionAmt", strlang, "CAPTION"))
-            LTTDOpeningDt_TEXT.Text = FnAsgnCaptn(xmlDoc, "First Disb Date" ,"OpeningDt" ,objTdll.FNReadResource(strPrdCode & "_OpeningDt", strlang, "CAPTION"))
-            LTTDValueDt_TEXT.Text = FnAsgnCaptn(xmlDoc, "Value Date" ,"ValueDt" ,objTdll.FNReadResource(strPrdCode & "_ValueDt", strlang, "CAPTION"))
-            LCBOCyID.Text = FnAsgnCaptn(xmlDoc, "Currency" ,"CyID" ,objTdll.FNReadResource(strPrdCode & "_CyID", strlang, "CAPTION"))
-            LTTDSanctionDt_TEXT.Text = FnAsgnCaptn(xmlDoc, "Date of  Sanction" ,"SanctionDt" ,objTdll.FNReadResource(strPrdCode & "_SanctionDt", strlang, "CAPTION"))
-            LLBLExpiryDt.Text = FnAsgnCaptn(xmlDoc, "Date of Expiry" ,"ExpiryDt" ,objTdll.FNReadResource(strPrdCode & "_ExpiryDt", strlang, "CAPTION"))
-            LTTNTenureDays.Text = FnAsgnCaptn(xmlDoc, "Period In Days" ,"TenureDays" ,objTdll.FNReadResource(strPrdCode & "_TenureDays", strlang, "CAPTION"))
-            LTTNTenureMonths.Text = FnAsgnCaptn(xmlDoc, "Period In Months" ,"TenureMonths" ,objTdll.FNReadResource(strPrdCode & "_TenureMonths", strlang, "CAPTION"))
-            LLBLDOB.Text = FnAsgnCaptn(xmlDoc, "Date of Birth" ,"DOB" ,objTdll.FNReadResource(strPrdCode & "_DOB", strlang, "CAPTION"))
-            LLBLMemFatHusLName.Text = FnAsgnCaptn(xmlDoc, "SurName" ,"MemFatHusLName" ,objTdll.FNReadResource(strPrdCode & "_MemFatHusLName", strlang, "CAPTION"))
-            LCHKWhetherRepatriate.Text = FnAsgnCaptn(xmlDoc, "Whether Repatriate" ,"WhetherRepatriate" ,objTdll.FNReadResource(strPrdCode & "_WhetherRepatriate", strlang, "CAPTION"))
-            LBTNADDRESS.Text = FnAsgnCaptn(xmlDoc, "Address" ,"ADDRESS" ,objTdll.FNReadResource(strPrdCode & "_ADDRESS", strlang, "CAPTION"))
-            LLBLMemLName.Text = FnAsgnCaptn(xmlDoc, "Account Name" ,"MemLName" ,objTdll.FNReadResource(strPrdCode & "_MemLName", strlang, "CAPTION"))
-            LTXTPurpofLn.Text = FnAsgnCaptn(xmlDoc, "Purpose of Loan" ,"PurpofLn" ,objTdll.FNReadResource(strPrdCode & "_PurpofLn", strlang, "CAPTION"))
-            LTTCAppliedAmt.Text = FnAsgnCaptn(xmlDoc, "Applied Amount" ,"AppliedAmt" ,objTdll.FNReadResource(strPrdCode & "_AppliedAmt", strlang, "CAPTION"))
-            LTXTAlterAcctID.Text = FnAsgnCaptn(xmlDoc, "Alternative Account ID" ,"AlterAcctID" ,objTdll.FNReadResource(strPrdCode & "_AlterAcctID", strlang, "CAPTION"))
-            LLBLDefaulterList.Text = FnAsgnCaptn(xmlDoc, "Defaulter List" ,"DefaulterList" ,objTdll.FNReadResource(strPrdCode & "_DefaulterList", strlang, "CAPTION"))
-            LCHKAcctLevelAdd.Text = FnAsgnCaptn(xmlDoc, "Account Level Address" ,"AcctLevelAdd" ,objTdll.FNReadResource(strPrdCode & "_AcctLevelAdd", strlang, "CAPTION"))
-            LTXTAppRegNo.Text = FnAsgnCaptn(xmlDoc, "Application Register Number" ,"AppRegNo" ,objTdll.FNReadResource(strPrdCode & "_AppRegNo", strlang, "CAPTION"))
-            LCBOSplRateID.Text = FnAsgnCaptn(xmlDoc, "Special Rate" ,"SplRateID" ,objTdll.FNReadResource(strPrdCode & "_SplRateID", strlang, "CAPTION"))
-            LTXTCusBrID.Text = FnAsgnCaptn(xmlDoc, "Customer Branch ID" ,"CusBrID" ,objTdll.FNReadResource(strPrdCode & "_CusBrID", strlang, "CAPTION"))
-            LTXTSectorCode.Text = FnAsgnCaptn(xmlDoc, "Sector " ,"SectorCode" ,objTdll.FNReadResource(strPrdCode & "_SectorCode", strlang, "CAPTION"))
-            LCBOIntVariance.Text = FnAsgnCaptn(xmlDoc, "Interest Variance" ,"IntVariance" ,objTdll.FNReadResource(strPrdCode & "_IntVariance", strlang, "CAPTION"))
-            LTTNIntVarRate.Text = FnAsgnCaptn(xmlDoc, "Interest Variance Rate" ,"IntVarRate" ,objTdll.FNReadResource(strPrdCode & "_IntVarRate", strlang, "CAPTION"))
-            LTTCTotEligibleAmt.Text = FnAsgnCaptn(xmlDoc, "Loan Eligible Amount" ,"TotEligibleAmt" ,objTdll.FNReadResource(strPrdCode & "_TotEligibleAmt", strlang, "CAPTION"))
-            LBTNInterestParameter.Text = FnAsgnCaptn(xmlDoc, "Interest Parameter" ,"InterestParameter" ,objTdll.FNReadResource(strPrdCode & "_InterestParameter", strlang, "CAPTION"))
-            LTTNMoratoriumMonth.Text = FnAsgnCaptn(xmlDoc, "Moratorium Months" ,"MoratoriumMonth" ,objTdll.FNReadResource(strPrdCode & "_MoratoriumMonth", strlang, "CAPTION"))
-            LTTNBalanceDays.Text = FnAsgnCaptn(xmlDoc, "Moratorium Days" ,"BalanceDays" ,objTdll.FNReadResource(strPrdCode & "_BalanceDays", strlang, "CAPTION"))
-            LTTDRepayStDt_TEXT.Text = FnAsgnCaptn(xmlDoc, "Prin. Repay St. Date" ,"RepayStDt" ,objTdll.FNReadResource(strPrdCode & "_RepayStDt", strlang, "CAPTION"))
-            LBTNRepaymentCalc.Text = FnAsgnCaptn(xmlDoc, "Repayment Calculation" ,"RepaymentCalc" ,objTdll.FNReadResource(strPrdCode & "_RepaymentCalc", strlang, "CAPTION"))
-            LLBLFirstMonInst.Text = FnAsgnCaptn(xmlDoc, "First Month Installment Amount" ,"FirstMonInst" ,objTdll.FNReadResource(strPrdCode & "_FirstMonInst", strlang, "CAPTION"))
-            LLBLRestMonthInst.Text = FnAsgnCaptn(xmlDoc, "Rest Month Installment Amount" ,"RestMonthInst" ,objTdll.FNReadResource(strPrdCode & "_RestMonthInst", strlang, "CAPTION"))
-            LBTNRepaymentSch.Text = FnAsgnCaptn(xmlDoc, "Repayment Schedule" ,"RepaymentSch" ,objTdll.FNReadResource(strPrdCode & "_RepaymentSch", strlang, "CAPTION"))
-            LLBLInstallmentAmount.Text = FnAsgnCaptn(xmlDoc, "Principal Repayment Amount" ,"InstallmentAmount" ,objTdll.FNReadResource(strPrdCode & "_InstallmentAmount", strlang, "CAPTION"))
-            LBTNInterestRate.Text = FnAsgnCaptn(xmlDoc, "Rate of Interest" ,"InterestRate" ,objTdll.FNReadResource(strPrdCode & "_InterestRate", strlang, "CAPTION"))
-            LMULRemarks.Text = FnAsgnCaptn(xmlDoc, "Remarks" ,"Remarks" ,objTdll.FNReadResource(strPrdCode & "_Remarks", strlang, "CAPTION"))
-            LCKLChargeId.Text = FnAsgnCaptn(xmlDoc, "A/C Charge" ,"ChargeId" ,objTdll.FNReadResource(strPrdCode & "_ChargeId", strlang, "CAPTION"))
-            LLBLSurType.Text = FnAsgnCaptn(xmlDoc, "SurType" ,"SurType" ,objTdll.FNReadResource(strPrdCode & "_SurType", strlang, "CAPTION"))
-            LLBLMemId.Text = FnAsgnCaptn(xmlDoc, "Member ID" ,"MemId" ,objTdll.FNReadResource(strPrdCode & "_MemId", strlang, "CAPTION"))
-            LTXTEmpDgnCd.Text = FnAsgnCaptn(xmlDoc, "Designation" ,"EmpDgnCd" ,objTdll.FNReadResource(strPrdCode & "_EmpDgnCd", strlang, "CAPTION"))
-            LTXTSanctionBy.Text = FnAsgnCaptn(xmlDoc, "Sanction Officer" ,"SanctionBy" ,objTdll.FNReadResource(strPrdCode & "_SanctionBy", strlang, "CAPTION"))
-            LCBOSanctnAuth.Text = FnAsgnCaptn(xmlDoc, "Sanction Authority" ,"SanctnAuth" ,objTdll.FNReadResource(strPrdCode & "_SanctnAuth", strlang, "CAPTION"))
-            LTXTLSONO.Text = FnAsgnCaptn(xmlDoc, "LSO NO" ,"LSONO" ,objTdll.FNReadResource(strPrdCode & "_LSONO", strlang, "CAPTION"))
-            LTXTGN_CustomerInformation.Text = FnAsgnCaptn(xmlDoc, "CustomerInformation" ,"CustomerInformation" ,objTdll.FNReadResource(strPrdCode & "_CustomerInformation", strlang, "CAPTION"))
-            LTXTGN_LoanInformation.Text = FnAsgnCaptn(xmlDoc, "LoanInformation" ,"LoanInformation" ,objTdll.FNReadResource(strPrdCode & "_LoanInformation", strlang, "CAPTION"))
-            LTXTGN_AccountInformation.Text = FnAsgnCaptn(xmlDoc, "AccountInformation" ,"AccountInformation" ,objTdll.FNReadResource(strPrdCode & "_AccountInformation", strlang, "CAPTION"))
-            LTXTGN_InterestInformation.Text = FnAsgnCaptn(xmlDoc, "InterestInformation" ,"InterestInformation" ,objTdll.FNReadResource(strPrdCode & "_InterestInformation", strlang, "CAPTION"))
-            LTXTGN_RepaymentInformation.Text = FnAsgnCaptn(xmlDoc, "RepaymentInformation" ,"RepaymentInformation" ,objTdll.FNReadResource(strPrdCode & "_RepaymentInformation", strlang, "CAPTION"))
-            LTXTGN_RemarkInformation.Text = FnAsgnCaptn(xmlDoc, "RemarkInformation" ,"RemarkInformation" ,objTdll.FNReadResource(strPrdCode & "_RemarkInformation", strlang, "CAPTION"))
-            LCBOMortBy.Text = FnAsgnCaptn(xmlDoc, "Mortgage By" ,"MortBy" ,objTdll.FNReadResource(strPrdCode & "_MortBy", strlang, "CAPTION"))
+            LTXTBrID.Text = FnAsgnCaptn(xmlDoc, "Branch ID" ,"BrID" ,objTdll.FNReadResource(strMenuId & "_BrID", strlang, "CAPTION"))
+            LLBLPrdID.Text = FnAsgnCaptn(xmlDoc, "Product ID" ,"PrdID" ,objTdll.FNReadResource(strMenuId & "_PrdID", strlang, "CAPTION"))
+            LTXTCusID.Text =  FnAsgnCaptn(xmlDoc, "Customer/Folio NO" ,"CusID" ,objTdll.FNReadResource(strMenuId & "_CusID", strlang, "CAPTION"))
+            LTXTAcctID.Text = FnAsgnCaptn(xmlDoc, "Account ID" ,"AcctID" ,objTdll.FNReadResource(strMenuId & "_AcctID", strlang, "CAPTION"))
+            LTTCLnAmt.Text = FnAsgnCaptn(xmlDoc, "Loan Amount" ,"LnAmt" ,objTdll.FNReadResource(strMenuId & "_LnAmt", strlang, "CAPTION"))
+            LTTCSanctionAmt.Text = FnAsgnCaptn(xmlDoc, "Sanction Amount" ,"SanctionAmt" ,objTdll.FNReadResource(strMenuId & "_SanctionAmt", strlang, "CAPTION"))
+            LTTDOpeningDt_TEXT.Text = FnAsgnCaptn(xmlDoc, "First Disb Date" ,"OpeningDt" ,objTdll.FNReadResource(strMenuId & "_OpeningDt", strlang, "CAPTION"))
+            LTTDValueDt_TEXT.Text = FnAsgnCaptn(xmlDoc, "Value Date" ,"ValueDt" ,objTdll.FNReadResource(strMenuId & "_ValueDt", strlang, "CAPTION"))
+            LCBOCyID.Text = FnAsgnCaptn(xmlDoc, "Currency" ,"CyID" ,objTdll.FNReadResource(strMenuId & "_CyID", strlang, "CAPTION"))
+            LTTDSanctionDt_TEXT.Text = FnAsgnCaptn(xmlDoc, "Date of  Sanction" ,"SanctionDt" ,objTdll.FNReadResource(strMenuId & "_SanctionDt", strlang, "CAPTION"))
+            LLBLExpiryDt.Text = FnAsgnCaptn(xmlDoc, "Date of Expiry" ,"ExpiryDt" ,objTdll.FNReadResource(strMenuId & "_ExpiryDt", strlang, "CAPTION"))
+            LTTNTenureDays.Text = FnAsgnCaptn(xmlDoc, "Period In Days" ,"TenureDays" ,objTdll.FNReadResource(strMenuId & "_TenureDays", strlang, "CAPTION"))
+            LTTNTenureMonths.Text = FnAsgnCaptn(xmlDoc, "Period In Months" ,"TenureMonths" ,objTdll.FNReadResource(strMenuId & "_TenureMonths", strlang, "CAPTION"))
+            LLBLDOB.Text = FnAsgnCaptn(xmlDoc, "Date of Birth" ,"DOB" ,objTdll.FNReadResource(strMenuId & "_DOB", strlang, "CAPTION"))
+            LLBLMemFatHusLName.Text = FnAsgnCaptn(xmlDoc, "SurName" ,"MemFatHusLName" ,objTdll.FNReadResource(strMenuId & "_MemFatHusLName", strlang, "CAPTION"))
+            LCHKWhetherRepatriate.Text = FnAsgnCaptn(xmlDoc, "Whether Repatriate" ,"WhetherRepatriate" ,objTdll.FNReadResource(strMenuId & "_WhetherRepatriate", strlang, "CAPTION"))
+            LBTNADDRESS.Text = FnAsgnCaptn(xmlDoc, "Address" ,"ADDRESS" ,objTdll.FNReadResource(strMenuId & "_ADDRESS", strlang, "CAPTION"))
+            LLBLMemLName.Text = FnAsgnCaptn(xmlDoc, "Account Name" ,"MemLName" ,objTdll.FNReadResource(strMenuId & "_MemLName", strlang, "CAPTION"))
+            LTXTPurpofLn.Text = FnAsgnCaptn(xmlDoc, "Purpose of Loan" ,"PurpofLn" ,objTdll.FNReadResource(strMenuId & "_PurpofLn", strlang, "CAPTION"))
+            LTTCAppliedAmt.Text = FnAsgnCaptn(xmlDoc, "Applied Amount" ,"AppliedAmt" ,objTdll.FNReadResource(strMenuId & "_AppliedAmt", strlang, "CAPTION"))
+            LTXTAlterAcctID.Text = FnAsgnCaptn(xmlDoc, "Alternative Account ID" ,"AlterAcctID" ,objTdll.FNReadResource(strMenuId & "_AlterAcctID", strlang, "CAPTION"))
+            LLBLDefaulterList.Text = FnAsgnCaptn(xmlDoc, "Defaulter List" ,"DefaulterList" ,objTdll.FNReadResource(strMenuId & "_DefaulterList", strlang, "CAPTION"))
+            LCHKAcctLevelAdd.Text = FnAsgnCaptn(xmlDoc, "Account Level Address" ,"AcctLevelAdd" ,objTdll.FNReadResource(strMenuId & "_AcctLevelAdd", strlang, "CAPTION"))
+            LTXTAppRegNo.Text = FnAsgnCaptn(xmlDoc, "Application Register Number" ,"AppRegNo" ,objTdll.FNReadResource(strMenuId & "_AppRegNo", strlang, "CAPTION"))
+            LCBOSplRateID.Text = FnAsgnCaptn(xmlDoc, "Special Rate" ,"SplRateID" ,objTdll.FNReadResource(strMenuId & "_SplRateID", strlang, "CAPTION"))
+            LTXTCusBrID.Text = FnAsgnCaptn(xmlDoc, "Customer Branch ID" ,"CusBrID" ,objTdll.FNReadResource(strMenuId & "_CusBrID", strlang, "CAPTION"))
+            LTXTSectorCode.Text = FnAsgnCaptn(xmlDoc, "Sector " ,"SectorCode" ,objTdll.FNReadResource(strMenuId & "_SectorCode", strlang, "CAPTION"))
+            LCBOIntVariance.Text = FnAsgnCaptn(xmlDoc, "Interest Variance" ,"IntVariance" ,objTdll.FNReadResource(strMenuId & "_IntVariance", strlang, "CAPTION"))
+            LTTNIntVarRate.Text = FnAsgnCaptn(xmlDoc, "Interest Variance Rate" ,"IntVarRate" ,objTdll.FNReadResource(strMenuId & "_IntVarRate", strlang, "CAPTION"))
+            LTTCTotEligibleAmt.Text = FnAsgnCaptn(xmlDoc, "Loan Eligible Amount" ,"TotEligibleAmt" ,objTdll.FNReadResource(strMenuId & "_TotEligibleAmt", strlang, "CAPTION"))
+            LBTNInterestParameter.Text = FnAsgnCaptn(xmlDoc, "Interest Parameter" ,"InterestParameter" ,objTdll.FNReadResource(strMenuId & "_InterestParameter", strlang, "CAPTION"))
+            LTTNMoratoriumMonth.Text = FnAsgnCaptn(xmlDoc, "Moratorium Months" ,"MoratoriumMonth" ,objTdll.FNReadResource(strMenuId & "_MoratoriumMonth", strlang, "CAPTION"))
+            LTTNBalanceDays.Text = FnAsgnCaptn(xmlDoc, "Moratorium Days" ,"BalanceDays" ,objTdll.FNReadResource(strMenuId & "_BalanceDays", strlang, "CAPTION"))
+            LTTDRepayStDt_TEXT.Text = FnAsgnCaptn(xmlDoc, "Prin. Repay St. Date" ,"RepayStDt" ,objTdll.FNReadResource(strMenuId & "_RepayStDt", strlang, "CAPTION"))
+            LBTNRepaymentCalc.Text = FnAsgnCaptn(xmlDoc, "Repayment Calculation" ,"RepaymentCalc" ,objTdll.FNReadResource(strMenuId & "_RepaymentCalc", strlang, "CAPTION"))
+            LLBLFirstMonInst.Text = FnAsgnCaptn(xmlDoc, "First Month Installment Amount" ,"FirstMonInst" ,objTdll.FNReadResource(strMenuId & "_FirstMonInst", strlang, "CAPTION"))
+            LLBLRestMonthInst.Text = FnAsgnCaptn(xmlDoc, "Rest Month Installment Amount" ,"RestMonthInst" ,objTdll.FNReadResource(strMenuId & "_RestMonthInst", strlang, "CAPTION"))
+            LBTNRepaymentSch.Text = FnAsgnCaptn(xmlDoc, "Repayment Schedule" ,"RepaymentSch" ,objTdll.FNReadResource(strMenuId & "_RepaymentSch", strlang, "CAPTION"))
+            LLBLInstallmentAmount.Text = FnAsgnCaptn(xmlDoc, "Principal Repayment Amount" ,"InstallmentAmount" ,objTdll.FNReadResource(strMenuId & "_InstallmentAmount", strlang, "CAPTION"))
+            LBTNInterestRate.Text = FnAsgnCaptn(xmlDoc, "Rate of Interest" ,"InterestRate" ,objTdll.FNReadResource(strMenuId & "_InterestRate", strlang, "CAPTION"))
+            LMULRemarks.Text = FnAsgnCaptn(xmlDoc, "Remarks" ,"Remarks" ,objTdll.FNReadResource(strMenuId & "_Remarks", strlang, "CAPTION"))
+            LCKLChargeId.Text = FnAsgnCaptn(xmlDoc, "A/C Charge" ,"ChargeId" ,objTdll.FNReadResource(strMenuId & "_ChargeId", strlang, "CAPTION"))
+            LLBLSurType.Text = FnAsgnCaptn(xmlDoc, "SurType" ,"SurType" ,objTdll.FNReadResource(strMenuId & "_SurType", strlang, "CAPTION"))
+            LLBLMemId.Text = FnAsgnCaptn(xmlDoc, "Member ID" ,"MemId" ,objTdll.FNReadResource(strMenuId & "_MemId", strlang, "CAPTION"))
+            LTXTEmpDgnCd.Text = FnAsgnCaptn(xmlDoc, "Designation" ,"EmpDgnCd" ,objTdll.FNReadResource(strMenuId & "_EmpDgnCd", strlang, "CAPTION"))
+            LTXTSanctionBy.Text = FnAsgnCaptn(xmlDoc, "Sanction Officer" ,"SanctionBy" ,objTdll.FNReadResource(strMenuId & "_SanctionBy", strlang, "CAPTION"))
+            LCBOSanctnAuth.Text = FnAsgnCaptn(xmlDoc, "Sanction Authority" ,"SanctnAuth" ,objTdll.FNReadResource(strMenuId & "_SanctnAuth", strlang, "CAPTION"))
+            LTXTLSONO.Text = FnAsgnCaptn(xmlDoc, "LSO NO" ,"LSONO" ,objTdll.FNReadResource(strMenuId & "_LSONO", strlang, "CAPTION"))
+            LTXTGN_CustomerInformation.Text = FnAsgnCaptn(xmlDoc, "CustomerInformation" ,"CustomerInformation" ,objTdll.FNReadResource(strMenuId & "_CustomerInformation", strlang, "CAPTION"))
+            LTXTGN_LoanInformation.Text = FnAsgnCaptn(xmlDoc, "LoanInformation" ,"LoanInformation" ,objTdll.FNReadResource(strMenuId & "_LoanInformation", strlang, "CAPTION"))
+            LTXTGN_AccountInformation.Text = FnAsgnCaptn(xmlDoc, "AccountInformation" ,"AccountInformation" ,objTdll.FNReadResource(strMenuId & "_AccountInformation", strlang, "CAPTION"))
+            LTXTGN_InterestInformation.Text = FnAsgnCaptn(xmlDoc, "InterestInformation" ,"InterestInformation" ,objTdll.FNReadResource(strMenuId & "_InterestInformation", strlang, "CAPTION"))
+            LTXTGN_RepaymentInformation.Text = FnAsgnCaptn(xmlDoc, "RepaymentInformation" ,"RepaymentInformation" ,objTdll.FNReadResource(strMenuId & "_RepaymentInformation", strlang, "CAPTION"))
+            LTXTGN_RemarkInformation.Text = FnAsgnCaptn(xmlDoc, "RemarkInformation" ,"RemarkInformation" ,objTdll.FNReadResource(strMenuId & "_RemarkInformation", strlang, "CAPTION"))
+            LCBOMortBy.Text = FnAsgnCaptn(xmlDoc, "Mortgage By" ,"MortBy" ,objTdll.FNReadResource(strMenuId & "_MortBy", strlang, "CAPTION"))
             ' The key here is DoDeedDt while the label is LTTDDODeedDt_TEXT. The resource name
             ' follows the key, not the control name.
-            LTTDDODeedDt_TEXT.Text = FnAsgnCaptn(xmlDoc, "Dt of dep of original title Deeds" ,"DoDeedDt" ,objTdll.FNReadResource(strPrdCode & "_DoDeedDt", strlang, "CAPTION"))
-            LTTDDOMDt_TEXT.Text = FnAsgnCaptn(xmlDoc, "Date of Mortgage" ,"DOMDt" ,objTdll.FNReadResource(strPrdCode & "_DOMDt", strlang, "CAPTION"))
-            LTTDEcumFrmDt_TEXT.Text = FnAsgnCaptn(xmlDoc, "Encumberance certificate previously obtained From" ,"EcumFrmDt" ,objTdll.FNReadResource(strPrdCode & "_EcumFrmDt", strlang, "CAPTION"))
-            LTTDEcumToDt_TEXT.Text = FnAsgnCaptn(xmlDoc, "Encumberance certificate previously obtained TO" ,"EcumToDt" ,objTdll.FNReadResource(strPrdCode & "_EcumToDt", strlang, "CAPTION"))
-            LTTDFurEcumFrmDt_TEXT.Text = FnAsgnCaptn(xmlDoc, "Further Encumberance Certificate obtained From" ,"FurEcumFrmDt" ,objTdll.FNReadResource(strPrdCode & "_FurEcumFrmDt", strlang, "CAPTION"))
-            LTTDFurEcumToDt_TEXT.Text = FnAsgnCaptn(xmlDoc, "Further Encumberance Certificate obtained TO" ,"FurEcumToDt" ,objTdll.FNReadResource(strPrdCode & "_FurEcumToDt", strlang, "CAPTION"))
-            LTXTDocType.Text = FnAsgnCaptn(xmlDoc, "Document type" ,"DocType" ,objTdll.FNReadResource(strPrdCode & "_DocType", strlang, "CAPTION"))
-            LTTNDocNum.Text = FnAsgnCaptn(xmlDoc, "Document number" ,"DocNum" ,objTdll.FNReadResource(strPrdCode & "_DocNum", strlang, "CAPTION"))
-            LTTDDOCDt_TEXT.Text = FnAsgnCaptn(xmlDoc, "Document Date" ,"DOCDt" ,objTdll.FNReadResource(strPrdCode & "_DOCDt", strlang, "CAPTION"))
-            LTXTSubReg.Text = FnAsgnCaptn(xmlDoc, "Sub Registrar" ,"SubReg" ,objTdll.FNReadResource(strPrdCode & "_SubReg", strlang, "CAPTION"))
-            LTXTTaluka.Text = FnAsgnCaptn(xmlDoc, "Taluka" ,"Taluka" ,objTdll.FNReadResource(strPrdCode & "_Taluka", strlang, "CAPTION"))
-            LTXTDistrict.Text = FnAsgnCaptn(xmlDoc, "District" ,"District" ,objTdll.FNReadResource(strPrdCode & "_District", strlang, "CAPTION"))
-            LTXTPincode.Text = FnAsgnCaptn(xmlDoc, "Pincode" ,"Pincode" ,objTdll.FNReadResource(strPrdCode & "_Pincode", strlang, "CAPTION"))
+            LTTDDODeedDt_TEXT.Text = FnAsgnCaptn(xmlDoc, "Dt of dep of original title Deeds" ,"DoDeedDt" ,objTdll.FNReadResource(strMenuId & "_DoDeedDt", strlang, "CAPTION"))
+            LTTDDOMDt_TEXT.Text = FnAsgnCaptn(xmlDoc, "Date of Mortgage" ,"DOMDt" ,objTdll.FNReadResource(strMenuId & "_DOMDt", strlang, "CAPTION"))
+            LTTDEcumFrmDt_TEXT.Text = FnAsgnCaptn(xmlDoc, "Encumberance certificate previously obtained From" ,"EcumFrmDt" ,objTdll.FNReadResource(strMenuId & "_EcumFrmDt", strlang, "CAPTION"))
+            LTTDEcumToDt_TEXT.Text = FnAsgnCaptn(xmlDoc, "Encumberance certificate previously obtained TO" ,"EcumToDt" ,objTdll.FNReadResource(strMenuId & "_EcumToDt", strlang, "CAPTION"))
+            LTTDFurEcumFrmDt_TEXT.Text = FnAsgnCaptn(xmlDoc, "Further Encumberance Certificate obtained From" ,"FurEcumFrmDt" ,objTdll.FNReadResource(strMenuId & "_FurEcumFrmDt", strlang, "CAPTION"))
+            LTTDFurEcumToDt_TEXT.Text = FnAsgnCaptn(xmlDoc, "Further Encumberance Certificate obtained TO" ,"FurEcumToDt" ,objTdll.FNReadResource(strMenuId & "_FurEcumToDt", strlang, "CAPTION"))
+            LTXTDocType.Text = FnAsgnCaptn(xmlDoc, "Document type" ,"DocType" ,objTdll.FNReadResource(strMenuId & "_DocType", strlang, "CAPTION"))
+            LTTNDocNum.Text = FnAsgnCaptn(xmlDoc, "Document number" ,"DocNum" ,objTdll.FNReadResource(strMenuId & "_DocNum", strlang, "CAPTION"))
+            LTTDDOCDt_TEXT.Text = FnAsgnCaptn(xmlDoc, "Document Date" ,"DOCDt" ,objTdll.FNReadResource(strMenuId & "_DOCDt", strlang, "CAPTION"))
+            LTXTSubReg.Text = FnAsgnCaptn(xmlDoc, "Sub Registrar" ,"SubReg" ,objTdll.FNReadResource(strMenuId & "_SubReg", strlang, "CAPTION"))
+            LTXTTaluka.Text = FnAsgnCaptn(xmlDoc, "Taluka" ,"Taluka" ,objTdll.FNReadResource(strMenuId & "_Taluka", strlang, "CAPTION"))
+            LTXTDistrict.Text = FnAsgnCaptn(xmlDoc, "District" ,"District" ,objTdll.FNReadResource(strMenuId & "_District", strlang, "CAPTION"))
+            LTXTPincode.Text = FnAsgnCaptn(xmlDoc, "Pincode" ,"Pincode" ,objTdll.FNReadResource(strMenuId & "_Pincode", strlang, "CAPTION"))
 
         Catch
             Throw

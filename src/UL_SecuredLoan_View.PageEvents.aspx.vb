@@ -228,16 +228,16 @@ Partial Public Class UL_SecuredLoan_View
     Private Sub Page_PreRender(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.PreRender
         Try
             Dim MsgStr As String
-            Dim SesVarName As String
-            SesVarName = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            Dim StrScrId As String
+            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
             If Not IsPostBack Then
                 ' Removed only after the first load has read them, so a return from a child page
                 ' is replayed once.
-                If Not Session(SesVarName & "PrntTlBarAXN") Is Nothing Then
-                    Session.Remove(SesVarName & "PrntTlBarAXN")
+                If Not Session(StrScrId & "PrntTlBarAXN") Is Nothing Then
+                    Session.Remove(StrScrId & "PrntTlBarAXN")
                 End If
-                If Not Session(SesVarName & "CALLED") Is Nothing Then
-                    Session.Remove(SesVarName & "CALLED")
+                If Not Session(StrScrId & "CALLED") Is Nothing Then
+                    Session.Remove(StrScrId & "CALLED")
                 End If
             End If
             ' Skipped when a script under the key "ExecuteTask" is already registered in this
@@ -356,7 +356,7 @@ Partial Public Class UL_SecuredLoan_View
             Dim lblnAllowOverride As Boolean
             Dim lstrProcessFlag As String
             Dim strEventList() As String
-            Dim strPageName As String
+            Dim StrScrId As String
             lblnAllowOverride = False
             lstrProcessFlag = HdnErrMsgvalue.Value
             ' A "Y" answer to a message of type BRExceptions reruns the previous toolbar action
@@ -376,9 +376,9 @@ Partial Public Class UL_SecuredLoan_View
                         Session("BtnTriggered") = "BtnUp"
                     End If
                     Me.ViewState("IsFromPostBack") = "False"
-                    strPageName = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-                    Session(strPageName & "EntColl") = Nothing
-                    Session(strPageName & "Dsflds") = Nothing
+                    StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+                    Session(StrScrId & "EntColl") = Nothing
+                    Session(StrScrId & "Dsflds") = Nothing
                     Exit Sub
                 ElseIf Not IsNothing(Me.ViewState("IsFromEvent")) Then
                     ' IsFromEvent holds "True#ControlId", for example "True#btnHidden", which

@@ -122,13 +122,13 @@ Partial Public Class UL_SecuredLoan_View
 
     Private Function FnGetItAction()
         Try
-            Dim strMenuFuncId As String
-            strMenuFuncId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            Dim StrScrId As String
+            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
 
-            If Not Session(strMenuFuncId & "PrntTlBarAXN") Is Nothing Then
-                If Not Session(strMenuFuncId & "CALLED") Is Nothing Then
-                    Call FnChangeColValues("evOprtnTag", Session(strMenuFuncId & "PrntTlBarAXN"), False)
-                    ProcRetKeyFldValFrmSes(Session(strMenuFuncId & "CALLED"))
+            If Not Session(StrScrId & "PrntTlBarAXN") Is Nothing Then
+                If Not Session(StrScrId & "CALLED") Is Nothing Then
+                    Call FnChangeColValues("evOprtnTag", Session(StrScrId & "PrntTlBarAXN"), False)
+                    ProcRetKeyFldValFrmSes(Session(StrScrId & "CALLED"))
                 End If
             End If
         Catch

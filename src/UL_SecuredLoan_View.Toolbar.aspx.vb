@@ -20,12 +20,12 @@ Partial Public Class UL_SecuredLoan_View
             ' Execute write this saved value back after they finish. Only the last character is
             ' kept, so a tag of "XV" would be restored as "V".
             Me.ViewState("PreTBAction") = Right(FnRtnColValue("evOprtnTag"), 1)
-            Dim strMPgName, strChPgName, strMPgTitle, strAcr As String
+            Dim strMenuId, strScreenId, strMenuPath, strAcr As String
             ' Parts 1 to 4 of the hidden query-string value become MID, SCR, MPT and ACR in the
             ' hand-over URLs below. Part 1 is also the screen name recorded in every audit entry.
-            strMPgName = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            strChPgName = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            strMPgTitle = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            strScreenId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            strMenuPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
             strAcr = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
 
             ' An Action that matches no case does nothing here and goes straight to the storage
@@ -44,7 +44,7 @@ Partial Public Class UL_SecuredLoan_View
                         ' The key is the child page name plus "CALLED", so each screen keeps its
                         ' own pending action. Session.Add replaces any earlier value under the
                         ' same key.
-                        Session.Add(strChPgName & "CALLED", Action)
+                        Session.Add(strScreenId & "CALLED", Action)
                         ' The tag changes before the storage calls, so the stored state already
                         ' carries the new action when the entry page reads it.
                         FnChangeColValues("evOprtnTag", Action)
@@ -54,9 +54,9 @@ Partial Public Class UL_SecuredLoan_View
                             ' Passing False to Response.Redirect does not end the response, so
                             ' execution carries on to the storage calls after End Select. Only
                             ' child pages add CHILD=YES to the URL.
-                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMPgName + "&SCR=" + strChPgName + "&MPT=" + strMPgTitle + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMenuId + "&SCR=" + strScreenId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMPgName + "&SCR=" + strChPgName + "&MPT=" + strMPgTitle + "&SCRTYP=" + StrScrType, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMenuId + "&SCR=" + strScreenId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType, False)
                         End If
                     Else
                         ' Only Draft and Confirm pass True as the third argument here. Keep the
@@ -79,14 +79,14 @@ Partial Public Class UL_SecuredLoan_View
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Delete")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(strChPgName & "CALLED", Action)
+                        Session.Add(strScreenId & "CALLED", Action)
                         FnChangeColValues("evOprtnTag", Action)
                         Call AsgnEntColintoStorage()
                         Call AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMPgName + "&SCR=" + strChPgName + "&MPT=" + strMPgTitle + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMenuId + "&SCR=" + strScreenId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMPgName + "&SCR=" + strChPgName + "&MPT=" + strMPgTitle + "&SCRTYP=" + StrScrType, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMenuId + "&SCR=" + strScreenId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -98,14 +98,14 @@ Partial Public Class UL_SecuredLoan_View
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Add")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(strChPgName & "CALLED", Action)
+                        Session.Add(strScreenId & "CALLED", Action)
                         FnChangeColValues("evOprtnTag", Action)
                         Call AsgnEntColintoStorage()
                         Call AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMPgName + "&SCR=" + strChPgName + "&MPT=" + strMPgTitle + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMenuId + "&SCR=" + strScreenId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMPgName + "&SCR=" + strChPgName + "&MPT=" + strMPgTitle + "&SCRTYP=" + StrScrType, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMenuId + "&SCR=" + strScreenId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -117,14 +117,14 @@ Partial Public Class UL_SecuredLoan_View
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Modify")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(strChPgName & "CALLED", Action)
+                        Session.Add(strScreenId & "CALLED", Action)
                         FnChangeColValues("evOprtnTag", Action)
                         Call AsgnEntColintoStorage()
                         Call AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMPgName + "&SCR=" + strChPgName + "&MPT=" + strMPgTitle + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMenuId + "&SCR=" + strScreenId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMPgName + "&SCR=" + strChPgName + "&MPT=" + strMPgTitle + "&SCRTYP=" + StrScrType, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMenuId + "&SCR=" + strScreenId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -136,14 +136,14 @@ Partial Public Class UL_SecuredLoan_View
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Cancel")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(strChPgName & "CALLED", Action)
+                        Session.Add(strScreenId & "CALLED", Action)
                         FnChangeColValues("evOprtnTag", Action)
                         Call AsgnEntColintoStorage()
                         Call AsgnDsfldsintoSession()
                         ' For Cancel, only a non-child page hands over to the entry page. A child
                         ' page in view mode keeps the new tag and continues to ProcBtnUp below.
                         If IsChildPage = False Then
-                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMPgName + "&SCR=" + strChPgName + "&MPT=" + strMPgTitle + "&SCRTYP=" + StrScrType, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMenuId + "&SCR=" + strScreenId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType, False)
                             ' Leaving here skips the final storage calls, which already ran just
                             ' above.
                             Exit Function
@@ -166,14 +166,14 @@ Partial Public Class UL_SecuredLoan_View
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Confirm")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(strChPgName & "CALLED", Action)
+                        Session.Add(strScreenId & "CALLED", Action)
                         FnChangeColValues("evOprtnTag", Action)
                         Call AsgnEntColintoStorage()
                         Call AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMPgName + "&SCR=" + strChPgName + "&MPT=" + strMPgTitle + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMenuId + "&SCR=" + strScreenId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMPgName + "&SCR=" + strChPgName + "&MPT=" + strMPgTitle + "&SCRTYP=" + StrScrType, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMenuId + "&SCR=" + strScreenId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, True)
@@ -185,14 +185,14 @@ Partial Public Class UL_SecuredLoan_View
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Approval")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(strChPgName & "CALLED", Action)
+                        Session.Add(strScreenId & "CALLED", Action)
                         FnChangeColValues("evOprtnTag", Action)
                         Call AsgnEntColintoStorage()
                         Call AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMPgName + "&SCR=" + strChPgName + "&MPT=" + strMPgTitle + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMenuId + "&SCR=" + strScreenId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMPgName + "&SCR=" + strChPgName + "&MPT=" + strMPgTitle + "&SCRTYP=" + StrScrType, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMenuId + "&SCR=" + strScreenId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -204,14 +204,14 @@ Partial Public Class UL_SecuredLoan_View
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Reject")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(strChPgName & "CALLED", Action)
+                        Session.Add(strScreenId & "CALLED", Action)
                         FnChangeColValues("evOprtnTag", Action)
                         Call AsgnEntColintoStorage()
                         Call AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMPgName + "&SCR=" + strChPgName + "&MPT=" + strMPgTitle + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMenuId + "&SCR=" + strScreenId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMPgName + "&SCR=" + strChPgName + "&MPT=" + strMPgTitle + "&SCRTYP=" + StrScrType, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMenuId + "&SCR=" + strScreenId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -223,14 +223,14 @@ Partial Public Class UL_SecuredLoan_View
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Clear")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(strChPgName & "CALLED", Action)
+                        Session.Add(strScreenId & "CALLED", Action)
                         FnChangeColValues("evOprtnTag", Action)
                         Call AsgnEntColintoStorage()
                         Call AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMPgName + "&SCR=" + strChPgName + "&MPT=" + strMPgTitle + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMenuId + "&SCR=" + strScreenId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMPgName + "&SCR=" + strChPgName + "&MPT=" + strMPgTitle + "&SCRTYP=" + StrScrType, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMenuId + "&SCR=" + strScreenId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType, False)
                         End If
                     Else
                         ' Clear leaves the tag unchanged outside view mode, so the previous action
@@ -256,14 +256,14 @@ Partial Public Class UL_SecuredLoan_View
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "History")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(strChPgName & "CALLED", Action)
+                        Session.Add(strScreenId & "CALLED", Action)
                         FnChangeColValues("evOprtnTag", Action)
                         Call AsgnEntColintoStorage()
                         Call AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMPgName + "&SCR=" + strChPgName + "&MPT=" + strMPgTitle + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMenuId + "&SCR=" + strScreenId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMPgName + "&SCR=" + strChPgName + "&MPT=" + strMPgTitle + "&SCRTYP=" + StrScrType, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMenuId + "&SCR=" + strScreenId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -275,14 +275,14 @@ Partial Public Class UL_SecuredLoan_View
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "GetDraft")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(strChPgName & "CALLED", Action)
+                        Session.Add(strScreenId & "CALLED", Action)
                         FnChangeColValues("evOprtnTag", Action)
                         Call AsgnEntColintoStorage()
                         Call AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMPgName + "&SCR=" + strChPgName + "&MPT=" + strMPgTitle + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMenuId + "&SCR=" + strScreenId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMPgName + "&SCR=" + strChPgName + "&MPT=" + strMPgTitle + "&SCRTYP=" + StrScrType, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMenuId + "&SCR=" + strScreenId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -294,14 +294,14 @@ Partial Public Class UL_SecuredLoan_View
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "GetUnauthorised")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(strChPgName & "CALLED", Action)
+                        Session.Add(strScreenId & "CALLED", Action)
                         FnChangeColValues("evOprtnTag", Action)
                         Call AsgnEntColintoStorage()
                         Call AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMPgName + "&SCR=" + strChPgName + "&MPT=" + strMPgTitle + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMenuId + "&SCR=" + strScreenId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMPgName + "&SCR=" + strChPgName + "&MPT=" + strMPgTitle + "&SCRTYP=" + StrScrType, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMenuId + "&SCR=" + strScreenId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -313,14 +313,14 @@ Partial Public Class UL_SecuredLoan_View
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Execute")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(strChPgName & "CALLED", Action)
+                        Session.Add(strScreenId & "CALLED", Action)
                         FnChangeColValues("evOprtnTag", Action)
                         Call AsgnEntColintoStorage()
                         Call AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMPgName + "&SCR=" + strChPgName + "&MPT=" + strMPgTitle + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMenuId + "&SCR=" + strScreenId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMPgName + "&SCR=" + strChPgName + "&MPT=" + strMPgTitle + "&SCRTYP=" + StrScrType, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMenuId + "&SCR=" + strScreenId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)

@@ -498,15 +498,15 @@ Partial Public Class UL_SecuredLoan_View : Inherits System.Web.UI.Page
     End Sub
 
     Private Sub ProcAsgnCaptn(ByRef xmlDoc As XmlDocument, ByVal DView As DataView)
-        Dim StrPageCtlPref As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+        Dim strMenuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
         Dim XmlNdL As XmlNode
         Dim introwcount As Integer
-        Dim StrPageCtlName As String
+        Dim StrXPath As String
         Dim XmlNdLst As XmlNodeList
         Try
             For introwcount = 0 To DView.Count - 1
-                StrPageCtlName = "DETAIL/Table[PageCtlName='" & Mid(DView(introwcount).Item("Name"), StrPageCtlPref.Length + 2) & "']/PageCtlName"
-                XmlNdL = xmlDoc.SelectSingleNode(StrPageCtlName)
+                StrXPath = "DETAIL/Table[PageCtlName='" & Mid(DView(introwcount).Item("Name"), strMenuId.Length + 2) & "']/PageCtlName"
+                XmlNdL = xmlDoc.SelectSingleNode(StrXPath)
                 If Not IsNothing(XmlNdL) Then
                     ' Only the first PageCtlCaption under the matched node is overwritten. Names
                     ' with no matching node are skipped.
