@@ -236,34 +236,34 @@ Partial Public Class UL_LON_SecTDS
         Try
             Dim MsgStr As String
             Dim XDoc As New XmlDocument()
-            Dim StBtnDef, StBtnType, StMesg, StEvCalled As String
+            Dim StDefEvent, StBtnType, StMesg, StDefFocus As String
             XDoc.XmlResolver = Nothing
             XDoc.LoadXml(StrRtnErrMsg)
             Dim ErrMsgNode As XmlNode
             ErrMsgNode = XDoc.SelectSingleNode("ERRMSG")
             Dim GetRootNode = ErrMsgNode.SelectNodes("MSGBOXSET")
             If GetRootNode.Count > 0 Then
-                ' DEFFOCUS is written into StEvCalled and DEFEVENT into StBtnDef, in that order of
+                ' DEFFOCUS is written into StDefFocus and DEFEVENT into StDefEvent, in that order of
                 ' ByRef arguments.
-                FnMsgBoxSettings(XDoc, StBtnType, StEvCalled, StBtnDef)
+                FnMsgBoxSettings(XDoc, StBtnType, StDefFocus, StDefEvent)
             Else
                 Select Case Action
                     Case "F", "V", "D", "N", "M", "R", "H", "G", "U", "PB", "Z", "AP", "P"
                         StBtnType = "ok"
-                        StEvCalled = "ok"
-                        StBtnDef = "ok"
+                        StDefFocus = "ok"
+                        StDefEvent = "ok"
                     Case "C", "A", "E"
                         If FnIsMsgTypeExist(UCase(StrRtnErrMsg), UCase("BRExceptions")) Then
                             ' The resource text is appended after the existing MSGVALUE text, not
                             ' used in its place.
                             StrRtnErrMsg = FnSetTagValue(StrRtnErrMsg, "MSGVALUE", objTdll.FNReadResource("P038", strlang, "MSG"))
                             StBtnType = "yesno"
-                            StEvCalled = "yes"
-                            StBtnDef = "no"
+                            StDefFocus = "yes"
+                            StDefEvent = "no"
                         Else
                             StBtnType = "ok"
-                            StEvCalled = "ok"
-                            StBtnDef = "ok"
+                            StDefFocus = "ok"
+                            StDefEvent = "ok"
                         End If
                     Case "CN"
                         If blnHasChildPage Then
@@ -271,12 +271,12 @@ Partial Public Class UL_LON_SecTDS
                             ' not change the message XML.
                             StMesg = objTdll.FNReadResource("P039", strlang, "MSG")
                             StBtnType = "yesno"
-                            StEvCalled = "yes"
-                            StBtnDef = "yes"
+                            StDefFocus = "yes"
+                            StDefEvent = "yes"
                         Else
                             StBtnType = "ok"
-                            StEvCalled = "ok"
-                            StBtnDef = "ok"
+                            StDefFocus = "ok"
+                            StDefEvent = "ok"
                         End If
                 End Select
             End If
@@ -288,7 +288,7 @@ Partial Public Class UL_LON_SecTDS
             End If
             ' Every value sits inside a single-quoted script literal, so each one is encoded. The
             ' SCRIPT tag stays open until the toolbar calls below are appended.
-            MsgStr = "<SCRIPT language='javascript'>FnDispMsg('" + System.Web.HttpUtility.JavaScriptStringEncode(StrRtnErrMsg) + "','','','" + System.Web.HttpUtility.JavaScriptStringEncode(StBtnType) + "', 'Alert',true,'" + System.Web.HttpUtility.JavaScriptStringEncode(StEvCalled) + "','" + System.Web.HttpUtility.JavaScriptStringEncode(StBtnDef) + "','" + System.Web.HttpUtility.JavaScriptStringEncode(StMesg) + "');"
+            MsgStr = "<SCRIPT language='javascript'>FnDispMsg('" + System.Web.HttpUtility.JavaScriptStringEncode(StrRtnErrMsg) + "','','','" + System.Web.HttpUtility.JavaScriptStringEncode(StBtnType) + "', 'Alert',true,'" + System.Web.HttpUtility.JavaScriptStringEncode(StDefFocus) + "','" + System.Web.HttpUtility.JavaScriptStringEncode(StDefEvent) + "','" + System.Web.HttpUtility.JavaScriptStringEncode(StMesg) + "');"
             Dim ScrpType As String
             ' Process messages after a toolbar action take precedence. Validations messages are
             ' only checked otherwise, and they put back the toolbar action that was current

@@ -223,10 +223,9 @@ Partial Public Class UL_SecuredLoan_Add
 
         Try
             Dim ScriptContent As String
-            Dim StrBtnType As String
-            Dim StrDefFocus As String
             Dim StrDefEvent As String
-            Dim StrSetTBaction As String
+            Dim StrDefFocus As String
+            Dim StrBtnType As String
             Dim StrMessage As String
             Dim StrScrpt As String
             Dim Node As XmlNode
@@ -238,36 +237,36 @@ Partial Public Class UL_SecuredLoan_Add
             Node = doc.SelectSingleNode("ERRMSG")
 
             If Node.SelectNodes("MSGBOXSET").Count > 0 Then
-                FnMsgBoxSettings(doc, StrSetTBaction, StrDefEvent, StrDefFocus)
+                FnMsgBoxSettings(doc, StrBtnType, StrDefFocus, StrDefEvent)
             Else
 
                 Select Case Action
                     Case "F", "V", "D", "N", "M", "R", "H", "G", "U", "PB", "Z", "AP", "P"
-                        StrSetTBaction = "ok"
-                        StrDefEvent = "ok"
+                        StrBtnType = "ok"
                         StrDefFocus = "ok"
+                        StrDefEvent = "ok"
                     Case "C", "A", "E"
                         If FnIsMsgTypeExist(UCase(StrRtnErrMsg), UCase("BRExceptions")) = True Then
                             StrRtnErrMsg = FnSetTagValue(StrRtnErrMsg, "MSGVALUE", objTdll.FNReadResource("P038", strlang, "MSG"))
-                            StrSetTBaction = "yesno"
-                            StrDefEvent = "yes"
-                            StrDefFocus = "no"
+                            StrBtnType = "yesno"
+                            StrDefFocus = "yes"
+                            StrDefEvent = "no"
                         Else
-                            StrSetTBaction = "ok"
-                            StrDefEvent = "ok"
+                            StrBtnType = "ok"
                             StrDefFocus = "ok"
+                            StrDefEvent = "ok"
                         End If
 
                     Case "CN"
                         If blnHasChildPage = True Then
                             StrMessage = objTdll.FNReadResource("P039", strlang, "MSG")
-                            StrSetTBaction = "yesno"
-                            StrDefEvent = "yes"
+                            StrBtnType = "yesno"
                             StrDefFocus = "yes"
+                            StrDefEvent = "yes"
                         Else
-                            StrSetTBaction = "ok"
-                            StrDefEvent = "ok"
+                            StrBtnType = "ok"
                             StrDefFocus = "ok"
+                            StrDefEvent = "ok"
                         End If
                 End Select
             End If
@@ -276,7 +275,7 @@ Partial Public Class UL_SecuredLoan_Add
                 FnRetriveFromDs()
             Else
 
-                ScriptContent = "<SCRIPT language='javascript'>" & "FnDispMsg('" & StrRtnErrMsg & "','','','" & StrSetTBaction & "', 'Alert',true,'" & StrDefEvent & "','" & StrDefFocus & "','" & StrMessage & "');"
+                ScriptContent = "<SCRIPT language='javascript'>" & "FnDispMsg('" & StrRtnErrMsg & "','','','" & StrBtnType & "', 'Alert',true,'" & StrDefFocus & "','" & StrDefEvent & "','" & StrMessage & "');"
                 If (AfterTbAction = True) And FnIsMsgTypeExist(UCase(StrRtnErrMsg), UCase("Process")) Then 'A = F(after).V(before)
                     Dim StrScrType As String
                     If Me.ViewState("ScrType") <> Nothing Then
