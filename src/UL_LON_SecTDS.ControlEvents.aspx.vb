@@ -205,7 +205,7 @@ Partial Public Class UL_LON_SecTDS
             Dim StrScriptStr As String
             Dim i As Integer
             Dim ArrPageNames() As String
-            Dim StrChilfFunStr As String
+            Dim StrChildFunStr As String
             'Adding the Child Page Toolbar action in Session
             Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "PrntTlBarAXN") = ToolTxt.Value.Trim()
             Session("PrntIDs") = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1) & "|" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
@@ -220,17 +220,17 @@ Partial Public Class UL_LON_SecTDS
 
             'Setting the scripts for Opening the child Page
             ArrPageNames = FnSplit(HDNCommon.Value, "|")
-            StrChilfFunStr = "FnOpenWindow("
+            StrChildFunStr = "FnOpenWindow("
             For i = 0 To ArrPageNames.Length - 1
                 If Not (i = ArrPageNames.Length - 1) Then
-                    StrChilfFunStr = StrChilfFunStr + "'" + System.Web.HttpUtility.JavaScriptStringEncode(ArrPageNames(i)) + "',"
+                    StrChildFunStr = StrChildFunStr + "'" + System.Web.HttpUtility.JavaScriptStringEncode(ArrPageNames(i)) + "',"
                 Else
-                    StrChilfFunStr = StrChilfFunStr + "'" + System.Web.HttpUtility.JavaScriptStringEncode(ArrPageNames(i)) + "')"
+                    StrChildFunStr = StrChildFunStr + "'" + System.Web.HttpUtility.JavaScriptStringEncode(ArrPageNames(i)) + "')"
                 End If
             Next
             ' Cleared so the same child pages are not opened again on a later postback.
             HDNCommon.Value = ""
-            StrScriptStr = "<SCRIPT language='javascript'>" + StrChilfFunStr + "</SCRIPT>"
+            StrScriptStr = "<SCRIPT language='javascript'>" + StrChildFunStr + "</SCRIPT>"
             RegisterStartupScript("OpenChildPage", StrScriptStr)
         Catch ex As Exception
             'Publish Exception
@@ -241,7 +241,7 @@ Partial Public Class UL_LON_SecTDS
     End Sub
 
     Private Sub TXTCusID_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TXTCusID.TextChanged
-        Dim BlnCheckRelated As Object
+        Dim RtnValue As Object
         Dim StrSplValue As String
         Try
             ' The attribute is added during the event, so it only reaches the markup rendered in
@@ -252,8 +252,8 @@ Partial Public Class UL_LON_SecTDS
             ' now. Any other value shows the message page first. The control name is kept in
             ' IsFromEvent so the message-answer handler restores focus to it and skips the toolbar
             ' restore. The other control handlers below follow the same pattern.
-            BlnCheckRelated = FnUIEventRtnFuncs("TXTCusID", "TextChanged")
-            If BlnCheckRelated <> "-1" Then
+            RtnValue = FnUIEventRtnFuncs("TXTCusID", "TextChanged")
+            If RtnValue <> "-1" Then
                 ViewState("IsFromEvent") = "True#TXTCusID"
                 FnShowMsgPage(ToolTxt.Value.Trim, False)
                 FnGetOMTaskGroup(dsFlds)
@@ -280,13 +280,13 @@ Partial Public Class UL_LON_SecTDS
     End Sub
 
     Private Sub BTNADDRESS_ServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTNADDRESS.ServerClick
-        Dim BlnCheckRelated As Object
+        Dim RtnValue As Object
         Dim StrSplValue As String
         Try
             BTNADDRESS.Attributes.Add("OnServerClick", "fnOnProcessStart();")
 
-            BlnCheckRelated = FnUIEventRtnFuncs("BTNADDRESS", "ServerClick")
-            If BlnCheckRelated <> "-1" Then
+            RtnValue = FnUIEventRtnFuncs("BTNADDRESS", "ServerClick")
+            If RtnValue <> "-1" Then
                 ViewState("IsFromEvent") = "True#BTNADDRESS"
                 FnShowMsgPage(ToolTxt.Value.Trim, False)
                 FnGetOMTaskGroup(dsFlds)
@@ -313,13 +313,13 @@ Partial Public Class UL_LON_SecTDS
     End Sub
 
     Private Sub CHKAcctLevelAdd_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CHKAcctLevelAdd.CheckedChanged
-        Dim BlnCheckRelated As Object
+        Dim RtnValue As Object
         Dim StrSplValue As String
         Try
             CHKAcctLevelAdd.Attributes.Add("OnCheckedChanged", "fnOnProcessStart();")
 
-            BlnCheckRelated = FnUIEventRtnFuncs("CHKAcctLevelAdd", "CheckedChanged")
-            If BlnCheckRelated <> "-1" Then
+            RtnValue = FnUIEventRtnFuncs("CHKAcctLevelAdd", "CheckedChanged")
+            If RtnValue <> "-1" Then
                 ViewState("IsFromEvent") = "True#CHKAcctLevelAdd"
                 FnShowMsgPage(ToolTxt.Value.Trim, False)
                 FnGetOMTaskGroup(dsFlds)
@@ -342,13 +342,13 @@ Partial Public Class UL_LON_SecTDS
     End Sub
 
     Private Sub BTNInterestParameter_ServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTNInterestParameter.ServerClick
-        Dim BlnCheckRelated As Object
+        Dim RtnValue As Object
         Dim StrSplValue As String
         Try
             BTNInterestParameter.Attributes.Add("OnServerClick", "fnOnProcessStart();")
 
-            BlnCheckRelated = FnUIEventRtnFuncs("BTNInterestParameter", "ServerClick")
-            If BlnCheckRelated <> "-1" Then
+            RtnValue = FnUIEventRtnFuncs("BTNInterestParameter", "ServerClick")
+            If RtnValue <> "-1" Then
                 ViewState("IsFromEvent") = "True#BTNInterestParameter"
                 FnShowMsgPage(ToolTxt.Value.Trim, False)
                 FnGetOMTaskGroup(dsFlds)
@@ -374,13 +374,13 @@ Partial Public Class UL_LON_SecTDS
     End Sub
 
     Private Sub BTNRepaymentCalc_ServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTNRepaymentCalc.ServerClick
-        Dim BlnCheckRelated As Object
+        Dim RtnValue As Object
         Dim StrSplValue As String
         Try
             BTNRepaymentCalc.Attributes.Add("OnServerClick", "fnOnProcessStart();")
 
-            BlnCheckRelated = FnUIEventRtnFuncs("BTNRepaymentCalc", "ServerClick")
-            If BlnCheckRelated <> "-1" Then
+            RtnValue = FnUIEventRtnFuncs("BTNRepaymentCalc", "ServerClick")
+            If RtnValue <> "-1" Then
                 ViewState("IsFromEvent") = "True#BTNRepaymentCalc"
                 FnShowMsgPage(ToolTxt.Value.Trim, False)
                 FnGetOMTaskGroup(dsFlds)
@@ -403,13 +403,13 @@ Partial Public Class UL_LON_SecTDS
     End Sub
 
     Private Sub BTNRepaymentSch_ServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTNRepaymentSch.ServerClick
-        Dim BlnCheckRelated As Object
+        Dim RtnValue As Object
         Dim StrSplValue As String
         Try
             BTNRepaymentSch.Attributes.Add("OnServerClick", "fnOnProcessStart();")
 
-            BlnCheckRelated = FnUIEventRtnFuncs("BTNRepaymentSch", "ServerClick")
-            If BlnCheckRelated <> "-1" Then
+            RtnValue = FnUIEventRtnFuncs("BTNRepaymentSch", "ServerClick")
+            If RtnValue <> "-1" Then
                 ViewState("IsFromEvent") = "True#BTNRepaymentSch"
                 FnShowMsgPage(ToolTxt.Value.Trim, False)
                 FnGetOMTaskGroup(dsFlds)
@@ -432,13 +432,13 @@ Partial Public Class UL_LON_SecTDS
     End Sub
 
     Private Sub BTNInterestRate_ServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTNInterestRate.ServerClick
-        Dim BlnCheckRelated As Object
+        Dim RtnValue As Object
         Dim StrSplValue As String
         Try
             BTNInterestRate.Attributes.Add("OnServerClick", "fnOnProcessStart();")
 
-            BlnCheckRelated = FnUIEventRtnFuncs("BTNInterestRate", "ServerClick")
-            If BlnCheckRelated <> "-1" Then
+            RtnValue = FnUIEventRtnFuncs("BTNInterestRate", "ServerClick")
+            If RtnValue <> "-1" Then
                 ViewState("IsFromEvent") = "True#BTNInterestRate"
                 FnShowMsgPage(ToolTxt.Value.Trim, False)
                 FnGetOMTaskGroup(dsFlds)

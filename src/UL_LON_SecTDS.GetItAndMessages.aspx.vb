@@ -104,13 +104,13 @@ Partial Public Class UL_LON_SecTDS
                 Exit Function
             End If
             Session("BtnTriggered") = "btnGetIt"
-            Dim Stql As String
+            Dim strPrevPgQryStr As String
             ' -1 is True in VB.
             If ReqObj("HasValues") = -1 Then
                 ' This page's own menu|screen|path|rights value is swapped for the target's and
                 ' put back at the end. The redirect does not end the request, so the restore still
                 ' runs.
-                Stql = HdnPageQryStrVal.Value
+                strPrevPgQryStr = HdnPageQryStrVal.Value
                 HdnPageQryStrVal.Value = ReqObj("MnuId") + "|"
                 HdnPageQryStrVal.Value += ReqObj("ScreenId") + "|"
                 HdnPageQryStrVal.Value += ReqObj("MenuPath") + "|"
@@ -139,7 +139,7 @@ Partial Public Class UL_LON_SecTDS
                 Else
                     Response.Redirect(ReqObj("PageType"), False)
                 End If
-                HdnPageQryStrVal.Value = Stql
+                HdnPageQryStrVal.Value = strPrevPgQryStr
 
             End If
         Catch
@@ -155,15 +155,15 @@ Partial Public Class UL_LON_SecTDS
     ''' </summary>
     Public Function FnChangeColValues(ByVal ItemName As String, ByVal ItemValue As String, Optional ByVal Append As Boolean = False)
         Try
-            Dim NAryi As Integer
-            For NAryi = 0 To UBound(ColnEntVar)
-                If ColnEntVar(NAryi).Item("NAME") = ItemName Then
-                    Dim ColInnerTextBfr = ColnEntVar(NAryi).Item("INNERTEXT")
-                    ColnEntVar(NAryi).Remove("INNERTEXT")
+            Dim IntIdx As Integer
+            For IntIdx = 0 To UBound(ColnEntVar)
+                If ColnEntVar(IntIdx).Item("NAME") = ItemName Then
+                    Dim ColInnerTextBfr = ColnEntVar(IntIdx).Item("INNERTEXT")
+                    ColnEntVar(IntIdx).Remove("INNERTEXT")
                     If Append Then
-                        ColnEntVar(NAryi).Add(ColInnerTextBfr + ItemValue, "INNERTEXT")
+                        ColnEntVar(IntIdx).Add(ColInnerTextBfr + ItemValue, "INNERTEXT")
                     Else
-                        ColnEntVar(NAryi).Add(ItemValue, "INNERTEXT")
+                        ColnEntVar(IntIdx).Add(ItemValue, "INNERTEXT")
                     End If
                 End If
             Next
@@ -380,10 +380,10 @@ Partial Public Class UL_LON_SecTDS
 
     Private Function FnGetUnAuthorizedId(ByVal ScrId As String, ByVal KeyFields As String)
         Try
-            Dim StSqlQuery(2) As String
+            Dim StrUnAuthDtls(2) As String
             Dim UnqId As String = Session("UNQID")
-            StSqlQuery = objUIFunctions.FnGetUnAuthorizedId(UnqId, ScrId, KeyFields)
-            Return StSqlQuery
+            StrUnAuthDtls = objUIFunctions.FnGetUnAuthorizedId(UnqId, ScrId, KeyFields)
+            Return StrUnAuthDtls
         Catch
             Throw
         End Try

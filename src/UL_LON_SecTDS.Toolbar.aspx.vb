@@ -30,10 +30,10 @@ Partial Class UL_LON_SecTDS
 
             ' All four ids come from one hidden field by position, 1 to 4. Changing the order in
             ' which that field is built changes the query string sent on redirect.
-            Dim _PgUID As String = FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 1)
-            Dim _MPgUID As String = FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 2)
-            Dim _MPPgUID As String = FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 3)
-            Dim _ACID As String = FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 4)
+            Dim StrMenuId As String = FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 1)
+            Dim StrScreenId As String = FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 2)
+            Dim StrMenuPath As String = FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 3)
+            Dim StrAccessRights As String = FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 4)
             Dim _Action As String = Action
 
             Select Case _Action
@@ -51,9 +51,9 @@ Partial Class UL_LON_SecTDS
                     ' "CALLED", sets the tag, saves storage and session, then redirects to the add
                     ' page. Outside view mode, the action's own Proc runs on this page instead.
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        ' Session.Add keys on _MPgUID, so each SCR id gets its own entry. The
+                        ' Session.Add keys on StrScreenId, so each SCR id gets its own entry. The
                         ' target page can read which toolbar action sent it there.
-                        Session.Add(_MPgUID & "CALLED", "F")
+                        Session.Add(StrScreenId & "CALLED", "F")
                         FnChangeColValues("evOprtnTag", Action, False)
                         Call AsgnEntColintoStorage()
                         Call AsgnDsfldsintoSession()
@@ -61,9 +61,9 @@ Partial Class UL_LON_SecTDS
                             ' Redirect with endResponse False lets the rest of this method run.
                             ' The query string carries positions 4, 1, 2 and 3 of the hidden field
                             ' as ACR, MID, SCR and MPT. Child pages add CHILD=YES.
-                            Response.Redirect(StrAddPageName & "?ACR=" & _ACID & "&MID=" & _PgUID & "&SCR=" & _MPgUID & "&MPT=" & _MPPgUID & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccessRights & "&MID=" & StrMenuId & "&SCR=" & StrScreenId & "&MPT=" & StrMenuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & _ACID & "&MID=" & _PgUID & "&SCR=" & _MPgUID & "&MPT=" & _MPPgUID & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccessRights & "&MID=" & StrMenuId & "&SCR=" & StrScreenId & "&MPT=" & StrMenuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         ' Draft and Confirm outside view mode are the only cases that pass True
@@ -86,14 +86,14 @@ Partial Class UL_LON_SecTDS
                     End If
 
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(_MPgUID & "CALLED", "D")
+                        Session.Add(StrScreenId & "CALLED", "D")
                         FnChangeColValues("evOprtnTag", Action, False)
                         AsgnEntColintoStorage()
                         Call AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & _ACID & "&MID=" & _PgUID & "&SCR=" & _MPgUID & "&MPT=" & _MPPgUID & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccessRights & "&MID=" & StrMenuId & "&SCR=" & StrScreenId & "&MPT=" & StrMenuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & _ACID & "&MID=" & _PgUID & "&SCR=" & _MPgUID & "&MPT=" & _MPPgUID & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccessRights & "&MID=" & StrMenuId & "&SCR=" & StrScreenId & "&MPT=" & StrMenuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, False)
@@ -106,14 +106,14 @@ Partial Class UL_LON_SecTDS
                     End If
 
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(_MPgUID & "CALLED", "N")
+                        Session.Add(StrScreenId & "CALLED", "N")
                         FnChangeColValues("evOprtnTag", Action, False)
                         AsgnEntColintoStorage()
                         Call AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & _ACID & "&MID=" & _PgUID & "&SCR=" & _MPgUID & "&MPT=" & _MPPgUID & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccessRights & "&MID=" & StrMenuId & "&SCR=" & StrScreenId & "&MPT=" & StrMenuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & _ACID & "&MID=" & _PgUID & "&SCR=" & _MPgUID & "&MPT=" & _MPPgUID & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccessRights & "&MID=" & StrMenuId & "&SCR=" & StrScreenId & "&MPT=" & StrMenuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, False)
@@ -124,14 +124,14 @@ Partial Class UL_LON_SecTDS
                         Call Me.objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Modify")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(_MPgUID & "CALLED", "M")
+                        Session.Add(StrScreenId & "CALLED", "M")
                         FnChangeColValues("evOprtnTag", Action, False)
                         Call AsgnEntColintoStorage()
                         Call AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & _ACID & "&MID=" & _PgUID & "&SCR=" & _MPgUID & "&MPT=" & _MPPgUID & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccessRights & "&MID=" & StrMenuId & "&SCR=" & StrScreenId & "&MPT=" & StrMenuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & _ACID & "&MID=" & _PgUID & "&SCR=" & _MPgUID & "&MPT=" & _MPPgUID & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccessRights & "&MID=" & StrMenuId & "&SCR=" & StrScreenId & "&MPT=" & StrMenuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, False)
@@ -144,7 +144,7 @@ Partial Class UL_LON_SecTDS
                     End If
 
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(_MPgUID & "CALLED", "Z")
+                        Session.Add(StrScreenId & "CALLED", "Z")
                         FnChangeColValues("evOprtnTag", Action, False)
                         Call AsgnEntColintoStorage()
                         Call AsgnDsfldsintoSession()
@@ -152,7 +152,7 @@ Partial Class UL_LON_SecTDS
                         ' at once, skipping the final save. A child page falls through to the
                         ' child check below.
                         If IsChildPage = False Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & _ACID & "&MID=" & _PgUID & "&SCR=" & _MPgUID & "&MPT=" & _MPPgUID & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccessRights & "&MID=" & StrMenuId & "&SCR=" & StrScreenId & "&MPT=" & StrMenuPath & "&SCRTYP=" & StrScrType, False)
                             Exit Function
                         End If
                     End If
@@ -175,14 +175,14 @@ Partial Class UL_LON_SecTDS
                     End If
 
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(_MPgUID & "CALLED", "C")
+                        Session.Add(StrScreenId & "CALLED", "C")
                         FnChangeColValues("evOprtnTag", Action, False)
                         Call AsgnEntColintoStorage()
                         Call AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & _ACID & "&MID=" & _PgUID & "&SCR=" & _MPgUID & "&MPT=" & _MPPgUID & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccessRights & "&MID=" & StrMenuId & "&SCR=" & StrScreenId & "&MPT=" & StrMenuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & _ACID & "&MID=" & _PgUID & "&SCR=" & _MPgUID & "&MPT=" & _MPPgUID & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccessRights & "&MID=" & StrMenuId & "&SCR=" & StrScreenId & "&MPT=" & StrMenuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, True)
@@ -195,14 +195,14 @@ Partial Class UL_LON_SecTDS
                     End If
 
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(_MPgUID & "CALLED", "A")
+                        Session.Add(StrScreenId & "CALLED", "A")
                         FnChangeColValues("evOprtnTag", Action, False)
                         Call AsgnEntColintoStorage()
                         Call AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & _ACID & "&MID=" & _PgUID & "&SCR=" & _MPgUID & "&MPT=" & _MPPgUID & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccessRights & "&MID=" & StrMenuId & "&SCR=" & StrScreenId & "&MPT=" & StrMenuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & _ACID & "&MID=" & _PgUID & "&SCR=" & _MPgUID & "&MPT=" & _MPPgUID & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccessRights & "&MID=" & StrMenuId & "&SCR=" & StrScreenId & "&MPT=" & StrMenuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, False)
@@ -215,14 +215,14 @@ Partial Class UL_LON_SecTDS
                     End If
 
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(_MPgUID & "CALLED", "R")
+                        Session.Add(StrScreenId & "CALLED", "R")
                         FnChangeColValues("evOprtnTag", Action, False)
                         Call AsgnEntColintoStorage()
                         Call AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & _ACID & "&MID=" & _PgUID & "&SCR=" & _MPgUID & "&MPT=" & _MPPgUID & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccessRights & "&MID=" & StrMenuId & "&SCR=" & StrScreenId & "&MPT=" & StrMenuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & _ACID & "&MID=" & _PgUID & "&SCR=" & _MPgUID & "&MPT=" & _MPPgUID & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccessRights & "&MID=" & StrMenuId & "&SCR=" & StrScreenId & "&MPT=" & StrMenuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, False)
@@ -235,14 +235,14 @@ Partial Class UL_LON_SecTDS
                     End If
 
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(_MPgUID & "CALLED", "L")
+                        Session.Add(StrScreenId & "CALLED", "L")
                         FnChangeColValues("evOprtnTag", Action, False)
                         Call AsgnEntColintoStorage()
                         Call AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & _ACID & "&MID=" & _PgUID & "&SCR=" & _MPgUID & "&MPT=" & _MPPgUID & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccessRights & "&MID=" & StrMenuId & "&SCR=" & StrScreenId & "&MPT=" & StrMenuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & _ACID & "&MID=" & _PgUID & "&SCR=" & _MPgUID & "&MPT=" & _MPPgUID & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccessRights & "&MID=" & StrMenuId & "&SCR=" & StrScreenId & "&MPT=" & StrMenuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         ' Clear outside view mode does not touch evOprtnTag, so the previous
@@ -268,14 +268,14 @@ Partial Class UL_LON_SecTDS
                         Call Me.objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "History")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(_MPgUID & "CALLED", "H")
+                        Session.Add(StrScreenId & "CALLED", "H")
                         FnChangeColValues("evOprtnTag", Action, False)
                         Call AsgnEntColintoStorage()
                         Call AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & _ACID & "&MID=" & _PgUID & "&SCR=" & _MPgUID & "&MPT=" & _MPPgUID & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccessRights & "&MID=" & StrMenuId & "&SCR=" & StrScreenId & "&MPT=" & StrMenuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & _ACID & "&MID=" & _PgUID & "&SCR=" & _MPgUID & "&MPT=" & _MPPgUID & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccessRights & "&MID=" & StrMenuId & "&SCR=" & StrScreenId & "&MPT=" & StrMenuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, False)
@@ -288,14 +288,14 @@ Partial Class UL_LON_SecTDS
                     End If
 
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(_MPgUID & "CALLED", "G")
+                        Session.Add(StrScreenId & "CALLED", "G")
                         FnChangeColValues("evOprtnTag", Action, False)
                         AsgnEntColintoStorage()
                         Call AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & _ACID & "&MID=" & _PgUID & "&SCR=" & _MPgUID & "&MPT=" & _MPPgUID & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccessRights & "&MID=" & StrMenuId & "&SCR=" & StrScreenId & "&MPT=" & StrMenuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & _ACID & "&MID=" & _PgUID & "&SCR=" & _MPgUID & "&MPT=" & _MPPgUID & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccessRights & "&MID=" & StrMenuId & "&SCR=" & StrScreenId & "&MPT=" & StrMenuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, False)
@@ -309,14 +309,14 @@ Partial Class UL_LON_SecTDS
                     End If
 
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(_MPgUID & "CALLED", "U")
+                        Session.Add(StrScreenId & "CALLED", "U")
                         FnChangeColValues("evOprtnTag", Action, False)
                         AsgnEntColintoStorage()
                         Call AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & _ACID & "&MID=" & _PgUID & "&SCR=" & _MPgUID & "&MPT=" & _MPPgUID & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccessRights & "&MID=" & StrMenuId & "&SCR=" & StrScreenId & "&MPT=" & StrMenuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & _ACID & "&MID=" & _PgUID & "&SCR=" & _MPgUID & "&MPT=" & _MPPgUID & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccessRights & "&MID=" & StrMenuId & "&SCR=" & StrScreenId & "&MPT=" & StrMenuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, False)
@@ -328,14 +328,14 @@ Partial Class UL_LON_SecTDS
                         Call Me.objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Execute")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(_MPgUID & "CALLED", "E")
+                        Session.Add(StrScreenId & "CALLED", "E")
                         FnChangeColValues("evOprtnTag", Action, False)
                         Call AsgnEntColintoStorage()
                         Call AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & _ACID & "&MID=" & _PgUID & "&SCR=" & _MPgUID & "&MPT=" & _MPPgUID & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccessRights & "&MID=" & StrMenuId & "&SCR=" & StrScreenId & "&MPT=" & StrMenuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & _ACID & "&MID=" & _PgUID & "&SCR=" & _MPgUID & "&MPT=" & _MPPgUID & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccessRights & "&MID=" & StrMenuId & "&SCR=" & StrScreenId & "&MPT=" & StrMenuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, False)

@@ -112,8 +112,8 @@ Partial Public Class UL_SecuredLoan_Add
             Else
                 Session("BtnTriggered") = "btnGetIt"
                 If htRow.Item("HasValues") = -1 Then
-                    Dim StrHdRecord As String
-                    StrHdRecord = HdnPageQryStrVal.Value
+                    Dim strPrevPgQryStr As String
+                    strPrevPgQryStr = HdnPageQryStrVal.Value
                     HdnPageQryStrVal.Value = htRow.Item("MnuId") + "|"
                     HdnPageQryStrVal.Value += htRow.Item("ScreenId") + "|"
                     HdnPageQryStrVal.Value += htRow.Item("MenuPath") + "|"
@@ -136,7 +136,7 @@ Partial Public Class UL_SecuredLoan_Add
                     Else
                         Response.Redirect(htRow.Item("PageType"), False)
                     End If
-                    HdnPageQryStrVal.Value = StrHdRecord
+                    HdnPageQryStrVal.Value = strPrevPgQryStr
                 End If
             End If
 

@@ -247,12 +247,12 @@ Partial Class UL_SecuredLoan_Add
     ''' when a caption node was updated, else strCaption.
     ''' </summary>
     Private Function FnAsgnCaptn(ByRef xmlDoc As XmlDocument, ByVal strCaptn As String, ByVal StrName As String, ByVal ResValue As String) As String
-        Dim blnBool As Boolean
+        Dim blnCaptnFound As Boolean
         Dim XMLNodes As XmlNodeList
         Dim XmlNode As XmlNode
         Dim ua As String
         Try
-            blnBool = False
+            blnCaptnFound = False
             Dim strModPath As String
             ' In VB an empty string equals Nothing, so an empty ResValue also leaves the caption
             ' untouched.
@@ -263,13 +263,13 @@ Partial Class UL_SecuredLoan_Add
                     XMLNodes = XmlNode.ParentNode.SelectNodes("PageCtlCaption")
                     If XMLNodes.Count > 0 Then
                         XMLNodes.Item(0).InnerText = ResValue
-                        blnBool = True
+                        blnCaptnFound = True
 
                     End If
 
                 End If
             End If
-            If blnBool Then
+            If blnCaptnFound Then
                 Return ResValue
             Else
                 Return strCaptn
@@ -553,35 +553,35 @@ Partial Class UL_SecuredLoan_Add
     ''' </summary>
     Public Function ProcRetKeyFldValFrmSes(ByVal KeyWords As String)
         Dim intCnt As Integer
-        Dim Sores() As String
-        Dim SoresCnt As Integer
+        Dim ArrKeyWrds() As String
+        Dim IntIdx As Integer
 
         Try
-            Sores = Split(KeyWords, StrSeperator)
-            intCnt = Sores.Length - 1
-            For SoresCnt = 3 To intCnt
-                Select Case SoresCnt
+            ArrKeyWrds = Split(KeyWords, StrSeperator)
+            intCnt = ArrKeyWrds.Length - 1
+            For IntIdx = 3 To intCnt
+                Select Case IntIdx
                     Case 3
-                        CType(TXTBrID, TextBox).Text = Sores(3).ToString
+                        CType(TXTBrID, TextBox).Text = ArrKeyWrds(3).ToString
                     Case 4
-                        LBLPrdID.Text = Sores(4).ToString
+                        LBLPrdID.Text = ArrKeyWrds(4).ToString
                     Case 5
-                        CType(TXTAcctID, TextBox).Text = Sores(5).ToString
+                        CType(TXTAcctID, TextBox).Text = ArrKeyWrds(5).ToString
                 End Select
             Next
             Dim strTemp As String
-            If Sores.Length > 2 Then
-                strTemp = Sores(2)
+            If ArrKeyWrds.Length > 2 Then
+                strTemp = ArrKeyWrds(2)
                 ' Action "C" is shown as "C" but runs the "M" toolbar actions. An empty action
                 ' becomes "Z".
                 If strTemp = "C" Then
-                    ToolTxt.Value = Sores(2)
+                    ToolTxt.Value = ArrKeyWrds(2)
                     FnToolbarActions("M", True)
                 ElseIf strTemp = "" Then
                     ToolTxt.Value = "Z"
                     FnToolbarActions("Z", True)
                 Else
-                    ToolTxt.Value = Sores(2)
+                    ToolTxt.Value = ArrKeyWrds(2)
                     FnToolbarActions(ToolTxt.Value, True)
                 End If
             Else

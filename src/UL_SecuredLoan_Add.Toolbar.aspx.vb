@@ -51,10 +51,10 @@ Partial Class UL_SecuredLoan_Add
             ViewState("PreTBAction") = Right(FnRtnColValue("evOprtnTag"), 1)
             ' Positions 1 to 4 of the hidden page value go out as MID, SCR, MPT and ACR in the
             ' redirect query string. Position 1 is also the screen id written to each audit entry.
-            Dim UNQID As String = FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 1)
-            Dim FORMNM As String = FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 2)
-            Dim MASPAGETYP As String = FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 3)
-            Dim ACRID As String = FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 4)
+            Dim StrMenuId As String = FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 1)
+            Dim StrScreenId As String = FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 2)
+            Dim StrMenuPath As String = FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 3)
+            Dim StrAccessRights As String = FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 4)
 
             Select Case Action
                 Case "F" ''Draft
@@ -73,7 +73,7 @@ Partial Class UL_SecuredLoan_Add
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         ' The session key is the form name followed by CALLED, so each screen
                         ' keeps its own pending action letter.
-                        Session.Add(FORMNM & "CALLED", "F")
+                        Session.Add(StrScreenId & "CALLED", "F")
                         FnChangeColValues("evOprtnTag", Action, False)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
@@ -84,9 +84,9 @@ Partial Class UL_SecuredLoan_Add
                             ' on past the Select and the storage calls at the end run a second
                             ' time before the redirect is sent. Passing True would end the
                             ' response here and skip that second save.
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACRID & "&MID=" & UNQID & "&SCR=" & FORMNM & "&MPT=" & MASPAGETYP & "&SCRTYP=" & Me.StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccessRights & "&MID=" & StrMenuId & "&SCR=" & StrScreenId & "&MPT=" & StrMenuPath & "&SCRTYP=" & Me.StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACRID & "&MID=" & UNQID & "&SCR=" & FORMNM & "&MPT=" & MASPAGETYP & "&SCRTYP=" & Me.StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccessRights & "&MID=" & StrMenuId & "&SCR=" & StrScreenId & "&MPT=" & StrMenuPath & "&SCRTYP=" & Me.StrScrType, False)
                         End If
 
                     Else
@@ -111,14 +111,14 @@ Partial Class UL_SecuredLoan_Add
                         "Screen", Session("evUsrId"), FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Delete")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(FORMNM & "CALLED", "D")
+                        Session.Add(StrScreenId & "CALLED", "D")
                         FnChangeColValues("evOprtnTag", Action, False)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If Me.IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACRID & "&MID=" & UNQID & "&SCR=" & FORMNM & "&MPT=" & MASPAGETYP & "&SCRTYP=" & Me.StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccessRights & "&MID=" & StrMenuId & "&SCR=" & StrScreenId & "&MPT=" & StrMenuPath & "&SCRTYP=" & Me.StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACRID & "&MID=" & UNQID & "&SCR=" & FORMNM & "&MPT=" & MASPAGETYP & "&SCRTYP=" & Me.StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccessRights & "&MID=" & StrMenuId & "&SCR=" & StrScreenId & "&MPT=" & StrMenuPath & "&SCRTYP=" & Me.StrScrType, False)
                         End If
 
                     Else
@@ -133,14 +133,14 @@ Partial Class UL_SecuredLoan_Add
                         "Screen", Session("evUsrId"), FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Add")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(FORMNM & "CALLED", "N")
+                        Session.Add(StrScreenId & "CALLED", "N")
                         FnChangeColValues("evOprtnTag", Action, False)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If Me.IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACRID & "&MID=" & UNQID & "&SCR=" & FORMNM & "&MPT=" & MASPAGETYP & "&SCRTYP=" & Me.StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccessRights & "&MID=" & StrMenuId & "&SCR=" & StrScreenId & "&MPT=" & StrMenuPath & "&SCRTYP=" & Me.StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACRID & "&MID=" & UNQID & "&SCR=" & FORMNM & "&MPT=" & MASPAGETYP & "&SCRTYP=" & Me.StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccessRights & "&MID=" & StrMenuId & "&SCR=" & StrScreenId & "&MPT=" & StrMenuPath & "&SCRTYP=" & Me.StrScrType, False)
                         End If
 
                     Else
@@ -153,14 +153,14 @@ Partial Class UL_SecuredLoan_Add
                         "Screen", Session("evUsrId"), FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Modify")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(FORMNM & "CALLED", "M")
+                        Session.Add(StrScreenId & "CALLED", "M")
                         FnChangeColValues("evOprtnTag", Action, False)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If Me.IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACRID & "&MID=" & UNQID & "&SCR=" & FORMNM & "&MPT=" & MASPAGETYP & "&SCRTYP=" & Me.StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccessRights & "&MID=" & StrMenuId & "&SCR=" & StrScreenId & "&MPT=" & StrMenuPath & "&SCRTYP=" & Me.StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACRID & "&MID=" & UNQID & "&SCR=" & FORMNM & "&MPT=" & MASPAGETYP & "&SCRTYP=" & Me.StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccessRights & "&MID=" & StrMenuId & "&SCR=" & StrScreenId & "&MPT=" & StrMenuPath & "&SCRTYP=" & Me.StrScrType, False)
                         End If
 
                     Else
@@ -174,7 +174,7 @@ Partial Class UL_SecuredLoan_Add
                         "Screen", Session("evUsrId"), FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Cancel")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(FORMNM & "CALLED", "Z")
+                        Session.Add(StrScreenId & "CALLED", "Z")
                         FnChangeColValues("evOprtnTag", Action, False)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
@@ -182,7 +182,7 @@ Partial Class UL_SecuredLoan_Add
                         ' non-child page and exits at once. A child page falls through to the
                         ' button-up handling below instead of being sent to the add page.
                         If Not Me.IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACRID & "&MID=" & UNQID & "&SCR=" & FORMNM & "&MPT=" & MASPAGETYP & "&SCRTYP=" & Me.StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccessRights & "&MID=" & StrMenuId & "&SCR=" & StrScreenId & "&MPT=" & StrMenuPath & "&SCRTYP=" & Me.StrScrType, False)
                             Exit Function
                         End If
                     End If
@@ -204,14 +204,14 @@ Partial Class UL_SecuredLoan_Add
                         "Screen", Session("evUsrId"), FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Confirm")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(FORMNM & "CALLED", "C")
+                        Session.Add(StrScreenId & "CALLED", "C")
                         FnChangeColValues("evOprtnTag", Action, False)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If Me.IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACRID & "&MID=" & UNQID & "&SCR=" & FORMNM & "&MPT=" & MASPAGETYP & "&SCRTYP=" & Me.StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccessRights & "&MID=" & StrMenuId & "&SCR=" & StrScreenId & "&MPT=" & StrMenuPath & "&SCRTYP=" & Me.StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACRID & "&MID=" & UNQID & "&SCR=" & FORMNM & "&MPT=" & MASPAGETYP & "&SCRTYP=" & Me.StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccessRights & "&MID=" & StrMenuId & "&SCR=" & StrScreenId & "&MPT=" & StrMenuPath & "&SCRTYP=" & Me.StrScrType, False)
                         End If
 
                     Else
@@ -224,14 +224,14 @@ Partial Class UL_SecuredLoan_Add
                         "Screen", Session("evUsrId"), FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Approval")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(FORMNM & "CALLED", "A")
+                        Session.Add(StrScreenId & "CALLED", "A")
                         FnChangeColValues("evOprtnTag", Action, False)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If Me.IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACRID & "&MID=" & UNQID & "&SCR=" & FORMNM & "&MPT=" & MASPAGETYP & "&SCRTYP=" & Me.StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccessRights & "&MID=" & StrMenuId & "&SCR=" & StrScreenId & "&MPT=" & StrMenuPath & "&SCRTYP=" & Me.StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACRID & "&MID=" & UNQID & "&SCR=" & FORMNM & "&MPT=" & MASPAGETYP & "&SCRTYP=" & Me.StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccessRights & "&MID=" & StrMenuId & "&SCR=" & StrScreenId & "&MPT=" & StrMenuPath & "&SCRTYP=" & Me.StrScrType, False)
                         End If
 
                     Else
@@ -244,14 +244,14 @@ Partial Class UL_SecuredLoan_Add
                         "Screen", Session("evUsrId"), FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Reject")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(FORMNM & "CALLED", "R")
+                        Session.Add(StrScreenId & "CALLED", "R")
                         FnChangeColValues("evOprtnTag", Action, False)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If Me.IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACRID & "&MID=" & UNQID & "&SCR=" & FORMNM & "&MPT=" & MASPAGETYP & "&SCRTYP=" & Me.StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccessRights & "&MID=" & StrMenuId & "&SCR=" & StrScreenId & "&MPT=" & StrMenuPath & "&SCRTYP=" & Me.StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACRID & "&MID=" & UNQID & "&SCR=" & FORMNM & "&MPT=" & MASPAGETYP & "&SCRTYP=" & Me.StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccessRights & "&MID=" & StrMenuId & "&SCR=" & StrScreenId & "&MPT=" & StrMenuPath & "&SCRTYP=" & Me.StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, False)
@@ -263,14 +263,14 @@ Partial Class UL_SecuredLoan_Add
                         "Screen", Session("evUsrId"), FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Clear")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(FORMNM & "CALLED", "L")
+                        Session.Add(StrScreenId & "CALLED", "L")
                         FnChangeColValues("evOprtnTag", Action, False)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If Me.IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACRID & "&MID=" & UNQID & "&SCR=" & FORMNM & "&MPT=" & MASPAGETYP & "&SCRTYP=" & Me.StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccessRights & "&MID=" & StrMenuId & "&SCR=" & StrScreenId & "&MPT=" & StrMenuPath & "&SCRTYP=" & Me.StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACRID & "&MID=" & UNQID & "&SCR=" & FORMNM & "&MPT=" & MASPAGETYP & "&SCRTYP=" & Me.StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccessRights & "&MID=" & StrMenuId & "&SCR=" & StrScreenId & "&MPT=" & StrMenuPath & "&SCRTYP=" & Me.StrScrType, False)
                         End If
                     Else
                         ' Clear, outside view mode, leaves the operation tag unchanged, so the
@@ -293,14 +293,14 @@ Partial Class UL_SecuredLoan_Add
                         "Screen", Session("evUsrId"), FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "History")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(FORMNM & "CALLED", "H")
+                        Session.Add(StrScreenId & "CALLED", "H")
                         FnChangeColValues("evOprtnTag", Action, False)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If Me.IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACRID & "&MID=" & UNQID & "&SCR=" & FORMNM & "&MPT=" & MASPAGETYP & "&SCRTYP=" & Me.StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccessRights & "&MID=" & StrMenuId & "&SCR=" & StrScreenId & "&MPT=" & StrMenuPath & "&SCRTYP=" & Me.StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACRID & "&MID=" & UNQID & "&SCR=" & FORMNM & "&MPT=" & MASPAGETYP & "&SCRTYP=" & Me.StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccessRights & "&MID=" & StrMenuId & "&SCR=" & StrScreenId & "&MPT=" & StrMenuPath & "&SCRTYP=" & Me.StrScrType, False)
                         End If
 
                     Else
@@ -315,15 +315,15 @@ Partial Class UL_SecuredLoan_Add
                        "Screen", Session("evUsrId"), FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "GetDraft")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(FORMNM & "CALLED", "G")
+                        Session.Add(StrScreenId & "CALLED", "G")
                         FnChangeColValues("evOprtnTag", Action, False)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
 
                         If Me.IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACRID & "&MID=" & UNQID & "&SCR=" & FORMNM & "&MPT=" & MASPAGETYP & "&SCRTYP=" & Me.StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccessRights & "&MID=" & StrMenuId & "&SCR=" & StrScreenId & "&MPT=" & StrMenuPath & "&SCRTYP=" & Me.StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACRID & "&MID=" & UNQID & "&SCR=" & FORMNM & "&MPT=" & MASPAGETYP & "&SCRTYP=" & Me.StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccessRights & "&MID=" & StrMenuId & "&SCR=" & StrScreenId & "&MPT=" & StrMenuPath & "&SCRTYP=" & Me.StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, False)
@@ -338,14 +338,14 @@ Partial Class UL_SecuredLoan_Add
                         "Screen", Session("evUsrId"), FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "GetUnauthorised")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(FORMNM & "CALLED", "U")
+                        Session.Add(StrScreenId & "CALLED", "U")
                         FnChangeColValues("evOprtnTag", Action, False)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If Me.IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACRID & "&MID=" & UNQID & "&SCR=" & FORMNM & "&MPT=" & MASPAGETYP & "&SCRTYP=" & Me.StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccessRights & "&MID=" & StrMenuId & "&SCR=" & StrScreenId & "&MPT=" & StrMenuPath & "&SCRTYP=" & Me.StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACRID & "&MID=" & UNQID & "&SCR=" & FORMNM & "&MPT=" & MASPAGETYP & "&SCRTYP=" & Me.StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccessRights & "&MID=" & StrMenuId & "&SCR=" & StrScreenId & "&MPT=" & StrMenuPath & "&SCRTYP=" & Me.StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, False)
@@ -358,14 +358,14 @@ Partial Class UL_SecuredLoan_Add
                         "Screen", Session("evUsrId"), FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Execute")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(FORMNM & "CALLED", "E")
+                        Session.Add(StrScreenId & "CALLED", "E")
                         FnChangeColValues("evOprtnTag", Action, False)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If Me.IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACRID & "&MID=" & UNQID & "&SCR=" & FORMNM & "&MPT=" & MASPAGETYP & "&SCRTYP=" & Me.StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccessRights & "&MID=" & StrMenuId & "&SCR=" & StrScreenId & "&MPT=" & StrMenuPath & "&SCRTYP=" & Me.StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACRID & "&MID=" & UNQID & "&SCR=" & FORMNM & "&MPT=" & MASPAGETYP & "&SCRTYP=" & Me.StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccessRights & "&MID=" & StrMenuId & "&SCR=" & StrScreenId & "&MPT=" & StrMenuPath & "&SCRTYP=" & Me.StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, False)

@@ -424,14 +424,14 @@ Partial Public Class UL_SecuredLoan_View
     Private Function FnSplitTaskGrp(ByVal Value As String, ByVal FnName As String) As String
         Try
             Dim StrBfrRtnVal As String
-            Dim IntCnt, FnLoopCnt As Integer
+            Dim IntCnt, IntLastIdx As Integer
             Dim StrTasks() As String
 
             ' Split always returns at least one element. Empty segments, such as the middle of
             ' "A||B", are passed on as empty task names.
             StrTasks = Split(Value, "|")
-            FnLoopCnt = StrTasks.Length - 1
-            For IntCnt = 0 To FnLoopCnt
+            IntLastIdx = StrTasks.Length - 1
+            For IntCnt = 0 To IntLastIdx
 
                 If FnName <> "" Then
                     StrBfrRtnVal = StrBfrRtnVal & FnName & "('" & StrTasks(IntCnt) & "');"
