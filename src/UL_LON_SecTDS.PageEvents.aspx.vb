@@ -206,10 +206,10 @@ Partial Public Class UL_LON_SecTDS
 
 
                 Format(TTDRepayStDt.Text, Global_asax.DateFormat)
-                CType(TXTCusID, TextBox).AutoPostBack = True
+                TXTCusID.AutoPostBack = True
                 CHKAcctLevelAdd.AutoPostBack = True
 
-                If Left(CStr(FnRtnColValue("evOprtnTag")), 1) = "V" Then
+                If Left(FnRtnColValue("evOprtnTag"), 1) = "V" Then
                     ProcViewPgOpenAction()
                 End If
                 ' The flag is removed before acting on it so that one navigation runs its
@@ -253,7 +253,7 @@ Partial Public Class UL_LON_SecTDS
                     If InStr("GHU", ToolTxt.Value) > 0 Then FnGHUToolBarAction(ToolTxt.Value, True) Else FnToolbarActions(ToolTxt.Value, True)
                 End If
 
-                If Not Left(CStr(FnRtnColValue("evOprtnTag")), 1) = "V" Then
+                If Not Left(FnRtnColValue("evOprtnTag"), 1) = "V" Then
                     If IsChildPage = True Then
                         BtnParent.Visible = True
                         FnInitDataset()

@@ -143,7 +143,7 @@ Partial Public Class UL_SecuredLoan_Add
                 Dim RepayStDtTODTPkr As String = Format(TTDRepayStDt.Text, Global_asax.DateFormat)
                 ' A change to the customer id or the checkbox posts back at once, without waiting
                 ' for a toolbar action.
-                DirectCast(TXTCusID, TextBox).AutoPostBack = True
+                TXTCusID.AutoPostBack = True
                 CHKAcctLevelAdd.AutoPostBack = True
 
                 If Left(FnRtnColValue("evOprtnTag"), 1) = "V" Then

@@ -562,11 +562,11 @@ Partial Class UL_SecuredLoan_Add
             For IntIdx = 3 To intCnt
                 Select Case IntIdx
                     Case 3
-                        CType(TXTBrID, TextBox).Text = ArrKeyWrds(3).ToString
+                        TXTBrID.Text = ArrKeyWrds(3).ToString
                     Case 4
                         LBLPrdID.Text = ArrKeyWrds(4).ToString
                     Case 5
-                        CType(TXTAcctID, TextBox).Text = ArrKeyWrds(5).ToString
+                        TXTAcctID.Text = ArrKeyWrds(5).ToString
                 End Select
             Next
             Dim strTemp As String
@@ -595,9 +595,9 @@ Partial Class UL_SecuredLoan_Add
 
     Public Function FnAsgnSessionVar()
         Try
-            Session("BrID_LON") = CType(TXTBrID, TextBox).Text.ToString
+            Session("BrID_LON") = TXTBrID.Text.ToString
             Session("PrdID_LON") = LBLPrdID.Text.ToString
-            Session("AcctID_LON") = CType(TXTAcctID, TextBox).Text.ToString
+            Session("AcctID_LON") = TXTAcctID.Text.ToString
             ' The action letter comes from OprtnTagTemp when set, else from evOprtnTag, and "G" is
             ' passed on as "N".
             If Me.ViewState("OprtnTagTemp") <> Nothing Then

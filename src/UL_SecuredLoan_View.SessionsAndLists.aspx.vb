@@ -496,11 +496,11 @@ Partial Public Class UL_SecuredLoan_View
             For IntIdx = 3 To IntIdx1
                 Select Case IntIdx
                     Case 3
-                        CType(TXTBrID, TextBox).Text = ArrKeyWrds(3).ToString
+                        TXTBrID.Text = ArrKeyWrds(3).ToString
                     Case 4
                         LBLPrdID.Text = ArrKeyWrds(4).ToString
                     Case 5
-                        CType(TXTAcctID, TextBox).Text = ArrKeyWrds(5).ToString
+                        TXTAcctID.Text = ArrKeyWrds(5).ToString
 
                 End Select
             Next
@@ -528,9 +528,9 @@ Partial Public Class UL_SecuredLoan_View
 
     Public Function FnAsgnSessionVar()
         Try
-            Session("BrID_LON") = CType(TXTBrID, TextBox).Text.ToString
+            Session("BrID_LON") = TXTBrID.Text.ToString
             Session("PrdID_LON") = LBLPrdID.Text.ToString
-            Session("AcctID_LON") = CType(TXTAcctID, TextBox).Text.ToString
+            Session("AcctID_LON") = TXTAcctID.Text.ToString
             If ViewState("OprtnTagTemp") <> Nothing Then
                 If Left(ViewState("OprtnTagTemp"), 1) = "G" Then
                     Session("ParentPgAction") = "N"
