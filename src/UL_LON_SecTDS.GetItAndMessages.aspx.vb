@@ -380,10 +380,8 @@ Partial Public Class UL_LON_SecTDS
 
     Private Function FnGetUnAuthorizedId(ByVal ScrId As String, ByVal KeyFields As String)
         Try
-            Dim StrUnAuthDtls(2) As String
             Dim UnqId As String = Session("UNQID")
-            StrUnAuthDtls = objUIFunctions.FnGetUnAuthorizedId(UnqId, ScrId, KeyFields)
-            Return StrUnAuthDtls
+            Return objUIFunctions.FnGetUnAuthorizedId(UnqId, ScrId, KeyFields)
         Catch
             Throw
         End Try

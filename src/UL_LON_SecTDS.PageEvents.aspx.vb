@@ -84,9 +84,8 @@ Partial Public Class UL_LON_SecTDS
         Try
             Dim StrSessionHandler As String
             Dim ArrUserAuth() As String
-            Dim strmsg, StrScript As String
+            Dim strmsg As String
             Dim XmlDoc As XmlDocument
-            Dim ButtonClick As String
             Dim objViewState As Object
 
 

@@ -292,8 +292,7 @@ Partial Public Class UL_LON_SecTDS
 
     Private Function FnSplit(ByVal Value As String, ByVal Splitter As String) As String()
         Try
-            Dim GetLines() As String = Split(Value, Splitter)
-            Return GetLines
+            Return Split(Value, Splitter)
         Catch
             Throw
         End Try

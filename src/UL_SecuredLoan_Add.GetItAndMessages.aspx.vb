@@ -227,9 +227,7 @@ Partial Public Class UL_SecuredLoan_Add
             Dim StrDefFocus As String
             Dim StrBtnType As String
             Dim StrMessage As String
-            Dim StrScrpt As String
             Dim Node As XmlNode
-            Dim xpnode As XmlNode
 
             Dim doc As New XmlDocument
             doc.XmlResolver = Nothing
@@ -359,10 +357,8 @@ Partial Public Class UL_SecuredLoan_Add
 
     Private Function FnGetUnAuthorizedId(ByVal ScrId As String, ByVal KeyFields As String)
         Try
-            Dim ArrString(2) As String
             Dim StrUnqId As String = Session("UNQID")
-            ArrString = objUIFunctions.FnGetUnAuthorizedId(StrUnqId, ScrId, KeyFields)
-            Return ArrString
+            Return objUIFunctions.FnGetUnAuthorizedId(StrUnqId, ScrId, KeyFields)
         Catch
             Throw
         End Try

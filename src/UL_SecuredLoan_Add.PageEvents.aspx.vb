@@ -127,9 +127,6 @@ Partial Public Class UL_SecuredLoan_Add
                 'Audit Trail Insertion
                 objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "PageLoad")
 
-                Dim DtaTODTPkr As String = Format(TTDSanctionDt.Text, Global_asax.DateFormat)
-                Dim InstDtaTODTPkr As String = Format(TTDOpeningDt.Text, Global_asax.DateFormat)
-                Dim IssueDtaTODTPkr As String = Format(TTDValueDt.Text, Global_asax.DateFormat)
                 FnFillcombo(CBOSanctnAuth, "SANAUTH")
                 FnFillcombo(CBOCyID, "CurrID")
                 FnFillcombo(CBOSplRateID, "SplRt")
@@ -140,7 +137,6 @@ Partial Public Class UL_SecuredLoan_Add
                 FnFillcombo(CBOFRAUD, "FRZ")
                 FnFillChkList(CKLChargeId, "AChrg", HDNAcctCharge)
                 FnFillcombo(CBOIntVariance, "IntVar")
-                Dim RepayStDtTODTPkr As String = Format(TTDRepayStDt.Text, Global_asax.DateFormat)
                 ' A change to the customer id or the checkbox posts back at once, without waiting
                 ' for a toolbar action.
                 TXTCusID.AutoPostBack = True

@@ -177,7 +177,6 @@ Partial Class UL_SecuredLoan_Add
 
             Dim intRowCnt As Integer
             Dim strTemp As String
-            Dim ctrlId As String
             Dim ctrlName As String
             Dim CtrlVisible As String
             Dim CtrlRdOnly As String
@@ -250,7 +249,6 @@ Partial Class UL_SecuredLoan_Add
         Dim blnCaptnFound As Boolean
         Dim XMLNodes As XmlNodeList
         Dim XmlNode As XmlNode
-        Dim ua As String
         Try
             blnCaptnFound = False
             Dim strModPath As String
@@ -501,7 +499,6 @@ Partial Class UL_SecuredLoan_Add
         Try
 
             Dim ctrlCount As Integer
-            Dim ctrlCount2 As Integer
             Dim strTemp As String = ""
             For ctrlCount = 0 To ChkLstCtrl.Items.Count - 1
 

@@ -222,15 +222,13 @@ Partial Class UL_SecuredLoan_View
     Public Function FnRtnColValue(ByVal ItemName As String) As String
         Try
             Dim intLoopCnt As Integer
-            Dim values
             ' Returns "" when the array is Nothing or no entry has this NAME. Otherwise it returns
             ' the first match only.
             FnRtnColValue = ""
             If Not IsNothing(ColnEntVar) Then
                 For intLoopCnt = 0 To UBound(ColnEntVar)
                     If ColnEntVar(intLoopCnt).Item("NAME") = ItemName Then
-                        values = ColnEntVar(intLoopCnt).Item("INNERTEXT")
-                        Return values
+                        Return ColnEntVar(intLoopCnt).Item("INNERTEXT")
                     End If
                 Next
             End If
@@ -472,10 +470,8 @@ Partial Class UL_SecuredLoan_View
     ''' </summary>
     Private Function FnGetUnAuthorizedId(ByVal ScrId As String, ByVal KeyFields As String)
         Try
-            Dim strunauthscrdtls(2) As String
             Dim strEvEntityID As String = Session("UNQID")
-            strunauthscrdtls = objUIFunctions.FnGetUnAuthorizedId(strEvEntityID, ScrId, KeyFields)
-            Return strunauthscrdtls
+            Return objUIFunctions.FnGetUnAuthorizedId(strEvEntityID, ScrId, KeyFields)
         Catch
             Throw
         End Try

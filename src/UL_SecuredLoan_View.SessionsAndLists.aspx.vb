@@ -140,7 +140,6 @@ Partial Public Class UL_SecuredLoan_View
     Private Function FnOMTaskGroupsProp(ByVal dsFlds As DataSet) As String
         'Calling Name Items from fields Collection
         Dim Ctrl As String
-        Dim StrRecName As String
         Dim StrCtrlID As String
         Dim strAtrEnable As String
         Dim strAtrVisible As String
@@ -150,7 +149,6 @@ Partial Public Class UL_SecuredLoan_View
         Dim strFocusToCtrl As String
         Dim DRow As DataRow
 
-        Dim INTPrdrow As Integer
         Dim IntLoopCntr As Integer
         Try
             For IntLoopCntr = 0 To dsFlds.Tables("TBLOMTASK").Rows.Count - 1
@@ -303,7 +301,6 @@ Partial Public Class UL_SecuredLoan_View
     Private Function FnRecModifyStatus(Optional ByVal IsFrmErrMsg As Boolean = False)
         Dim FieldValues() As String
 
-        Dim arlFlleds(), arlTblNms(), arlColVal() As String
         Try
             If IsFrmErrMsg = False Then
                 If HdnDynTlBrChange.Value <> "" Then
@@ -333,7 +330,7 @@ Partial Public Class UL_SecuredLoan_View
     Private Function FnFillChkList(ByVal ctrlName As CheckBoxList, ByVal strPurpose As String, ByVal HdnCtrl As HtmlInputHidden)
         Dim DSList As DataSet
         Dim DtRow As DataTable
-        Dim intRowCount1, intRowCount As Integer
+        Dim intRowCount As Integer
         Dim StrSelCtrl As String = ""
         Try
 
@@ -350,12 +347,12 @@ Partial Public Class UL_SecuredLoan_View
                 DtRow = DSList.Tables(0)
                 If DtRow.Rows.Count > 0 Then
                     ctrlName.Items.Clear()
-                    For intRowCount1 = 0 To DtRow.Rows.Count - 1
+                    For intRowCount = 0 To DtRow.Rows.Count - 1
                         If DtRow.Columns.Count > 1 Then
 
-                            ctrlName.Items.Add(New ListItem(CStr(DtRow.Rows(intRowCount1).Item(0)), CStr(DtRow.Rows(intRowCount1).Item(1))))
+                            ctrlName.Items.Add(New ListItem(CStr(DtRow.Rows(intRowCount).Item(0)), CStr(DtRow.Rows(intRowCount).Item(1))))
                         Else
-                            ctrlName.Items.Add(New ListItem(CStr(DtRow.Rows(intRowCount1).Item(0)), CStr(DtRow.Rows(intRowCount1).Item(0))))
+                            ctrlName.Items.Add(New ListItem(CStr(DtRow.Rows(intRowCount).Item(0)), CStr(DtRow.Rows(intRowCount).Item(0))))
 
                         End If
                     Next
@@ -397,7 +394,7 @@ Partial Public Class UL_SecuredLoan_View
         Dim DtRow As DataTable
         Dim strSelectStr As String = "<Select>"
         Dim strSelectVal As String = ""
-        Dim intRowCount1, intRowCount As Integer
+        Dim intRowCount As Integer
 
         Try
 
@@ -414,12 +411,12 @@ Partial Public Class UL_SecuredLoan_View
             If DSList.Tables.Count > 0 Then
                 DtRow = DSList.Tables(0)
                 If DtRow.Rows.Count > 0 Then
-                    For intRowCount1 = 0 To DtRow.Rows.Count - 1
+                    For intRowCount = 0 To DtRow.Rows.Count - 1
                         If DtRow.Columns.Count > 1 Then
 
-                            ctrlName.Items.Add(New ListItem(CStr(DtRow.Rows(intRowCount1).Item(0)), CStr(DtRow.Rows(intRowCount1).Item(1))))
+                            ctrlName.Items.Add(New ListItem(CStr(DtRow.Rows(intRowCount).Item(0)), CStr(DtRow.Rows(intRowCount).Item(1))))
                         Else
-                            ctrlName.Items.Add(New ListItem(CStr(DtRow.Rows(intRowCount1).Item(0)), CStr(DtRow.Rows(intRowCount1).Item(0))))
+                            ctrlName.Items.Add(New ListItem(CStr(DtRow.Rows(intRowCount).Item(0)), CStr(DtRow.Rows(intRowCount).Item(0))))
 
                         End If
                     Next
@@ -487,7 +484,6 @@ Partial Public Class UL_SecuredLoan_View
         Dim IntIdx As Integer
         Dim IntIdx1 As Integer
         Dim ArrKeyWrds() As String
-        Dim StrTemp As String
 
         Try
             ArrKeyWrds = Split(KeyWords, StrSeperator)

@@ -525,13 +525,10 @@ Partial Public Class UL_SecuredLoan_View : Inherits System.Web.UI.Page
         Try
             Dim DataRl As DataRelation
             Dim dsChildMenu As New DataSet
-            Dim InttblCnt As Integer
             Dim InttblLoop As Integer
             Dim strqdets As String
             Dim xmlDoc As New XmlDocument
             Dim StrMId As String
-            Dim dtmTmpNow As Date
-            Dim tsTmpNowTm As TimeSpan
             Dim dtmCurDateTime As Date
             Dim IntTableCnt As Integer   'REMOVE IF A STORED PROC USED
             'GETTING MENU DETAILS FROM SERVER AND BINDING ITOT XMLDOCTO
