@@ -109,7 +109,7 @@ Partial Public Class UL_JewelLoan_Add
 
 
     Private Sub ProcAsgnCaptn(ByRef xmlDoc As XmlDocument, ByVal DView As DataView)
-        Dim YYYY As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+        Dim strMenuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
         Try
             Const CONTROL_CAPTION As String = "PageCtlCaption"
             Const CONTROL_PAGECTLNAME As String = "PageCtlName"
@@ -124,12 +124,12 @@ Partial Public Class UL_JewelLoan_Add
 
             iTot = DView.Count - 1
             For cnt = 0 To iTot
-                ' Each view row's Name is expected as a prefix of YYYY's length, one separator
+                ' Each view row's Name is expected as a prefix of strMenuId's length, one separator
                 ' character, then the control name; Mid starts at length + 2 to skip both. For a
                 ' 4-character prefix, "ABCD_BrID" gives "BrID" and the path
                 ' DETAIL/Table[PageCtlName='BrID']/PageCtlName. A name holding a single quote
                 ' would end the XPath literal early.
-                NodeString = CONTROL_DETAIL & "/" & CONTROL_TABLE + "[" + CONTROL_PAGECTLNAME + "='" & Mid(DView(cnt)("Name"), YYYY.Length + 2) & "']/" & CONTROL_PAGECTLNAME
+                NodeString = CONTROL_DETAIL & "/" & CONTROL_TABLE + "[" + CONTROL_PAGECTLNAME + "='" & Mid(DView(cnt)("Name"), strMenuId.Length + 2) & "']/" & CONTROL_PAGECTLNAME
                 XmlNod = xmlDoc.SelectSingleNode(NodeString)
                 If Not IsNothing(XmlNod) Then
                     xmlList = XmlNod.ParentNode.SelectNodes(CONTROL_CAPTION)

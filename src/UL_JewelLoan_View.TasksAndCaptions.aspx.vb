@@ -120,12 +120,12 @@ Partial Public Class UL_JewelLoan_View
     Private Sub ProcAsgnCaptn(ByRef xmlDoc As XmlDocument, ByVal DView As DataView)
         Dim i As Integer
         Dim StrPrntPth As String
-        Dim StrControlPrefixName As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+        Dim strMenuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
         Dim ActNode As XmlNode
         Try
 
             For i = 0 To DView.Count - 1
-                StrPrntPth = "DETAIL/Table[PageCtlName='" & Mid(CStr(DView(i)("Name")), StrControlPrefixName.Length + 2) & "']/PageCtlName"
+                StrPrntPth = "DETAIL/Table[PageCtlName='" & Mid(CStr(DView(i)("Name")), strMenuId.Length + 2) & "']/PageCtlName"
                 ' A missing PageCtlName match, or a match without a PageCtlCaption sibling, leaves
                 ' the document unchanged. Only the first caption node is overwritten.
                 ActNode = xmlDoc.SelectSingleNode(StrPrntPth)

@@ -736,13 +736,13 @@ Partial Public Class UL_LoanOnCashCertificate_Add
     '=====================================================================================================
     Private Sub ProcAsgnCaptn(ByRef xmlDoc As XmlDocument, ByVal DView As DataView)
         Try
-            Dim strTableName As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            Dim strMenuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
             Dim ctr As Integer
             Dim NodeList As XmlNodeList
             Dim Node As XmlNode
             Dim StrPath As String
             For ctr = 0 To DView.Count - 1
-                StrPath = "DETAIL/Table[PageCtlName=" & "'" & Mid(DView(ctr)("Name"), strTableName.Length + 2) & "'" & "]" & "/PageCtlName"
+                StrPath = "DETAIL/Table[PageCtlName=" & "'" & Mid(DView(ctr)("Name"), strMenuId.Length + 2) & "'" & "]" & "/PageCtlName"
                 Node = xmlDoc.SelectSingleNode(StrPath)
                 If Not IsNothing(Node) Then
                     ' Only the first PageCtlCaption under the matching control node is updated.

@@ -118,14 +118,14 @@ Partial Public Class UL_LoanOnCashCertificate_View
     Private Sub ProcAsgnCaptn(ByRef xmlDoc As XmlDocument, ByVal DView As DataView)
         Try
             Dim XMLNote As XmlNodeList
-            Dim strSchemeCode As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            Dim strMenuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
             Dim Xpath As String
             Dim Node As XmlNode
             Dim i As Integer
             For i = 0 To DView.Count - 1
                 ' Looks up the control whose PageCtlName equals the row's Name minus its leading
                 ' prefix and one separator character.
-                Xpath = "DETAIL/Table[PageCtlName='" & Mid(DView(i)("Name"), strSchemeCode.Length + 2) & "']/PageCtlName"
+                Xpath = "DETAIL/Table[PageCtlName='" & Mid(DView(i)("Name"), strMenuId.Length + 2) & "']/PageCtlName"
                 Node = xmlDoc.SelectSingleNode(Xpath)
                 ' Rows with no matching control are skipped. Only the first PageCtlCaption under
                 ' the match is overwritten.
