@@ -258,180 +258,180 @@ Partial Public Class UL_JewelLoan_Add
 
     ''' <summary>
     ''' Each caption call receives a default text, the control name and the resource text read under
-    ''' the key screen id + "_" + control name. For screen id "X", the branch caption key is
+    ''' the key menu id + "_" + control name. For menu id "X", the branch caption key is
     ''' "X_BrID".
     ''' </summary>
     Private Sub ProcAsgnValToCaptn(ByRef xmlDoc As XmlDocument)
-        Dim VarScrId As String
+        Dim strMenuId As String
         Dim strCaptn As String
         Try
             ' Every resource key below is built from this first hidden page value, so it must be
             ' set before captions are assigned.
-            VarScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
 
 
             ' The page caption has no default text. When the call returns empty, the product name
             ' for the screen id is shown instead.
-            strCaptn = FnAsgnCaptn(xmlDoc, "", "PGCaption", objTdll.FNReadResource(VarScrId + "_PGCaption", strlang, "CAPTION"))
+            strCaptn = FnAsgnCaptn(xmlDoc, "", "PGCaption", objTdll.FNReadResource(strMenuId + "_PGCaption", strlang, "CAPTION"))
             If strCaptn = "" Then
-                LTXTPGCaption.Text = ObjDAL.FnGetPrdName(VarScrId)
+                LTXTPGCaption.Text = ObjDAL.FnGetPrdName(strMenuId)
             Else
                 LTXTPGCaption.Text = strCaptn
             End If
 
 
-            LTXTBrID.Text = FnAsgnCaptn(xmlDoc, "Branch ID", "BrID", objTdll.FNReadResource(VarScrId + "_BrID", strlang, "CAPTION"))
+            LTXTBrID.Text = FnAsgnCaptn(xmlDoc, "Branch ID", "BrID", objTdll.FNReadResource(strMenuId + "_BrID", strlang, "CAPTION"))
 
 
-            LLBLPrdID.Text = FnAsgnCaptn(xmlDoc, "Product ID", "PrdID", objTdll.FNReadResource(VarScrId + "_PrdID", strlang, "CAPTION"))
+            LLBLPrdID.Text = FnAsgnCaptn(xmlDoc, "Product ID", "PrdID", objTdll.FNReadResource(strMenuId + "_PrdID", strlang, "CAPTION"))
 
 
-            LTXTCusID.Text = FnAsgnCaptn(xmlDoc, "Customer/Folio NO", "CusID", objTdll.FNReadResource(VarScrId + "_CusID", strlang, "CAPTION"))
+            LTXTCusID.Text = FnAsgnCaptn(xmlDoc, "Customer/Folio NO", "CusID", objTdll.FNReadResource(strMenuId + "_CusID", strlang, "CAPTION"))
 
 
-            LTXTAcctID.Text = FnAsgnCaptn(xmlDoc, "Account ID", "AcctID", objTdll.FNReadResource(VarScrId + "_AcctID", strlang, "CAPTION"))
+            LTXTAcctID.Text = FnAsgnCaptn(xmlDoc, "Account ID", "AcctID", objTdll.FNReadResource(strMenuId + "_AcctID", strlang, "CAPTION"))
 
 
-            LTTNTotGrWt.Text = FnAsgnCaptn(xmlDoc, "Total Gross Weight  (In Grams)", "TotGrWt", objTdll.FNReadResource(VarScrId + "_TotGrWt", strlang, "CAPTION"))
+            LTTNTotGrWt.Text = FnAsgnCaptn(xmlDoc, "Total Gross Weight  (In Grams)", "TotGrWt", objTdll.FNReadResource(strMenuId + "_TotGrWt", strlang, "CAPTION"))
 
 
-            LTTNTotIgnoreWt.Text = FnAsgnCaptn(xmlDoc, "Total Ignore Weight  (In Grams)", "TotIgnoreWt", objTdll.FNReadResource(VarScrId + "_TotIgnoreWt", strlang, "CAPTION"))
+            LTTNTotIgnoreWt.Text = FnAsgnCaptn(xmlDoc, "Total Ignore Weight  (In Grams)", "TotIgnoreWt", objTdll.FNReadResource(strMenuId + "_TotIgnoreWt", strlang, "CAPTION"))
 
 
-            LLBLTotNetWt.Text = FnAsgnCaptn(xmlDoc, "Total Net Weight  (In Grams)", "TotNetWt", objTdll.FNReadResource(VarScrId + "_TotNetWt", strlang, "CAPTION"))
+            LLBLTotNetWt.Text = FnAsgnCaptn(xmlDoc, "Total Net Weight  (In Grams)", "TotNetWt", objTdll.FNReadResource(strMenuId + "_TotNetWt", strlang, "CAPTION"))
 
 
-            LTTCLnAmt.Text = FnAsgnCaptn(xmlDoc, "Loan Amount", "LnAmt", objTdll.FNReadResource(VarScrId + "_LnAmt", strlang, "CAPTION"))
+            LTTCLnAmt.Text = FnAsgnCaptn(xmlDoc, "Loan Amount", "LnAmt", objTdll.FNReadResource(strMenuId + "_LnAmt", strlang, "CAPTION"))
 
 
-            LBTNAddress.Text = FnAsgnCaptn(xmlDoc, "Address", "Address", objTdll.FNReadResource(VarScrId + "_Address", strlang, "CAPTION"))
+            LBTNAddress.Text = FnAsgnCaptn(xmlDoc, "Address", "Address", objTdll.FNReadResource(strMenuId + "_Address", strlang, "CAPTION"))
 
 
-            LLBLMemFatHusLName.Text = FnAsgnCaptn(xmlDoc, "SurName", "MemFatHusLName", objTdll.FNReadResource(VarScrId + "_MemFatHusLName", strlang, "CAPTION"))
+            LLBLMemFatHusLName.Text = FnAsgnCaptn(xmlDoc, "SurName", "MemFatHusLName", objTdll.FNReadResource(strMenuId + "_MemFatHusLName", strlang, "CAPTION"))
 
 
-            LMULPartiOfJewels.Text = FnAsgnCaptn(xmlDoc, "Particular of Jewels", "PartiOfJewels", objTdll.FNReadResource(VarScrId + "_PartiOfJewels", strlang, "CAPTION"))
+            LMULPartiOfJewels.Text = FnAsgnCaptn(xmlDoc, "Particular of Jewels", "PartiOfJewels", objTdll.FNReadResource(strMenuId + "_PartiOfJewels", strlang, "CAPTION"))
 
 
-            LTTNNoOfItems.Text = FnAsgnCaptn(xmlDoc, "No. of Items", "NoOfItems", objTdll.FNReadResource(VarScrId + "_NoOfItems", strlang, "CAPTION"))
+            LTTNNoOfItems.Text = FnAsgnCaptn(xmlDoc, "No. of Items", "NoOfItems", objTdll.FNReadResource(strMenuId + "_NoOfItems", strlang, "CAPTION"))
 
 
-            LTTNGrWt.Text = FnAsgnCaptn(xmlDoc, "Gross Weight  (In Grams)", "GrWt", objTdll.FNReadResource(VarScrId + "_GrWt", strlang, "CAPTION"))
+            LTTNGrWt.Text = FnAsgnCaptn(xmlDoc, "Gross Weight  (In Grams)", "GrWt", objTdll.FNReadResource(strMenuId + "_GrWt", strlang, "CAPTION"))
 
 
-            LTTNIgnoreWt.Text = FnAsgnCaptn(xmlDoc, "Ignore Weight  (In Grams)", "IgnoreWt", objTdll.FNReadResource(VarScrId + "_IgnoreWt", strlang, "CAPTION"))
+            LTTNIgnoreWt.Text = FnAsgnCaptn(xmlDoc, "Ignore Weight  (In Grams)", "IgnoreWt", objTdll.FNReadResource(strMenuId + "_IgnoreWt", strlang, "CAPTION"))
 
 
-            LLBLNetWt.Text = FnAsgnCaptn(xmlDoc, "Net Weight  (In Grams)", "NetWt", objTdll.FNReadResource(VarScrId + "_NetWt", strlang, "CAPTION"))
+            LLBLNetWt.Text = FnAsgnCaptn(xmlDoc, "Net Weight  (In Grams)", "NetWt", objTdll.FNReadResource(strMenuId + "_NetWt", strlang, "CAPTION"))
 
 
-            LTTCSanctionAmt.Text = FnAsgnCaptn(xmlDoc, "Sanction Amount", "SanctionAmt", objTdll.FNReadResource(VarScrId + "_SanctionAmt", strlang, "CAPTION"))
+            LTTCSanctionAmt.Text = FnAsgnCaptn(xmlDoc, "Sanction Amount", "SanctionAmt", objTdll.FNReadResource(strMenuId + "_SanctionAmt", strlang, "CAPTION"))
 
 
-            LTTDOpeningDt_TEXT.Text = FnAsgnCaptn(xmlDoc, "First Disb Date", "OpeningDt", objTdll.FNReadResource(VarScrId + "_OpeningDt", strlang, "CAPTION"))
+            LTTDOpeningDt_TEXT.Text = FnAsgnCaptn(xmlDoc, "First Disb Date", "OpeningDt", objTdll.FNReadResource(strMenuId + "_OpeningDt", strlang, "CAPTION"))
 
 
-            LCBOCyID.Text = FnAsgnCaptn(xmlDoc, "Currency", "CyID", objTdll.FNReadResource(VarScrId + "_CyID", strlang, "CAPTION"))
+            LCBOCyID.Text = FnAsgnCaptn(xmlDoc, "Currency", "CyID", objTdll.FNReadResource(strMenuId + "_CyID", strlang, "CAPTION"))
 
 
-            LTTDSanctionDt_TEXT.Text = FnAsgnCaptn(xmlDoc, "Date of  Sanction", "SanctionDt", objTdll.FNReadResource(VarScrId + "_SanctionDt", strlang, "CAPTION"))
+            LTTDSanctionDt_TEXT.Text = FnAsgnCaptn(xmlDoc, "Date of  Sanction", "SanctionDt", objTdll.FNReadResource(strMenuId + "_SanctionDt", strlang, "CAPTION"))
 
 
-            LLBLExpiryDt.Text = FnAsgnCaptn(xmlDoc, "Date of Expiry", "ExpiryDt", objTdll.FNReadResource(VarScrId + "_ExpiryDt", strlang, "CAPTION"))
+            LLBLExpiryDt.Text = FnAsgnCaptn(xmlDoc, "Date of Expiry", "ExpiryDt", objTdll.FNReadResource(strMenuId + "_ExpiryDt", strlang, "CAPTION"))
 
 
-            LTTNTenureMonths.Text = FnAsgnCaptn(xmlDoc, "Period In Months", "TenureMonths", objTdll.FNReadResource(VarScrId + "_TenureMonths", strlang, "CAPTION"))
+            LTTNTenureMonths.Text = FnAsgnCaptn(xmlDoc, "Period In Months", "TenureMonths", objTdll.FNReadResource(strMenuId + "_TenureMonths", strlang, "CAPTION"))
 
 
-            LLBLMemLName.Text = FnAsgnCaptn(xmlDoc, "Account Name", "MemLName", objTdll.FNReadResource(VarScrId + "_MemLName", strlang, "CAPTION"))
+            LLBLMemLName.Text = FnAsgnCaptn(xmlDoc, "Account Name", "MemLName", objTdll.FNReadResource(strMenuId + "_MemLName", strlang, "CAPTION"))
 
 
-            LCHKWhetherRepatriate.Text = FnAsgnCaptn(xmlDoc, "Whether Repatriate", "WhetherRepatriate", objTdll.FNReadResource(VarScrId + "_WhetherRepatriate", strlang, "CAPTION"))
+            LCHKWhetherRepatriate.Text = FnAsgnCaptn(xmlDoc, "Whether Repatriate", "WhetherRepatriate", objTdll.FNReadResource(strMenuId + "_WhetherRepatriate", strlang, "CAPTION"))
 
 
-            LTXTPurpofLn.Text = FnAsgnCaptn(xmlDoc, "Purpose of Loan", "PurpofLn", objTdll.FNReadResource(VarScrId + "_PurpofLn", strlang, "CAPTION"))
+            LTXTPurpofLn.Text = FnAsgnCaptn(xmlDoc, "Purpose of Loan", "PurpofLn", objTdll.FNReadResource(strMenuId + "_PurpofLn", strlang, "CAPTION"))
 
 
-            LTXTAlterAcctID.Text = FnAsgnCaptn(xmlDoc, "Alternative Account ID", "AlterAcctID", objTdll.FNReadResource(VarScrId + "_AlterAcctID", strlang, "CAPTION"))
+            LTXTAlterAcctID.Text = FnAsgnCaptn(xmlDoc, "Alternative Account ID", "AlterAcctID", objTdll.FNReadResource(strMenuId + "_AlterAcctID", strlang, "CAPTION"))
 
 
-            LLBLDefaulterList.Text = FnAsgnCaptn(xmlDoc, "Defaulter List", "DefaulterList", objTdll.FNReadResource(VarScrId + "_DefaulterList", strlang, "CAPTION"))
+            LLBLDefaulterList.Text = FnAsgnCaptn(xmlDoc, "Defaulter List", "DefaulterList", objTdll.FNReadResource(strMenuId + "_DefaulterList", strlang, "CAPTION"))
 
 
-            LTXTCusBrID.Text = FnAsgnCaptn(xmlDoc, "Customer Branch ID", "CusBrID", objTdll.FNReadResource(VarScrId + "_CusBrID", strlang, "CAPTION"))
+            LTXTCusBrID.Text = FnAsgnCaptn(xmlDoc, "Customer Branch ID", "CusBrID", objTdll.FNReadResource(strMenuId + "_CusBrID", strlang, "CAPTION"))
 
 
-            LCHKAcctLevelAdd.Text = FnAsgnCaptn(xmlDoc, "Account Level Address", "AcctLevelAdd", objTdll.FNReadResource(VarScrId + "_AcctLevelAdd", strlang, "CAPTION"))
+            LCHKAcctLevelAdd.Text = FnAsgnCaptn(xmlDoc, "Account Level Address", "AcctLevelAdd", objTdll.FNReadResource(strMenuId + "_AcctLevelAdd", strlang, "CAPTION"))
 
 
-            LCBOSplRateID.Text = FnAsgnCaptn(xmlDoc, "Special Rate", "SplRateID", objTdll.FNReadResource(VarScrId + "_SplRateID", strlang, "CAPTION"))
+            LCBOSplRateID.Text = FnAsgnCaptn(xmlDoc, "Special Rate", "SplRateID", objTdll.FNReadResource(strMenuId + "_SplRateID", strlang, "CAPTION"))
 
 
-            LTXTSectorCode.Text = FnAsgnCaptn(xmlDoc, "Sector", "SectorCode", objTdll.FNReadResource(VarScrId + "_SectorCode", strlang, "CAPTION"))
+            LTXTSectorCode.Text = FnAsgnCaptn(xmlDoc, "Sector", "SectorCode", objTdll.FNReadResource(strMenuId + "_SectorCode", strlang, "CAPTION"))
 
 
-            LCBOJLOptionChg.Text = FnAsgnCaptn(xmlDoc, "Jewel Weighing Option", "JLOptionChg", objTdll.FNReadResource(VarScrId + "_JLOptionChg", strlang, "CAPTION"))
+            LCBOJLOptionChg.Text = FnAsgnCaptn(xmlDoc, "Jewel Weighing Option", "JLOptionChg", objTdll.FNReadResource(strMenuId + "_JLOptionChg", strlang, "CAPTION"))
 
 
-            LCBOIntVariance.Text = FnAsgnCaptn(xmlDoc, "Interest Variance", "IntVariance", objTdll.FNReadResource(VarScrId + "_IntVariance", strlang, "CAPTION"))
+            LCBOIntVariance.Text = FnAsgnCaptn(xmlDoc, "Interest Variance", "IntVariance", objTdll.FNReadResource(strMenuId + "_IntVariance", strlang, "CAPTION"))
 
 
-            LTTNIntVarRate.Text = FnAsgnCaptn(xmlDoc, "Interest Variance Rate", "IntVarRate", objTdll.FNReadResource(VarScrId + "_IntVarRate", strlang, "CAPTION"))
+            LTTNIntVarRate.Text = FnAsgnCaptn(xmlDoc, "Interest Variance Rate", "IntVarRate", objTdll.FNReadResource(strMenuId + "_IntVarRate", strlang, "CAPTION"))
 
 
-            LLBLTotEligibleAmt.Text = FnAsgnCaptn(xmlDoc, "Total Eligible Amount", "TotEligibleAmt", objTdll.FNReadResource(VarScrId + "_TotEligibleAmt", strlang, "CAPTION"))
+            LLBLTotEligibleAmt.Text = FnAsgnCaptn(xmlDoc, "Total Eligible Amount", "TotEligibleAmt", objTdll.FNReadResource(strMenuId + "_TotEligibleAmt", strlang, "CAPTION"))
 
 
-            LLBLTotJLValue.Text = FnAsgnCaptn(xmlDoc, "Total Jewel Value", "TotJLValue", objTdll.FNReadResource(VarScrId + "_TotJLValue", strlang, "CAPTION"))
+            LLBLTotJLValue.Text = FnAsgnCaptn(xmlDoc, "Total Jewel Value", "TotJLValue", objTdll.FNReadResource(strMenuId + "_TotJLValue", strlang, "CAPTION"))
 
 
-            LCBOJewelType.Text = FnAsgnCaptn(xmlDoc, "Jewel Type", "JewelType", objTdll.FNReadResource(VarScrId + "_JewelType", strlang, "CAPTION"))
+            LCBOJewelType.Text = FnAsgnCaptn(xmlDoc, "Jewel Type", "JewelType", objTdll.FNReadResource(strMenuId + "_JewelType", strlang, "CAPTION"))
 
 
-            LLBLJLValue.Text = FnAsgnCaptn(xmlDoc, "Jewel Value", "JLValue", objTdll.FNReadResource(VarScrId + "_JLValue", strlang, "CAPTION"))
+            LLBLJLValue.Text = FnAsgnCaptn(xmlDoc, "Jewel Value", "JLValue", objTdll.FNReadResource(strMenuId + "_JLValue", strlang, "CAPTION"))
 
 
-            LLBLEligibleAmt.Text = FnAsgnCaptn(xmlDoc, "Eligible Amount", "EligibleAmt", objTdll.FNReadResource(VarScrId + "_EligibleAmt", strlang, "CAPTION"))
+            LLBLEligibleAmt.Text = FnAsgnCaptn(xmlDoc, "Eligible Amount", "EligibleAmt", objTdll.FNReadResource(strMenuId + "_EligibleAmt", strlang, "CAPTION"))
 
 
-            LBTNInterestParameter.Text = FnAsgnCaptn(xmlDoc, "Interest Parameter", "InterestParameter", objTdll.FNReadResource(VarScrId + "_InterestParameter", strlang, "CAPTION"))
+            LBTNInterestParameter.Text = FnAsgnCaptn(xmlDoc, "Interest Parameter", "InterestParameter", objTdll.FNReadResource(strMenuId + "_InterestParameter", strlang, "CAPTION"))
 
 
-            LBTNInterestRate.Text = FnAsgnCaptn(xmlDoc, "Rate of Interest", "InterestRate", objTdll.FNReadResource(VarScrId + "_InterestRate", strlang, "CAPTION"))
+            LBTNInterestRate.Text = FnAsgnCaptn(xmlDoc, "Rate of Interest", "InterestRate", objTdll.FNReadResource(strMenuId + "_InterestRate", strlang, "CAPTION"))
 
 
-            LMULRemarks.Text = FnAsgnCaptn(xmlDoc, "Remarks", "Remarks", objTdll.FNReadResource(VarScrId + "_Remarks", strlang, "CAPTION"))
+            LMULRemarks.Text = FnAsgnCaptn(xmlDoc, "Remarks", "Remarks", objTdll.FNReadResource(strMenuId + "_Remarks", strlang, "CAPTION"))
 
 
-            LCKLChargeId.Text = FnAsgnCaptn(xmlDoc, "A/C Charge", "ChargeId", objTdll.FNReadResource(VarScrId + "_ChargeId", strlang, "CAPTION"))
+            LCKLChargeId.Text = FnAsgnCaptn(xmlDoc, "A/C Charge", "ChargeId", objTdll.FNReadResource(strMenuId + "_ChargeId", strlang, "CAPTION"))
 
 
-            LLBLSurType.Text = FnAsgnCaptn(xmlDoc, "SurType", "SurType", objTdll.FNReadResource(VarScrId + "_SurType", strlang, "CAPTION"))
+            LLBLSurType.Text = FnAsgnCaptn(xmlDoc, "SurType", "SurType", objTdll.FNReadResource(strMenuId + "_SurType", strlang, "CAPTION"))
 
 
-            LLBLAppraiserFee.Text = FnAsgnCaptn(xmlDoc, "Appraiser Fee", "AppraiserFee", objTdll.FNReadResource(VarScrId + "_AppraiserFee", strlang, "CAPTION"))
+            LLBLAppraiserFee.Text = FnAsgnCaptn(xmlDoc, "Appraiser Fee", "AppraiserFee", objTdll.FNReadResource(strMenuId + "_AppraiserFee", strlang, "CAPTION"))
 
 
-            LLBLMemId.Text = FnAsgnCaptn(xmlDoc, "Member ID", "MemId", objTdll.FNReadResource(VarScrId + "_MemId", strlang, "CAPTION"))
+            LLBLMemId.Text = FnAsgnCaptn(xmlDoc, "Member ID", "MemId", objTdll.FNReadResource(strMenuId + "_MemId", strlang, "CAPTION"))
 
 
-            LTXTNewAccountID.Text = FnAsgnCaptn(xmlDoc, "New Account ID", "NewAccountID", objTdll.FNReadResource(VarScrId + "_NewAccountID", strlang, "CAPTION"))
+            LTXTNewAccountID.Text = FnAsgnCaptn(xmlDoc, "New Account ID", "NewAccountID", objTdll.FNReadResource(strMenuId + "_NewAccountID", strlang, "CAPTION"))
 
 
             ' Group headings use the control name itself as the default text.
-            LTXTGN_CustomerInformation.Text = FnAsgnCaptn(xmlDoc, "CustomerInformation", "CustomerInformation", objTdll.FNReadResource(VarScrId + "_CustomerInformation", strlang, "CAPTION"))
+            LTXTGN_CustomerInformation.Text = FnAsgnCaptn(xmlDoc, "CustomerInformation", "CustomerInformation", objTdll.FNReadResource(strMenuId + "_CustomerInformation", strlang, "CAPTION"))
 
-            LTXTGN_JewelInformation.Text = FnAsgnCaptn(xmlDoc, "JewelInformation", "JewelInformation", objTdll.FNReadResource(VarScrId + "_JewelInformation", strlang, "CAPTION"))
+            LTXTGN_JewelInformation.Text = FnAsgnCaptn(xmlDoc, "JewelInformation", "JewelInformation", objTdll.FNReadResource(strMenuId + "_JewelInformation", strlang, "CAPTION"))
 
-            LTXTGN_JewelConsolitatedInformation.Text = FnAsgnCaptn(xmlDoc, "JewelConsolitatedInformation", "JewelConsolitatedInformation", objTdll.FNReadResource(VarScrId + "_JewelConsolitatedInformation", strlang, "CAPTION"))
+            LTXTGN_JewelConsolitatedInformation.Text = FnAsgnCaptn(xmlDoc, "JewelConsolitatedInformation", "JewelConsolitatedInformation", objTdll.FNReadResource(strMenuId + "_JewelConsolitatedInformation", strlang, "CAPTION"))
 
-            LTXTGN_LoanInformation.Text = FnAsgnCaptn(xmlDoc, "LoanInformation", "LoanInformation", objTdll.FNReadResource(VarScrId + "_LoanInformation", strlang, "CAPTION"))
+            LTXTGN_LoanInformation.Text = FnAsgnCaptn(xmlDoc, "LoanInformation", "LoanInformation", objTdll.FNReadResource(strMenuId + "_LoanInformation", strlang, "CAPTION"))
 
-            LTXTGN_AccountInformation.Text = FnAsgnCaptn(xmlDoc, "AccountInformation", "AccountInformation", objTdll.FNReadResource(VarScrId + "_AccountInformation", strlang, "CAPTION"))
+            LTXTGN_AccountInformation.Text = FnAsgnCaptn(xmlDoc, "AccountInformation", "AccountInformation", objTdll.FNReadResource(strMenuId + "_AccountInformation", strlang, "CAPTION"))
 
-            LTXTGN_InterestInformation.Text = FnAsgnCaptn(xmlDoc, "InterestInformation", "InterestInformation", objTdll.FNReadResource(VarScrId + "_InterestInformation", strlang, "CAPTION"))
+            LTXTGN_InterestInformation.Text = FnAsgnCaptn(xmlDoc, "InterestInformation", "InterestInformation", objTdll.FNReadResource(strMenuId + "_InterestInformation", strlang, "CAPTION"))
 
-            LTXTGN_RemarkInformation.Text = FnAsgnCaptn(xmlDoc, "RemarkInformation", "RemarkInformation", objTdll.FNReadResource(VarScrId + "_RemarkInformation", strlang, "CAPTION"))
+            LTXTGN_RemarkInformation.Text = FnAsgnCaptn(xmlDoc, "RemarkInformation", "RemarkInformation", objTdll.FNReadResource(strMenuId + "_RemarkInformation", strlang, "CAPTION"))
         Catch ex As Exception
             Throw
         End Try

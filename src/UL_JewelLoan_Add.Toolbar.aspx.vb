@@ -36,13 +36,12 @@ Partial Public Class UL_JewelLoan_Add
             ViewState("PreTBAction") = Right(FnRtnColValue("evOprtnTag"), 1)
 
             ' Positions 1 to 4 of the hidden query-string value go to MID, SCR, MPT and ACR. The
-            ' local StrScrType (position 4) feeds ACR, while the member Me.StrScrType feeds
-            ' SCRTYP, so the two are separate values.
-            Dim StrMId, StrScrId, StrScrType, StrMpgTyp, StrAction As String
+            ' member Me.StrScrType feeds SCRTYP.
+            Dim StrMId, StrScrId, StrAcr, StrMpgTyp, StrAction As String
             StrMId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
             StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
             StrMpgTyp = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
-            StrScrType = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            StrAcr = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
             StrAction = Action
             Select Case StrAction
 
@@ -66,9 +65,9 @@ Partial Public Class UL_JewelLoan_Add
                             ' With endResponse False the request is not ended here, so execution
                             ' continues after End Select and the storage steps run again after the
                             ' redirect.
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrScrType & "&MID=" & StrMId & "&SCR=" & StrScrId & "&MPT=" & StrMpgTyp & "&SCRTYP=" & Me.StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMId & "&SCR=" & StrScrId & "&MPT=" & StrMpgTyp & "&SCRTYP=" & Me.StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrScrType & "&MID=" & StrMId & "&SCR=" & StrScrId & "&MPT=" & StrMpgTyp & "&SCRTYP=" & Me.StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMId & "&SCR=" & StrScrId & "&MPT=" & StrMpgTyp & "&SCRTYP=" & Me.StrScrType, False)
                         End If
                     Else
                         ' Only Draft and Confirm pass True as the third argument here; every other
@@ -94,9 +93,9 @@ Partial Public Class UL_JewelLoan_Add
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrScrType & "&MID=" & StrMId & "&SCR=" & StrScrId & "&MPT=" & StrMpgTyp & "&SCRTYP=" & Me.StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMId & "&SCR=" & StrScrId & "&MPT=" & StrMpgTyp & "&SCRTYP=" & Me.StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrScrType & "&MID=" & StrMId & "&SCR=" & StrScrId & "&MPT=" & StrMpgTyp & "&SCRTYP=" & Me.StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMId & "&SCR=" & StrScrId & "&MPT=" & StrMpgTyp & "&SCRTYP=" & Me.StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, False)
@@ -112,9 +111,9 @@ Partial Public Class UL_JewelLoan_Add
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrScrType & "&MID=" & StrMId & "&SCR=" & StrScrId & "&MPT=" & StrMpgTyp & "&SCRTYP=" & Me.StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMId & "&SCR=" & StrScrId & "&MPT=" & StrMpgTyp & "&SCRTYP=" & Me.StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrScrType & "&MID=" & StrMId & "&SCR=" & StrScrId & "&MPT=" & StrMpgTyp & "&SCRTYP=" & Me.StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMId & "&SCR=" & StrScrId & "&MPT=" & StrMpgTyp & "&SCRTYP=" & Me.StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, False)
@@ -130,9 +129,9 @@ Partial Public Class UL_JewelLoan_Add
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrScrType & "&MID=" & StrMId & "&SCR=" & StrScrId & "&MPT=" & StrMpgTyp & "&SCRTYP=" & Me.StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMId & "&SCR=" & StrScrId & "&MPT=" & StrMpgTyp & "&SCRTYP=" & Me.StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrScrType & "&MID=" & StrMId & "&SCR=" & StrScrId & "&MPT=" & StrMpgTyp & "&SCRTYP=" & Me.StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMId & "&SCR=" & StrScrId & "&MPT=" & StrMpgTyp & "&SCRTYP=" & Me.StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, False)
@@ -152,7 +151,7 @@ Partial Public Class UL_JewelLoan_Add
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = False Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrScrType & "&MID=" & StrMId & "&SCR=" & StrScrId & "&MPT=" & StrMpgTyp & "&SCRTYP=" & Me.StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMId & "&SCR=" & StrScrId & "&MPT=" & StrMpgTyp & "&SCRTYP=" & Me.StrScrType, False)
                             Exit Function
                         End If
                     End If
@@ -178,9 +177,9 @@ Partial Public Class UL_JewelLoan_Add
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrScrType & "&MID=" & StrMId & "&SCR=" & StrScrId & "&MPT=" & StrMpgTyp & "&SCRTYP=" & Me.StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMId & "&SCR=" & StrScrId & "&MPT=" & StrMpgTyp & "&SCRTYP=" & Me.StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrScrType & "&MID=" & StrMId & "&SCR=" & StrScrId & "&MPT=" & StrMpgTyp & "&SCRTYP=" & Me.StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMId & "&SCR=" & StrScrId & "&MPT=" & StrMpgTyp & "&SCRTYP=" & Me.StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, True)
@@ -199,9 +198,9 @@ Partial Public Class UL_JewelLoan_Add
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrScrType & "&MID=" & StrMId & "&SCR=" & StrScrId & "&MPT=" & StrMpgTyp & "&SCRTYP=" & Me.StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMId & "&SCR=" & StrScrId & "&MPT=" & StrMpgTyp & "&SCRTYP=" & Me.StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrScrType & "&MID=" & StrMId & "&SCR=" & StrScrId & "&MPT=" & StrMpgTyp & "&SCRTYP=" & Me.StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMId & "&SCR=" & StrScrId & "&MPT=" & StrMpgTyp & "&SCRTYP=" & Me.StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, False)
@@ -217,9 +216,9 @@ Partial Public Class UL_JewelLoan_Add
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrScrType & "&MID=" & StrMId & "&SCR=" & StrScrId & "&MPT=" & StrMpgTyp & "&SCRTYP=" & Me.StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMId & "&SCR=" & StrScrId & "&MPT=" & StrMpgTyp & "&SCRTYP=" & Me.StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrScrType & "&MID=" & StrMId & "&SCR=" & StrScrId & "&MPT=" & StrMpgTyp & "&SCRTYP=" & Me.StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMId & "&SCR=" & StrScrId & "&MPT=" & StrMpgTyp & "&SCRTYP=" & Me.StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, False)
@@ -237,9 +236,9 @@ Partial Public Class UL_JewelLoan_Add
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrScrType & "&MID=" & StrMId & "&SCR=" & StrScrId & "&MPT=" & StrMpgTyp & "&SCRTYP=" & Me.StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMId & "&SCR=" & StrScrId & "&MPT=" & StrMpgTyp & "&SCRTYP=" & Me.StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrScrType & "&MID=" & StrMId & "&SCR=" & StrScrId & "&MPT=" & StrMpgTyp & "&SCRTYP=" & Me.StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMId & "&SCR=" & StrScrId & "&MPT=" & StrMpgTyp & "&SCRTYP=" & Me.StrScrType, False)
                         End If
                     Else
                         ProcClearAction()
@@ -265,9 +264,9 @@ Partial Public Class UL_JewelLoan_Add
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrScrType & "&MID=" & StrMId & "&SCR=" & StrScrId & "&MPT=" & StrMpgTyp & "&SCRTYP=" & Me.StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMId & "&SCR=" & StrScrId & "&MPT=" & StrMpgTyp & "&SCRTYP=" & Me.StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrScrType & "&MID=" & StrMId & "&SCR=" & StrScrId & "&MPT=" & StrMpgTyp & "&SCRTYP=" & Me.StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMId & "&SCR=" & StrScrId & "&MPT=" & StrMpgTyp & "&SCRTYP=" & Me.StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, False)
@@ -284,9 +283,9 @@ Partial Public Class UL_JewelLoan_Add
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrScrType & "&MID=" & StrMId & "&SCR=" & StrScrId & "&MPT=" & StrMpgTyp & "&SCRTYP=" & Me.StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMId & "&SCR=" & StrScrId & "&MPT=" & StrMpgTyp & "&SCRTYP=" & Me.StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrScrType & "&MID=" & StrMId & "&SCR=" & StrScrId & "&MPT=" & StrMpgTyp & "&SCRTYP=" & Me.StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMId & "&SCR=" & StrScrId & "&MPT=" & StrMpgTyp & "&SCRTYP=" & Me.StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, False)
@@ -303,9 +302,9 @@ Partial Public Class UL_JewelLoan_Add
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrScrType & "&MID=" & StrMId & "&SCR=" & StrScrId & "&MPT=" & StrMpgTyp & "&SCRTYP=" & Me.StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMId & "&SCR=" & StrScrId & "&MPT=" & StrMpgTyp & "&SCRTYP=" & Me.StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrScrType & "&MID=" & StrMId & "&SCR=" & StrScrId & "&MPT=" & StrMpgTyp & "&SCRTYP=" & Me.StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMId & "&SCR=" & StrScrId & "&MPT=" & StrMpgTyp & "&SCRTYP=" & Me.StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, False)
@@ -324,9 +323,9 @@ Partial Public Class UL_JewelLoan_Add
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrScrType & "&MID=" & StrMId & "&SCR=" & StrScrId & "&MPT=" & StrMpgTyp & "&SCRTYP=" & Me.StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMId & "&SCR=" & StrScrId & "&MPT=" & StrMpgTyp & "&SCRTYP=" & Me.StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrScrType & "&MID=" & StrMId & "&SCR=" & StrScrId & "&MPT=" & StrMpgTyp & "&SCRTYP=" & Me.StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMId & "&SCR=" & StrScrId & "&MPT=" & StrMpgTyp & "&SCRTYP=" & Me.StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, False)

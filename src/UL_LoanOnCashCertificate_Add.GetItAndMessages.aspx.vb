@@ -281,7 +281,7 @@ Partial Public Class UL_LoanOnCashCertificate_Add
 
     Private Function FnShowMsgPage(ByVal Action As String, Optional ByVal AfterTbAction As Boolean = False)
         Try
-            Dim RootNode As XmlNode, StrMsg, sScrType As String, DefEv, DefFocus, StrBtnType As String
+            Dim RootNode As XmlNode, StrMsg, StrConfirmMsg As String, DefEv, DefFocus, StrBtnType As String
             Dim doc As New XmlDocument()
             doc.LoadXml(StrRtnErrMsg)   'To Load The Error Message
             RootNode = doc.SelectSingleNode("ERRMSG")
@@ -311,7 +311,7 @@ Partial Public Class UL_LoanOnCashCertificate_Add
                         ' With a child page the user is asked to choose. The P039 text is passed
                         ' to FnDispMsg as its last argument.
                         If blnHasChildPage Then
-                            sScrType = objTdll.FNReadResource("P039", strlang, "MSG")
+                            StrConfirmMsg = objTdll.FNReadResource("P039", strlang, "MSG")
                             StrBtnType = "yesno"
                             DefFocus = "yes"
                             DefEv = "yes"
@@ -328,7 +328,7 @@ Partial Public Class UL_LoanOnCashCertificate_Add
                 FnRetriveFromDs()
             Else
                 StrMsg = "<SCRIPT language='javascript'>" & _
-                "FnDispMsg('" & StrRtnErrMsg.Replace("\", "\\").Replace("'", "\'").Replace(vbCr, "\r").Replace(vbLf, "\n") & "','','','" & StrBtnType & "', 'Alert',true,'" & DefFocus & "','" & DefEv & "','" & sScrType & "');"
+                "FnDispMsg('" & StrRtnErrMsg.Replace("\", "\\").Replace("'", "\'").Replace(vbCr, "\r").Replace(vbLf, "\n") & "','','','" & StrBtnType & "', 'Alert',true,'" & DefFocus & "','" & DefEv & "','" & StrConfirmMsg & "');"
                 'To call function FnAfterTBaction() after the toolbar action ends.
                 If AfterTbAction And FnIsMsgTypeExist(UCase(StrRtnErrMsg), UCase("Process")) Then
                     Dim strScrtyp As String

@@ -151,19 +151,19 @@ Partial Public Class UL_LoanOnCashCertificate_View
     ''' </summary>
     Public Function ProcAsgnKeyFldValToSes()
         Try
-            Dim StrScrMnuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            Dim StrScrId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
             ' This is a plain assignment, so an older value under this key is replaced, not
             ' appended to.
-            Session(StrScrMnuId & "CALLED") = StrScrMnuId + StrSeperator
-            Session(StrScrMnuId & "CALLED") += "E" + StrSeperator
+            Session(StrScrId & "CALLED") = StrScrId + StrSeperator
+            Session(StrScrId & "CALLED") += "E" + StrSeperator
             ' Reads the action stored under the same menu id with the suffix "PrntTlBarAXN". It
             ' must be set before this call for the third slot to hold it.
-            Session(StrScrMnuId & "CALLED") += Session(StrScrMnuId & "PrntTlBarAXN") + StrSeperator
-            Session(StrScrMnuId & "CALLED") += TXTBrID.Text.ToString() + StrSeperator
-            Session(StrScrMnuId & "CALLED") += LBLPrdID.Text.ToString() + StrSeperator
+            Session(StrScrId & "CALLED") += Session(StrScrId & "PrntTlBarAXN") + StrSeperator
+            Session(StrScrId & "CALLED") += TXTBrID.Text.ToString() + StrSeperator
+            Session(StrScrId & "CALLED") += LBLPrdID.Text.ToString() + StrSeperator
             ' The account goes last with no trailing separator. Inserting a field anywhere shifts
             ' the positions that readers rely on.
-            Session(StrScrMnuId & "CALLED") += TXTAcctID.Text.ToString()
+            Session(StrScrId & "CALLED") += TXTAcctID.Text.ToString()
         Catch
             Throw
         End Try

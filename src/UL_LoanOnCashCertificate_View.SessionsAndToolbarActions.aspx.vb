@@ -124,16 +124,16 @@ Partial Public Class UL_LoanOnCashCertificate_View
     ''' </summary>
     Private Sub AsgnEntColintoStorage()
         Try
-            Dim CurrBrowser As String
-            CurrBrowser = FnRetPageHdnVal(HdnPageQryStrVal.Value, TypOMPgSSSQryStr.ScrId)
+            Dim strScrId As String
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, TypOMPgSSSQryStr.ScrId)
 
 
 
-            If Session(CurrBrowser & "EntColl") Is Nothing Then
-                Session.Add(CurrBrowser & "EntColl", ColnEntVar)
+            If Session(strScrId & "EntColl") Is Nothing Then
+                Session.Add(strScrId & "EntColl", ColnEntVar)
 
             Else
-                Session(CurrBrowser & "EntColl") = ColnEntVar
+                Session(strScrId & "EntColl") = ColnEntVar
 
             End If
 
@@ -148,11 +148,11 @@ Partial Public Class UL_LoanOnCashCertificate_View
     ''' </summary>
     Private Sub GetEntColFrmStorage()
         Try
-            Dim CurrBrowser As String
-            CurrBrowser = FnRetPageHdnVal(HdnPageQryStrVal.Value, TypOMPgSSSQryStr.ScrId)
+            Dim strScrId As String
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, TypOMPgSSSQryStr.ScrId)
 
-            If Session(CurrBrowser & "EntColl") IsNot Nothing Then
-                ColnEntVar = Session(CurrBrowser & "EntColl")
+            If Session(strScrId & "EntColl") IsNot Nothing Then
+                ColnEntVar = Session(strScrId & "EntColl")
             Else
                 procInitEntVar()
             End If
@@ -165,14 +165,14 @@ Partial Public Class UL_LoanOnCashCertificate_View
     ''' </summary>
     Private Sub AsgnDsfldsintoSession()
         Try
-            Dim CurrBrowser As String
-            CurrBrowser = FnRetPageHdnVal(HdnPageQryStrVal.Value, TypOMPgSSSQryStr.ScrId)
+            Dim strScrId As String
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, TypOMPgSSSQryStr.ScrId)
 
-            If Session(CurrBrowser & "Dsflds") Is Nothing Then
-                Session.Add(CurrBrowser & "Dsflds", dsFlds)
+            If Session(strScrId & "Dsflds") Is Nothing Then
+                Session.Add(strScrId & "Dsflds", dsFlds)
 
             Else
-                Session(CurrBrowser & "Dsflds") = dsFlds
+                Session(strScrId & "Dsflds") = dsFlds
 
             End If
 
@@ -187,11 +187,11 @@ Partial Public Class UL_LoanOnCashCertificate_View
     ''' </summary>
     Private Sub GetDsfldsFrmSession()
         Try
-            Dim CurrBrowser As String
-            CurrBrowser = FnRetPageHdnVal(HdnPageQryStrVal.Value, TypOMPgSSSQryStr.ScrId)
+            Dim strScrId As String
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, TypOMPgSSSQryStr.ScrId)
 
-            If Session(CurrBrowser & "Dsflds") IsNot Nothing Then
-                dsFlds = Session(CurrBrowser & "Dsflds")
+            If Session(strScrId & "Dsflds") IsNot Nothing Then
+                dsFlds = Session(strScrId & "Dsflds")
             End If
 
         Catch

@@ -21,19 +21,19 @@ Partial Public Class UL_LoanOnCashCertificate_View
     ''' </summary>
     Private Function FnToolbarActions(ByVal Action As String, Optional ByVal blnFrmShowMsg As Boolean = False) As Object
         Try
-            Dim strACR, strModId, intMnuPrgId, strScrId As String
+            Dim strACR, strMnuId, strMptId, strScrId As String
             If Not blnFrmShowMsg And Right(FnRtnColValue("evOprtnTag"), 1) = Action Then
             End If
 
             ' This must run before any case changes evOprtnTag. It saves the last character of the
             ' current tag so that Print and Execute can restore it after their handlers.
             Me.ViewState("PreTBAction") = Right(FnRtnColValue("evOprtnTag"), 1)
-            ' Positions 1 to 4 of the hidden query-string value hold the module, screen, menu
-            ' program and ACR values. They are copied into every redirect below, so their order
+            ' Positions 1 to 4 of the hidden query-string value hold the menu, screen, menu
+            ' path and ACR values. They are copied into every redirect below, so their order
             ' must match the query string built there.
-            strModId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            strMnuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
             strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            intMnuPrgId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+            strMptId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
             strACR = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
             ' Each case follows the same order. It writes an audit row, then, if the screen is in
             ' view mode ("V"), records the action, sets the tag, stores the fields and redirects
@@ -62,12 +62,12 @@ Partial Public Class UL_LoanOnCashCertificate_View
                             ' Child pages add CHILD=YES; otherwise the query string is the same as
                             ' the non-child branch. The four values come from the hidden field
                             ' read above.
-                            Response.Redirect(StrAddPageName & "?ACR=" & strACR & "&MID=" & strModId & _
+                            Response.Redirect(StrAddPageName & "?ACR=" & strACR & "&MID=" & strMnuId & _
                                                               "&SCR=" & strScrId & "&MPT=" & _
-                                                              intMnuPrgId & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                                                              strMptId & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
                             Response.Redirect(StrAddPageName & "?ACR=" & strACR & "&MID=" & _
-                                                          strModId & "&SCR=" & strScrId & "&MPT=" & intMnuPrgId & "&SCRTYP=" & StrScrType, False)
+                                                          strMnuId & "&SCR=" & strScrId & "&MPT=" & strMptId & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         ' Draft and Confirm are the only cases that pass the third argument True
@@ -95,12 +95,12 @@ Partial Public Class UL_LoanOnCashCertificate_View
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & strACR & "&MID=" & strModId & _
+                            Response.Redirect(StrAddPageName & "?ACR=" & strACR & "&MID=" & strMnuId & _
                                                               "&SCR=" & strScrId & "&MPT=" & _
-                                                              intMnuPrgId & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                                                              strMptId & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
                             Response.Redirect(StrAddPageName & "?ACR=" & strACR & "&MID=" & _
-                                                          strModId & "&SCR=" & strScrId & "&MPT=" & intMnuPrgId & "&SCRTYP=" & StrScrType, False)
+                                                          strMnuId & "&SCR=" & strScrId & "&MPT=" & strMptId & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -117,12 +117,12 @@ Partial Public Class UL_LoanOnCashCertificate_View
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & strACR & "&MID=" & strModId & _
+                            Response.Redirect(StrAddPageName & "?ACR=" & strACR & "&MID=" & strMnuId & _
                                                               "&SCR=" & strScrId & "&MPT=" & _
-                                                              intMnuPrgId & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                                                              strMptId & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
                             Response.Redirect(StrAddPageName & "?ACR=" & strACR & "&MID=" & _
-                                                          strModId & "&SCR=" & strScrId & "&MPT=" & intMnuPrgId & "&SCRTYP=" & StrScrType, False)
+                                                          strMnuId & "&SCR=" & strScrId & "&MPT=" & strMptId & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -138,12 +138,12 @@ Partial Public Class UL_LoanOnCashCertificate_View
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & strACR & "&MID=" & strModId & _
+                            Response.Redirect(StrAddPageName & "?ACR=" & strACR & "&MID=" & strMnuId & _
                                                               "&SCR=" & strScrId & "&MPT=" & _
-                                                              intMnuPrgId & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                                                              strMptId & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
                             Response.Redirect(StrAddPageName & "?ACR=" & strACR & "&MID=" & _
-                                                          strModId & "&SCR=" & strScrId & "&MPT=" & intMnuPrgId & "&SCRTYP=" & StrScrType, False)
+                                                          strMnuId & "&SCR=" & strScrId & "&MPT=" & strMptId & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -163,7 +163,7 @@ Partial Public Class UL_LoanOnCashCertificate_View
                         ' changed and stored, and then falls through to ProcBtnUp.
                         If IsChildPage <> True Then
                             Response.Redirect(StrAddPageName & "?ACR=" & strACR & "&MID=" & _
-                                                        strModId & "&SCR=" & strScrId & "&MPT=" & intMnuPrgId & "&SCRTYP=" & StrScrType, False)
+                                                        strMnuId & "&SCR=" & strScrId & "&MPT=" & strMptId & "&SCRTYP=" & StrScrType, False)
                             ' Leaves before the storage calls at the end, which would otherwise
                             ' run after the redirect.
                             Exit Function
@@ -194,12 +194,12 @@ Partial Public Class UL_LoanOnCashCertificate_View
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & strACR & "&MID=" & strModId & _
+                            Response.Redirect(StrAddPageName & "?ACR=" & strACR & "&MID=" & strMnuId & _
                                                               "&SCR=" & strScrId & "&MPT=" & _
-                                                              intMnuPrgId & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                                                              strMptId & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
                             Response.Redirect(StrAddPageName & "?ACR=" & strACR & "&MID=" & _
-                                                          strModId & "&SCR=" & strScrId & "&MPT=" & intMnuPrgId & "&SCRTYP=" & StrScrType, False)
+                                                          strMnuId & "&SCR=" & strScrId & "&MPT=" & strMptId & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         ' Same extra argument as Draft; the other cases call FnChangeColValues
@@ -220,12 +220,12 @@ Partial Public Class UL_LoanOnCashCertificate_View
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & strACR & "&MID=" & strModId & _
+                            Response.Redirect(StrAddPageName & "?ACR=" & strACR & "&MID=" & strMnuId & _
                                                               "&SCR=" & strScrId & "&MPT=" & _
-                                                              intMnuPrgId & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                                                              strMptId & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
                             Response.Redirect(StrAddPageName & "?ACR=" & strACR & "&MID=" & _
-                                                          strModId & "&SCR=" & strScrId & "&MPT=" & intMnuPrgId & "&SCRTYP=" & StrScrType, False)
+                                                          strMnuId & "&SCR=" & strScrId & "&MPT=" & strMptId & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -244,12 +244,12 @@ Partial Public Class UL_LoanOnCashCertificate_View
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & strACR & "&MID=" & strModId & _
+                            Response.Redirect(StrAddPageName & "?ACR=" & strACR & "&MID=" & strMnuId & _
                                                               "&SCR=" & strScrId & "&MPT=" & _
-                                                              intMnuPrgId & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                                                              strMptId & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
                             Response.Redirect(StrAddPageName & "?ACR=" & strACR & "&MID=" & _
-                                                          strModId & "&SCR=" & strScrId & "&MPT=" & intMnuPrgId & "&SCRTYP=" & StrScrType, False)
+                                                          strMnuId & "&SCR=" & strScrId & "&MPT=" & strMptId & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -268,12 +268,12 @@ Partial Public Class UL_LoanOnCashCertificate_View
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & strACR & "&MID=" & strModId & _
+                            Response.Redirect(StrAddPageName & "?ACR=" & strACR & "&MID=" & strMnuId & _
                                                               "&SCR=" & strScrId & "&MPT=" & _
-                                                              intMnuPrgId & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                                                              strMptId & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
                             Response.Redirect(StrAddPageName & "?ACR=" & strACR & "&MID=" & _
-                                                          strModId & "&SCR=" & strScrId & "&MPT=" & intMnuPrgId & "&SCRTYP=" & StrScrType, False)
+                                                          strMnuId & "&SCR=" & strScrId & "&MPT=" & strMptId & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         ' Clear does not change evOprtnTag outside view mode, so the screen keeps
@@ -301,12 +301,12 @@ Partial Public Class UL_LoanOnCashCertificate_View
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & strACR & "&MID=" & strModId & _
+                            Response.Redirect(StrAddPageName & "?ACR=" & strACR & "&MID=" & strMnuId & _
                                                               "&SCR=" & strScrId & "&MPT=" & _
-                                                              intMnuPrgId & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                                                              strMptId & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
                             Response.Redirect(StrAddPageName & "?ACR=" & strACR & "&MID=" & _
-                                                          strModId & "&SCR=" & strScrId & "&MPT=" & intMnuPrgId & "&SCRTYP=" & StrScrType, False)
+                                                          strMnuId & "&SCR=" & strScrId & "&MPT=" & strMptId & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         ' History, Draft History and Get Unauthorised set the tag to their own
@@ -326,12 +326,12 @@ Partial Public Class UL_LoanOnCashCertificate_View
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & strACR & "&MID=" & strModId & _
+                            Response.Redirect(StrAddPageName & "?ACR=" & strACR & "&MID=" & strMnuId & _
                                                               "&SCR=" & strScrId & "&MPT=" & _
-                                                              intMnuPrgId & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                                                              strMptId & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
                             Response.Redirect(StrAddPageName & "?ACR=" & strACR & "&MID=" & _
-                                                          strModId & "&SCR=" & strScrId & "&MPT=" & intMnuPrgId & "&SCRTYP=" & StrScrType, False)
+                                                          strMnuId & "&SCR=" & strScrId & "&MPT=" & strMptId & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action) 'Flag indicates End of QueryMode
@@ -349,12 +349,12 @@ Partial Public Class UL_LoanOnCashCertificate_View
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & strACR & "&MID=" & strModId & _
+                            Response.Redirect(StrAddPageName & "?ACR=" & strACR & "&MID=" & strMnuId & _
                                                               "&SCR=" & strScrId & "&MPT=" & _
-                                                              intMnuPrgId & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                                                              strMptId & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
                             Response.Redirect(StrAddPageName & "?ACR=" & strACR & "&MID=" & _
-                                                          strModId & "&SCR=" & strScrId & "&MPT=" & intMnuPrgId & "&SCRTYP=" & StrScrType, False)
+                                                          strMnuId & "&SCR=" & strScrId & "&MPT=" & strMptId & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action) 'Flag indicates End of QueryMode
@@ -375,12 +375,12 @@ Partial Public Class UL_LoanOnCashCertificate_View
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & strACR & "&MID=" & strModId & _
+                            Response.Redirect(StrAddPageName & "?ACR=" & strACR & "&MID=" & strMnuId & _
                                                               "&SCR=" & strScrId & "&MPT=" & _
-                                                              intMnuPrgId & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                                                              strMptId & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
                             Response.Redirect(StrAddPageName & "?ACR=" & strACR & "&MID=" & _
-                                                          strModId & "&SCR=" & strScrId & "&MPT=" & intMnuPrgId & "&SCRTYP=" & StrScrType, False)
+                                                          strMnuId & "&SCR=" & strScrId & "&MPT=" & strMptId & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
 
