@@ -247,7 +247,7 @@ Partial Public Class UL_JewelLoan_Add
     End Sub
     Private Sub Page_PreRender(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.PreRender
         Try
-            Dim mystr As String
+            Dim strScript As String
             Dim PrntPg As String
             PrntPg = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
             If Not IsPostBack Then
@@ -273,10 +273,10 @@ Partial Public Class UL_JewelLoan_Add
 
             ' The pieces join to "<script language=JavaScript>fnOnProcessEnd();</script>". It is
             ' registered on every request, postbacks included.
-            mystr = "<script language=JavaScript>"
-            mystr = mystr & "fnOnProcessEnd();<"
-            mystr = mystr & "/script>"
-            Page.RegisterStartupScript("OnProcessEnd", mystr)
+            strScript = "<script language=JavaScript>"
+            strScript = strScript & "fnOnProcessEnd();<"
+            strScript = strScript & "/script>"
+            Page.RegisterStartupScript("OnProcessEnd", strScript)
         Catch ex As Exception
             WELNONOFRW.FRW.TTErrorHandler.ExceptionManager.Publish(ex)
             Session("TTErrMsg") = WELNONOFRW.FRW.TTErrorHandler.TTException.GetErrMsg(Err.Number, Err.Description, strlang, ex)

@@ -91,14 +91,14 @@ Partial Public Class UL_JewelLoan_Add
 
     Private Sub AsgnEntColintoStorage()
         Try
-            Dim strUniqId As String
+            Dim strScrId As String
             ' Session entries are keyed by screen id, so two screens open in one session keep
             ' separate state.
-            strUniqId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            If Session.Item(strUniqId + "EntColl") Is Nothing Then
-                Session.Add(strUniqId + "EntColl", ColnEntVar)
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            If Session.Item(strScrId + "EntColl") Is Nothing Then
+                Session.Add(strScrId + "EntColl", ColnEntVar)
             Else
-                Session.Item(strUniqId + "EntColl") = ColnEntVar
+                Session.Item(strScrId + "EntColl") = ColnEntVar
             End If
         Catch expExp As Exception
             Throw
@@ -106,14 +106,14 @@ Partial Public Class UL_JewelLoan_Add
     End Sub
     Private Sub GetEntColFrmStorage()
         Try
-            Dim strUniqId As String
-            strUniqId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            Dim strScrId As String
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
             ' With no stored collection, the entity variables are rebuilt from scratch rather than
             ' left as they were.
-            If Session.Item(strUniqId + "EntColl") Is Nothing Then
+            If Session.Item(strScrId + "EntColl") Is Nothing Then
                 procInitEntVar()
             Else
-                ColnEntVar = Session.Item(strUniqId + "EntColl")
+                ColnEntVar = Session.Item(strScrId + "EntColl")
             End If
         Catch expExp As Exception
             Throw
@@ -121,12 +121,12 @@ Partial Public Class UL_JewelLoan_Add
     End Sub
     Private Sub AsgnDsfldsintoSession()
         Try
-            Dim strUniqId As String
-            strUniqId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            If Session.Item(strUniqId + "Dsflds") Is Nothing Then
-                Session.Add(strUniqId + "Dsflds", dsFlds)
+            Dim strScrId As String
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            If Session.Item(strScrId + "Dsflds") Is Nothing Then
+                Session.Add(strScrId + "Dsflds", dsFlds)
             Else
-                Session.Item(strUniqId + "Dsflds") = dsFlds
+                Session.Item(strScrId + "Dsflds") = dsFlds
             End If
         Catch expExp As Exception
             Throw
@@ -134,11 +134,11 @@ Partial Public Class UL_JewelLoan_Add
     End Sub
     Private Sub GetDsfldsFrmSession()
         Try
-            Dim strUniqId As String
-            strUniqId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            Dim strScrId As String
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
             ' With no stored dataset, dsFlds keeps whatever value it already had in this request.
-            If Not Session.Item(strUniqId + "Dsflds") Is Nothing Then
-                dsFlds = Session.Item(strUniqId + "Dsflds")
+            If Not Session.Item(strScrId + "Dsflds") Is Nothing Then
+                dsFlds = Session.Item(strScrId + "Dsflds")
             End If
         Catch expExp As Exception
             Throw

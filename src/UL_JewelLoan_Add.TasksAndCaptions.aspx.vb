@@ -154,7 +154,7 @@ Partial Public Class UL_JewelLoan_Add
 
             Dim i As Integer
             Dim ds_ChildMenu As New DataSet
-            Dim strUsrId As String
+            Dim strMnuId As String
             Dim mnurelation As DataRelation
             Dim iTot As Integer
             Dim strXml As String
@@ -163,15 +163,15 @@ Partial Public Class UL_JewelLoan_Add
             ' A non-empty MID in the query string takes precedence over the first hidden page
             ' value.
             If Request.QueryString("MID") <> "" Then
-                strUsrId = Request.QueryString("MID")
+                strMnuId = Request.QueryString("MID")
             Else
-                strUsrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+                strMnuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
             End If
             ' The first argument joins the session user, the second hidden page value, today's
             ' date, two spaces and the current time of day. Changing its format changes the string
             ' the manager receives.
             Dim dtNow As DateTime = Now
-            ds_ChildMenu = ObjOmMgr.FnGetChildMnuDetl(Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString, StrToolTxt, Session("evUsrId"), strUsrId, Session("evJobRole"))
+            ds_ChildMenu = ObjOmMgr.FnGetChildMnuDetl(Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString, StrToolTxt, Session("evUsrId"), strMnuId, Session("evJobRole"))
             ds_ChildMenu.DataSetName = "menubars"
 
             '''For Checking Exit ModeIn "MENU" Table

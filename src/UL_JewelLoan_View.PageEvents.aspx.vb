@@ -222,21 +222,21 @@ Partial Public Class UL_JewelLoan_View
 
     Private Sub Page_PreRender(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.PreRender
         Dim StrScrStartupScript As String
-        Dim strtlbrAction As String
+        Dim strScrId As String
         Try
 
             ' The second part of the query-string hidden value is the prefix for this screen's
             ' session keys.
-            strtlbrAction = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
 
             ' The parent toolbar action and CALLED keys are consumed during Load. Removing them
             ' here stops a later first load of this screen from replaying them.
             If Not IsPostBack Then
-                If (Session(strtlbrAction & "PrntTlBarAXN") Is Nothing) = False Then
-                    Session.Remove(strtlbrAction & "PrntTlBarAXN")
+                If (Session(strScrId & "PrntTlBarAXN") Is Nothing) = False Then
+                    Session.Remove(strScrId & "PrntTlBarAXN")
                 End If
-                If (Session(strtlbrAction & "CALLED") Is Nothing) = False Then
-                    Session.Remove(strtlbrAction & "CALLED")
+                If (Session(strScrId & "CALLED") Is Nothing) = False Then
+                    Session.Remove(strScrId & "CALLED")
                 End If
             End If
 

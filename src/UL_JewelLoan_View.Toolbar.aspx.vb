@@ -27,13 +27,13 @@ Partial Public Class UL_JewelLoan_View
             ' An empty tag saves an empty string.
             Me.ViewState("PreTBAction") = Right(FnRtnColValue("evOprtnTag"), 1)
 
-            Dim PageId, ScrVal, MsPageTrType, ACRVal As String
+            Dim StrMnuId, StrScrId, StrMptId, StrAcr As String
             ' HdnPageQryStrVal carries the page's query values. Positions 1 to 4 map to MID, SCR,
             ' MPT and ACR in the redirect URLs below.
-            PageId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            ScrVal = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            MsPageTrType = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
-            ACRVal = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            StrMnuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            StrMptId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+            StrAcr = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
 
             ' There is no Case Else. An unrecognised letter writes no audit row, changes no tag,
             ' and only reaches the trailing storage calls.
@@ -50,7 +50,7 @@ Partial Public Class UL_JewelLoan_View
                         ' This key is built from the screen value, so each screen keeps its own
                         ' entry. Session.Add replaces an existing key, so the latest action letter
                         ' wins.
-                        Session.Add(ScrVal + "CALLED", "F")
+                        Session.Add(StrScrId + "CALLED", "F")
                         FnChangeColValues("evOprtnTag", Action)
 
                         'Code for insert values in u_comp tbl
@@ -61,9 +61,9 @@ Partial Public Class UL_JewelLoan_View
                             ' The parameters are the hidden field's parts 1 to 4 plus StrScrType.
                             ' CHILD=YES is added only for child pages so the entry page knows it
                             ' was opened as a child.
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACRVal & "&MID=" & PageId & "&SCR=" & ScrVal & "&MPT=" & MsPageTrType & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMptId & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACRVal & "&MID=" & PageId & "&SCR=" & ScrVal & "&MPT=" & MsPageTrType & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMptId & "&SCRTYP=" & StrScrType, False)
                         End If
 
                     Else
@@ -92,7 +92,7 @@ Partial Public Class UL_JewelLoan_View
                     ' In view mode Delete does not delete here. It records "D" for the entry page
                     ' and redirects there.
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(ScrVal + "CALLED", "D")
+                        Session.Add(StrScrId + "CALLED", "D")
                         FnChangeColValues("evOprtnTag", Action)
 
                         'Code for insert values in u_comp tbl
@@ -100,9 +100,9 @@ Partial Public Class UL_JewelLoan_View
                         AsgnDsfldsintoSession()
 
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACRVal & "&MID=" & PageId & "&SCR=" & ScrVal & "&MPT=" & MsPageTrType & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMptId & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACRVal & "&MID=" & PageId & "&SCR=" & ScrVal & "&MPT=" & MsPageTrType & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMptId & "&SCRTYP=" & StrScrType, False)
                         End If
 
                     Else
@@ -118,7 +118,7 @@ Partial Public Class UL_JewelLoan_View
                     End If
 
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(ScrVal + "CALLED", "N")
+                        Session.Add(StrScrId + "CALLED", "N")
                         FnChangeColValues("evOprtnTag", Action)
 
                         'Code for insert values in u_comp tbl
@@ -126,9 +126,9 @@ Partial Public Class UL_JewelLoan_View
                         AsgnDsfldsintoSession()
 
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACRVal & "&MID=" & PageId & "&SCR=" & ScrVal & "&MPT=" & MsPageTrType & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMptId & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACRVal & "&MID=" & PageId & "&SCR=" & ScrVal & "&MPT=" & MsPageTrType & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMptId & "&SCRTYP=" & StrScrType, False)
                         End If
 
                     Else
@@ -143,7 +143,7 @@ Partial Public Class UL_JewelLoan_View
                     End If
 
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(ScrVal + "CALLED", "M")
+                        Session.Add(StrScrId + "CALLED", "M")
                         FnChangeColValues("evOprtnTag", Action)
 
                         'Code for insert values in u_comp tbl
@@ -151,9 +151,9 @@ Partial Public Class UL_JewelLoan_View
                         AsgnDsfldsintoSession()
 
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACRVal & "&MID=" & PageId & "&SCR=" & ScrVal & "&MPT=" & MsPageTrType & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMptId & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACRVal & "&MID=" & PageId & "&SCR=" & ScrVal & "&MPT=" & MsPageTrType & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMptId & "&SCRTYP=" & StrScrType, False)
                         End If
 
                     Else
@@ -168,14 +168,14 @@ Partial Public Class UL_JewelLoan_View
 
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(ScrVal + "CALLED", "Z")
+                        Session.Add(StrScrId + "CALLED", "Z")
                         FnChangeColValues("evOprtnTag", Action)
 
                         'Code for insert values in u_comp tbl
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If Not (IsChildPage) Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACRVal & "&MID=" & PageId & "&SCR=" & ScrVal & "&MPT=" & MsPageTrType & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMptId & "&SCRTYP=" & StrScrType, False)
                             ' Outside a child page, Cancel from view mode jumps past the trailing
                             ' storage calls. The state was already stored just above, and
                             ' ProcCancelAction must not run here.
@@ -205,7 +205,7 @@ Partial Public Class UL_JewelLoan_View
                     End If
 
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(ScrVal + "CALLED", "C")
+                        Session.Add(StrScrId + "CALLED", "C")
                         FnChangeColValues("evOprtnTag", Action)
 
                         'Code for insert values in u_comp tbl
@@ -213,9 +213,9 @@ Partial Public Class UL_JewelLoan_View
                         AsgnDsfldsintoSession()
 
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACRVal & "&MID=" & PageId & "&SCR=" & ScrVal & "&MPT=" & MsPageTrType & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMptId & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACRVal & "&MID=" & PageId & "&SCR=" & ScrVal & "&MPT=" & MsPageTrType & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMptId & "&SCRTYP=" & StrScrType, False)
                         End If
 
                     Else
@@ -232,7 +232,7 @@ Partial Public Class UL_JewelLoan_View
                     End If
 
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(ScrVal + "CALLED", "A")
+                        Session.Add(StrScrId + "CALLED", "A")
                         FnChangeColValues("evOprtnTag", Action)
 
                         'Code for insert values in u_comp tbl
@@ -240,9 +240,9 @@ Partial Public Class UL_JewelLoan_View
                         AsgnDsfldsintoSession()
 
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACRVal & "&MID=" & PageId & "&SCR=" & ScrVal & "&MPT=" & MsPageTrType & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMptId & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACRVal & "&MID=" & PageId & "&SCR=" & ScrVal & "&MPT=" & MsPageTrType & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMptId & "&SCRTYP=" & StrScrType, False)
                         End If
 
                     Else
@@ -257,7 +257,7 @@ Partial Public Class UL_JewelLoan_View
                     End If
 
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(ScrVal + "CALLED", "R")
+                        Session.Add(StrScrId + "CALLED", "R")
                         FnChangeColValues("evOprtnTag", Action)
 
                         'Code for insert values in u_comp tbl
@@ -265,10 +265,10 @@ Partial Public Class UL_JewelLoan_View
                         AsgnDsfldsintoSession()
 
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACRVal & "&MID=" & PageId & "&SCR=" & ScrVal & "&MPT=" & MsPageTrType & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMptId & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
 
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACRVal & "&MID=" & PageId & "&SCR=" & ScrVal & "&MPT=" & MsPageTrType & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMptId & "&SCRTYP=" & StrScrType, False)
                         End If
 
                     Else
@@ -284,7 +284,7 @@ Partial Public Class UL_JewelLoan_View
 
 
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(ScrVal + "CALLED", "L")
+                        Session.Add(StrScrId + "CALLED", "L")
                         FnChangeColValues("evOprtnTag", Action)
 
                         'Code for insert values in u_comp tbl
@@ -292,9 +292,9 @@ Partial Public Class UL_JewelLoan_View
                         AsgnDsfldsintoSession()
 
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACRVal & "&MID=" & PageId & "&SCR=" & ScrVal & "&MPT=" & MsPageTrType & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMptId & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACRVal & "&MID=" & PageId & "&SCR=" & ScrVal & "&MPT=" & MsPageTrType & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMptId & "&SCRTYP=" & StrScrType, False)
                         End If
 
                     Else
@@ -323,7 +323,7 @@ Partial Public Class UL_JewelLoan_View
                     End If
 
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(ScrVal + "CALLED", "H")
+                        Session.Add(StrScrId + "CALLED", "H")
                         FnChangeColValues("evOprtnTag", Action)
 
                         'Code for insert values in u_comp tbl
@@ -331,9 +331,9 @@ Partial Public Class UL_JewelLoan_View
                         AsgnDsfldsintoSession()
 
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACRVal & "&MID=" & PageId & "&SCR=" & ScrVal & "&MPT=" & MsPageTrType & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMptId & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACRVal & "&MID=" & PageId & "&SCR=" & ScrVal & "&MPT=" & MsPageTrType & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMptId & "&SCRTYP=" & StrScrType, False)
                         End If
 
                     Else
@@ -348,7 +348,7 @@ Partial Public Class UL_JewelLoan_View
                     End If
 
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(ScrVal + "CALLED", "G")
+                        Session.Add(StrScrId + "CALLED", "G")
                         FnChangeColValues("evOprtnTag", Action)
 
                         'Code for insert values in u_comp tbl
@@ -356,9 +356,9 @@ Partial Public Class UL_JewelLoan_View
                         AsgnDsfldsintoSession()
 
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACRVal & "&MID=" & PageId & "&SCR=" & ScrVal & "&MPT=" & MsPageTrType & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMptId & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACRVal & "&MID=" & PageId & "&SCR=" & ScrVal & "&MPT=" & MsPageTrType & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMptId & "&SCRTYP=" & StrScrType, False)
                         End If
 
                     Else
@@ -372,16 +372,16 @@ Partial Public Class UL_JewelLoan_View
                     End If
 
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(ScrVal + "CALLED", "U")
+                        Session.Add(StrScrId + "CALLED", "U")
                         FnChangeColValues("evOprtnTag", Action)
 
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
 
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACRVal & "&MID=" & PageId & "&SCR=" & ScrVal & "&MPT=" & MsPageTrType & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMptId & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACRVal & "&MID=" & PageId & "&SCR=" & ScrVal & "&MPT=" & MsPageTrType & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMptId & "&SCRTYP=" & StrScrType, False)
                         End If
 
                     Else
@@ -396,7 +396,7 @@ Partial Public Class UL_JewelLoan_View
 
 
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(ScrVal + "CALLED", "E")
+                        Session.Add(StrScrId + "CALLED", "E")
                         FnChangeColValues("evOprtnTag", Action)
 
                         'Code for insert values in u_comp tbl
@@ -404,9 +404,9 @@ Partial Public Class UL_JewelLoan_View
                         AsgnDsfldsintoSession()
 
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACRVal & "&MID=" & PageId & "&SCR=" & ScrVal & "&MPT=" & MsPageTrType & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMptId & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACRVal & "&MID=" & PageId & "&SCR=" & ScrVal & "&MPT=" & MsPageTrType & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMptId & "&SCRTYP=" & StrScrType, False)
                         End If
 
                     Else

@@ -293,7 +293,7 @@ Partial Public Class UL_LoanOnCashCertificate_Add
                                                Session.Item("evUsrId"), Session.Item("evJobRole"))
             If dsUpMnu.Tables.Count > 0 AndAlso dsUpMnu.Tables(0).Rows.Count > 0 Then
                 Dim Row As DataRow
-                Dim Wn As String
+                Dim StrLink As String
                 Dim UpFullStr As String
                 Dim UpMnuType As String
                 Dim strsScript As String
@@ -306,12 +306,12 @@ Partial Public Class UL_LoanOnCashCertificate_Add
                 HdnPageQryStrVal.Value += Trim(FnChkDBNull(Row.Item("MenuPath"), "String")) + "|"
                 HdnPageQryStrVal.Value += Trim(FnChkDBNull(Row.Item("AccessRights"), "String"))
 
-                Wn = Trim(FnChkDBNull(Row.Item("link"), "String"))
+                StrLink = Trim(FnChkDBNull(Row.Item("link"), "String"))
                 UpMnuType = Trim(FnChkDBNull(Row.Item("MnuType"), "String"))
                 If UpMnuType = "M" Then
-                    UpFullStr = Wn
+                    UpFullStr = StrLink
                 Else
-                    UpFullStr = Wn & "?ACR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 4) & "&MID=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 1) & "&SCR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "&MPT=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+                    UpFullStr = StrLink & "?ACR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 4) & "&MID=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 1) & "&SCR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "&MPT=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
                 End If
                 HdnPageQryStrVal.Value = TmpStr
                 Row = Nothing
@@ -336,7 +336,7 @@ Partial Public Class UL_LoanOnCashCertificate_Add
                                             Session.Item("evUsrId"), Session.Item("evJobRole"))
             If dsUpMnu.Tables.Count > 0 AndAlso dsUpMnu.Tables(0).Rows.Count > 0 Then
                 Dim Row As DataRow
-                Dim Wn As String
+                Dim StrLink As String
                 Dim UpFullStr As String
                 Dim UpMnuType As String
                 Dim strsScript As String
@@ -349,12 +349,12 @@ Partial Public Class UL_LoanOnCashCertificate_Add
                 HdnPageQryStrVal.Value += Trim(FnChkDBNull(Row.Item("MenuPath"), "String")) + "|"
                 HdnPageQryStrVal.Value += Trim(FnChkDBNull(Row.Item("AccessRights"), "String"))
 
-                Wn = Trim(FnChkDBNull(Row.Item("link"), "String"))
+                StrLink = Trim(FnChkDBNull(Row.Item("link"), "String"))
                 UpMnuType = Trim(FnChkDBNull(Row.Item("MnuType"), "String"))
                 If UpMnuType = "M" Then
-                    UpFullStr = Wn
+                    UpFullStr = StrLink
                 Else
-                    UpFullStr = Wn & "?ACR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 4) & "&MID=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 1) & "&SCR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "&MPT=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+                    UpFullStr = StrLink & "?ACR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 4) & "&MID=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 1) & "&SCR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "&MPT=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
                 End If
                 HdnPageQryStrVal.Value = TmpStr
                 Row = Nothing
@@ -372,12 +372,12 @@ Partial Public Class UL_LoanOnCashCertificate_Add
 #Region " Assign ColnEntVar intO Session State by Screen ID"
     Private Sub AsgnEntColintoStorage()
         Try
-            Dim RetrStr As String
-            RetrStr = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            If Session.Item(RetrStr & "EntColl") Is Nothing Then
-                Session.Add(RetrStr & "EntColl", ColnEntVar)
+            Dim StrScrId As String
+            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            If Session.Item(StrScrId & "EntColl") Is Nothing Then
+                Session.Add(StrScrId & "EntColl", ColnEntVar)
             Else
-                Session.Item(RetrStr & "EntColl") = ColnEntVar
+                Session.Item(StrScrId & "EntColl") = ColnEntVar
             End If
         Catch
             Throw
@@ -388,10 +388,10 @@ Partial Public Class UL_LoanOnCashCertificate_Add
 #Region "Retrieve ColnEntVar from Session State By Screen Id"
     Private Sub GetEntColFrmStorage()
         Try
-            Dim RetrStr As String
-            RetrStr = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            If Not Session.Item(RetrStr & "EntColl") Is Nothing Then
-                ColnEntVar = Session.Item(RetrStr & "EntColl")
+            Dim StrScrId As String
+            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            If Not Session.Item(StrScrId & "EntColl") Is Nothing Then
+                ColnEntVar = Session.Item(StrScrId & "EntColl")
             Else
                 procInitEntVar()
             End If
@@ -405,12 +405,12 @@ Partial Public Class UL_LoanOnCashCertificate_Add
 #Region " Assign DsFlds into Session State by Screen ID "
     Private Sub AsgnDsfldsintoSession()
         Try
-            Dim RetrvStr As String
-            RetrvStr = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            If Session.Item(RetrvStr + "Dsflds") Is Nothing Then
-                Session.Add(RetrvStr + "Dsflds", dsFlds)
+            Dim StrScrId As String
+            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            If Session.Item(StrScrId + "Dsflds") Is Nothing Then
+                Session.Add(StrScrId + "Dsflds", dsFlds)
             Else
-                Session.Item(RetrvStr + "Dsflds") = dsFlds
+                Session.Item(StrScrId + "Dsflds") = dsFlds
             End If
         Catch
             Throw
@@ -421,10 +421,10 @@ Partial Public Class UL_LoanOnCashCertificate_Add
 #Region " Retrieve DsFlds from Session State By ScreenId "
     Private Sub GetDsfldsFrmSession()
         Try
-            Dim RetrStr As String
-            RetrStr = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            If Not Session.Item(RetrStr + "Dsflds") Is Nothing Then
-                dsFlds = Session.Item(RetrStr + "Dsflds")
+            Dim StrScrId As String
+            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            If Not Session.Item(StrScrId + "Dsflds") Is Nothing Then
+                dsFlds = Session.Item(StrScrId + "Dsflds")
             End If
         Catch
             Throw

@@ -35,7 +35,7 @@ Partial Public Class UL_LoanOnCashCertificate_Add
 
     Private Function FnGHUToolBarAction(ByVal Action As String, Optional ByVal blnFrmShowMsg As Boolean = False)
         Try
-            Dim StrPageQryStr As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            Dim StrMnuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
             Dim StrScrId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
             Dim StrMPath As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
             Dim StrARight As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
@@ -59,9 +59,9 @@ Partial Public Class UL_LoanOnCashCertificate_Add
                     If IsChildPage Then
                         ' Passing False lets the request finish normally instead of being cut
                         ' short, so nothing after this line is skipped.
-                        Response.Redirect(StrAddPageName & "?ACR=" & StrARight & "&MID=" & StrPageQryStr & "&SCR=" & StrScrId & "&MPT=" & StrMPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                        Response.Redirect(StrAddPageName & "?ACR=" & StrARight & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                     Else
-                        Response.Redirect(StrAddPageName & "?ACR=" & StrARight & "&MID=" & StrPageQryStr & "&SCR=" & StrScrId & "&MPT=" & StrMPath & "&SCRTYP=" & StrScrType, False)
+                        Response.Redirect(StrAddPageName & "?ACR=" & StrARight & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMPath & "&SCRTYP=" & StrScrType, False)
                     End If
                 Else
                     FnChangeColValues("evOprtnTag", "G")
@@ -81,9 +81,9 @@ Partial Public Class UL_LoanOnCashCertificate_Add
                     AsgnEntColintoStorage()                                                           'Store ColnEntVar in Storage before redirecting to Amend
                     AsgnDsfldsintoSession()
                     If IsChildPage Then
-                        Response.Redirect(StrAddPageName & "?ACR=" & StrARight & "&MID=" & StrPageQryStr & "&SCR=" & StrScrId & "&MPT=" & StrMPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                        Response.Redirect(StrAddPageName & "?ACR=" & StrARight & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                     Else
-                        Response.Redirect(StrAddPageName & "?ACR=" & StrARight & "&MID=" & StrPageQryStr & "&SCR=" & StrScrId & "&MPT=" & StrMPath & "&SCRTYP=" & StrScrType, False)
+                        Response.Redirect(StrAddPageName & "?ACR=" & StrARight & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMPath & "&SCRTYP=" & StrScrType, False)
                     End If
                 Else
                     FnChangeColValues("evOprtnTag", "H")
@@ -103,9 +103,9 @@ Partial Public Class UL_LoanOnCashCertificate_Add
                     AsgnEntColintoStorage()                                                           'Store ColnEntVar in Storage before redirecting to Amend
                     AsgnDsfldsintoSession()
                     If IsChildPage Then
-                        Response.Redirect(StrAddPageName & "?ACR=" & StrARight & "&MID=" & StrPageQryStr & "&SCR=" & StrScrId & "&MPT=" & StrMPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                        Response.Redirect(StrAddPageName & "?ACR=" & StrARight & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                     Else
-                        Response.Redirect(StrAddPageName & "?ACR=" & StrARight & "&MID=" & StrPageQryStr & "&SCR=" & StrScrId & "&MPT=" & StrMPath & "&SCRTYP=" & StrScrType, False)
+                        Response.Redirect(StrAddPageName & "?ACR=" & StrARight & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMPath & "&SCRTYP=" & StrScrType, False)
                     End If
                 Else
                     FnChangeColValues("evOprtnTag", "U")

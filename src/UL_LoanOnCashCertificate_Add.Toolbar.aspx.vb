@@ -31,10 +31,10 @@ Partial Public Class UL_LoanOnCashCertificate_Add
             ViewState("PreTBAction") = Right(FnRtnColValue("evOprtnTag"), 1)
             ' Positions 1 to 4 of HdnPageQryStrVal hold the MID, SCR, MPT and ACR values. They are
             ' read once here and passed back unchanged in every redirect URL.
-            Dim strMainMid As String = FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 1)
+            Dim strMnuId As String = FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 1)
             Dim strScrID As String = FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 2)
             Dim strMPTID As String = FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 3)
-            Dim strAccRowID As String = FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 4)
+            Dim strAcr As String = FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 4)
             Select Case Action
                 Case "F"
                     If blnFrmShowMsg = False Then
@@ -62,9 +62,9 @@ Partial Public Class UL_LoanOnCashCertificate_Add
                             ' carries on past the Select and reaches the storage calls at the end
                             ' of the method. The CHILD=YES flag is the only difference from the
                             ' non-child URL.
-                            Response.Redirect(StrAddPageName & "?ACR=" & strAccRowID & "&MID=" & strMainMid & "&SCR=" & strScrID & "&MPT=" & strMPTID & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMnuId & "&SCR=" & strScrID & "&MPT=" & strMPTID & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & strAccRowID & "&MID=" & strMainMid & "&SCR=" & strScrID & "&MPT=" & strMPTID & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMnuId & "&SCR=" & strScrID & "&MPT=" & strMPTID & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         ' Draft and Confirm pass True as the third argument here, where all other
@@ -91,9 +91,9 @@ Partial Public Class UL_LoanOnCashCertificate_Add
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & strAccRowID & "&MID=" & strMainMid & "&SCR=" & strScrID & "&MPT=" & strMPTID & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMnuId & "&SCR=" & strScrID & "&MPT=" & strMPTID & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & strAccRowID & "&MID=" & strMainMid & "&SCR=" & strScrID & "&MPT=" & strMPTID & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMnuId & "&SCR=" & strScrID & "&MPT=" & strMPTID & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, False)
@@ -110,9 +110,9 @@ Partial Public Class UL_LoanOnCashCertificate_Add
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & strAccRowID & "&MID=" & strMainMid & "&SCR=" & strScrID & "&MPT=" & strMPTID & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMnuId & "&SCR=" & strScrID & "&MPT=" & strMPTID & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & strAccRowID & "&MID=" & strMainMid & "&SCR=" & strScrID & "&MPT=" & strMPTID & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMnuId & "&SCR=" & strScrID & "&MPT=" & strMPTID & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, False)
@@ -129,9 +129,9 @@ Partial Public Class UL_LoanOnCashCertificate_Add
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & strAccRowID & "&MID=" & strMainMid & "&SCR=" & strScrID & "&MPT=" & strMPTID & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMnuId & "&SCR=" & strScrID & "&MPT=" & strMPTID & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & strAccRowID & "&MID=" & strMainMid & "&SCR=" & strScrID & "&MPT=" & strMPTID & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMnuId & "&SCR=" & strScrID & "&MPT=" & strMPTID & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, False)
@@ -154,7 +154,7 @@ Partial Public Class UL_LoanOnCashCertificate_Add
                         ' mode still changes its tag, then falls through to the ProcBtnUp branch
                         ' below.
                         If Not IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & strAccRowID & "&MID=" & strMainMid & "&SCR=" & strScrID & "&MPT=" & strMPTID & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMnuId & "&SCR=" & strScrID & "&MPT=" & strMPTID & "&SCRTYP=" & StrScrType, False)
                             ' The storage calls above already ran, so leaving here does not skip
                             ' persisting state.
                             Exit Function
@@ -182,9 +182,9 @@ Partial Public Class UL_LoanOnCashCertificate_Add
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & strAccRowID & "&MID=" & strMainMid & "&SCR=" & strScrID & "&MPT=" & strMPTID & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMnuId & "&SCR=" & strScrID & "&MPT=" & strMPTID & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & strAccRowID & "&MID=" & strMainMid & "&SCR=" & strScrID & "&MPT=" & strMPTID & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMnuId & "&SCR=" & strScrID & "&MPT=" & strMPTID & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, True)
@@ -201,9 +201,9 @@ Partial Public Class UL_LoanOnCashCertificate_Add
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & strAccRowID & "&MID=" & strMainMid & "&SCR=" & strScrID & "&MPT=" & strMPTID & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMnuId & "&SCR=" & strScrID & "&MPT=" & strMPTID & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & strAccRowID & "&MID=" & strMainMid & "&SCR=" & strScrID & "&MPT=" & strMPTID & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMnuId & "&SCR=" & strScrID & "&MPT=" & strMPTID & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, False)
@@ -220,9 +220,9 @@ Partial Public Class UL_LoanOnCashCertificate_Add
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & strAccRowID & "&MID=" & strMainMid & "&SCR=" & strScrID & "&MPT=" & strMPTID & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMnuId & "&SCR=" & strScrID & "&MPT=" & strMPTID & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & strAccRowID & "&MID=" & strMainMid & "&SCR=" & strScrID & "&MPT=" & strMPTID & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMnuId & "&SCR=" & strScrID & "&MPT=" & strMPTID & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, False)
@@ -239,9 +239,9 @@ Partial Public Class UL_LoanOnCashCertificate_Add
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & strAccRowID & "&MID=" & strMainMid & "&SCR=" & strScrID & "&MPT=" & strMPTID & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMnuId & "&SCR=" & strScrID & "&MPT=" & strMPTID & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & strAccRowID & "&MID=" & strMainMid & "&SCR=" & strScrID & "&MPT=" & strMPTID & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMnuId & "&SCR=" & strScrID & "&MPT=" & strMPTID & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         ' Clear does not set evOprtnTag to L outside view mode. The screen keeps
@@ -270,9 +270,9 @@ Partial Public Class UL_LoanOnCashCertificate_Add
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & strAccRowID & "&MID=" & strMainMid & "&SCR=" & strScrID & "&MPT=" & strMPTID & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMnuId & "&SCR=" & strScrID & "&MPT=" & strMPTID & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & strAccRowID & "&MID=" & strMainMid & "&SCR=" & strScrID & "&MPT=" & strMPTID & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMnuId & "&SCR=" & strScrID & "&MPT=" & strMPTID & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, False)
@@ -289,9 +289,9 @@ Partial Public Class UL_LoanOnCashCertificate_Add
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & strAccRowID & "&MID=" & strMainMid & "&SCR=" & strScrID & "&MPT=" & strMPTID & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMnuId & "&SCR=" & strScrID & "&MPT=" & strMPTID & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & strAccRowID & "&MID=" & strMainMid & "&SCR=" & strScrID & "&MPT=" & strMPTID & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMnuId & "&SCR=" & strScrID & "&MPT=" & strMPTID & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, False)
@@ -308,9 +308,9 @@ Partial Public Class UL_LoanOnCashCertificate_Add
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & strAccRowID & "&MID=" & strMainMid & "&SCR=" & strScrID & "&MPT=" & strMPTID & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMnuId & "&SCR=" & strScrID & "&MPT=" & strMPTID & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & strAccRowID & "&MID=" & strMainMid & "&SCR=" & strScrID & "&MPT=" & strMPTID & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMnuId & "&SCR=" & strScrID & "&MPT=" & strMPTID & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, False)
@@ -328,9 +328,9 @@ Partial Public Class UL_LoanOnCashCertificate_Add
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & strAccRowID & "&MID=" & strMainMid & "&SCR=" & strScrID & "&MPT=" & strMPTID & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMnuId & "&SCR=" & strScrID & "&MPT=" & strMPTID & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & strAccRowID & "&MID=" & strMainMid & "&SCR=" & strScrID & "&MPT=" & strMPTID & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMnuId & "&SCR=" & strScrID & "&MPT=" & strMPTID & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, False)

@@ -544,15 +544,15 @@ Partial Public Class UL_LoanOnCashCertificate_Add
     Private Sub ProcMainPgOpenAction()
         Try
             Dim StrMenuId As String
-            Dim StrFullScrId As String
             Dim StrScrId As String
-            Dim StrMpatr As String
+            Dim StrMptId As String
+            Dim StrAcr As String
             Dim ObjTmp As Object
 
             StrMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            StrFullScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
-            StrMpatr = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            StrMptId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+            StrAcr = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
             ObjTmp = FnRetValues()
             If ObjTmp <> "-1" Then
                 FnShowMsgPage(ToolTxt.Value.Trim, False)
@@ -569,11 +569,11 @@ Partial Public Class UL_LoanOnCashCertificate_Add
             If IsChildPage = True Then
                 ' Segment 4 goes to ACR, segment 2 to SCR and segment 3 to MPT. CHILD=YES is added
                 ' only when this page is a child page.
-                Response.Redirect(StrOpenPageName + "?ACR=" + StrMpatr + "&MID=" + StrMenuId + "&SCR=" + StrFullScrId + "&MPT=" + StrScrId + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
+                Response.Redirect(StrOpenPageName + "?ACR=" + StrAcr + "&MID=" + StrMenuId + "&SCR=" + StrScrId + "&MPT=" + StrMptId + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
             Else
                 ' Passing False does not end the response, so no ThreadAbortException is raised
                 ' and the rest of the page life cycle still runs.
-                Response.Redirect(StrOpenPageName + "?ACR=" + StrMpatr + "&MID=" + StrMenuId + "&SCR=" + StrFullScrId + "&MPT=" + StrScrId + "&SCRTYP=" + StrScrType, False)
+                Response.Redirect(StrOpenPageName + "?ACR=" + StrAcr + "&MID=" + StrMenuId + "&SCR=" + StrScrId + "&MPT=" + StrMptId + "&SCRTYP=" + StrScrType, False)
             End If
 
         Catch

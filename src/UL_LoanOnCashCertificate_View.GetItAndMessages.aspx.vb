@@ -20,23 +20,23 @@ Partial Class UL_LoanOnCashCertificate_View
 
 #Region "toolbar"
     Private Function FnGHUToolBarAction(ByVal Action As String, Optional ByVal blnFrmShowMsg As Boolean = False)
-        Dim StrQryVal, StrQryStrVal, StrRightsVal, StrCLCodePath As String
+        Dim StrMnuId, StrScrId, StrMptId, StrAcr As String
         Try
-            StrQryVal = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            StrQryStrVal = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            StrRightsVal = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
-            StrCLCodePath = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            StrMnuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            StrMptId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+            StrAcr = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
             If ToolTxt.Value.Trim() = "G" Then
                 If blnFrmShowMsg <> True Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "GetDraft")
                 If FnRtnColValue("evOprtnTag") = "V" Then
-                    Session.Add(StrQryStrVal & "CALLED", "G")
+                    Session.Add(StrScrId & "CALLED", "G")
                     FnChangeColValues("evOprtnTag", "G")
                     AsgnEntColintoStorage()
                     AsgnDsfldsintoSession()
                     If IsChildPage Then
-                        Response.Redirect(StrAddPageName & "?ACR=" + StrCLCodePath + "&MID=" & StrQryVal & "&SCR=" & StrQryStrVal & "&MPT=" & StrRightsVal & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                        Response.Redirect(StrAddPageName & "?ACR=" + StrAcr + "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMptId & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                     Else
-                        Response.Redirect(StrAddPageName & "?ACR=" + StrCLCodePath + "&MID=" & StrQryVal & "&SCR=" & StrQryStrVal & "&MPT=" & StrRightsVal & "&SCRTYP=" & StrScrType, False)
+                        Response.Redirect(StrAddPageName & "?ACR=" + StrAcr + "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMptId & "&SCRTYP=" & StrScrType, False)
                     End If
                 Else
                     FnChangeColValues("evOprtnTag", "G")
@@ -47,14 +47,14 @@ Partial Class UL_LoanOnCashCertificate_View
             ElseIf ToolTxt.Value.Trim() = "H" Then
                 If blnFrmShowMsg <> True Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "History")
                 If FnRtnColValue("evOprtnTag") = "V" Then
-                    Session.Add(StrQryStrVal & "CALLED", "H")
+                    Session.Add(StrScrId & "CALLED", "H")
                     FnChangeColValues("evOprtnTag", "H")
                     AsgnEntColintoStorage()
                     AsgnDsfldsintoSession()
                     If IsChildPage Then
-                        Response.Redirect(StrAddPageName & "?ACR=" + StrCLCodePath + "&MID=" & StrQryVal & "&SCR=" & StrQryStrVal & "&MPT=" & StrRightsVal & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                        Response.Redirect(StrAddPageName & "?ACR=" + StrAcr + "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMptId & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                     Else
-                        Response.Redirect(StrAddPageName & "?ACR=" + StrCLCodePath + "&MID=" & StrQryVal & "&SCR=" & StrQryStrVal & "&MPT=" & StrRightsVal & "&SCRTYP=" & StrScrType, False)
+                        Response.Redirect(StrAddPageName & "?ACR=" + StrAcr + "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMptId & "&SCRTYP=" & StrScrType, False)
                     End If
                 Else
                     FnChangeColValues("evOprtnTag", "H")
@@ -67,14 +67,14 @@ Partial Class UL_LoanOnCashCertificate_View
 
                 If blnFrmShowMsg <> True Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "GetUnauthorised")
                 If FnRtnColValue("evOprtnTag") = "V" Then
-                    Session.Add(StrQryStrVal & "CALLED", "U")
+                    Session.Add(StrScrId & "CALLED", "U")
                     FnChangeColValues("evOprtnTag", "U")
                     AsgnEntColintoStorage()
                     AsgnDsfldsintoSession()
                     If IsChildPage Then
-                        Response.Redirect(StrAddPageName & "?ACR=" + StrCLCodePath + "&MID=" & StrQryVal & "&SCR=" & StrQryStrVal & "&MPT=" & StrRightsVal & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                        Response.Redirect(StrAddPageName & "?ACR=" + StrAcr + "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMptId & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                     Else
-                        Response.Redirect(StrAddPageName & "?ACR=" + StrCLCodePath + "&MID=" & StrQryVal & "&SCR=" & StrQryStrVal & "&MPT=" & StrRightsVal & "&SCRTYP=" & StrScrType, False)
+                        Response.Redirect(StrAddPageName & "?ACR=" + StrAcr + "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMptId & "&SCRTYP=" & StrScrType, False)
                     End If
                 Else
                     FnChangeColValues("evOprtnTag", "U")
