@@ -37,13 +37,12 @@ Partial Public Class UL_JewelLoan_Add
 
             ' Positions 1 to 4 of the hidden query-string value go to MID, SCR, MPT and ACR. The
             ' member Me.StrScrType feeds SCRTYP.
-            Dim StrMId, StrScrId, StrAcr, StrMptId, StrAction As String
+            Dim StrMId, StrScrId, StrAcr, StrMptId As String
             StrMId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
             StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
             StrMptId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
             StrAcr = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
-            StrAction = Action
-            Select Case StrAction
+            Select Case Action
 
                 ' Each case writes its audit row before checking the mode, so the audit is
                 ' recorded whether the action then runs here or the entry page is reopened.

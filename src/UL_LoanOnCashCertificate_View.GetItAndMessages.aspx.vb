@@ -228,11 +228,10 @@ Partial Class UL_LoanOnCashCertificate_View
             'Loading the XML to show the messages
             XDoc.LoadXml(StrRtnErrMsg)
             xNode = XDoc.SelectSingleNode("ERRMSG")
-            Dim Confirmation As String = Action
             If xNode.SelectNodes("MSGBOXSET").Count > 0 Then
                 FnMsgBoxSettings(XDoc, StrBtnType, StrDefFocus, StrDefEvent)
             Else
-                Select Case Confirmation
+                Select Case Action
                     Case "F", "V", "D", "N", "M", "R", "H", "G", "U", "PB", "Z", "AP", "P" 'Forward, Save, Rejection, Render, Return, History, Get Draft, Get UnAuthorized, Posting Batch, Verification of ProofRead, Authorize, Print
                         StrBtnType = "ok"
                         StrDefFocus = "ok"
