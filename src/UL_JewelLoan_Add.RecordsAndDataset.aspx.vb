@@ -246,12 +246,12 @@ Partial Public Class UL_JewelLoan_Add : Inherits System.Web.UI.Page
             Session(StrPgQryStr & "CALLED") = StrPgQryStr & StrSeperator
             Session(StrPgQryStr & "CALLED") += "E" & StrSeperator
             Session(StrPgQryStr & "CALLED") += Session(StrPgQryStr & "PrntTlBarAXN") + StrSeperator
-            Session(StrPgQryStr & "CALLED") += TXTBrID.Text.ToString & StrSeperator
-            Session(StrPgQryStr & "CALLED") += LBLPrdID.Text.ToString & StrSeperator
-            Session(StrPgQryStr & "CALLED") += TXTAcctID.Text.ToString & StrSeperator
+            Session(StrPgQryStr & "CALLED") += TXTBrID.Text & StrSeperator
+            Session(StrPgQryStr & "CALLED") += LBLPrdID.Text & StrSeperator
+            Session(StrPgQryStr & "CALLED") += TXTAcctID.Text & StrSeperator
 
             ' The last field gets no trailing separator.
-            Session(StrPgQryStr & "CALLED") += TXTNewAccountID.Text.ToString
+            Session(StrPgQryStr & "CALLED") += TXTNewAccountID.Text
         Catch
             Throw
         End Try
@@ -486,59 +486,59 @@ Partial Public Class UL_JewelLoan_Add : Inherits System.Web.UI.Page
             ' in TBLCONTROL, not as extra rows of LON_tJLDetl.
             With dsFlds.Tables("LON_tInstEnt").Rows(0)
 
-                .Item("DBrID") = DTXTBrID.Text.ToString
-                .Item("BrID") = TXTBrID.Text.ToString
-                .Item("DPrdID") = DLBLPrdID.Text.ToString
-                .Item("PrdID") = LBLPrdID.Text.ToString
-                .Item("DAcctID") = DTXTAcctID.Text.ToString
-                .Item("AcctID") = TXTAcctID.Text.ToString
-                .Item("AlterAcctID") = TXTAlterAcctID.Text.ToString
-                .Item("BrID_FK") = HDNBrID_FK.Value.ToString
-                .Item("PrdID_FK") = HDNPrdID_FK.Value.ToString
-                .Item("CusID_FK") = HDNCusID_FK.Value.ToString
-                .Item("OprBrID") = HDNOprBrID.Value.ToString
-                .Item("TenureYears") = HDNTenureYears.Value.ToString
-                .Item("Title") = HDNTitle.Value.ToString
-                .Item("Initial") = HDNInitial.Value.ToString
-                .Item("MemFName") = HDNMemFName.Value.ToString
-                .Item("MemMName") = HDNMemMName.Value.ToString
-                .Item("TotNoOfJLItems") = HDNTotNoOfJLItems.Value.ToString
-                .Item("AppliedAmt") = HDNAppliedAmt.Value.ToString
-                .Item("ValueDt") = HDNValueDt.Value.ToString
-                .Item("ProcessingDt") = HDNProcessingDt.Value.ToString
-                .Item("DCusBrID") = DTXTCusBrID.Text.ToString
-                .Item("CusBrID") = TXTCusBrID.Text.ToString
-                .Item("DCusID") = DTXTCusID.Text.ToString
-                .Item("CusID") = TXTCusID.Text.ToString
-                .Item("MemLName") = LBLMemLName.Text.ToString
+                .Item("DBrID") = DTXTBrID.Text
+                .Item("BrID") = TXTBrID.Text
+                .Item("DPrdID") = DLBLPrdID.Text
+                .Item("PrdID") = LBLPrdID.Text
+                .Item("DAcctID") = DTXTAcctID.Text
+                .Item("AcctID") = TXTAcctID.Text
+                .Item("AlterAcctID") = TXTAlterAcctID.Text
+                .Item("BrID_FK") = HDNBrID_FK.Value
+                .Item("PrdID_FK") = HDNPrdID_FK.Value
+                .Item("CusID_FK") = HDNCusID_FK.Value
+                .Item("OprBrID") = HDNOprBrID.Value
+                .Item("TenureYears") = HDNTenureYears.Value
+                .Item("Title") = HDNTitle.Value
+                .Item("Initial") = HDNInitial.Value
+                .Item("MemFName") = HDNMemFName.Value
+                .Item("MemMName") = HDNMemMName.Value
+                .Item("TotNoOfJLItems") = HDNTotNoOfJLItems.Value
+                .Item("AppliedAmt") = HDNAppliedAmt.Value
+                .Item("ValueDt") = HDNValueDt.Value
+                .Item("ProcessingDt") = HDNProcessingDt.Value
+                .Item("DCusBrID") = DTXTCusBrID.Text
+                .Item("CusBrID") = TXTCusBrID.Text
+                .Item("DCusID") = DTXTCusID.Text
+                .Item("CusID") = TXTCusID.Text
+                .Item("MemLName") = LBLMemLName.Text
                 .Item("AcctLevelAdd") = FnRtnBlnValue(CHKAcctLevelAdd)
                 ' This combo box and the other CBO controls need a selected item. SelectedItem is
                 ' Nothing on an empty list, and reading .Value would then throw.
-                .Item("JLOptionChg") = CBOJLOptionChg.SelectedItem.Value.ToString
+                .Item("JLOptionChg") = CBOJLOptionChg.SelectedItem.Value
                 ' NumericValue goes into a Double column, so totals here keep their numeric type,
                 ' unlike the label-based totals below.
                 .Item("TotGrWt") = TTNTotGrWt.NumericValue
                 .Item("TotIgnoreWt") = TTNTotIgnoreWt.NumericValue
-                .Item("TotNetWt") = LBLTotNetWt.Text.ToString
-                .Item("TotJLValue") = LBLTotJLValue.Text.ToString
-                .Item("TotEligibleAmt") = LBLTotEligibleAmt.Text.ToString
-                .Item("PurpofLn") = TXTPurpofLn.Text.ToString
-                .Item("DSectorCode") = DTXTSectorCode.Text.ToString
-                .Item("SectorCode") = TXTSectorCode.Text.ToString
+                .Item("TotNetWt") = LBLTotNetWt.Text
+                .Item("TotJLValue") = LBLTotJLValue.Text
+                .Item("TotEligibleAmt") = LBLTotEligibleAmt.Text
+                .Item("PurpofLn") = TXTPurpofLn.Text
+                .Item("DSectorCode") = DTXTSectorCode.Text
+                .Item("SectorCode") = TXTSectorCode.Text
                 .Item("SanctionAmt") = TTCSanctionAmt.NumericValue
                 .Item("LnAmt") = TTCLnAmt.NumericValue
-                .Item("SanctionDt") = TTDSanctionDt.Text.ToString
-                .Item("OpeningDt") = TTDOpeningDt.Text.ToString
+                .Item("SanctionDt") = TTDSanctionDt.Text
+                .Item("OpeningDt") = TTDOpeningDt.Text
                 .Item("TenureMonths") = TTNTenureMonths.NumericValue
-                .Item("TenureDays") = HDNTenureDays.Value.ToString
-                .Item("ExpiryDt") = LBLExpiryDt.Text.ToString
-                .Item("CyID") = CBOCyID.SelectedItem.Value.ToString
-                .Item("SplRateID") = CBOSplRateID.SelectedItem.Value.ToString
-                .Item("IntVariance") = CBOIntVariance.SelectedItem.Value.ToString
+                .Item("TenureDays") = HDNTenureDays.Value
+                .Item("ExpiryDt") = LBLExpiryDt.Text
+                .Item("CyID") = CBOCyID.SelectedItem.Value
+                .Item("SplRateID") = CBOSplRateID.SelectedItem.Value
+                .Item("IntVariance") = CBOIntVariance.SelectedItem.Value
                 .Item("IntVarRate") = TTNIntVarRate.NumericValue
                 ' Remarks is stored after passing through objEncoder, so the stored value can
                 ' differ from the text on screen.
-                .Item("Remarks") = objEncoder.Encode(MULRemarks.Text.ToString)
+                .Item("Remarks") = objEncoder.Encode(MULRemarks.Text)
 
             End With
 
@@ -549,18 +549,18 @@ Partial Public Class UL_JewelLoan_Add : Inherits System.Web.UI.Page
 
             With dsFlds.Tables("TBLCONTROL").Rows(0)
 
-                .Item("NewAccountID") = TXTNewAccountID.Text.ToString
-                .Item("DefaulterList") = LBLDefaulterList.Text.ToString
-                .Item("AddressHdn") = HDNAddressHdn.Value.ToString
-                .Item("AcctCharge") = HDNAcctCharge.Value.ToString
-                .Item("IntParam") = HDNIntParam.Value.ToString
-                .Item("BusnsDate") = HDNBusnsDate.Value.ToString
-                .Item("ROI") = HDNROI.Value.ToString
-                .Item("IntVarTmp") = HDNIntVarTmp.Value.ToString
-                .Item("IntVarTemp") = HDNIntVarTemp.Value.ToString
-                .Item("MnuID") = HDNMnuID.Value.ToString
-                .Item("ScrMVal") = HDNScrMVal.Value.ToString
-                .Item("AddressRdOnly") = HDNAddressRdOnly.Value.ToString
+                .Item("NewAccountID") = TXTNewAccountID.Text
+                .Item("DefaulterList") = LBLDefaulterList.Text
+                .Item("AddressHdn") = HDNAddressHdn.Value
+                .Item("AcctCharge") = HDNAcctCharge.Value
+                .Item("IntParam") = HDNIntParam.Value
+                .Item("BusnsDate") = HDNBusnsDate.Value
+                .Item("ROI") = HDNROI.Value
+                .Item("IntVarTmp") = HDNIntVarTmp.Value
+                .Item("IntVarTemp") = HDNIntVarTemp.Value
+                .Item("MnuID") = HDNMnuID.Value
+                .Item("ScrMVal") = HDNScrMVal.Value
+                .Item("AddressRdOnly") = HDNAddressRdOnly.Value
                 ' Together these four grid values carry the jewel item rows, their totals, the
                 ' deleted rows and the row count. Together they describe the grid state sent with
                 ' the request.
@@ -568,7 +568,7 @@ Partial Public Class UL_JewelLoan_Add : Inherits System.Web.UI.Page
                 .Item("JLDetlGrid_TotXml") = GRDJLDetlGrid.GetTotXml
                 .Item("JLDetlGrid_DelRows") = GRDJLDetlGrid.GetDelRows
                 .Item("JLDetlGrid_GridRecCnt") = GRDJLDetlGrid.GetRecCnt
-                .Item("AppraiserFee") = LBLAppraiserFee.Text.ToString
+                .Item("AppraiserFee") = LBLAppraiserFee.Text
 
             End With
 
@@ -578,8 +578,8 @@ Partial Public Class UL_JewelLoan_Add : Inherits System.Web.UI.Page
             End If
 
             With dsFlds.Tables("LON_tJLRate").Rows(0)
-                .Item("JLMrktRate") = HDNJLMrktRate.Value.ToString
-                .Item("IgnorePer") = HDNIgnorePer.Value.ToString
+                .Item("JLMrktRate") = HDNJLMrktRate.Value
+                .Item("IgnorePer") = HDNIgnorePer.Value
             End With
 
             If dsFlds.Tables("CUS_tCusMst").Rows.Count <= 0 Then
@@ -589,11 +589,11 @@ Partial Public Class UL_JewelLoan_Add : Inherits System.Web.UI.Page
 
             With dsFlds.Tables("CUS_tCusMst").Rows(0)
 
-                .Item("MemFatHusFName") = HDNMemFatHusFName.Value.ToString
-                .Item("MemFatHusMName") = HDNMemFatHusMName.Value.ToString
-                .Item("MemId") = LBLMemId.Text.ToString
-                .Item("SurType") = LBLSurType.Text.ToString
-                .Item("MemFatHusLName") = LBLMemFatHusLName.Text.ToString
+                .Item("MemFatHusFName") = HDNMemFatHusFName.Value
+                .Item("MemFatHusMName") = HDNMemFatHusMName.Value
+                .Item("MemId") = LBLMemId.Text
+                .Item("SurType") = LBLSurType.Text
+                .Item("MemFatHusLName") = LBLMemFatHusLName.Text
                 .Item("WhetherRepatriate") = FnRtnBlnValue(CHKWhetherRepatriate)
 
             End With
@@ -604,17 +604,17 @@ Partial Public Class UL_JewelLoan_Add : Inherits System.Web.UI.Page
             End If
 
             With dsFlds.Tables("LON_tJLDetl").Rows(0)
-                .Item("Coll_ID") = HDNColl_ID.Value.ToString
-                .Item("SeqNo") = HDNSeqNo.Value.ToString
-                .Item("JewelType") = CBOJewelType.SelectedItem.Value.ToString
+                .Item("Coll_ID") = HDNColl_ID.Value
+                .Item("SeqNo") = HDNSeqNo.Value
+                .Item("JewelType") = CBOJewelType.SelectedItem.Value
                 ' This is encoded the same way as Remarks before storage.
-                .Item("PartiOfJewels") = objEncoder.Encode(MULPartiOfJewels.Text.ToString)
+                .Item("PartiOfJewels") = objEncoder.Encode(MULPartiOfJewels.Text)
                 .Item("NoOfItems") = TTNNoOfItems.NumericValue
                 .Item("GrWt") = TTNGrWt.NumericValue
                 .Item("IgnoreWt") = TTNIgnoreWt.NumericValue
-                .Item("NetWt") = LBLNetWt.Text.ToString
-                .Item("JLValue") = LBLJLValue.Text.ToString
-                .Item("EligibleAmt") = LBLEligibleAmt.Text.ToString
+                .Item("NetWt") = LBLNetWt.Text
+                .Item("JLValue") = LBLJLValue.Text
+                .Item("EligibleAmt") = LBLEligibleAmt.Text
             End With
 
             If dsFlds.Tables("SAM_tAddDetl").Rows.Count <= 0 Then
@@ -642,10 +642,10 @@ Partial Public Class UL_JewelLoan_Add : Inherits System.Web.UI.Page
             End If
 
             With dsFlds.Tables("TBLCONTROLDEF").Rows(0)
-                .Item("HDU_PK_ID") = HDN_HDU_PK_ID.Value.ToString
-                .Item("URL") = HDN_URL.Value.ToString
-                .Item("DynTlBrChange") = HdnDynTlBrChange.Value.ToString
-                .Item("DisableAll") = HDNDisableAll.Value.ToString
+                .Item("HDU_PK_ID") = HDN_HDU_PK_ID.Value
+                .Item("URL") = HDN_URL.Value
+                .Item("DynTlBrChange") = HdnDynTlBrChange.Value
+                .Item("DisableAll") = HDNDisableAll.Value
             End With
 
             ' update the Task details table

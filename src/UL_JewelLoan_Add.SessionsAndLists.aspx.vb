@@ -545,13 +545,13 @@ Partial Public Class UL_JewelLoan_Add
             While (J <= M)
                 Select Case J
                     Case 3
-                        Me.TXTBrID.Text = TmpArr(3).ToString
+                        Me.TXTBrID.Text = TmpArr(3)
                     Case 4
-                        Me.LBLPrdID.Text = TmpArr(4).ToString
+                        Me.LBLPrdID.Text = TmpArr(4)
                     Case 5
-                        Me.TXTAcctID.Text = TmpArr(5).ToString
+                        Me.TXTAcctID.Text = TmpArr(5)
                     Case 6
-                        Me.TXTNewAccountID.Text = TmpArr(6).ToString
+                        Me.TXTNewAccountID.Text = TmpArr(6)
 
                 End Select
                 J += 1
@@ -584,10 +584,10 @@ Partial Public Class UL_JewelLoan_Add
 
     Public Function FnAsgnSessionVar()
         Try
-            Session("BrID_LON") = TXTBrID.Text.ToString
-            Session("PrdID_LON") = LBLPrdID.Text.ToString
-            Session("AcctID_LON") = TXTAcctID.Text.ToString
-            Session("NewAccountID") = TXTNewAccountID.Text.ToString
+            Session("BrID_LON") = TXTBrID.Text
+            Session("PrdID_LON") = LBLPrdID.Text
+            Session("AcctID_LON") = TXTAcctID.Text
+            Session("NewAccountID") = TXTNewAccountID.Text
             If ViewState("OprtnTagTemp") <> Nothing Then
                 ' Only the first character of the operation tag is kept, and "G" is stored as "N";
                 ' "GX" gives "N", and "MA" gives "M". A temporary tag in view state takes

@@ -37,11 +37,11 @@ Partial Public Class UL_JewelLoan_View
 			End If
 			With dsFlds.Tables("LON_tInstEnt").Rows(0)
 				DTXTBrID.Text = FnChkDBNull(.Item("DBrID"), "String")
-				CType(TXTBrID, TextBox).Text = FnChkDBNull(.Item("BrID"), "String")
+				TXTBrID.Text = FnChkDBNull(.Item("BrID"), "String")
 				DLBLPrdID.Text = FnChkDBNull(.Item("DPrdID"), "String")
 				LBLPrdID.Text = FnChkDBNull(.Item("PrdID"), "String")
 				DTXTAcctID.Text = FnChkDBNull(.Item("DAcctID"), "String")
-				CType(TXTAcctID, TextBox).Text = FnChkDBNull(.Item("AcctID"), "String")
+				TXTAcctID.Text = FnChkDBNull(.Item("AcctID"), "String")
 				VLBAlterAcctID.Text = FnChkDBNull(.Item("AlterAcctID"), "String")
 				HDNBrID_FK.Value = FnChkDBNull(.Item("BrID_FK"), "String")
 				HDNPrdID_FK.Value = FnChkDBNull(.Item("PrdID_FK"), "String")
@@ -305,7 +305,7 @@ Partial Public Class UL_JewelLoan_View
 	Function FnClearKeyCtls() As Object
 		Try
 			DTXTAcctID.Text = ""
-			CType(TXTAcctID, TextBox).Text = ""
+			TXTAcctID.Text = ""
 		Catch
 			Throw
 		End Try

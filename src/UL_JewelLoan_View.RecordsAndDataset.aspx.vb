@@ -382,62 +382,62 @@ Partial Class UL_JewelLoan_View
                 dsFlds.Tables("LON_tInstEnt").Rows.Add(dtrow)
             End If
             With dsFlds.Tables("LON_tInstEnt").Rows(0)
-                .Item("DBrID") = DTXTBrID.Text.ToString()
+                .Item("DBrID") = DTXTBrID.Text
                 ' CType throws InvalidCastException unless the control really is a TextBox.
                 ' The same applies to TXTAcctID.
-                .Item("BrID") = CType(TXTBrID, TextBox).Text.ToString()
-                .Item("DPrdID") = DLBLPrdID.Text.ToString()
-                .Item("PrdID") = LBLPrdID.Text.ToString()
-                .Item("DAcctID") = DTXTAcctID.Text.ToString()
-                .Item("AcctID") = CType(TXTAcctID, TextBox).Text.ToString()
-                .Item("AlterAcctID") = VLBAlterAcctID.Text.ToString()
-                .Item("BrID_FK") = HDNBrID_FK.Value.ToString()
-                .Item("PrdID_FK") = HDNPrdID_FK.Value.ToString()
-                .Item("CusID_FK") = HDNCusID_FK.Value.ToString()
-                .Item("OprBrID") = HDNOprBrID.Value.ToString()
-                .Item("Title") = HDNTitle.Value.ToString()
-                .Item("Initial") = HDNInitial.Value.ToString()
-                .Item("MemFName") = HDNMemFName.Value.ToString()
-                .Item("MemMName") = HDNMemMName.Value.ToString()
+                .Item("BrID") = TXTBrID.Text
+                .Item("DPrdID") = DLBLPrdID.Text
+                .Item("PrdID") = LBLPrdID.Text
+                .Item("DAcctID") = DTXTAcctID.Text
+                .Item("AcctID") = TXTAcctID.Text
+                .Item("AlterAcctID") = VLBAlterAcctID.Text
+                .Item("BrID_FK") = HDNBrID_FK.Value
+                .Item("PrdID_FK") = HDNPrdID_FK.Value
+                .Item("CusID_FK") = HDNCusID_FK.Value
+                .Item("OprBrID") = HDNOprBrID.Value
+                .Item("Title") = HDNTitle.Value
+                .Item("Initial") = HDNInitial.Value
+                .Item("MemFName") = HDNMemFName.Value
+                .Item("MemMName") = HDNMemMName.Value
 
-                .Item("AppliedAmt") = HDNAppliedAmt.Value.ToString()
-                .Item("TenureYears") = HDNTenureYears.Value.ToString()
-                .Item("ValueDt") = HDNValueDt.Value.ToString()
-                .Item("ProcessingDt") = HDNProcessingDt.Value.ToString()
-                .Item("DCusBrID") = DVLBCusBrID.Text.ToString()
-                .Item("CusBrID") = VLBCusBrID.Text.ToString()
-                .Item("DCusID") = DVLBCusID.Text.ToString()
-                .Item("CusID") = VLBCusID.Text.ToString()
-                .Item("MemLName") = VLBMemLName.Text.ToString()
+                .Item("AppliedAmt") = HDNAppliedAmt.Value
+                .Item("TenureYears") = HDNTenureYears.Value
+                .Item("ValueDt") = HDNValueDt.Value
+                .Item("ProcessingDt") = HDNProcessingDt.Value
+                .Item("DCusBrID") = DVLBCusBrID.Text
+                .Item("CusBrID") = VLBCusBrID.Text
+                .Item("DCusID") = DVLBCusID.Text
+                .Item("CusID") = VLBCusID.Text
+                .Item("MemLName") = VLBMemLName.Text
                 .Item("AcctLevelAdd") = FnRtnBlnValue(CHKAcctLevelAdd)
-                .Item("PurpofLn") = VLBPurpofLn.Text.ToString()
-                .Item("DSectorCode") = DVLBSectorCode.Text.ToString()
-                .Item("SectorCode") = VLBSectorCode.Text.ToString()
-                .Item("SanctionAmt") = VLBSanctionAmt.Text.ToString()
-                .Item("LnAmt") = VLBLnAmt.Text.ToString()
-                .Item("SanctionDt") = VLBSanctionDt.Text.ToString()
-                .Item("OpeningDt") = VLBOpeningDt.Text.ToString()
-                .Item("TenureMonths") = VLBTenureMonths.Text.ToString()
-                .Item("TenureDays") = HDNTenureDays.Value.ToString()
-                .Item("ExpiryDt") = VLBExpiryDt.Text.ToString()
+                .Item("PurpofLn") = VLBPurpofLn.Text
+                .Item("DSectorCode") = DVLBSectorCode.Text
+                .Item("SectorCode") = VLBSectorCode.Text
+                .Item("SanctionAmt") = VLBSanctionAmt.Text
+                .Item("LnAmt") = VLBLnAmt.Text
+                .Item("SanctionDt") = VLBSanctionDt.Text
+                .Item("OpeningDt") = VLBOpeningDt.Text
+                .Item("TenureMonths") = VLBTenureMonths.Text
+                .Item("TenureDays") = HDNTenureDays.Value
+                .Item("ExpiryDt") = VLBExpiryDt.Text
 
                 ' SelectedItem is Nothing when no entry is selected. This list, and the
                 ' SplRateID and IntVariance lists below, must each have a selection, or the
                 ' assignment throws NullReferenceException.
-                .Item("JLOptionChg") = CBOJLOptionChg.SelectedItem.Value.ToString()
-                .Item("TotNoOfJLItems") = HDNTotNoOfJLItems.Value.ToString()
-                .Item("TotGrWt") = VLBTotGrWt.Text.ToString()
-                .Item("TotIgnoreWt") = VLBTotIgnoreWt.Text.ToString()
-                .Item("TotNetWt") = VLBTotNetWt.Text.ToString()
-                .Item("TotJLValue") = VLBTotJLValue.Text.ToString()
-                .Item("TotEligibleAmt") = VLBTotEligibleAmt.Text.ToString()
-                .Item("CyID") = VLBCyID.Text.ToString()
-                .Item("SplRateID") = CBOSplRateID.SelectedItem.Value.ToString()
-                .Item("IntVariance") = CBOIntVariance.SelectedItem.Value.ToString()
-                .Item("IntVarRate") = VLBIntVarRate.Text.ToString()
+                .Item("JLOptionChg") = CBOJLOptionChg.SelectedItem.Value
+                .Item("TotNoOfJLItems") = HDNTotNoOfJLItems.Value
+                .Item("TotGrWt") = VLBTotGrWt.Text
+                .Item("TotIgnoreWt") = VLBTotIgnoreWt.Text
+                .Item("TotNetWt") = VLBTotNetWt.Text
+                .Item("TotJLValue") = VLBTotJLValue.Text
+                .Item("TotEligibleAmt") = VLBTotEligibleAmt.Text
+                .Item("CyID") = VLBCyID.Text
+                .Item("SplRateID") = CBOSplRateID.SelectedItem.Value
+                .Item("IntVariance") = CBOIntVariance.SelectedItem.Value
+                .Item("IntVarRate") = VLBIntVarRate.Text
                 ' Only Remarks passes through objEncoder; every other field is stored as the
                 ' control holds it.
-                .Item("Remarks") = objEncoder.Encode(MULRemarks.Text.ToString())
+                .Item("Remarks") = objEncoder.Encode(MULRemarks.Text)
             End With
 
             '**********TBLCONTROL *********
@@ -447,17 +447,17 @@ Partial Class UL_JewelLoan_View
             End If
             With dsFlds.Tables("TBLCONTROL").Rows(0)
 
-                .Item("DefaulterList") = HDNDefaulterList.Value.ToString()
-                .Item("AddressHdn") = HDNAddressHdn.Value.ToString()
+                .Item("DefaulterList") = HDNDefaulterList.Value
+                .Item("AddressHdn") = HDNAddressHdn.Value
 
 
-                .Item("AcctCharge") = HDNAcctCharge.Value.ToString()
-                .Item("IntParam") = HDNIntParam.Value.ToString()
-                .Item("ROI") = HDNROI.Value.ToString()
-                .Item("MnuID") = HDNMnuID.Value.ToString()
-                .Item("ScrMVal") = HDNScrMVal.Value.ToString()
-                .Item("AddressRdOnly") = HDNAddressRdOnly.Value.ToString()
-                .Item("AppraiserFee") = VLBAppraiserFee.Text.ToString()
+                .Item("AcctCharge") = HDNAcctCharge.Value
+                .Item("IntParam") = HDNIntParam.Value
+                .Item("ROI") = HDNROI.Value
+                .Item("MnuID") = HDNMnuID.Value
+                .Item("ScrMVal") = HDNScrMVal.Value
+                .Item("AddressRdOnly") = HDNAddressRdOnly.Value
+                .Item("AppraiserFee") = VLBAppraiserFee.Text
                 ' The jewel grid is sent as XML strings, a deleted-row list and a record
                 ' count. LON_tJLDetl holds only the single row filled from the hidden fields
                 ' below.
@@ -476,11 +476,11 @@ Partial Class UL_JewelLoan_View
                 dsFlds.Tables("CUS_tCusMst").Rows.Add(dtrow)
             End If
             With dsFlds.Tables("CUS_tCusMst").Rows(0)
-                .Item("MemFatHusFName") = HDNMemFatHusFName.Value.ToString()
-                .Item("MemFatHusMName") = HDNMemFatHusMName.Value.ToString()
-                .Item("MemId") = VLBMemId.Text.ToString()
-                .Item("SurType") = VLBSurType.Text.ToString()
-                .Item("MemFatHusLName") = VLBMemFatHusLName.Text.ToString()
+                .Item("MemFatHusFName") = HDNMemFatHusFName.Value
+                .Item("MemFatHusMName") = HDNMemFatHusMName.Value
+                .Item("MemId") = VLBMemId.Text
+                .Item("SurType") = VLBSurType.Text
+                .Item("MemFatHusLName") = VLBMemFatHusLName.Text
                 .Item("WhetherRepatriate") = FnRtnBlnValue(CHKWhetherRepatriate)
             End With
 
@@ -492,16 +492,16 @@ Partial Class UL_JewelLoan_View
             End If
             With dsFlds.Tables("LON_tJLDetl").Rows(0)
 
-                .Item("Coll_ID") = HDNColl_ID.Value.ToString()
-                .Item("SeqNo") = HDNSeqNo.Value.ToString()
-                .Item("JewelType") = HDNJewelType.Value.ToString()
-                .Item("PartiOfJewels") = HDNPartiOfJewels.Value.ToString()
-                .Item("NoOfItems") = HDNNoOfItems.Value.ToString()
-                .Item("GrWt") = HDNGrWt.Value.ToString()
-                .Item("IgnoreWt") = HDNIgnoreWt.Value.ToString()
-                .Item("NetWt") = HDNNetWt.Value.ToString()
-                .Item("JLValue") = HDNJLValue.Value.ToString()
-                .Item("EligibleAmt") = HDNEligibleAmt.Value.ToString()
+                .Item("Coll_ID") = HDNColl_ID.Value
+                .Item("SeqNo") = HDNSeqNo.Value
+                .Item("JewelType") = HDNJewelType.Value
+                .Item("PartiOfJewels") = HDNPartiOfJewels.Value
+                .Item("NoOfItems") = HDNNoOfItems.Value
+                .Item("GrWt") = HDNGrWt.Value
+                .Item("IgnoreWt") = HDNIgnoreWt.Value
+                .Item("NetWt") = HDNNetWt.Value
+                .Item("JLValue") = HDNJLValue.Value
+                .Item("EligibleAmt") = HDNEligibleAmt.Value
 
             End With
 
@@ -534,10 +534,10 @@ Partial Class UL_JewelLoan_View
                 dsFlds.Tables("TBLCONTROLDEF").Rows.Add(dtrow)
             End If
             With dsFlds.Tables("TBLCONTROLDEF").Rows(0)
-                .Item("HDU_PK_ID") = HDN_HDU_PK_ID.Value.ToString()
-                .Item("URL") = HDN_URL.Value.ToString()
-                .Item("DynTlBrChange") = HdnDynTlBrChange.Value.ToString()
-                .Item("DisableAll") = HDNDisableAll.Value.ToString()
+                .Item("HDU_PK_ID") = HDN_HDU_PK_ID.Value
+                .Item("URL") = HDN_URL.Value
+                .Item("DynTlBrChange") = HdnDynTlBrChange.Value
+                .Item("DisableAll") = HDNDisableAll.Value
 
             End With
 

@@ -501,11 +501,11 @@ Partial Public Class UL_JewelLoan_View
             For intLoop = 3 To intCount
                 Select Case intLoop
                     Case 3
-                        DirectCast(TXTBrID, TextBox).Text = StrKyFld(3).ToString    '' BrID
+                        TXTBrID.Text = StrKyFld(3)    '' BrID
                     Case 4
-                        LBLPrdID.Text = StrKyFld(4).ToString '' PrdID
+                        LBLPrdID.Text = StrKyFld(4) '' PrdID
                     Case 5
-                        DirectCast(TXTAcctID, TextBox).Text = StrKyFld(5).ToString '' AcctID
+                        TXTAcctID.Text = StrKyFld(5) '' AcctID
 
 
                 End Select
@@ -544,9 +544,9 @@ Partial Public Class UL_JewelLoan_View
 
         Try
 
-            Session("BrID_LON") = DirectCast(TXTBrID, TextBox).Text.ToString '' BrID
-            Session("PrdID_LON") = LBLPrdID.Text.ToString '' PrdID
-            Session("AcctID_LON") = DirectCast(TXTAcctID, TextBox).Text.ToString '' AcctID
+            Session("BrID_LON") = TXTBrID.Text '' BrID
+            Session("PrdID_LON") = LBLPrdID.Text '' PrdID
+            Session("AcctID_LON") = TXTAcctID.Text '' AcctID
 
             If ViewState("OprtnTagTemp") <> Nothing Then
                 If Left(ViewState("OprtnTagTemp"), 1) = "G" Then

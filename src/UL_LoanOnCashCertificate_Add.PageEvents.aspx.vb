@@ -127,7 +127,7 @@ Partial Public Class UL_LoanOnCashCertificate_Add
 
                 ' These controls post back on change so the server can react at once.
                 CHKAcctLevelAdd.AutoPostBack = True
-                CType(TXTAcctID_SAM_tLienRefDet, TextBox).AutoPostBack = True
+                TXTAcctID_SAM_tLienRefDet.AutoPostBack = True
 
                 If Left(FnRtnColValue("evOprtnTag"), 1) = "V" Then
                     ProcViewPgOpenAction()

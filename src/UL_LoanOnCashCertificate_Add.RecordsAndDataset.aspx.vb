@@ -217,11 +217,11 @@ Partial Public Class UL_LoanOnCashCertificate_Add
             Session(StrParentKey & "CALLED") += Session(StrParentKey & "PrntTlBarAXN") + StrSeperator    'Parent TLbar Mode
             ' Branch and account are read live from the text boxes. They match what
             ' FnAssignToDataset stores in BrID and AcctID at the same moment.
-            Session(StrParentKey & "CALLED") += CType(CType(TXTBrID, Global.System.Web.UI.WebControls.TextBox).Text.ToString, String) & StrSeperator
-            Session(StrParentKey & "CALLED") += CType(LBLPrdID.Text.ToString, String) & StrSeperator
+            Session(StrParentKey & "CALLED") += TXTBrID.Text & StrSeperator
+            Session(StrParentKey & "CALLED") += LBLPrdID.Text & StrSeperator
             ' No separator follows the account, so it is the last field. Inserting a field
             ' anywhere shifts the position of every later one.
-            Session(StrParentKey & "CALLED") += CType(CType(TXTAcctID, Global.System.Web.UI.WebControls.TextBox).Text.ToString, String)
+            Session(StrParentKey & "CALLED") += TXTAcctID.Text
 
         Catch
             Throw
@@ -454,69 +454,69 @@ Partial Public Class UL_LoanOnCashCertificate_Add
             With dsFlds.Tables("LON_tInstEnt").Rows(0)
                 ' Both the D-prefixed and plain versions of each key are stored, each from its own
                 ' control.
-                .Item("DBrID") = DTXTBrID.Text.ToString '--Direct mapping of a textbox value [Control to Tab Fld UPd use]--
-                .Item("BrID") = CType(TXTBrID, TextBox).Text.ToString '--Direct mapping of a textbox value [Control to Tab Fld UPd use]--
-                .Item("DPrdID") = DLBLPrdID.Text.ToString
-                .Item("PrdID") = LBLPrdID.Text.ToString
-                .Item("DAcctID") = DTXTAcctID.Text.ToString '--Direct mapping of a textbox value [Control to Tab Fld UPd use]--
-                .Item("AcctID") = CType(TXTAcctID, TextBox).Text.ToString '--Direct mapping of a textbox value [Control to Tab Fld UPd use]--
-                .Item("AlterAcctID") = CType(TXTAlterAcctID, TextBox).Text.ToString '--Direct mapping of a textbox value [Control to Tab Fld UPd use]--
-                .Item("OprBrID") = HDNOprBrID.Value.ToString
-                .Item("BrID_FK") = HDNBrID_FK.Value.ToString
-                .Item("PrdID_FK") = HDNPrdID_FK.Value.ToString
-                .Item("CusID_FK") = HDNCusID_FK.Value.ToString
-                .Item("Title") = HDNTitle.Value.ToString
-                .Item("Initial") = HDNInitial.Value.ToString
-                .Item("MemFName") = HDNMemFName.Value.ToString
-                .Item("MemMName") = HDNMemMName.Value.ToString
-                .Item("AppliedAmt") = HDNAppliedAmt.Value.ToString
-                .Item("ValueDt") = HDNValueDt.Value.ToString
-                .Item("ProcessingDt") = HDNProcessingDt.Value.ToString
+                .Item("DBrID") = DTXTBrID.Text '--Direct mapping of a textbox value [Control to Tab Fld UPd use]--
+                .Item("BrID") = TXTBrID.Text '--Direct mapping of a textbox value [Control to Tab Fld UPd use]--
+                .Item("DPrdID") = DLBLPrdID.Text
+                .Item("PrdID") = LBLPrdID.Text
+                .Item("DAcctID") = DTXTAcctID.Text '--Direct mapping of a textbox value [Control to Tab Fld UPd use]--
+                .Item("AcctID") = TXTAcctID.Text '--Direct mapping of a textbox value [Control to Tab Fld UPd use]--
+                .Item("AlterAcctID") = TXTAlterAcctID.Text '--Direct mapping of a textbox value [Control to Tab Fld UPd use]--
+                .Item("OprBrID") = HDNOprBrID.Value
+                .Item("BrID_FK") = HDNBrID_FK.Value
+                .Item("PrdID_FK") = HDNPrdID_FK.Value
+                .Item("CusID_FK") = HDNCusID_FK.Value
+                .Item("Title") = HDNTitle.Value
+                .Item("Initial") = HDNInitial.Value
+                .Item("MemFName") = HDNMemFName.Value
+                .Item("MemMName") = HDNMemMName.Value
+                .Item("AppliedAmt") = HDNAppliedAmt.Value
+                .Item("ValueDt") = HDNValueDt.Value
+                .Item("ProcessingDt") = HDNProcessingDt.Value
 
-                .Item("DCusBrID") = DLBLCusBrID.Text.ToString
-                .Item("CusBrID") = LBLCusBrID.Text.ToString
-                .Item("CusID") = LBLCusID.Text.ToString
-                .Item("MemLName") = LBLMemLName.Text.ToString
+                .Item("DCusBrID") = DLBLCusBrID.Text
+                .Item("CusBrID") = LBLCusBrID.Text
+                .Item("CusID") = LBLCusID.Text
+                .Item("MemLName") = LBLMemLName.Text
                 .Item("AcctLevelAdd") = FnRtnBlnValue(CHKAcctLevelAdd) '-- Pick values from a Checkbox 'CHKAcctLevelAdd' control and compare with CHKBox, if TRUE, then 1 is returned otherwise 0 is returned.[@AcctLevelAdd Tags use]--
-                .Item("PurpofLn") = CType(TXTPurpofLn, TextBox).Text.ToString '--Direct mapping of a textbox value [Control to Tab Fld UPd use]--
-                .Item("DSectorCode") = DTXTSectorCode.Text.ToString '--Direct mapping of a textbox value [Control to Tab Fld UPd use]--
-                .Item("SectorCode") = CType(TXTSectorCode, TextBox).Text.ToString '--Direct mapping of a textbox value [Control to Tab Fld UPd use]--
-                .Item("TotEligibleAmt") = LBLTotEligibleAmt.Text.ToString
+                .Item("PurpofLn") = TXTPurpofLn.Text '--Direct mapping of a textbox value [Control to Tab Fld UPd use]--
+                .Item("DSectorCode") = DTXTSectorCode.Text '--Direct mapping of a textbox value [Control to Tab Fld UPd use]--
+                .Item("SectorCode") = TXTSectorCode.Text '--Direct mapping of a textbox value [Control to Tab Fld UPd use]--
+                .Item("TotEligibleAmt") = LBLTotEligibleAmt.Text
 
                 ' NumericValue goes into a Double column. It is converted there, not formatted as
                 ' text.
                 .Item("SanctionAmt") = TTCSanctionAmt.NumericValue '--Direct mapping of a TT Numeric Textbox value [Control to Tab Fld UPd use]--
                 .Item("LnAmt") = TTCLnAmt.NumericValue '--Direct mapping of a TT Numeric Textbox value [Control to Tab Fld UPd use]--
-                .Item("SanctionDt") = TTDSanctionDt.Text.ToString '--Direct mapping of a textbox value [Control to Tab Fld UPd use]--
-                .Item("OpeningDt") = TTDOpeningDt.Text.ToString '--Direct mapping of a textbox value [Control to Tab Fld UPd use]--
-                .Item("ExpiryDt") = LBLExpiryDt.Text.ToString '--Direct mapping of a Label value [Control to Tab Fld UPd use]--
+                .Item("SanctionDt") = TTDSanctionDt.Text '--Direct mapping of a textbox value [Control to Tab Fld UPd use]--
+                .Item("OpeningDt") = TTDOpeningDt.Text '--Direct mapping of a textbox value [Control to Tab Fld UPd use]--
+                .Item("ExpiryDt") = LBLExpiryDt.Text '--Direct mapping of a Label value [Control to Tab Fld UPd use]--
                 ' SelectedItem is Nothing when the list has no items, and the .Value access then
                 ' throws NullReferenceException. All three lists need at least one item.
-                .Item("CyID") = CBOCyID.SelectedItem.Value.ToString '--Direct mapping of a DropDownList value [Control to Tab Fld UPd use]--
-                .Item("SplRateID") = CBOSplRateID.SelectedItem.Value.ToString '--Direct mapping of a DropDownList value [Control to Tab Fld UPd use]--
-                .Item("IntVariance") = CBOIntVariance.SelectedItem.Value.ToString '--Direct mapping of a DropDownList value [Control to Tab Fld UPd use]--
+                .Item("CyID") = CBOCyID.SelectedItem.Value '--Direct mapping of a DropDownList value [Control to Tab Fld UPd use]--
+                .Item("SplRateID") = CBOSplRateID.SelectedItem.Value '--Direct mapping of a DropDownList value [Control to Tab Fld UPd use]--
+                .Item("IntVariance") = CBOIntVariance.SelectedItem.Value '--Direct mapping of a DropDownList value [Control to Tab Fld UPd use]--
                 .Item("IntVarRate") = TTNIntVarRate.NumericValue '--Direct mapping of a TT Numeric Textbox value [Control to Tab Fld UPd use]--
                 ' Only Remarks passes through objEncoder.Encode. Every other text field is stored
                 ' as typed.
-                .Item("Remarks") = objEncoder.Encode(MULRemarks.Text.ToString)
+                .Item("Remarks") = objEncoder.Encode(MULRemarks.Text)
             End With
             If dsFlds.Tables("TBLCONTROL").Rows.Count <= 0 Then
                 dTBLCONTROL = dsFlds.Tables("TBLCONTROL").NewRow
                 dsFlds.Tables("TBLCONTROL").Rows.Add(dTBLCONTROL)
             End If
             With dsFlds.Tables("TBLCONTROL").Rows(0)
-                .Item("DefaulterList") = LBLDefaulterList.Text.ToString
-                .Item("AddressHdn") = HDNAddressHdn.Value.ToString
-                .Item("AcctCharge") = HDNAcctCharge.Value.ToString
-                .Item("IntParam") = HDNIntParam.Value.ToString
-                .Item("BusnsDate") = HDNBusnsDate.Value.ToString
-                .Item("ROI") = HDNROI.Value.ToString
-                .Item("IntVarTmp") = HDNIntVarTmp.Value.ToString
-                .Item("IntVarTemp") = HDNIntVarTemp.Value.ToString
-                .Item("AddressRdOnly") = HDNAddressRdOnly.Value.ToString
-                .Item("MnuID") = HDNMnuID.Value.ToString
-                .Item("ScrMVal") = HDNScrMVal.Value.ToString
-                .Item("TmpGrid") = HDNTmpGrid.Value.ToString
+                .Item("DefaulterList") = LBLDefaulterList.Text
+                .Item("AddressHdn") = HDNAddressHdn.Value
+                .Item("AcctCharge") = HDNAcctCharge.Value
+                .Item("IntParam") = HDNIntParam.Value
+                .Item("BusnsDate") = HDNBusnsDate.Value
+                .Item("ROI") = HDNROI.Value
+                .Item("IntVarTmp") = HDNIntVarTmp.Value
+                .Item("IntVarTemp") = HDNIntVarTemp.Value
+                .Item("AddressRdOnly") = HDNAddressRdOnly.Value
+                .Item("MnuID") = HDNMnuID.Value
+                .Item("ScrMVal") = HDNScrMVal.Value
+                .Item("TmpGrid") = HDNTmpGrid.Value
 
 
                 ' The grid's XML, totals, deleted rows and record count are captured together, so
@@ -526,8 +526,8 @@ Partial Public Class UL_LoanOnCashCertificate_Add
                 .Item("LODGrid_DelRows") = GRDLODGrid.GetDelRows
                 ' Stored into the Int32 column. A value that cannot convert throws on assignment.
                 .Item("LODGrid_GridRecCnt") = GRDLODGrid.GetRecCnt
-                .Item("DepInterestRate") = LBLDepInterestRate.Text.ToString
-                .Item("AcctPBChk") = HDNAcctPBChk.Value.ToString
+                .Item("DepInterestRate") = LBLDepInterestRate.Text
+                .Item("AcctPBChk") = HDNAcctPBChk.Value
 
             End With
 
@@ -538,12 +538,12 @@ Partial Public Class UL_LoanOnCashCertificate_Add
             End If
             With dsFlds.Tables("CUS_tCusMst").Rows(0)
 
-                .Item("MemFatHusFName") = HDNMemFatHusFName.Value.ToString
-                .Item("MemFatHusMName") = HDNMemFatHusMName.Value.ToString
-                .Item("MemId") = LBLMemId.Text.ToString
-                .Item("SurType") = LBLSurType.Text.ToString
-                .Item("MemFatHusLName") = LBLMemFatHusLName.Text.ToString
-                .Item("DOB") = LBLDOB.Text.ToString
+                .Item("MemFatHusFName") = HDNMemFatHusFName.Value
+                .Item("MemFatHusMName") = HDNMemFatHusMName.Value
+                .Item("MemId") = LBLMemId.Text
+                .Item("SurType") = LBLSurType.Text
+                .Item("MemFatHusLName") = LBLMemFatHusLName.Text
+                .Item("DOB") = LBLDOB.Text
                 ' Stored as text in a String column, not as a Boolean.
                 .Item("WhetherRepatriate") = FnRtnBlnValue(CHKWhetherRepatriate) '-- Pick values from a Checkbox 'CHKWhetherRepatriate' control and compare with CHKBox, if TRUE, then 1 is returned otherwise 0 is returned.[Control to Tab Fld UPd use]--
             End With
@@ -555,16 +555,16 @@ Partial Public Class UL_LoanOnCashCertificate_Add
             End If
             With dsFlds.Tables("SAM_tLienRefDet").Rows(0)
 
-                .Item("Br_FKID") = HDNBr_FKID.Value.ToString
-                .Item("Prd_FKID") = HDNPrd_FKID.Value.ToString
-                .Item("DBrID_SAM_tLienRefDet") = DTXTBrID_SAM_tLienRefDet.Text.ToString
-                .Item("BrID_SAM_tLienRefDet") = CType(TXTBrID_SAM_tLienRefDet, TextBox).Text.ToString
-                .Item("DPrdID_SAM_tLienRefDet") = DTXTPrdID_SAM_tLienRefDet.Text.ToString
-                .Item("PrdID_SAM_tLienRefDet") = CType(TXTPrdID_SAM_tLienRefDet, TextBox).Text.ToString
-                .Item("DAcctID_SAM_tLienRefDet") = DTXTAcctID_SAM_tLienRefDet.Text.ToString
-                .Item("AcctID_SAM_tLienRefDet") = CType(TXTAcctID_SAM_tLienRefDet, TextBox).Text.ToString
-                .Item("DepAccruInt") = LBLDepAccruInt.Text.ToString
-                .Item("EligibleAmt") = LBLEligibleAmt.Text.ToString
+                .Item("Br_FKID") = HDNBr_FKID.Value
+                .Item("Prd_FKID") = HDNPrd_FKID.Value
+                .Item("DBrID_SAM_tLienRefDet") = DTXTBrID_SAM_tLienRefDet.Text
+                .Item("BrID_SAM_tLienRefDet") = TXTBrID_SAM_tLienRefDet.Text
+                .Item("DPrdID_SAM_tLienRefDet") = DTXTPrdID_SAM_tLienRefDet.Text
+                .Item("PrdID_SAM_tLienRefDet") = TXTPrdID_SAM_tLienRefDet.Text
+                .Item("DAcctID_SAM_tLienRefDet") = DTXTAcctID_SAM_tLienRefDet.Text
+                .Item("AcctID_SAM_tLienRefDet") = TXTAcctID_SAM_tLienRefDet.Text
+                .Item("DepAccruInt") = LBLDepAccruInt.Text
+                .Item("EligibleAmt") = LBLEligibleAmt.Text
 
 
             End With
@@ -574,11 +574,11 @@ Partial Public Class UL_LoanOnCashCertificate_Add
             End If
             With dsFlds.Tables("DEP_tDepAcctMst").Rows(0)
 
-                .Item("ApplntLName") = LBLApplntLName.Text.ToString
-                .Item("DepAmt") = LBLDepAmt.Text.ToString
-                .Item("DepDt") = LBLDepDt.Text.ToString
-                .Item("MatDt") = LBLMatDt.Text.ToString
-                .Item("AccType") = HDNAccType.Value.ToString
+                .Item("ApplntLName") = LBLApplntLName.Text
+                .Item("DepAmt") = LBLDepAmt.Text
+                .Item("DepDt") = LBLDepDt.Text
+                .Item("MatDt") = LBLMatDt.Text
+                .Item("AccType") = HDNAccType.Value
 
             End With
 
@@ -608,10 +608,10 @@ Partial Public Class UL_LoanOnCashCertificate_Add
             End If
             With dsFlds.Tables("TBLCONTROLDEF").Rows(0)
                 '-- Assign values from controls of WebUserControl 
-                .Item("HDU_PK_ID") = HDN_HDU_PK_ID.Value.ToString
-                .Item("URL") = HDN_URL.Value.ToString
-                .Item("DynTlBrChange") = HdnDynTlBrChange.Value.ToString
-                .Item("DisableAll") = HDNDisableAll.Value.ToString
+                .Item("HDU_PK_ID") = HDN_HDU_PK_ID.Value
+                .Item("URL") = HDN_URL.Value
+                .Item("DynTlBrChange") = HdnDynTlBrChange.Value
+                .Item("DisableAll") = HDNDisableAll.Value
 
             End With
             ' The row is ensured before ProcClearOMTaskDS runs, so that call always sees a

@@ -500,11 +500,11 @@ Partial Public Class UL_LoanOnCashCertificate_Add
             For lacntr = 3 To lMaxArraySize
                 Select Case lacntr
                     Case 3
-                        CType(TXTBrID, TextBox).Text = lastrKeySplit(3).ToString
+                        TXTBrID.Text = lastrKeySplit(3)
                     Case 4
-                        LBLPrdID.Text = lastrKeySplit(4).ToString
+                        LBLPrdID.Text = lastrKeySplit(4)
                     Case 5
-                        CType(TXTAcctID, TextBox).Text = lastrKeySplit(5).ToString
+                        TXTAcctID.Text = lastrKeySplit(5)
                 End Select
             Next lacntr
             If lastrKeySplit.Length > 2 Then
@@ -536,14 +536,14 @@ Partial Public Class UL_LoanOnCashCertificate_Add
         Try
             ' The _LON keys carry this loan account, while the unsuffixed keys carry the lien
             ' reference account for related screens.
-            Session("BrID_LON") = CType(TXTBrID, TextBox).Text.ToString
-            Session("PrdID_LON") = LBLPrdID.Text.ToString
-            Session("AcctID_LON") = CType(TXTAcctID, TextBox).Text.ToString
+            Session("BrID_LON") = TXTBrID.Text
+            Session("PrdID_LON") = LBLPrdID.Text
+            Session("AcctID_LON") = TXTAcctID.Text
 
-            Session("BrID") = CType(TXTBrID_SAM_tLienRefDet, TextBox).Text.ToString
-            Session("PrdID") = CType(TXTPrdID_SAM_tLienRefDet, TextBox).Text.ToString
-            Session("AcctID") = CType(TXTAcctID_SAM_tLienRefDet, TextBox).Text.ToString
-            Session("AccType") = HDNAccType.Value.ToString
+            Session("BrID") = TXTBrID_SAM_tLienRefDet.Text
+            Session("PrdID") = TXTPrdID_SAM_tLienRefDet.Text
+            Session("AcctID") = TXTAcctID_SAM_tLienRefDet.Text
+            Session("AccType") = HDNAccType.Value
 
             ' When OprtnTagTemp is set, it takes precedence over evOprtnTag. Only the first letter
             ' is passed on, and "G" is sent as "N".

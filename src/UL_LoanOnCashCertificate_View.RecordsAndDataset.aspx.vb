@@ -159,11 +159,11 @@ Partial Public Class UL_LoanOnCashCertificate_View
             ' Reads the action stored under the same menu id with the suffix "PrntTlBarAXN". It
             ' must be set before this call for the third slot to hold it.
             Session(StrScrId & "CALLED") += Session(StrScrId & "PrntTlBarAXN") + StrSeperator
-            Session(StrScrId & "CALLED") += TXTBrID.Text.ToString() + StrSeperator
-            Session(StrScrId & "CALLED") += LBLPrdID.Text.ToString() + StrSeperator
+            Session(StrScrId & "CALLED") += TXTBrID.Text + StrSeperator
+            Session(StrScrId & "CALLED") += LBLPrdID.Text + StrSeperator
             ' The account goes last with no trailing separator. Inserting a field anywhere shifts
             ' the positions that readers rely on.
-            Session(StrScrId & "CALLED") += TXTAcctID.Text.ToString()
+            Session(StrScrId & "CALLED") += TXTAcctID.Text
         Catch
             Throw
         End Try
@@ -341,50 +341,50 @@ Partial Public Class UL_LoanOnCashCertificate_View
                 dsFlds.Tables("LON_tInstEnt").Rows.Add(dr)
             End If
             With dsFlds.Tables("LON_tInstEnt").Rows(0)
-                .Item("DBrID") = DTXTBrID.Text.ToString
-                .Item("BrID") = TXTBrID.Text.ToString
-                .Item("DPrdID") = DLBLPrdID.Text.ToString
-                .Item("PrdID") = LBLPrdID.Text.ToString
-                .Item("DAcctID") = DTXTAcctID.Text.ToString
-                .Item("AcctID") = TXTAcctID.Text.ToString
-                .Item("AlterAcctID") = VLBAlterAcctID.Text.ToString
-                .Item("OprBrID") = HDNOprBrID.Value.ToString
-                .Item("BrID_FK") = HDNBrID_FK.Value.ToString
-                .Item("PrdID_FK") = HDNPrdID_FK.Value.ToString
-                .Item("CusID_FK") = HDNCusID_FK.Value.ToString
-                .Item("Title") = HDNTitle.Value.ToString
-                .Item("Initial") = HDNInitial.Value.ToString
-                .Item("MemFName") = HDNMemFName.Value.ToString
-                .Item("MemMName") = HDNMemMName.Value.ToString
-                .Item("AppliedAmt") = HDNAppliedAmt.Value.ToString
-                .Item("TotEligibleAmt") = HDNTotEligibleAmt.Value.ToString
-                .Item("ValueDt") = HDNValueDt.Value.ToString
-                .Item("ProcessingDt") = HDNProcessingDt.Value.ToString
-                .Item("DCusBrID") = DVLBCusBrID.Text.ToString
-                .Item("CusBrID") = VLBCusBrID.Text.ToString
-                .Item("CusID") = VLBCusID.Text.ToString
-                .Item("MemLName") = VLBMemLName.Text.ToString
+                .Item("DBrID") = DTXTBrID.Text
+                .Item("BrID") = TXTBrID.Text
+                .Item("DPrdID") = DLBLPrdID.Text
+                .Item("PrdID") = LBLPrdID.Text
+                .Item("DAcctID") = DTXTAcctID.Text
+                .Item("AcctID") = TXTAcctID.Text
+                .Item("AlterAcctID") = VLBAlterAcctID.Text
+                .Item("OprBrID") = HDNOprBrID.Value
+                .Item("BrID_FK") = HDNBrID_FK.Value
+                .Item("PrdID_FK") = HDNPrdID_FK.Value
+                .Item("CusID_FK") = HDNCusID_FK.Value
+                .Item("Title") = HDNTitle.Value
+                .Item("Initial") = HDNInitial.Value
+                .Item("MemFName") = HDNMemFName.Value
+                .Item("MemMName") = HDNMemMName.Value
+                .Item("AppliedAmt") = HDNAppliedAmt.Value
+                .Item("TotEligibleAmt") = HDNTotEligibleAmt.Value
+                .Item("ValueDt") = HDNValueDt.Value
+                .Item("ProcessingDt") = HDNProcessingDt.Value
+                .Item("DCusBrID") = DVLBCusBrID.Text
+                .Item("CusBrID") = VLBCusBrID.Text
+                .Item("CusID") = VLBCusID.Text
+                .Item("MemLName") = VLBMemLName.Text
                 ' FnRtnBlnValue turns the checkbox into the stored value; CHKWhetherRepatriate is
                 ' handled the same way.
                 .Item("AcctLevelAdd") = FnRtnBlnValue(CHKAcctLevelAdd)
-                .Item("PurpofLn") = VLBPurpofLn.Text.ToString
-                .Item("DSectorCode") = DVLBSectorCode.Text.ToString
-                .Item("SectorCode") = VLBSectorCode.Text.ToString
-                .Item("SanctionAmt") = VLBSanctionAmt.Text.ToString
-                .Item("LnAmt") = VLBLnAmt.Text.ToString
-                .Item("SanctionDt") = VLBSanctionDt.Text.ToString
-                .Item("OpeningDt") = VLBOpeningDt.Text.ToString
-                .Item("ExpiryDt") = VLBExpiryDt.Text.ToString
-                .Item("CyID") = VLBCyID.Text.ToString
+                .Item("PurpofLn") = VLBPurpofLn.Text
+                .Item("DSectorCode") = DVLBSectorCode.Text
+                .Item("SectorCode") = VLBSectorCode.Text
+                .Item("SanctionAmt") = VLBSanctionAmt.Text
+                .Item("LnAmt") = VLBLnAmt.Text
+                .Item("SanctionDt") = VLBSanctionDt.Text
+                .Item("OpeningDt") = VLBOpeningDt.Text
+                .Item("ExpiryDt") = VLBExpiryDt.Text
+                .Item("CyID") = VLBCyID.Text
                 ' DropDownList.SelectedItem is Nothing when the list has no items, and this line
                 ' then throws NullReferenceException. With items but no choice made, it yields the
                 ' first item. The same holds for CBOIntVariance.
-                .Item("SplRateID") = CBOSplRateID.SelectedItem.Value.ToString
-                .Item("IntVariance") = CBOIntVariance.SelectedItem.Value.ToString
-                .Item("IntVarRate") = VLBIntVarRate.Text.ToString
+                .Item("SplRateID") = CBOSplRateID.SelectedItem.Value
+                .Item("IntVariance") = CBOIntVariance.SelectedItem.Value
+                .Item("IntVarRate") = VLBIntVarRate.Text
                 ' Remarks is the only value passed through objEncoder.Encode; every other field is
                 ' stored as read.
-                .Item("Remarks") = objEncoder.Encode(MULRemarks.Text.ToString)
+                .Item("Remarks") = objEncoder.Encode(MULRemarks.Text)
             End With
             If dsFlds.Tables("TBLCONTROL").Rows.Count <= 0 Then
                 Dim dr As DataRow
@@ -392,24 +392,24 @@ Partial Public Class UL_LoanOnCashCertificate_View
                 dsFlds.Tables("TBLCONTROL").Rows.Add(dr)
             End If
             With dsFlds.Tables("TBLCONTROL").Rows(0)
-                .Item("DefaulterList") = VLBDefaulterList.Text.ToString
-                .Item("AddressHdn") = HDNAddressHdn.Value.ToString
-                .Item("AcctCharge") = HDNAcctCharge.Value.ToString
-                .Item("IntParam") = HDNIntParam.Value.ToString
-                .Item("BusnsDate") = HDNBusnsDate.Value.ToString
-                .Item("ROI") = HDNROI.Value.ToString
-                .Item("IntVarTmp") = HDNIntVarTmp.Value.ToString
-                .Item("IntVarTemp") = HDNIntVarTemp.Value.ToString
-                .Item("AddressRdOnly") = HDNAddressRdOnly.Value.ToString
-                .Item("MnuID") = HDNMnuID.Value.ToString
-                .Item("ScrMVal") = HDNScrMVal.Value.ToString
+                .Item("DefaulterList") = VLBDefaulterList.Text
+                .Item("AddressHdn") = HDNAddressHdn.Value
+                .Item("AcctCharge") = HDNAcctCharge.Value
+                .Item("IntParam") = HDNIntParam.Value
+                .Item("BusnsDate") = HDNBusnsDate.Value
+                .Item("ROI") = HDNROI.Value
+                .Item("IntVarTmp") = HDNIntVarTmp.Value
+                .Item("IntVarTemp") = HDNIntVarTemp.Value
+                .Item("AddressRdOnly") = HDNAddressRdOnly.Value
+                .Item("MnuID") = HDNMnuID.Value
+                .Item("ScrMVal") = HDNScrMVal.Value
                 ' The grid travels as XML strings plus deleted rows and a count, all inside the
                 ' single TBLCONTROL row.
                 .Item("LODGrid_GrdXml") = GRDLODGrid.GetGridXml
                 .Item("LODGrid_TotXml") = GRDLODGrid.GetTotXml
                 .Item("LODGrid_DelRows") = GRDLODGrid.GetDelRows
                 .Item("LODGrid_GridRecCnt") = GRDLODGrid.GetRecCnt
-                .Item("DepInterestRate") = HDNDepInterestRate.Value.ToString
+                .Item("DepInterestRate") = HDNDepInterestRate.Value
             End With
             If dsFlds.Tables("CUS_tCusMst").Rows.Count <= 0 Then
                 Dim dr As DataRow
@@ -417,12 +417,12 @@ Partial Public Class UL_LoanOnCashCertificate_View
                 dsFlds.Tables("CUS_tCusMst").Rows.Add(dr)
             End If
             With dsFlds.Tables("CUS_tCusMst").Rows(0)
-                .Item("MemFatHusFName") = HDNMemFatHusFName.Value.ToString
-                .Item("MemFatHusMName") = HDNMemFatHusMName.Value.ToString
-                .Item("MemId") = VLBMemId.Text.ToString
-                .Item("SurType") = VLBSurType.Text.ToString
-                .Item("MemFatHusLName") = VLBMemFatHusLName.Text.ToString
-                .Item("DOB") = VLBDOB.Text.ToString
+                .Item("MemFatHusFName") = HDNMemFatHusFName.Value
+                .Item("MemFatHusMName") = HDNMemFatHusMName.Value
+                .Item("MemId") = VLBMemId.Text
+                .Item("SurType") = VLBSurType.Text
+                .Item("MemFatHusLName") = VLBMemFatHusLName.Text
+                .Item("DOB") = VLBDOB.Text
                 .Item("WhetherRepatriate") = FnRtnBlnValue(CHKWhetherRepatriate)
             End With
             If dsFlds.Tables("SAM_tLienRefDet").Rows.Count <= 0 Then
@@ -431,13 +431,13 @@ Partial Public Class UL_LoanOnCashCertificate_View
                 dsFlds.Tables("SAM_tLienRefDet").Rows.Add(dr)
             End If
             With dsFlds.Tables("SAM_tLienRefDet").Rows(0)
-                .Item("Br_FKID") = HDNBr_FKID.Value.ToString
-                .Item("Prd_FKID") = HDNPrd_FKID.Value.ToString
-                .Item("BrID_SAM_tLienRefDet") = HDNBrID_SAM_tLienRefDet.Value.ToString
-                .Item("PrdID_SAM_tLienRefDet") = HDNPrdID_SAM_tLienRefDet.Value.ToString
-                .Item("AcctID_SAM_tLienRefDet") = HDNAcctID_SAM_tLienRefDet.Value.ToString
-                .Item("DepAccruInt") = HDNDepAccruInt.Value.ToString
-                .Item("EligibleAmt") = HDNEligibleAmt.Value.ToString
+                .Item("Br_FKID") = HDNBr_FKID.Value
+                .Item("Prd_FKID") = HDNPrd_FKID.Value
+                .Item("BrID_SAM_tLienRefDet") = HDNBrID_SAM_tLienRefDet.Value
+                .Item("PrdID_SAM_tLienRefDet") = HDNPrdID_SAM_tLienRefDet.Value
+                .Item("AcctID_SAM_tLienRefDet") = HDNAcctID_SAM_tLienRefDet.Value
+                .Item("DepAccruInt") = HDNDepAccruInt.Value
+                .Item("EligibleAmt") = HDNEligibleAmt.Value
             End With
             If dsFlds.Tables("SAM_tAddDetl").Rows.Count <= 0 Then
                 Dim dr As DataRow
@@ -453,10 +453,10 @@ Partial Public Class UL_LoanOnCashCertificate_View
                 dsFlds.Tables("DEP_tDepAcctMst").Rows.Add(dr)
             End If
             With dsFlds.Tables("DEP_tDepAcctMst").Rows(0)
-                .Item("ApplntLName") = HDNApplntLName.Value.ToString
-                .Item("DepAmt") = HDNDepAmt.Value.ToString
-                .Item("DepDt") = HDNDepDt.Value.ToString
-                .Item("MatDt") = HDNMatDt.Value.ToString
+                .Item("ApplntLName") = HDNApplntLName.Value
+                .Item("DepAmt") = HDNDepAmt.Value
+                .Item("DepDt") = HDNDepDt.Value
+                .Item("MatDt") = HDNMatDt.Value
             End With
             If dsFlds.Tables("LON_tAcctCharges").Rows.Count <= 0 Then
                 Dim dr As DataRow
@@ -474,10 +474,10 @@ Partial Public Class UL_LoanOnCashCertificate_View
                 dsFlds.Tables("TBLCONTROLDEF").Rows.Add(dr)
             End If
             With dsFlds.Tables("TBLCONTROLDEF").Rows(0)
-                .Item("HDU_PK_ID") = HDN_HDU_PK_ID.Value.ToString
-                .Item("URL") = HDN_URL.Value.ToString
-                .Item("DynTlBrChange") = HdnDynTlBrChange.Value.ToString
-                .Item("DisableAll") = HDNDisableAll.Value.ToString
+                .Item("HDU_PK_ID") = HDN_HDU_PK_ID.Value
+                .Item("URL") = HDN_URL.Value
+                .Item("DynTlBrChange") = HdnDynTlBrChange.Value
+                .Item("DisableAll") = HDNDisableAll.Value
             End With
             ' Only the row is ensured; this method sets no TBLOMTASK column.
             If dsFlds.Tables("TBLOMTASK").Rows.Count <= 0 Then

@@ -403,11 +403,11 @@ Partial Public Class UL_LoanOnCashCertificate_View
             For cntr = 3 To CntStrSsnVlu
                 Select Case cntr
                     Case 3
-                        TXTBrID.Text = strSessionVlu(3).ToString()
+                        TXTBrID.Text = strSessionVlu(3)
                     Case 4
-                        LBLPrdID.Text = strSessionVlu(4).ToString()
+                        LBLPrdID.Text = strSessionVlu(4)
                     Case 5
-                        TXTAcctID.Text = strSessionVlu(5).ToString()
+                        TXTAcctID.Text = strSessionVlu(5)
                 End Select
             Next
 
@@ -433,13 +433,13 @@ Partial Public Class UL_LoanOnCashCertificate_View
     End Function
     Public Function FnAsgnSessionVar()
         Try
-            Session("BrID_LON") = TXTBrID.Text.ToString()
-            Session("PrdID_LON") = LBLPrdID.Text.ToString()
-            Session("AcctID_LON") = TXTAcctID.Text.ToString()
+            Session("BrID_LON") = TXTBrID.Text
+            Session("PrdID_LON") = LBLPrdID.Text
+            Session("AcctID_LON") = TXTAcctID.Text
 
-            Session("BrID") = HDNBrID_SAM_tLienRefDet.Value.ToString()
-            Session("PrdID") = HDNPrdID_SAM_tLienRefDet.Value.ToString()
-            Session("AcctID") = HDNAcctID_SAM_tLienRefDet.Value.ToString()
+            Session("BrID") = HDNBrID_SAM_tLienRefDet.Value
+            Session("PrdID") = HDNPrdID_SAM_tLienRefDet.Value
+            Session("AcctID") = HDNAcctID_SAM_tLienRefDet.Value
             If ViewState("OprtnTagTemp") <> Nothing Then
                 If Left(ViewState("OprtnTagTemp"), 1) = "G" Then
                     Session("ParentPgAction") = "N"
