@@ -149,14 +149,14 @@ Partial Public Class UL_JewelLoan_View : Inherits System.Web.UI.Page
     Function FnClearDataset()
 
         Try
-            Dim objrow As DataRow
-            Dim objrow1 As DataRow
-            Dim objrow2 As DataRow
-            Dim objrow3 As DataRow
-            Dim objrow4 As DataRow
-            Dim objrow5 As DataRow
-            Dim objrow6 As DataRow
-            Dim objrow7 As DataRow
+            Dim NewRowLON_tInstEnt As DataRow
+            Dim NewRowTBLCONTROL As DataRow
+            Dim NewRowCUS_tCusMst As DataRow
+            Dim NewRowLON_tJLDetl As DataRow
+            Dim NewRowSAM_tAddDetl As DataRow
+            Dim NewRowLON_tAcctCharges As DataRow
+            Dim NewRowTBLCONTROLDEF As DataRow
+            Dim NewRowTBLOMTASK As DataRow
 
 
             Dim R_J, R_C, R_S, R_A, R_D As DataRow
@@ -164,9 +164,9 @@ Partial Public Class UL_JewelLoan_View : Inherits System.Web.UI.Page
                 ' A new row is created only when the table is empty, so that row 0 can be indexed
                 ' below.
                 If .Tables("LON_tInstEnt").Rows.Count <= 0 Then
-                    objrow = .Tables("LON_tInstEnt").NewRow
+                    NewRowLON_tInstEnt = .Tables("LON_tInstEnt").NewRow
 
-                    .Tables("LON_tInstEnt").Rows.Add(objrow)
+                    .Tables("LON_tInstEnt").Rows.Add(NewRowLON_tInstEnt)
                 End If
                 R_J = .Tables("LON_tInstEnt").Rows(0)
                 R_J("DBrID") = ""
@@ -220,9 +220,9 @@ Partial Public Class UL_JewelLoan_View : Inherits System.Web.UI.Page
                 R_J("Remarks") = ""
 
                 If .Tables("TBLCONTROL").Rows.Count <= 0 Then
-                    objrow1 = .Tables("TBLCONTROL").NewRow
+                    NewRowTBLCONTROL = .Tables("TBLCONTROL").NewRow
 
-                    .Tables("TBLCONTROL").Rows.Add(objrow1)
+                    .Tables("TBLCONTROL").Rows.Add(NewRowTBLCONTROL)
                 End If
                 R_C = .Tables("TBLCONTROL").Rows(0)
                 R_C("DefaulterList") = ""
@@ -245,9 +245,9 @@ Partial Public Class UL_JewelLoan_View : Inherits System.Web.UI.Page
 
 
                 If .Tables("CUS_tCusMst").Rows.Count <= 0 Then
-                    objrow2 = .Tables("CUS_tCusMst").NewRow
+                    NewRowCUS_tCusMst = .Tables("CUS_tCusMst").NewRow
 
-                    .Tables("CUS_tCusMst").Rows.Add(objrow2)
+                    .Tables("CUS_tCusMst").Rows.Add(NewRowCUS_tCusMst)
                 End If
                 R_S = .Tables("CUS_tCusMst").Rows(0)
                 R_S("MemFatHusFName") = ""
@@ -259,9 +259,9 @@ Partial Public Class UL_JewelLoan_View : Inherits System.Web.UI.Page
 
 
                 If .Tables("LON_tJLDetl").Rows.Count <= 0 Then
-                    objrow3 = .Tables("LON_tJLDetl").NewRow
+                    NewRowLON_tJLDetl = .Tables("LON_tJLDetl").NewRow
 
-                    .Tables("LON_tJLDetl").Rows.Add(objrow3)
+                    .Tables("LON_tJLDetl").Rows.Add(NewRowLON_tJLDetl)
                 End If
                 ' R_J is reused here, so from this point it refers to the jewel detail row, not
                 ' the LON_tInstEnt row.
@@ -278,17 +278,17 @@ Partial Public Class UL_JewelLoan_View : Inherits System.Web.UI.Page
                 R_J("EligibleAmt") = ""
 
                 If .Tables("SAM_tAddDetl").Rows.Count <= 0 Then
-                    objrow4 = .Tables("SAM_tAddDetl").NewRow
+                    NewRowSAM_tAddDetl = .Tables("SAM_tAddDetl").NewRow
 
-                    .Tables("SAM_tAddDetl").Rows.Add(objrow4)
+                    .Tables("SAM_tAddDetl").Rows.Add(NewRowSAM_tAddDetl)
                 End If
                 R_A = .Tables("SAM_tAddDetl").Rows(0)
                 R_A("Address") = ""
 
                 If .Tables("LON_tAcctCharges").Rows.Count <= 0 Then
-                    objrow5 = .Tables("LON_tAcctCharges").NewRow
+                    NewRowLON_tAcctCharges = .Tables("LON_tAcctCharges").NewRow
 
-                    .Tables("LON_tAcctCharges").Rows.Add(objrow5)
+                    .Tables("LON_tAcctCharges").Rows.Add(NewRowLON_tAcctCharges)
                 End If
                 ' R_C is reused here, so from this point it refers to the charges row, not
                 ' TBLCONTROL.
@@ -296,9 +296,9 @@ Partial Public Class UL_JewelLoan_View : Inherits System.Web.UI.Page
                 R_C("ChargeId") = ""
 
                 If .Tables("TBLCONTROLDEF").Rows.Count <= 0 Then
-                    objrow6 = .Tables("TBLCONTROLDEF").NewRow
+                    NewRowTBLCONTROLDEF = .Tables("TBLCONTROLDEF").NewRow
 
-                    .Tables("TBLCONTROLDEF").Rows.Add(objrow6)
+                    .Tables("TBLCONTROLDEF").Rows.Add(NewRowTBLCONTROLDEF)
                 End If
                 R_D = .Tables("TBLCONTROLDEF").Rows(0)
                 R_D("HDU_PK_ID") = ""
@@ -310,9 +310,9 @@ Partial Public Class UL_JewelLoan_View : Inherits System.Web.UI.Page
                 ' TBLOMTASK is given a row before ProcClearOMTaskDS is called, but no fields of
                 ' that row are set here.
                 If .Tables("TBLOMTASK").Rows.Count <= 0 Then
-                    objrow7 = .Tables("TBLOMTASK").NewRow
+                    NewRowTBLOMTASK = .Tables("TBLOMTASK").NewRow
 
-                    .Tables("TBLOMTASK").Rows.Add(objrow7)
+                    .Tables("TBLOMTASK").Rows.Add(NewRowTBLOMTASK)
                 End If
                 ProcClearOMTaskDS(dsFlds)
 
