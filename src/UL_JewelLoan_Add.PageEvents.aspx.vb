@@ -128,8 +128,6 @@ Partial Public Class UL_JewelLoan_Add
 
                 FnFillcombo(CBOJLOptionChg, "JLOpt")
                 FnFillcombo(CBOJewelType, "JL")
-                Dim SD As String = Format(TTDSanctionDt.Text, Global_asax.DateFormat)
-                Dim OD As String = Format(TTDOpeningDt.Text, Global_asax.DateFormat)
                 FnFillcombo(CBOCyID, "CurrID")
                 FnFillcombo(CBOSplRateID, "SplRt")
                 FnFillChkList(CKLChargeId, "AChrg", HDNAcctCharge)

@@ -118,8 +118,6 @@ Partial Public Class UL_LoanOnCashCertificate_Add
 
                 objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "PageLoad")
 
-                Dim StrDtStatusDt As String = Format(Me.TTDSanctionDt.Text, Global_asax.DateFormat)
-                Dim StrDtOpeningDt As String = Format(Me.TTDOpeningDt.Text, Global_asax.DateFormat)
                 FnFillcombo(CBOCyID, "CurrID")
                 FnFillcombo(CBOSplRateID, "SplRt")
                 FnFillChkList(CKLChargeId, "AChrg", HDNAcctCharge)
