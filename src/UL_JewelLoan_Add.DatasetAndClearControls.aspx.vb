@@ -42,7 +42,6 @@ Partial Public Class UL_JewelLoan_Add
             Dim drJLRate As DataRow
             Dim drCusMst As DataRow
             Dim drJLDetl As DataRow
-            Dim drOMTask As DataRow
             Dim drACHD As DataRow
             Dim drCTL As DataRow
             Dim drCTLD As DataRow

@@ -252,7 +252,6 @@ Partial Public Class UL_JewelLoan_View
     ''-To Assign Sessions Values based on OMSessionValue
     Private Function FnAssgnSessValFrmOM()
         Try
-            Dim Strvalue As String
             Dim StrValues() As String
 
             Dim intCount As Integer
@@ -342,7 +341,6 @@ Partial Public Class UL_JewelLoan_View
     Private Function FnFillChkList(ByVal ctrlName As CheckBoxList, ByVal strPurpose As String, ByVal HdnCtrl As HtmlControls.HtmlInputHidden)
         Try
             Dim dsReturn As DataSet
-            Dim intLoop As Integer
             Dim intCount As Integer
 
             Dim strSelectedItems As String = ""
@@ -406,7 +404,6 @@ Partial Public Class UL_JewelLoan_View
             Dim strDescList As String = "<Select>"
             Dim strCodeList As String
             Dim dsReturn As DataSet
-            Dim intLoop As Integer
             Dim intCount As Integer
             strCodeList = ""
 

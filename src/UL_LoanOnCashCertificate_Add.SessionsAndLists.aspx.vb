@@ -336,7 +336,6 @@ Partial Public Class UL_LoanOnCashCertificate_Add
     Private Function FnFillChkList(ByVal ctrlName As CheckBoxList, ByVal strPurpose As String, ByVal HdnCtrl As HtmlInputHidden)
         Try
             Dim MydataSet As DataSet
-            Dim i As Integer
             Dim j As Integer
             Dim lStrSelVal As String = ""
             ' The selection must be read before the items are cleared so it can be reapplied after
@@ -398,7 +397,6 @@ Partial Public Class UL_LoanOnCashCertificate_Add
     Private Function FnFillcombo(ByVal ctrlName As DropDownList, ByVal strPurpose As String)
         Try
             Dim MydataSet As DataSet
-            Dim i As Integer
             Dim j As Integer
             Dim lStrSelText As String = "<Select>"
             Dim lStrSelVal As String = ""
