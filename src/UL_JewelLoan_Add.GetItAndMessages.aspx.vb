@@ -414,17 +414,17 @@ Partial Public Class UL_JewelLoan_Add
     ''' inserted as markup, not escaped text, and a missing TagName throws.
     ''' </summary>
     Private Function FnSetTagValue(ByVal XMLStr As String, ByVal TagName As String, ByVal value As String) As String
-        Dim xmb As XmlDocument
+        Dim XDoc As XmlDocument
         Dim PrnNode As XmlElement
         Try
             'Create Document Object
-            xmb = New XmlDocument()
+            XDoc = New XmlDocument()
             'Load XML from the String
-            xmb.LoadXml(XMLStr)
+            XDoc.LoadXml(XMLStr)
             'Get the first node with the tag name
-            PrnNode = xmb.GetElementsByTagName(TagName).Item(0)
+            PrnNode = XDoc.GetElementsByTagName(TagName).Item(0)
             PrnNode.InnerXml = FnGetTagValue(XMLStr, "MSGVALUE") & value
-            Return xmb.InnerXml
+            Return XDoc.InnerXml
         Catch ex As Exception
             Throw
         End Try
@@ -438,15 +438,15 @@ Partial Public Class UL_JewelLoan_Add
     ''' found.
     ''' </summary>
     Private Function FnGetTagValue(ByVal Str As String, ByVal TagName As String) As String
-        Dim xmb As XmlDocument
+        Dim XDoc As XmlDocument
         Dim NodeList As XmlNodeList
         Try
             'Create Document Object
-            xmb = New XmlDocument()
+            XDoc = New XmlDocument()
             'Load XML from the String
-            xmb.LoadXml(Str)
+            XDoc.LoadXml(Str)
             'Get all nodes with the tag name
-            NodeList = xmb.GetElementsByTagName(TagName)
+            NodeList = XDoc.GetElementsByTagName(TagName)
             If NodeList.Count > 0 Then
                 FnGetTagValue = NodeList(0).InnerXml
             Else
