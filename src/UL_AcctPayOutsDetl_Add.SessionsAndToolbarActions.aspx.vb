@@ -602,7 +602,7 @@ Partial Public Class UL_AcctPayOutsDetl_Add
     End Sub
 
     Private Sub ProcAsgnCaptn(ByRef xmlDoc As XmlDocument, ByVal DView As DataView)
-        Dim strCtlPrefix As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+        Dim strMenuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
         Try
             Dim intCount As Integer
             Dim strNodeName As String
@@ -612,7 +612,7 @@ Partial Public Class UL_AcctPayOutsDetl_Add
             ' Each view row's Value becomes the caption of the matching DETAIL/Table entry. Rows
             ' with no matching PageCtlName are skipped without error.
             For intCount = 0 To DView.Count - 1
-                strNodeName = "DETAIL/Table[PageCtlName='" + Mid(CStr(DView(intCount)("Name")), strCtlPrefix.Length + 2) + "']/PageCtlName"
+                strNodeName = "DETAIL/Table[PageCtlName='" + Mid(CStr(DView(intCount)("Name")), strMenuId.Length + 2) + "']/PageCtlName"
                 n = xmlDoc.SelectSingleNode(strNodeName)
                 If Not IsNothing(n) Then
                     'Get Caption Node list

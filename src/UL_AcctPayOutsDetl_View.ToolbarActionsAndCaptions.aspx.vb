@@ -453,7 +453,7 @@ Partial Public Class UL_AcctPayOutsDetl_View
     End Sub
 
     Private Sub ProcAsgnCaptn(ByRef xmlDoc As System.Xml.XmlDocument, ByVal DView As DataView)
-        Dim prefix As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+        Dim strMenuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
         Try
             Dim i As Integer
             Dim nlist As System.Xml.XmlNodeList
@@ -462,10 +462,10 @@ Partial Public Class UL_AcctPayOutsDetl_View
             Dim xpath As String
 
             For i = 0 To DView.Count - 1
-                ' Mid is 1-based, so starting at prefix.Length + 2 drops the prefix and one
+                ' Mid is 1-based, so starting at strMenuId.Length + 2 drops the prefix and one
                 ' separator character. With a 3-character prefix, "ABC_BrID" becomes "BrID". That
                 ' result must equal a PageCtlName in the XML.
-                xpath = "DETAIL/Table[PageCtlName='" & Mid(CStr(DView(i)("Name")), prefix.Length + 2) & "']/PageCtlName"
+                xpath = "DETAIL/Table[PageCtlName='" & Mid(CStr(DView(i)("Name")), strMenuId.Length + 2) & "']/PageCtlName"
                 node = xmlDoc.SelectSingleNode(xpath)
                 If Not IsNothing(node) Then
                     ' Only the first PageCtlCaption under the matched node is set. Controls with

@@ -474,8 +474,8 @@ Partial Public Class UL_AcctSchDetl_Add
             Dim xmlNode As XmlNode
             Dim NdList As XmlNodeList
             Dim Cnt As Integer
-            Dim strDS As String
-            strDS = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            Dim strMenuId As String
+            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
 
             ' With an empty view, Cnt is -1 and the loop does not run.
             Cnt = DView.Count - 1
@@ -485,7 +485,7 @@ Partial Public Class UL_AcctSchDetl_Add
             For I = 0 To Cnt
 
 
-                strXPath = "DETAIL/Table[PageCtlName='" + Mid(DView(I)("Name"), strDS.Length + 2) + "']/PageCtlName"
+                strXPath = "DETAIL/Table[PageCtlName='" + Mid(DView(I)("Name"), strMenuId.Length + 2) + "']/PageCtlName"
                 xmlNode = xmlDoc.SelectSingleNode(strXPath)
                 ' Names with no matching control node are skipped. Where there are several
                 ' captions, only the first one is replaced.

@@ -260,7 +260,7 @@ Partial Public Class UL_AcctSchDetl_View
     End Sub
 
     Private Sub ProcAsgnCaptn(ByRef xmlDoc As System.Xml.XmlDocument, ByVal DView As DataView)
-        Dim HdnSel As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
+        Dim strMenuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
         Try
             Dim intcnt As Integer
             Dim strName As String
@@ -268,7 +268,7 @@ Partial Public Class UL_AcctSchDetl_View
             Dim xmlNodes As System.Xml.XmlNodeList
             Dim strXpath As String
             For intcnt = 0 To DView.Count - 1
-                strXpath = "DETAIL/Table[PageCtlName='" & Mid(DView(intcnt)("Name"), HdnSel.Length + 2) & "']/PageCtlName"
+                strXpath = "DETAIL/Table[PageCtlName='" & Mid(DView(intcnt)("Name"), strMenuId.Length + 2) & "']/PageCtlName"
                 xmlVal = xmlDoc.SelectSingleNode(strXpath)
                 If Not IsNothing(xmlVal) Then
                     ' Only the first PageCtlCaption under the matching Table node is replaced.

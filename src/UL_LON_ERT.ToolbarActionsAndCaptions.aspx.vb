@@ -543,10 +543,10 @@ Partial Public Class UL_LON_ERT
         Dim xmlnodeList As XmlNode
         Dim TempNodeString As String
         Dim NodeCount As Integer
-        Dim strName As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+        Dim strMenuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
         Try
             For NodeCount = 0 To DView.Count - 1
-                TempNodeString = "DETAIL/Table[PageCtlName='" & Mid(DView(NodeCount).Item("Name"), strName.Length + 2) & "']/PageCtlName"
+                TempNodeString = "DETAIL/Table[PageCtlName='" & Mid(DView(NodeCount).Item("Name"), strMenuId.Length + 2) & "']/PageCtlName"
                 xmlnodeList = xmlDoc.SelectSingleNode(TempNodeString)
                 If Not IsNothing(xmlnodeList) Then
 
