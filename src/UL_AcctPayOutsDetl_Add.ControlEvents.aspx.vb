@@ -93,9 +93,9 @@ Partial Public Class UL_AcctPayOutsDetl_Add
                     Session("BtnTriggered") = "BtnUp"
                 End If
                 Me.ViewState("IsFromPostBack") = "False"
-                Dim StrPrgId1 As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-                Session(StrPrgId1 & "EntColl") = Nothing
-                Session(StrPrgId1 & "Dsflds") = Nothing
+                Dim StrScrId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+                Session(StrScrId & "EntColl") = Nothing
+                Session(StrScrId & "Dsflds") = Nothing
                 Exit Sub
             ElseIf Not IsNothing(Me.ViewState("IsFromEvent")) Then
                 Dim strSplit() As String = Me.ViewState("IsFromEvent").Split("#")

@@ -32,7 +32,7 @@ Partial Public Class UL_AcctPayOutsDetl_Add
             Dim TblLoop As Integer
             Dim XmlData As String
             Dim xmlDoc As New XmlDocument
-            Dim EvBrId As String
+            Dim StrMnuId As String
             Dim rel As DataRelation
             Dim CalDRt As Date
             Dim CalTDy As TimeSpan
@@ -40,9 +40,9 @@ Partial Public Class UL_AcctPayOutsDetl_Add
             Dim TblCnt As Integer
             ' A non-empty MID in the query string wins over the first hidden-field value.
             If Request.QueryString("MID") <> "" Then
-                EvBrId = Request.QueryString("MID")
+                StrMnuId = Request.QueryString("MID")
             Else
-                EvBrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+                StrMnuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
             End If
             today = Now()
             CalDRt = Now()
@@ -50,7 +50,7 @@ Partial Public Class UL_AcctPayOutsDetl_Add
 
             ' The first argument joins the user ID, the second hidden-field value, the
             ' formatted date, two spaces and the time of day, e.g. "...  14:05:09.1234567".
-            ds = ObjOmMgr.FnGetChildMnuDetl(Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Format(today.Date, Global_asax.DateFormat) + "  " + CalTDy.ToString, StrToolTxt, Session("evUsrId"), EvBrId, Session("evJobRole"))
+            ds = ObjOmMgr.FnGetChildMnuDetl(Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Format(today.Date, Global_asax.DateFormat) + "  " + CalTDy.ToString, StrToolTxt, Session("evUsrId"), StrMnuId, Session("evJobRole"))
             ds.DataSetName = "menubars"
             If ds.Tables.Count > 0 Then
                 ds.Tables(0).TableName = "menus"
@@ -140,30 +140,30 @@ Partial Public Class UL_AcctPayOutsDetl_Add
     ''' </summary>
     Private Sub ProcAsgnValToCaptn(ByRef xmlDoc As XmlDocument)
         Try
-            Dim Evunit As String
-            Evunit = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            Dim strMenuId As String
+            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
             ' Resource keys are the unit value followed by "_" and the field key, so every
             ' unit can carry its own captions.
-            LTXTPGCaption.Text = FnAsgnCaptn(xmlDoc, "PayOut Account Details", "PGCaption", objTdll.FNReadResource(Evunit & "_PGCaption", strlang, "CAPTION"))
-            LTXTBrID.Text = FnAsgnCaptn(xmlDoc, "Branch ID", "BrID", objTdll.FNReadResource(Evunit & "_BrID", strlang, "CAPTION"))
-            LTXTPrdID.Text = FnAsgnCaptn(xmlDoc, "Product ID", "PrdID", objTdll.FNReadResource(Evunit & "_PrdID", strlang, "CAPTION"))
-            LTXTAcctID.Text = FnAsgnCaptn(xmlDoc, "Account ID", "AcctID", objTdll.FNReadResource(Evunit & "_AcctID", strlang, "CAPTION"))
-            LLBLAcctName.Text = FnAsgnCaptn(xmlDoc, "Account Name", "AcctName", objTdll.FNReadResource(Evunit & "_AcctName", strlang, "CAPTION"))
-            LTXTPayOutType.Text = FnAsgnCaptn(xmlDoc, "Payout Type", "PayOutType", objTdll.FNReadResource(Evunit & "_PayOutType", strlang, "CAPTION"))
-            LTTNSequenceNo.Text = FnAsgnCaptn(xmlDoc, "Sequence No", "SequenceNo", objTdll.FNReadResource(Evunit & "_SequenceNo", strlang, "CAPTION"))
-            LTXTPayOutBrID.Text = FnAsgnCaptn(xmlDoc, "PayOut Branch ID", "PayOutBrID", objTdll.FNReadResource(Evunit & "_PayOutBrID", strlang, "CAPTION"))
-            LLBLPayOutPrdID.Text = FnAsgnCaptn(xmlDoc, "PayOut Product ID", "PayOutPrdID", objTdll.FNReadResource(Evunit & "_PayOutPrdID", strlang, "CAPTION"))
-            LTXTPayOutAcctID.Text = FnAsgnCaptn(xmlDoc, "Payout Account ID", "PayOutAcctID", objTdll.FNReadResource(Evunit & "_PayOutAcctID", strlang, "CAPTION"))
-            LCHKExcessAmtCredit.Text = FnAsgnCaptn(xmlDoc, "Excess Amount Credit", "ExcessAmtCredit", objTdll.FNReadResource(Evunit & "_ExcessAmtCredit", strlang, "CAPTION"))
-            LTTNCreditPercentage.Text = FnAsgnCaptn(xmlDoc, "Credit Percentage", "CreditPercentage", objTdll.FNReadResource(Evunit & "_CreditPercentage", strlang, "CAPTION"))
-            LLBLPayoutAcctName.Text = FnAsgnCaptn(xmlDoc, "Account Name", "PayoutAcctName", objTdll.FNReadResource(Evunit & "_PayoutAcctName", strlang, "CAPTION"))
-            LBTNGrdValdn.Text = FnAsgnCaptn(xmlDoc, "GrdValdn", "GrdValdn", objTdll.FNReadResource(Evunit & "_GrdValdn", strlang, "CAPTION"))
-            LCHKRemove.Text = FnAsgnCaptn(xmlDoc, "Remove ", "Remove", objTdll.FNReadResource(Evunit & "_Remove", strlang, "CAPTION"))
-            LTXTDestMicrNo.Text = FnAsgnCaptn(xmlDoc, "Dest MICR No", "DestMicrNo", objTdll.FNReadResource(Evunit & "_DestMicrNo", strlang, "CAPTION"))
-            LTXTDestPrdID.Text = FnAsgnCaptn(xmlDoc, "Dest Product ID", "DestPrdID", objTdll.FNReadResource(Evunit & "_DestPrdID", strlang, "CAPTION"))
-            LTXTDestLdgrFolioNo.Text = FnAsgnCaptn(xmlDoc, "Dest Ledger Folio No", "DestLdgrFolioNo", objTdll.FNReadResource(Evunit & "_DestLdgrFolioNo", strlang, "CAPTION"))
-            LTXTDestAcctNo.Text = FnAsgnCaptn(xmlDoc, "Dest Acct ID", "DestAcctNo", objTdll.FNReadResource(Evunit & "_DestAcctNo", strlang, "CAPTION"))
-            LTXTDestAcctName.Text = FnAsgnCaptn(xmlDoc, "Dest Account Name", "DestAcctName", objTdll.FNReadResource(Evunit & "_DestAcctName", strlang, "CAPTION"))
+            LTXTPGCaption.Text = FnAsgnCaptn(xmlDoc, "PayOut Account Details", "PGCaption", objTdll.FNReadResource(strMenuId & "_PGCaption", strlang, "CAPTION"))
+            LTXTBrID.Text = FnAsgnCaptn(xmlDoc, "Branch ID", "BrID", objTdll.FNReadResource(strMenuId & "_BrID", strlang, "CAPTION"))
+            LTXTPrdID.Text = FnAsgnCaptn(xmlDoc, "Product ID", "PrdID", objTdll.FNReadResource(strMenuId & "_PrdID", strlang, "CAPTION"))
+            LTXTAcctID.Text = FnAsgnCaptn(xmlDoc, "Account ID", "AcctID", objTdll.FNReadResource(strMenuId & "_AcctID", strlang, "CAPTION"))
+            LLBLAcctName.Text = FnAsgnCaptn(xmlDoc, "Account Name", "AcctName", objTdll.FNReadResource(strMenuId & "_AcctName", strlang, "CAPTION"))
+            LTXTPayOutType.Text = FnAsgnCaptn(xmlDoc, "Payout Type", "PayOutType", objTdll.FNReadResource(strMenuId & "_PayOutType", strlang, "CAPTION"))
+            LTTNSequenceNo.Text = FnAsgnCaptn(xmlDoc, "Sequence No", "SequenceNo", objTdll.FNReadResource(strMenuId & "_SequenceNo", strlang, "CAPTION"))
+            LTXTPayOutBrID.Text = FnAsgnCaptn(xmlDoc, "PayOut Branch ID", "PayOutBrID", objTdll.FNReadResource(strMenuId & "_PayOutBrID", strlang, "CAPTION"))
+            LLBLPayOutPrdID.Text = FnAsgnCaptn(xmlDoc, "PayOut Product ID", "PayOutPrdID", objTdll.FNReadResource(strMenuId & "_PayOutPrdID", strlang, "CAPTION"))
+            LTXTPayOutAcctID.Text = FnAsgnCaptn(xmlDoc, "Payout Account ID", "PayOutAcctID", objTdll.FNReadResource(strMenuId & "_PayOutAcctID", strlang, "CAPTION"))
+            LCHKExcessAmtCredit.Text = FnAsgnCaptn(xmlDoc, "Excess Amount Credit", "ExcessAmtCredit", objTdll.FNReadResource(strMenuId & "_ExcessAmtCredit", strlang, "CAPTION"))
+            LTTNCreditPercentage.Text = FnAsgnCaptn(xmlDoc, "Credit Percentage", "CreditPercentage", objTdll.FNReadResource(strMenuId & "_CreditPercentage", strlang, "CAPTION"))
+            LLBLPayoutAcctName.Text = FnAsgnCaptn(xmlDoc, "Account Name", "PayoutAcctName", objTdll.FNReadResource(strMenuId & "_PayoutAcctName", strlang, "CAPTION"))
+            LBTNGrdValdn.Text = FnAsgnCaptn(xmlDoc, "GrdValdn", "GrdValdn", objTdll.FNReadResource(strMenuId & "_GrdValdn", strlang, "CAPTION"))
+            LCHKRemove.Text = FnAsgnCaptn(xmlDoc, "Remove ", "Remove", objTdll.FNReadResource(strMenuId & "_Remove", strlang, "CAPTION"))
+            LTXTDestMicrNo.Text = FnAsgnCaptn(xmlDoc, "Dest MICR No", "DestMicrNo", objTdll.FNReadResource(strMenuId & "_DestMicrNo", strlang, "CAPTION"))
+            LTXTDestPrdID.Text = FnAsgnCaptn(xmlDoc, "Dest Product ID", "DestPrdID", objTdll.FNReadResource(strMenuId & "_DestPrdID", strlang, "CAPTION"))
+            LTXTDestLdgrFolioNo.Text = FnAsgnCaptn(xmlDoc, "Dest Ledger Folio No", "DestLdgrFolioNo", objTdll.FNReadResource(strMenuId & "_DestLdgrFolioNo", strlang, "CAPTION"))
+            LTXTDestAcctNo.Text = FnAsgnCaptn(xmlDoc, "Dest Acct ID", "DestAcctNo", objTdll.FNReadResource(strMenuId & "_DestAcctNo", strlang, "CAPTION"))
+            LTXTDestAcctName.Text = FnAsgnCaptn(xmlDoc, "Dest Account Name", "DestAcctName", objTdll.FNReadResource(strMenuId & "_DestAcctName", strlang, "CAPTION"))
         Catch
             Throw
         End Try

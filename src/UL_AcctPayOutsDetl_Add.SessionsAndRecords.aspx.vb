@@ -139,15 +139,15 @@ Partial Public Class UL_AcctPayOutsDetl_Add
 
     Private Function FnGetItAction()
         Try
-            Dim StrPgMnPar As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            Dim StrScrId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
             ' Both session keys are prefixed with the SCR slot, and nothing happens unless both
             ' are present.
-            If Not (Session(StrPgMnPar & "PrntTlBarAXN") Is Nothing) Then
-                If Not Session(StrPgMnPar & "CALLED") Is Nothing Then
+            If Not (Session(StrScrId & "PrntTlBarAXN") Is Nothing) Then
+                If Not Session(StrScrId & "CALLED") Is Nothing Then
                     ' The operation tag is set before the key fields are read, so it is already in
                     ' place when ProcRetKeyFldValFrmSes fires the toolbar action.
-                    FnChangeColValues("evOprtnTag", Session(StrPgMnPar & "PrntTlBarAXN"), False)
-                    ProcRetKeyFldValFrmSes(Session(StrPgMnPar & "CALLED"))
+                    FnChangeColValues("evOprtnTag", Session(StrScrId & "PrntTlBarAXN"), False)
+                    ProcRetKeyFldValFrmSes(Session(StrScrId & "CALLED"))
                 End If
             End If
         Catch

@@ -119,15 +119,15 @@ Partial Public Class UL_AcctPayOutsDetl_View : Inherits System.Web.UI.Page
 #Region "$Get the Action causing the Parent Screen of the Current Screen to be invoked"
     Private Function FnGetItAction()
         Try
-            Dim strSrc As String
-            strSrc = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            If Not Session.Item(strSrc & "PrntTlBarAXN") Is Nothing Then
+            Dim StrScrId As String
+            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            If Not Session.Item(StrScrId & "PrntTlBarAXN") Is Nothing Then
 
                 ' Both session keys must exist. The parent toolbar action goes into evOprtnTag
                 ' before the key fields are restored, because restoring them runs toolbar actions.
-                If Not Session.Item(strSrc & "CALLED") Is Nothing Then
-                    FnChangeColValues("evOprtnTag", Session(strSrc & "PrntTlBarAXN"), False)
-                    ProcRetKeyFldValFrmSes(Session.Item(strSrc & "CALLED"))
+                If Not Session.Item(StrScrId & "CALLED") Is Nothing Then
+                    FnChangeColValues("evOprtnTag", Session(StrScrId & "PrntTlBarAXN"), False)
+                    ProcRetKeyFldValFrmSes(Session.Item(StrScrId & "CALLED"))
                 End If
             End If
         Catch
@@ -429,14 +429,14 @@ Partial Public Class UL_AcctPayOutsDetl_View : Inherits System.Web.UI.Page
                     FnShowNonKeyFlds(False, True)
                     FnEnableBtnCtls(True)
                 Case "U"
-                    Dim strUnAuthId(2) As String, StrPrntScrName As String
+                    Dim strUnAuthId(2) As String, StrMnuId As String
                     Dim strTmp() As String, strResults As String
-                    StrPrntScrName = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+                    StrMnuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
                     ' The lookup key is branch, product and account joined by "|", for example
                     ' 001|L1|A100.
                     strTmp = New String() {CType(TXTBrID, TTtext.FRW.TTtext).Text, "|", CType(TXTPrdID, TTtext.FRW.TTtext).Text, "|", CType(TXTAcctID, TTtext.FRW.TTtext).Text}
                     strResults = String.Concat(strTmp)
-                    strUnAuthId = CType(FnGetUnAuthorizedId(StrPrntScrName, strResults), String())
+                    strUnAuthId = CType(FnGetUnAuthorizedId(StrMnuId, strResults), String())
                     ' A first element of -1 means the second element holds the unauthorised
                     ' record's key; any other result stores -1 and marks the page as coming from a
                     ' postback.

@@ -38,10 +38,10 @@ Partial Public Class UL_AcctPayOutsDetl_View
 
 
         Try
-            Dim StrUnqCrpId As String
-            Dim StrUnqScrId As String
-            Dim StrUnqMnuId As String
-            Dim StrMnuPgTyp As String
+            Dim StrAccRights As String
+            Dim StrScrId As String
+            Dim StrMnuId As String
+            Dim StrMnuPath As String
 
             If blnFrmShowMsg = False And Right(FnRtnColValue("evOprtnTag"), 1) = Action Then
             End If
@@ -53,10 +53,10 @@ Partial Public Class UL_AcctPayOutsDetl_View
 
             ' Positions 1 to 4 of the hidden query string value map to the MID, SCR, MPT and ACR
             ' parameters of the redirect. Changing this order changes where the user is sent.
-            StrUnqMnuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            StrUnqScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            StrMnuPgTyp = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
-            StrUnqCrpId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            StrMnuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            StrMnuPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+            StrAccRights = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
 
             Select Case Action
                 Case "F" '----------------Draft Action--------------
@@ -73,7 +73,7 @@ Partial Public Class UL_AcctPayOutsDetl_View
                     ' "CALLED" tells that page which button was pressed. Session.Add replaces any
                     ' earlier code for the same screen.
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(StrUnqScrId & "CALLED", "F")
+                        Session.Add(StrScrId & "CALLED", "F")
                         FnChangeColValues("evOprtnTag", Action, False)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
@@ -84,9 +84,9 @@ Partial Public Class UL_AcctPayOutsDetl_View
                             ' Passing False to Redirect does not end the response. Execution
                             ' continues past the Select, and the storage calls at the end of the
                             ' function run again.
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrUnqCrpId & "&MID=" & StrUnqMnuId & "&SCR=" & StrUnqScrId & "&MPT=" & StrMnuPgTyp & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRights & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMnuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrUnqCrpId & "&MID=" & StrUnqMnuId & "&SCR=" & StrUnqScrId & "&MPT=" & StrMnuPgTyp & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRights & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMnuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         ' Draft passes True as the third argument; Confirm is the only other
@@ -109,15 +109,15 @@ Partial Public Class UL_AcctPayOutsDetl_View
                         objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Delete")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(StrUnqScrId & "CALLED", "D")
+                        Session.Add(StrScrId & "CALLED", "D")
                         FnChangeColValues("evOprtnTag", Action, False)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
 
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrUnqCrpId & "&MID=" & StrUnqMnuId & "&SCR=" & StrUnqScrId & "&MPT=" & StrMnuPgTyp & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRights & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMnuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrUnqCrpId & "&MID=" & StrUnqMnuId & "&SCR=" & StrUnqScrId & "&MPT=" & StrMnuPgTyp & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRights & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMnuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, False)
@@ -129,15 +129,15 @@ Partial Public Class UL_AcctPayOutsDetl_View
                         objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Add")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(StrUnqScrId & "CALLED", "N")
+                        Session.Add(StrScrId & "CALLED", "N")
                         FnChangeColValues("evOprtnTag", Action, False)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
 
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrUnqCrpId & "&MID=" & StrUnqMnuId & "&SCR=" & StrUnqScrId & "&MPT=" & StrMnuPgTyp & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRights & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMnuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrUnqCrpId & "&MID=" & StrUnqMnuId & "&SCR=" & StrUnqScrId & "&MPT=" & StrMnuPgTyp & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRights & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMnuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, False)
@@ -149,15 +149,15 @@ Partial Public Class UL_AcctPayOutsDetl_View
                         objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Modify")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(StrUnqScrId & "CALLED", "M")
+                        Session.Add(StrScrId & "CALLED", "M")
                         FnChangeColValues("evOprtnTag", Action, False)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
 
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrUnqCrpId & "&MID=" & StrUnqMnuId & "&SCR=" & StrUnqScrId & "&MPT=" & StrMnuPgTyp & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRights & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMnuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrUnqCrpId & "&MID=" & StrUnqMnuId & "&SCR=" & StrUnqScrId & "&MPT=" & StrMnuPgTyp & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRights & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMnuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, False)
@@ -171,7 +171,7 @@ Partial Public Class UL_AcctPayOutsDetl_View
                         objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Cancel")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(StrUnqScrId & "CALLED", "Z")
+                        Session.Add(StrScrId & "CALLED", "Z")
                         FnChangeColValues("evOprtnTag", Action, False)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
@@ -179,7 +179,7 @@ Partial Public Class UL_AcctPayOutsDetl_View
                         ' From view mode, only a non-child page is redirected. A child page in
                         ' view mode falls through to the ProcBtnUp path below.
                         If IsChildPage = False Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrUnqCrpId & "&MID=" & StrUnqMnuId & "&SCR=" & StrUnqScrId & "&MPT=" & StrMnuPgTyp & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRights & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMnuPath & "&SCRTYP=" & StrScrType, False)
                             ' Leaves before the shared storage calls at the end of the function,
                             ' because the session was already filled just above.
                             Exit Function
@@ -203,15 +203,15 @@ Partial Public Class UL_AcctPayOutsDetl_View
                         objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Confirm")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(StrUnqScrId & "CALLED", "C")
+                        Session.Add(StrScrId & "CALLED", "C")
                         FnChangeColValues("evOprtnTag", Action, False)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
 
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrUnqCrpId & "&MID=" & StrUnqMnuId & "&SCR=" & StrUnqScrId & "&MPT=" & StrMnuPgTyp & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRights & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMnuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrUnqCrpId & "&MID=" & StrUnqMnuId & "&SCR=" & StrUnqScrId & "&MPT=" & StrMnuPgTyp & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRights & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMnuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, True)
@@ -225,15 +225,15 @@ Partial Public Class UL_AcctPayOutsDetl_View
                         objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Approval")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(StrUnqScrId & "CALLED", "A")
+                        Session.Add(StrScrId & "CALLED", "A")
                         FnChangeColValues("evOprtnTag", Action, False)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
 
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrUnqCrpId & "&MID=" & StrUnqMnuId & "&SCR=" & StrUnqScrId & "&MPT=" & StrMnuPgTyp & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRights & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMnuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrUnqCrpId & "&MID=" & StrUnqMnuId & "&SCR=" & StrUnqScrId & "&MPT=" & StrMnuPgTyp & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRights & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMnuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, False)
@@ -245,15 +245,15 @@ Partial Public Class UL_AcctPayOutsDetl_View
                         objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Reject")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(StrUnqScrId & "CALLED", "R")
+                        Session.Add(StrScrId & "CALLED", "R")
                         FnChangeColValues("evOprtnTag", Action, False)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
 
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrUnqCrpId & "&MID=" & StrUnqMnuId & "&SCR=" & StrUnqScrId & "&MPT=" & StrMnuPgTyp & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRights & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMnuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrUnqCrpId & "&MID=" & StrUnqMnuId & "&SCR=" & StrUnqScrId & "&MPT=" & StrMnuPgTyp & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRights & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMnuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, False)
@@ -265,15 +265,15 @@ Partial Public Class UL_AcctPayOutsDetl_View
                         objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Clear")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(StrUnqScrId & "CALLED", "L")
+                        Session.Add(StrScrId & "CALLED", "L")
                         FnChangeColValues("evOprtnTag", Action, False)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
 
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrUnqCrpId & "&MID=" & StrUnqMnuId & "&SCR=" & StrUnqScrId & "&MPT=" & StrMnuPgTyp & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRights & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMnuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrUnqCrpId & "&MID=" & StrUnqMnuId & "&SCR=" & StrUnqScrId & "&MPT=" & StrMnuPgTyp & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRights & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMnuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         ' Clear is the only non-view branch that calls its handler without first
@@ -302,15 +302,15 @@ Partial Public Class UL_AcctPayOutsDetl_View
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
 
-                        Session.Add(StrUnqScrId & "CALLED", "H")
+                        Session.Add(StrScrId & "CALLED", "H")
                         FnChangeColValues("evOprtnTag", Action, False)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
 
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrUnqCrpId & "&MID=" & StrUnqMnuId & "&SCR=" & StrUnqScrId & "&MPT=" & StrMnuPgTyp & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRights & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMnuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrUnqCrpId & "&MID=" & StrUnqMnuId & "&SCR=" & StrUnqScrId & "&MPT=" & StrMnuPgTyp & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRights & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMnuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, False)
@@ -326,15 +326,15 @@ Partial Public Class UL_AcctPayOutsDetl_View
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
 
-                        Session.Add(StrUnqScrId & "CALLED", "G")
+                        Session.Add(StrScrId & "CALLED", "G")
                         FnChangeColValues("evOprtnTag", Action, False)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
 
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrUnqCrpId & "&MID=" & StrUnqMnuId & "&SCR=" & StrUnqScrId & "&MPT=" & StrMnuPgTyp & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRights & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMnuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrUnqCrpId & "&MID=" & StrUnqMnuId & "&SCR=" & StrUnqScrId & "&MPT=" & StrMnuPgTyp & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRights & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMnuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, False)
@@ -347,15 +347,15 @@ Partial Public Class UL_AcctPayOutsDetl_View
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
 
-                        Session.Add(StrUnqScrId & "CALLED", "U")
+                        Session.Add(StrScrId & "CALLED", "U")
                         FnChangeColValues("evOprtnTag", Action, False)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
 
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrUnqCrpId & "&MID=" & StrUnqMnuId & "&SCR=" & StrUnqScrId & "&MPT=" & StrMnuPgTyp & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRights & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMnuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrUnqCrpId & "&MID=" & StrUnqMnuId & "&SCR=" & StrUnqScrId & "&MPT=" & StrMnuPgTyp & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRights & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMnuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, False)
@@ -367,15 +367,15 @@ Partial Public Class UL_AcctPayOutsDetl_View
                         objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Execute")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(StrUnqScrId & "CALLED", "E")
+                        Session.Add(StrScrId & "CALLED", "E")
                         FnChangeColValues("evOprtnTag", Action, False)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
 
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrUnqCrpId & "&MID=" & StrUnqMnuId & "&SCR=" & StrUnqScrId & "&MPT=" & StrMnuPgTyp & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRights & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMnuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrUnqCrpId & "&MID=" & StrUnqMnuId & "&SCR=" & StrUnqScrId & "&MPT=" & StrMnuPgTyp & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRights & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMnuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, False)

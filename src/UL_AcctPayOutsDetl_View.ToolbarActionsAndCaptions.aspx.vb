@@ -582,32 +582,32 @@ Partial Public Class UL_AcctPayOutsDetl_View
 
     Private Sub ProcAsgnValToCaptn(ByRef xmlDoc As System.Xml.XmlDocument)
         Try
-            Dim StrPrSrCd As String
-            StrPrSrCd = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            Dim strMenuId As String
+            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
 
             ' Each caption call gets an English default, the control key, and a resource looked up
             ' under screen segment 1 + "_" + key in the current language. For example, segment
             ' "M1" gives "M1_BrID".
-            LTXTPGCaption.Text = FnAsgnCaptn(xmlDoc, "PayOut Account Details", "PGCaption", objTdll.FNReadResource(StrPrSrCd & "_PGCaption", strlang, "CAPTION"))
-            LTXTBrID.Text = FnAsgnCaptn(xmlDoc, "Branch ID", "BrID", objTdll.FNReadResource(StrPrSrCd & "_BrID", strlang, "CAPTION"))
-            LTXTPrdID.Text = FnAsgnCaptn(xmlDoc, "Product ID", "PrdID", objTdll.FNReadResource(StrPrSrCd & "_PrdID", strlang, "CAPTION"))
-            LTXTAcctID.Text = FnAsgnCaptn(xmlDoc, "Account ID", "AcctID", objTdll.FNReadResource(StrPrSrCd & "_AcctID", strlang, "CAPTION"))
-            LVLBAcctName.Text = FnAsgnCaptn(xmlDoc, "Account Name", "AcctName", objTdll.FNReadResource(StrPrSrCd & "_AcctName", strlang, "CAPTION"))
-            LVLBPayOutType.Text = FnAsgnCaptn(xmlDoc, "Payout Type", "PayOutType", objTdll.FNReadResource(StrPrSrCd & "_PayOutType", strlang, "CAPTION"))
-            LVLBSequenceNo.Text = FnAsgnCaptn(xmlDoc, "Sequence No", "SequenceNo", objTdll.FNReadResource(StrPrSrCd & "_SequenceNo", strlang, "CAPTION"))
-            LVLBPayOutBrID.Text = FnAsgnCaptn(xmlDoc, "PayOut Branch ID", "PayOutBrID", objTdll.FNReadResource(StrPrSrCd & "_PayOutBrID", strlang, "CAPTION"))
-            LVLBPayOutPrdID.Text = FnAsgnCaptn(xmlDoc, "PayOut Product ID", "PayOutPrdID", objTdll.FNReadResource(StrPrSrCd & "_PayOutPrdID", strlang, "CAPTION"))
-            LVLBPayOutAcctID.Text = FnAsgnCaptn(xmlDoc, "Payout Account ID", "PayOutAcctID", objTdll.FNReadResource(StrPrSrCd & "_PayOutAcctID", strlang, "CAPTION"))
-            LCHKExcessAmtCredit.Text = FnAsgnCaptn(xmlDoc, "Excess Amount Credit", "ExcessAmtCredit", objTdll.FNReadResource(StrPrSrCd & "_ExcessAmtCredit", strlang, "CAPTION"))
-            LVLBCreditPercentage.Text = FnAsgnCaptn(xmlDoc, "Credit Percentage", "CreditPercentage", objTdll.FNReadResource(StrPrSrCd & "_CreditPercentage", strlang, "CAPTION"))
-            LVLBPayoutAcctName.Text = FnAsgnCaptn(xmlDoc, "Account Name", "PayoutAcctName", objTdll.FNReadResource(StrPrSrCd & "_PayoutAcctName", strlang, "CAPTION"))
-            LCHKRemove.Text = FnAsgnCaptn(xmlDoc, "Remove ", "Remove", objTdll.FNReadResource(StrPrSrCd & "_Remove", strlang, "CAPTION"))
-            LVLBDestMicrNo.Text = FnAsgnCaptn(xmlDoc, "Dest MICR No", "DestMicrNo", objTdll.FNReadResource(StrPrSrCd & "_DestMicrNo", strlang, "CAPTION"))
-            LVLBDestPrdID.Text = FnAsgnCaptn(xmlDoc, "Dest Product ID", "DestPrdID", objTdll.FNReadResource(StrPrSrCd & "_DestPrdID", strlang, "CAPTION"))
-            LVLBDestLdgrFolioNo.Text = FnAsgnCaptn(xmlDoc, "Dest Ledger Folio No", "DestLdgrFolioNo", objTdll.FNReadResource(StrPrSrCd & "_DestLdgrFolioNo", strlang, "CAPTION"))
-            LVLBDestAcctNo.Text = FnAsgnCaptn(xmlDoc, "Dest Acct ID", "DestAcctNo", objTdll.FNReadResource(StrPrSrCd & "_DestAcctNo", strlang, "CAPTION"))
-            LVLBDestAcctName.Text = FnAsgnCaptn(xmlDoc, "Dest Account Name", "DestAcctName", objTdll.FNReadResource(StrPrSrCd & "_DestAcctName", strlang, "CAPTION"))
-            LBTNGrdValdn.Text = FnAsgnCaptn(xmlDoc, "GrdValdn", "GrdValdn", objTdll.FNReadResource(StrPrSrCd & "_GrdValdn", strlang, "CAPTION"))
+            LTXTPGCaption.Text = FnAsgnCaptn(xmlDoc, "PayOut Account Details", "PGCaption", objTdll.FNReadResource(strMenuId & "_PGCaption", strlang, "CAPTION"))
+            LTXTBrID.Text = FnAsgnCaptn(xmlDoc, "Branch ID", "BrID", objTdll.FNReadResource(strMenuId & "_BrID", strlang, "CAPTION"))
+            LTXTPrdID.Text = FnAsgnCaptn(xmlDoc, "Product ID", "PrdID", objTdll.FNReadResource(strMenuId & "_PrdID", strlang, "CAPTION"))
+            LTXTAcctID.Text = FnAsgnCaptn(xmlDoc, "Account ID", "AcctID", objTdll.FNReadResource(strMenuId & "_AcctID", strlang, "CAPTION"))
+            LVLBAcctName.Text = FnAsgnCaptn(xmlDoc, "Account Name", "AcctName", objTdll.FNReadResource(strMenuId & "_AcctName", strlang, "CAPTION"))
+            LVLBPayOutType.Text = FnAsgnCaptn(xmlDoc, "Payout Type", "PayOutType", objTdll.FNReadResource(strMenuId & "_PayOutType", strlang, "CAPTION"))
+            LVLBSequenceNo.Text = FnAsgnCaptn(xmlDoc, "Sequence No", "SequenceNo", objTdll.FNReadResource(strMenuId & "_SequenceNo", strlang, "CAPTION"))
+            LVLBPayOutBrID.Text = FnAsgnCaptn(xmlDoc, "PayOut Branch ID", "PayOutBrID", objTdll.FNReadResource(strMenuId & "_PayOutBrID", strlang, "CAPTION"))
+            LVLBPayOutPrdID.Text = FnAsgnCaptn(xmlDoc, "PayOut Product ID", "PayOutPrdID", objTdll.FNReadResource(strMenuId & "_PayOutPrdID", strlang, "CAPTION"))
+            LVLBPayOutAcctID.Text = FnAsgnCaptn(xmlDoc, "Payout Account ID", "PayOutAcctID", objTdll.FNReadResource(strMenuId & "_PayOutAcctID", strlang, "CAPTION"))
+            LCHKExcessAmtCredit.Text = FnAsgnCaptn(xmlDoc, "Excess Amount Credit", "ExcessAmtCredit", objTdll.FNReadResource(strMenuId & "_ExcessAmtCredit", strlang, "CAPTION"))
+            LVLBCreditPercentage.Text = FnAsgnCaptn(xmlDoc, "Credit Percentage", "CreditPercentage", objTdll.FNReadResource(strMenuId & "_CreditPercentage", strlang, "CAPTION"))
+            LVLBPayoutAcctName.Text = FnAsgnCaptn(xmlDoc, "Account Name", "PayoutAcctName", objTdll.FNReadResource(strMenuId & "_PayoutAcctName", strlang, "CAPTION"))
+            LCHKRemove.Text = FnAsgnCaptn(xmlDoc, "Remove ", "Remove", objTdll.FNReadResource(strMenuId & "_Remove", strlang, "CAPTION"))
+            LVLBDestMicrNo.Text = FnAsgnCaptn(xmlDoc, "Dest MICR No", "DestMicrNo", objTdll.FNReadResource(strMenuId & "_DestMicrNo", strlang, "CAPTION"))
+            LVLBDestPrdID.Text = FnAsgnCaptn(xmlDoc, "Dest Product ID", "DestPrdID", objTdll.FNReadResource(strMenuId & "_DestPrdID", strlang, "CAPTION"))
+            LVLBDestLdgrFolioNo.Text = FnAsgnCaptn(xmlDoc, "Dest Ledger Folio No", "DestLdgrFolioNo", objTdll.FNReadResource(strMenuId & "_DestLdgrFolioNo", strlang, "CAPTION"))
+            LVLBDestAcctNo.Text = FnAsgnCaptn(xmlDoc, "Dest Acct ID", "DestAcctNo", objTdll.FNReadResource(strMenuId & "_DestAcctNo", strlang, "CAPTION"))
+            LVLBDestAcctName.Text = FnAsgnCaptn(xmlDoc, "Dest Account Name", "DestAcctName", objTdll.FNReadResource(strMenuId & "_DestAcctName", strlang, "CAPTION"))
+            LBTNGrdValdn.Text = FnAsgnCaptn(xmlDoc, "GrdValdn", "GrdValdn", objTdll.FNReadResource(strMenuId & "_GrdValdn", strlang, "CAPTION"))
         Catch
             Throw
         End Try

@@ -393,7 +393,7 @@ Partial Public Class UL_AcctSchDetl_Add
         Try
             Dim IsFromOMError As Boolean = False
             Dim MsgID As String = HdnErrMsgvalue.Value
-            Dim ActOPrtnParentSession As String
+            Dim StrScrId As String
             Dim ChildEvents() As String
 
             ' "Y" on a business-rule exception message allows the override and re-runs the
@@ -411,10 +411,10 @@ Partial Public Class UL_AcctSchDetl_Add
                 End If
                 Me.ViewState("IsFromPostBack") = "False"
 
-                ActOPrtnParentSession = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-                Session(ActOPrtnParentSession & "EntColl") = Nothing
+                StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+                Session(StrScrId & "EntColl") = Nothing
 
-                Session(ActOPrtnParentSession & "Dsflds") = Nothing
+                Session(StrScrId & "Dsflds") = Nothing
                 Exit Sub
             ElseIf Not IsNothing(Me.ViewState("IsFromEvent")) Then
                 'If the script is previously not completed becoz of Prb with a Control whose event was called invoking the current event

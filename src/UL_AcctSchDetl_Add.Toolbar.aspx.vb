@@ -27,10 +27,10 @@ Partial Public Class UL_AcctSchDetl_Add
             ' Positions 1 to 4 of the hidden field feed the redirect query string. Position 1
             ' becomes MID, 2 becomes SCR, 3 becomes MPT and 4 becomes ACR. Position 1 is also the
             ' screen code passed to every audit call below.
-            Dim strCallingPgInsCode As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            Dim StrCallingPgScrIns As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            Dim strCallingPgMnuIns As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
-            Dim strCallingPgActnPRvldg As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            Dim StrMnuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            Dim StrScrId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            Dim StrMnuPath As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+            Dim StrAccRights As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
 
             Select Case Action
                 Case "F"
@@ -47,7 +47,7 @@ Partial Public Class UL_AcctSchDetl_Add
                         ' The key is the screen instance plus "CALLED", so each screen instance
                         ' has its own pending command. HttpSessionState.Add overwrites an existing
                         ' key, so a second command replaces the first.
-                        Session.Add(StrCallingPgScrIns & "CALLED", "F")
+                        Session.Add(StrScrId & "CALLED", "F")
                         ' The tag must change before AsgnEntColintoStorage, so the stored state
                         ' already carries the new action when the add page reads it.
                         FnChangeColValues("evOprtnTag", Action, False)
@@ -58,9 +58,9 @@ Partial Public Class UL_AcctSchDetl_Add
                             ' with False, so the response is not ended. Execution leaves the
                             ' Select and runs the storage calls at the end of the function once
                             ' more.
-                            Response.Redirect(StrAddPageName & "?ACR=" & strCallingPgActnPRvldg & "&MID=" & strCallingPgInsCode & "&SCR=" & StrCallingPgScrIns & "&MPT=" & strCallingPgMnuIns & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRights & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMnuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & strCallingPgActnPRvldg & "&MID=" & strCallingPgInsCode & "&SCR=" & StrCallingPgScrIns & "&MPT=" & strCallingPgMnuIns & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRights & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMnuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         ' Draft and Confirm pass True as the last argument, while the other
@@ -84,14 +84,14 @@ Partial Public Class UL_AcctSchDetl_Add
                     If FnRtnColValue("evOprtnTag") = "V" Then
 
 
-                        Session.Add(StrCallingPgScrIns & "CALLED", "D")
+                        Session.Add(StrScrId & "CALLED", "D")
                         FnChangeColValues("evOprtnTag", Action, False)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & strCallingPgActnPRvldg & "&MID=" & strCallingPgInsCode & "&SCR=" & StrCallingPgScrIns & "&MPT=" & strCallingPgMnuIns & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRights & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMnuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & strCallingPgActnPRvldg & "&MID=" & strCallingPgInsCode & "&SCR=" & StrCallingPgScrIns & "&MPT=" & strCallingPgMnuIns & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRights & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMnuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, False)
@@ -106,14 +106,14 @@ Partial Public Class UL_AcctSchDetl_Add
 
                     If FnRtnColValue("evOprtnTag") = "V" Then
 
-                        Session.Add(StrCallingPgScrIns & "CALLED", "N")
+                        Session.Add(StrScrId & "CALLED", "N")
                         FnChangeColValues("evOprtnTag", Action, False)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & strCallingPgActnPRvldg & "&MID=" & strCallingPgInsCode & "&SCR=" & StrCallingPgScrIns & "&MPT=" & strCallingPgMnuIns & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRights & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMnuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & strCallingPgActnPRvldg & "&MID=" & strCallingPgInsCode & "&SCR=" & StrCallingPgScrIns & "&MPT=" & strCallingPgMnuIns & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRights & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMnuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, False)
@@ -128,14 +128,14 @@ Partial Public Class UL_AcctSchDetl_Add
 
                     If FnRtnColValue("evOprtnTag") = "V" Then
 
-                        Session.Add(StrCallingPgScrIns & "CALLED", "M")
+                        Session.Add(StrScrId & "CALLED", "M")
                         FnChangeColValues("evOprtnTag", Action, False)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & strCallingPgActnPRvldg & "&MID=" & strCallingPgInsCode & "&SCR=" & StrCallingPgScrIns & "&MPT=" & strCallingPgMnuIns & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRights & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMnuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & strCallingPgActnPRvldg & "&MID=" & strCallingPgInsCode & "&SCR=" & StrCallingPgScrIns & "&MPT=" & strCallingPgMnuIns & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRights & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMnuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, False)
@@ -149,7 +149,7 @@ Partial Public Class UL_AcctSchDetl_Add
                     End If
 
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(StrCallingPgScrIns & "CALLED", "Z")
+                        Session.Add(StrScrId & "CALLED", "Z")
                         FnChangeColValues("evOprtnTag", Action, False)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
@@ -157,7 +157,7 @@ Partial Public Class UL_AcctSchDetl_Add
                         ' page redirects, and then it exits at once, which skips the storage calls
                         ' at the end.
                         If Not IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & strCallingPgActnPRvldg & "&MID=" & strCallingPgInsCode & "&SCR=" & StrCallingPgScrIns & "&MPT=" & strCallingPgMnuIns & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRights & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMnuPath & "&SCRTYP=" & StrScrType, False)
 
                             Exit Function
                         End If
@@ -183,14 +183,14 @@ Partial Public Class UL_AcctSchDetl_Add
 
                     If FnRtnColValue("evOprtnTag") = "V" Then
 
-                        Session.Add(StrCallingPgScrIns & "CALLED", "C")
+                        Session.Add(StrScrId & "CALLED", "C")
                         FnChangeColValues("evOprtnTag", Action, False)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & strCallingPgActnPRvldg & "&MID=" & strCallingPgInsCode & "&SCR=" & StrCallingPgScrIns & "&MPT=" & strCallingPgMnuIns & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRights & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMnuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & strCallingPgActnPRvldg & "&MID=" & strCallingPgInsCode & "&SCR=" & StrCallingPgScrIns & "&MPT=" & strCallingPgMnuIns & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRights & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMnuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, True)
@@ -204,14 +204,14 @@ Partial Public Class UL_AcctSchDetl_Add
 
                     If FnRtnColValue("evOprtnTag") = "V" Then
 
-                        Session.Add(StrCallingPgScrIns & "CALLED", "A")
+                        Session.Add(StrScrId & "CALLED", "A")
                         FnChangeColValues("evOprtnTag", Action, False)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & strCallingPgActnPRvldg & "&MID=" & strCallingPgInsCode & "&SCR=" & StrCallingPgScrIns & "&MPT=" & strCallingPgMnuIns & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRights & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMnuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & strCallingPgActnPRvldg & "&MID=" & strCallingPgInsCode & "&SCR=" & StrCallingPgScrIns & "&MPT=" & strCallingPgMnuIns & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRights & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMnuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, False)
@@ -224,14 +224,14 @@ Partial Public Class UL_AcctSchDetl_Add
 
                     If FnRtnColValue("evOprtnTag") = "V" Then
 
-                        Session.Add(StrCallingPgScrIns & "CALLED", "R")
+                        Session.Add(StrScrId & "CALLED", "R")
                         FnChangeColValues("evOprtnTag", Action, False)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & strCallingPgActnPRvldg & "&MID=" & strCallingPgInsCode & "&SCR=" & StrCallingPgScrIns & "&MPT=" & strCallingPgMnuIns & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRights & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMnuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & strCallingPgActnPRvldg & "&MID=" & strCallingPgInsCode & "&SCR=" & StrCallingPgScrIns & "&MPT=" & strCallingPgMnuIns & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRights & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMnuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, False)
@@ -246,14 +246,14 @@ Partial Public Class UL_AcctSchDetl_Add
                     End If
 
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(StrCallingPgScrIns & "CALLED", "L")
+                        Session.Add(StrScrId & "CALLED", "L")
                         FnChangeColValues("evOprtnTag", Action, False)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & strCallingPgActnPRvldg & "&MID=" & strCallingPgInsCode & "&SCR=" & StrCallingPgScrIns & "&MPT=" & strCallingPgMnuIns & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRights & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMnuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & strCallingPgActnPRvldg & "&MID=" & strCallingPgInsCode & "&SCR=" & StrCallingPgScrIns & "&MPT=" & strCallingPgMnuIns & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRights & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMnuPath & "&SCRTYP=" & StrScrType, False)
 
                         End If
                     Else
@@ -281,14 +281,14 @@ Partial Public Class UL_AcctSchDetl_Add
                     End If
 
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(StrCallingPgScrIns & "CALLED", "H")
+                        Session.Add(StrScrId & "CALLED", "H")
                         FnChangeColValues("evOprtnTag", Action, False)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & strCallingPgActnPRvldg & "&MID=" & strCallingPgInsCode & "&SCR=" & StrCallingPgScrIns & "&MPT=" & strCallingPgMnuIns & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRights & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMnuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & strCallingPgActnPRvldg & "&MID=" & strCallingPgInsCode & "&SCR=" & StrCallingPgScrIns & "&MPT=" & strCallingPgMnuIns & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRights & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMnuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
 
@@ -308,14 +308,14 @@ Partial Public Class UL_AcctSchDetl_Add
                     End If
 
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(StrCallingPgScrIns & "CALLED", "G")
+                        Session.Add(StrScrId & "CALLED", "G")
                         FnChangeColValues("evOprtnTag", Action, False)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & strCallingPgActnPRvldg & "&MID=" & strCallingPgInsCode & "&SCR=" & StrCallingPgScrIns & "&MPT=" & strCallingPgMnuIns & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRights & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMnuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & strCallingPgActnPRvldg & "&MID=" & strCallingPgInsCode & "&SCR=" & StrCallingPgScrIns & "&MPT=" & strCallingPgMnuIns & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRights & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMnuPath & "&SCRTYP=" & StrScrType, False)
                         End If
 
                     Else
@@ -331,14 +331,14 @@ Partial Public Class UL_AcctSchDetl_Add
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "GetUnauthorised")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(StrCallingPgScrIns & "CALLED", "U")
+                        Session.Add(StrScrId & "CALLED", "U")
                         FnChangeColValues("evOprtnTag", Action, False)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & strCallingPgActnPRvldg & "&MID=" & strCallingPgInsCode & "&SCR=" & StrCallingPgScrIns & "&MPT=" & strCallingPgMnuIns & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRights & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMnuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & strCallingPgActnPRvldg & "&MID=" & strCallingPgInsCode & "&SCR=" & StrCallingPgScrIns & "&MPT=" & strCallingPgMnuIns & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRights & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMnuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, False)
@@ -353,14 +353,14 @@ Partial Public Class UL_AcctSchDetl_Add
 
                     If FnRtnColValue("evOprtnTag") = "V" Then
 
-                        Session.Add(StrCallingPgScrIns & "CALLED", "E")
+                        Session.Add(StrScrId & "CALLED", "E")
                         FnChangeColValues("evOprtnTag", Action, False)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & strCallingPgActnPRvldg & "&MID=" & strCallingPgInsCode & "&SCR=" & StrCallingPgScrIns & "&MPT=" & strCallingPgMnuIns & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRights & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMnuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & strCallingPgActnPRvldg & "&MID=" & strCallingPgInsCode & "&SCR=" & StrCallingPgScrIns & "&MPT=" & strCallingPgMnuIns & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRights & "&MID=" & StrMnuId & "&SCR=" & StrScrId & "&MPT=" & StrMnuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         ' Execute sets the tag back to the saved PreTBAction value, but only

@@ -332,15 +332,15 @@ Partial Public Class UL_AcctSchDetl_Add
 
     Private Sub ProcMainPgOpenAction()
         Try
-            Dim VwState As String
-            Dim Moduleid As String
-            Dim PrcId As String
-            Dim SecId As String
+            Dim StrAccRights As String
+            Dim StrMnuId As String
+            Dim StrMnuPath As String
+            Dim StrScrId As String
             Dim RtnVal As Object
-            Moduleid = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            SecId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            PrcId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
-            VwState = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            StrMnuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            StrMnuPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+            StrAccRights = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
 
             RtnVal = FnRetValues()
             ' When loading fails, DoLdCMenu is set to "N" so the child menu is not built for this
@@ -618,52 +618,52 @@ Partial Public Class UL_AcctSchDetl_Add
 
     Private Sub ProcAsgnValToCaptn(ByRef xmlDoc As XmlDocument)
         Try
-            Dim strModuleID As String
-            strModuleID = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            LTXTPGCaption.Text = FnAsgnCaptn(xmlDoc, "Loan Rephasement", "PGCaption", objTdll.FNReadResource(strModuleID & "_PGCaption", strlang, "CAPTION"))
-            LTXTBrID.Text = FnAsgnCaptn(xmlDoc, "Branch ID", "BrID", objTdll.FNReadResource(strModuleID & "_BrID", strlang, "CAPTION"))
-            LTXTPrdID.Text = FnAsgnCaptn(xmlDoc, "Product ID", "PrdID", objTdll.FNReadResource(strModuleID & "_PrdID", strlang, "CAPTION"))
+            Dim strMenuId As String
+            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            LTXTPGCaption.Text = FnAsgnCaptn(xmlDoc, "Loan Rephasement", "PGCaption", objTdll.FNReadResource(strMenuId & "_PGCaption", strlang, "CAPTION"))
+            LTXTBrID.Text = FnAsgnCaptn(xmlDoc, "Branch ID", "BrID", objTdll.FNReadResource(strMenuId & "_BrID", strlang, "CAPTION"))
+            LTXTPrdID.Text = FnAsgnCaptn(xmlDoc, "Product ID", "PrdID", objTdll.FNReadResource(strMenuId & "_PrdID", strlang, "CAPTION"))
             ' These three captions are fixed strings and do not go through the resource lookup.
             LTXTAcctID.Text = "Proposal No"
-            LTXTRevID.Text = FnAsgnCaptn(xmlDoc, "Revision ID", "RevID", objTdll.FNReadResource(strModuleID & "_RevID", strlang, "CAPTION"))
-            LTTDRevDate_TEXT.Text = FnAsgnCaptn(xmlDoc, "Revised Date", "RevDate", objTdll.FNReadResource(strModuleID & "_RevDate", strlang, "CAPTION"))
+            LTXTRevID.Text = FnAsgnCaptn(xmlDoc, "Revision ID", "RevID", objTdll.FNReadResource(strMenuId & "_RevID", strlang, "CAPTION"))
+            LTTDRevDate_TEXT.Text = FnAsgnCaptn(xmlDoc, "Revised Date", "RevDate", objTdll.FNReadResource(strMenuId & "_RevDate", strlang, "CAPTION"))
             LLBLLnAmt.Text = "Sanction Amount"
-            LLBLRevLnAmt.Text = FnAsgnCaptn(xmlDoc, "Prin.O/S As Per Schedule", "RevLnAmt", objTdll.FNReadResource(strModuleID & "_RevLnAmt", strlang, "CAPTION"))
-            LLBLTenureDays.Text = FnAsgnCaptn(xmlDoc, "Tenure Days", "TenureDays", objTdll.FNReadResource(strModuleID & "_TenureDays", strlang, "CAPTION"))
-            LLBLTenureMonths.Text = FnAsgnCaptn(xmlDoc, "Tenure Months", "TenureMonths", objTdll.FNReadResource(strModuleID & "_TenureMonths", strlang, "CAPTION"))
-            LLBLOpeningDt.Text = FnAsgnCaptn(xmlDoc, "Loan Date", "OpeningDt", objTdll.FNReadResource(strModuleID & "_OpeningDt", strlang, "CAPTION"))
-            LLBLExpiryDt.Text = FnAsgnCaptn(xmlDoc, "Current Expiry Date", "ExpiryDt", objTdll.FNReadResource(strModuleID & "_ExpiryDt", strlang, "CAPTION"))
+            LLBLRevLnAmt.Text = FnAsgnCaptn(xmlDoc, "Prin.O/S As Per Schedule", "RevLnAmt", objTdll.FNReadResource(strMenuId & "_RevLnAmt", strlang, "CAPTION"))
+            LLBLTenureDays.Text = FnAsgnCaptn(xmlDoc, "Tenure Days", "TenureDays", objTdll.FNReadResource(strMenuId & "_TenureDays", strlang, "CAPTION"))
+            LLBLTenureMonths.Text = FnAsgnCaptn(xmlDoc, "Tenure Months", "TenureMonths", objTdll.FNReadResource(strMenuId & "_TenureMonths", strlang, "CAPTION"))
+            LLBLOpeningDt.Text = FnAsgnCaptn(xmlDoc, "Loan Date", "OpeningDt", objTdll.FNReadResource(strMenuId & "_OpeningDt", strlang, "CAPTION"))
+            LLBLExpiryDt.Text = FnAsgnCaptn(xmlDoc, "Current Expiry Date", "ExpiryDt", objTdll.FNReadResource(strMenuId & "_ExpiryDt", strlang, "CAPTION"))
             LLBLAcctName.Text = "Applicant Name"
-            LCBOPurPose.Text = FnAsgnCaptn(xmlDoc, "PurPose", "PurPose", objTdll.FNReadResource(strModuleID & "_PurPose", strlang, "CAPTION"))
-            LLBLTotOS.Text = FnAsgnCaptn(xmlDoc, "OutStanding Amount", "TotOS", objTdll.FNReadResource(strModuleID & "_TotOS", strlang, "CAPTION"))
-            LTTNExtendAmt.Text = FnAsgnCaptn(xmlDoc, "Extended Amount", "ExtendAmt", objTdll.FNReadResource(strModuleID & "_ExtendAmt", strlang, "CAPTION"))
-            LBTNRateofInterest.Text = FnAsgnCaptn(xmlDoc, "Rate of Interest", "RateofInterest", objTdll.FNReadResource(strModuleID & "_RateofInterest", strlang, "CAPTION"))
-            LLBLIntVariance.Text = FnAsgnCaptn(xmlDoc, "Interest Variance", "IntVariance", objTdll.FNReadResource(strModuleID & "_IntVariance", strlang, "CAPTION"))
-            LLBLIntVarRate.Text = FnAsgnCaptn(xmlDoc, "Interst Variance Rate", "IntVarRate", objTdll.FNReadResource(strModuleID & "_IntVarRate", strlang, "CAPTION"))
-            LCBORevIntVariance.Text = FnAsgnCaptn(xmlDoc, "Want To", "RevIntVariance", objTdll.FNReadResource(strModuleID & "_RevIntVariance", strlang, "CAPTION"))
-            LTTNRevIntVarRate.Text = FnAsgnCaptn(xmlDoc, "ROI To be Revised By", "RevIntVarRate", objTdll.FNReadResource(strModuleID & "_RevIntVarRate", strlang, "CAPTION"))
-            LBTNRepayCalc.Text = FnAsgnCaptn(xmlDoc, "Calculate", "RepayCalc", objTdll.FNReadResource(strModuleID & "_RepayCalc", strlang, "CAPTION"))
-            LLBLPrinRepayamt.Text = FnAsgnCaptn(xmlDoc, "Principal Repayment Amount", "PrinRepayamt", objTdll.FNReadResource(strModuleID & "_PrinRepayamt", strlang, "CAPTION"))
-            LLBLFirstmonInstAmt.Text = FnAsgnCaptn(xmlDoc, "First Month Installment Amount", "FirstmonInstAmt", objTdll.FNReadResource(strModuleID & "_FirstmonInstAmt", strlang, "CAPTION"))
-            LLBLRestMonInstAmt.Text = FnAsgnCaptn(xmlDoc, "Rest Month Installment Amount", "RestMonInstAmt", objTdll.FNReadResource(strModuleID & "_RestMonInstAmt", strlang, "CAPTION"))
-            LBTNRepSch.Text = FnAsgnCaptn(xmlDoc, "Repayment Schedule", "RepSch", objTdll.FNReadResource(strModuleID & "_RepSch", strlang, "CAPTION"))
-            LLBLRevExpDate.Text = FnAsgnCaptn(xmlDoc, "Revised Expiry Date", "RevExpDate", objTdll.FNReadResource(strModuleID & "_RevExpDate", strlang, "CAPTION"))
-            LMULRemarks.Text = FnAsgnCaptn(xmlDoc, "Remarks", "Remarks", objTdll.FNReadResource(strModuleID & "_Remarks", strlang, "CAPTION"))
-            LTTNExtendedDays.Text = FnAsgnCaptn(xmlDoc, "Extended Days", "ExtendedDays", objTdll.FNReadResource(strModuleID & "_ExtendedDays", strlang, "CAPTION"))
-            LTTNExtendedMonths.Text = FnAsgnCaptn(xmlDoc, "Tenure To be Revised By", "ExtendedMonths", objTdll.FNReadResource(strModuleID & "_ExtendedMonths", strlang, "CAPTION"))
-            LLBLEFI.Text = FnAsgnCaptn(xmlDoc, "EMI", "EFI", objTdll.FNReadResource(strModuleID & "_EFI", strlang, "CAPTION"))
-            LLBLTmpRevDays.Text = FnAsgnCaptn(xmlDoc, "Revised Days", "TmpRevDays", objTdll.FNReadResource(strModuleID & "_TmpRevDays", strlang, "CAPTION"))
-            LLBLTmpRevMon.Text = FnAsgnCaptn(xmlDoc, "Revised Months", "TmpRevMon", objTdll.FNReadResource(strModuleID & "_TmpRevMon", strlang, "CAPTION"))
-            LCHKEmiRevision.Text = FnAsgnCaptn(xmlDoc, "Revision With Adv.Collection", "EmiRevision", objTdll.FNReadResource(strModuleID & "_EmiRevision", strlang, "CAPTION"))
-            LLBLEmidt.Text = FnAsgnCaptn(xmlDoc, "EMI Start Date", "Emidt", objTdll.FNReadResource(strModuleID & "_Emidt", strlang, "CAPTION"))
-            LCBOReOptn.Text = FnAsgnCaptn(xmlDoc, "Revision Option", "ReOptn", objTdll.FNReadResource(strModuleID & "_ReOptn", strlang, "CAPTION"))
-            LLBLRevEMi.Text = FnAsgnCaptn(xmlDoc, "Revised Repayment Amount", "RevEMi", objTdll.FNReadResource(strModuleID & "_RevEMi", strlang, "CAPTION"))
-            LCBOTenureOptn.Text = FnAsgnCaptn(xmlDoc, "Want To", "TenureOptn", objTdll.FNReadResource(strModuleID & "_TenureOptn", strlang, "CAPTION"))
+            LCBOPurPose.Text = FnAsgnCaptn(xmlDoc, "PurPose", "PurPose", objTdll.FNReadResource(strMenuId & "_PurPose", strlang, "CAPTION"))
+            LLBLTotOS.Text = FnAsgnCaptn(xmlDoc, "OutStanding Amount", "TotOS", objTdll.FNReadResource(strMenuId & "_TotOS", strlang, "CAPTION"))
+            LTTNExtendAmt.Text = FnAsgnCaptn(xmlDoc, "Extended Amount", "ExtendAmt", objTdll.FNReadResource(strMenuId & "_ExtendAmt", strlang, "CAPTION"))
+            LBTNRateofInterest.Text = FnAsgnCaptn(xmlDoc, "Rate of Interest", "RateofInterest", objTdll.FNReadResource(strMenuId & "_RateofInterest", strlang, "CAPTION"))
+            LLBLIntVariance.Text = FnAsgnCaptn(xmlDoc, "Interest Variance", "IntVariance", objTdll.FNReadResource(strMenuId & "_IntVariance", strlang, "CAPTION"))
+            LLBLIntVarRate.Text = FnAsgnCaptn(xmlDoc, "Interst Variance Rate", "IntVarRate", objTdll.FNReadResource(strMenuId & "_IntVarRate", strlang, "CAPTION"))
+            LCBORevIntVariance.Text = FnAsgnCaptn(xmlDoc, "Want To", "RevIntVariance", objTdll.FNReadResource(strMenuId & "_RevIntVariance", strlang, "CAPTION"))
+            LTTNRevIntVarRate.Text = FnAsgnCaptn(xmlDoc, "ROI To be Revised By", "RevIntVarRate", objTdll.FNReadResource(strMenuId & "_RevIntVarRate", strlang, "CAPTION"))
+            LBTNRepayCalc.Text = FnAsgnCaptn(xmlDoc, "Calculate", "RepayCalc", objTdll.FNReadResource(strMenuId & "_RepayCalc", strlang, "CAPTION"))
+            LLBLPrinRepayamt.Text = FnAsgnCaptn(xmlDoc, "Principal Repayment Amount", "PrinRepayamt", objTdll.FNReadResource(strMenuId & "_PrinRepayamt", strlang, "CAPTION"))
+            LLBLFirstmonInstAmt.Text = FnAsgnCaptn(xmlDoc, "First Month Installment Amount", "FirstmonInstAmt", objTdll.FNReadResource(strMenuId & "_FirstmonInstAmt", strlang, "CAPTION"))
+            LLBLRestMonInstAmt.Text = FnAsgnCaptn(xmlDoc, "Rest Month Installment Amount", "RestMonInstAmt", objTdll.FNReadResource(strMenuId & "_RestMonInstAmt", strlang, "CAPTION"))
+            LBTNRepSch.Text = FnAsgnCaptn(xmlDoc, "Repayment Schedule", "RepSch", objTdll.FNReadResource(strMenuId & "_RepSch", strlang, "CAPTION"))
+            LLBLRevExpDate.Text = FnAsgnCaptn(xmlDoc, "Revised Expiry Date", "RevExpDate", objTdll.FNReadResource(strMenuId & "_RevExpDate", strlang, "CAPTION"))
+            LMULRemarks.Text = FnAsgnCaptn(xmlDoc, "Remarks", "Remarks", objTdll.FNReadResource(strMenuId & "_Remarks", strlang, "CAPTION"))
+            LTTNExtendedDays.Text = FnAsgnCaptn(xmlDoc, "Extended Days", "ExtendedDays", objTdll.FNReadResource(strMenuId & "_ExtendedDays", strlang, "CAPTION"))
+            LTTNExtendedMonths.Text = FnAsgnCaptn(xmlDoc, "Tenure To be Revised By", "ExtendedMonths", objTdll.FNReadResource(strMenuId & "_ExtendedMonths", strlang, "CAPTION"))
+            LLBLEFI.Text = FnAsgnCaptn(xmlDoc, "EMI", "EFI", objTdll.FNReadResource(strMenuId & "_EFI", strlang, "CAPTION"))
+            LLBLTmpRevDays.Text = FnAsgnCaptn(xmlDoc, "Revised Days", "TmpRevDays", objTdll.FNReadResource(strMenuId & "_TmpRevDays", strlang, "CAPTION"))
+            LLBLTmpRevMon.Text = FnAsgnCaptn(xmlDoc, "Revised Months", "TmpRevMon", objTdll.FNReadResource(strMenuId & "_TmpRevMon", strlang, "CAPTION"))
+            LCHKEmiRevision.Text = FnAsgnCaptn(xmlDoc, "Revision With Adv.Collection", "EmiRevision", objTdll.FNReadResource(strMenuId & "_EmiRevision", strlang, "CAPTION"))
+            LLBLEmidt.Text = FnAsgnCaptn(xmlDoc, "EMI Start Date", "Emidt", objTdll.FNReadResource(strMenuId & "_Emidt", strlang, "CAPTION"))
+            LCBOReOptn.Text = FnAsgnCaptn(xmlDoc, "Revision Option", "ReOptn", objTdll.FNReadResource(strMenuId & "_ReOptn", strlang, "CAPTION"))
+            LLBLRevEMi.Text = FnAsgnCaptn(xmlDoc, "Revised Repayment Amount", "RevEMi", objTdll.FNReadResource(strMenuId & "_RevEMi", strlang, "CAPTION"))
+            LCBOTenureOptn.Text = FnAsgnCaptn(xmlDoc, "Want To", "TenureOptn", objTdll.FNReadResource(strMenuId & "_TenureOptn", strlang, "CAPTION"))
 
 
 
-            LTXTGN_RepaymentInformation.Text = FnAsgnCaptn(xmlDoc, "RepaymentInformation", "RepaymentInformation", objTdll.FNReadResource(strModuleID & "_RepaymentInformation", strlang, "CAPTION"))
-            LTXTGN_RemarkInformation.Text = FnAsgnCaptn(xmlDoc, "RemarkInformation", "RemarkInformation", objTdll.FNReadResource(strModuleID & "_RemarkInformation", strlang, "CAPTION"))
+            LTXTGN_RepaymentInformation.Text = FnAsgnCaptn(xmlDoc, "RepaymentInformation", "RepaymentInformation", objTdll.FNReadResource(strMenuId & "_RepaymentInformation", strlang, "CAPTION"))
+            LTXTGN_RemarkInformation.Text = FnAsgnCaptn(xmlDoc, "RemarkInformation", "RemarkInformation", objTdll.FNReadResource(strMenuId & "_RemarkInformation", strlang, "CAPTION"))
 
         Catch
             Throw

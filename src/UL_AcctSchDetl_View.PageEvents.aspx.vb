@@ -216,15 +216,15 @@ Partial Public Class UL_AcctSchDetl_View
     Private Sub Page_PreRender(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.PreRender
         Try
             Dim strScr As String
-            Dim strSessScrExp As String
-            strSessScrExp = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            Dim strScrId As String
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
 
             'Remove already processed Menu based TimeBar Operation
             If Not IsPostBack Then
                 ' The parent toolbar action and CALLED flag were consumed during Load. They
                 ' are removed here so a later first load does not replay them.
-                If Not Session(strSessScrExp & "PrntTlBarAXN") Is Nothing Then Session.Remove(strSessScrExp & "PrntTlBarAXN")
-                If Not Session(strSessScrExp & "CALLED") Is Nothing Then Session.Remove(strSessScrExp & "CALLED")
+                If Not Session(strScrId & "PrntTlBarAXN") Is Nothing Then Session.Remove(strScrId & "PrntTlBarAXN")
+                If Not Session(strScrId & "CALLED") Is Nothing Then Session.Remove(strScrId & "CALLED")
             End If
 
             'Register ExecuteTask as Startup Script

@@ -29,11 +29,11 @@ Partial Public Class UL_AcctSchDetl_View
             ' Keeps the last character of the current tag. The Execute branch uses it to put the
             ' screen back into the mode it was in before Execute ran.
             ViewState("PreTBAction") = Microsoft.VisualBasic.Right(FnRtnColValue("evOprtnTag"), 1)
-            Dim strFullKey, strShortKey, strAcr, strMpt As String 'full pk, short pk, acr, mpt
+            Dim strMnuId, strScrId, strAcr, strMpt As String 'menu id, screen id, acr, mpt
 
             ' The hidden field's positions are 1 full key, 2 short key, 3 mpt and 4 acr. Note that
             ' positions 3 and 4 do not follow the order of the declaration above.
-            strFullKey = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1) : strShortKey = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) : strMpt = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3) : strAcr = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            strMnuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1) : strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) : strMpt = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3) : strAcr = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
             Select Case Action
                 Case "F" 'Save As Draft
                     If blnFrmShowMsg = False Then
@@ -46,7 +46,7 @@ Partial Public Class UL_AcctSchDetl_View
                     If FnRtnColValue("evOprtnTag") = "V" Then 'This means Call of Drats Scr is from View Mode, Disp msg and force to Edit Mode
                         ' Records which action was asked for under the short key plus "CALLED". If
                         ' the entry is already there, Session.Add overwrites it.
-                        Session.Add(strShortKey + "CALLED", "F")
+                        Session.Add(strScrId + "CALLED", "F")
                         ' The tag is changed before the two storage calls, so the stored state
                         ' already carries the new action when the entry page loads.
                         FnChangeColValues("evOprtnTag", Action)
@@ -56,9 +56,9 @@ Partial Public Class UL_AcctSchDetl_View
                             ' Because endResponse is False, no ThreadAbortException is raised.
                             ' Execution goes on past the Select, so the storage calls at the end
                             ' run a second time.
-                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strFullKey + "&SCR=" + strShortKey + "&MPT=" + strMpt + "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMnuId + "&SCR=" + strScrId + "&MPT=" + strMpt + "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strFullKey + "&SCR=" + strShortKey + "&MPT=" + strMpt, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMnuId + "&SCR=" + strScrId + "&MPT=" + strMpt, False)
                         End If
                     Else
                         ' Only Draft and Confirm pass True as the third argument. The other
@@ -80,14 +80,14 @@ Partial Public Class UL_AcctSchDetl_View
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Delete")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then 'This means Call of Delete Scr is from View Mode, Disp msg and force to Edit Mode
-                        Session.Add(strShortKey + "CALLED", "D")
+                        Session.Add(strScrId + "CALLED", "D")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strFullKey + "&SCR=" + strShortKey + "&MPT=" + strMpt + "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMnuId + "&SCR=" + strScrId + "&MPT=" + strMpt + "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strFullKey + "&SCR=" + strShortKey + "&MPT=" + strMpt, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMnuId + "&SCR=" + strScrId + "&MPT=" + strMpt, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -99,14 +99,14 @@ Partial Public Class UL_AcctSchDetl_View
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Add")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then 'This means Call of AddNew Scr is from View Mode, Disp msg and force to Edit Mode
-                        Session.Add(strShortKey + "CALLED", "N")
+                        Session.Add(strScrId + "CALLED", "N")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strFullKey + "&SCR=" + strShortKey + "&MPT=" + strMpt + "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMnuId + "&SCR=" + strScrId + "&MPT=" + strMpt + "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strFullKey + "&SCR=" + strShortKey + "&MPT=" + strMpt, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMnuId + "&SCR=" + strScrId + "&MPT=" + strMpt, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -118,14 +118,14 @@ Partial Public Class UL_AcctSchDetl_View
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Modify")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then 'This means Call of Modify Scr is from View Mode, Disp msg and force to Edit Mode
-                        Session.Add(strShortKey + "CALLED", "M")
+                        Session.Add(strScrId + "CALLED", "M")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strFullKey + "&SCR=" + strShortKey + "&MPT=" + strMpt + "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMnuId + "&SCR=" + strScrId + "&MPT=" + strMpt + "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strFullKey + "&SCR=" + strShortKey + "&MPT=" + strMpt, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMnuId + "&SCR=" + strScrId + "&MPT=" + strMpt, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -140,12 +140,12 @@ Partial Public Class UL_AcctSchDetl_View
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Cancel")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then 'This means Call of Cancel Scr is from View Mode, Disp msg and force to Edit Mode
-                        Session.Add(strShortKey + "CALLED", "Z")
+                        Session.Add(strScrId + "CALLED", "Z")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = False Then
-                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strFullKey + "&SCR=" + strShortKey + "&MPT=" + strMpt, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMnuId + "&SCR=" + strScrId + "&MPT=" + strMpt, False)
                             ' Leaving here skips the storage calls at the end, because they
                             ' already ran just above.
                             Exit Function
@@ -166,14 +166,14 @@ Partial Public Class UL_AcctSchDetl_View
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Confirm")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then 'This means Call of Confirm Scr is from View Mode, Disp msg and force to Edit Mode
-                        Session.Add(strShortKey + "CALLED", "C")
+                        Session.Add(strScrId + "CALLED", "C")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strFullKey + "&SCR=" + strShortKey + "&MPT=" + strMpt + "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMnuId + "&SCR=" + strScrId + "&MPT=" + strMpt + "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strFullKey + "&SCR=" + strShortKey + "&MPT=" + strMpt, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMnuId + "&SCR=" + strScrId + "&MPT=" + strMpt, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, True)
@@ -187,14 +187,14 @@ Partial Public Class UL_AcctSchDetl_View
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Approval")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then 'This means Call of Approve Scr is from View Mode, Disp msg and force to Edit Mode
-                        Session.Add(strShortKey + "CALLED", "A")
+                        Session.Add(strScrId + "CALLED", "A")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strFullKey + "&SCR=" + strShortKey + "&MPT=" + strMpt + "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMnuId + "&SCR=" + strScrId + "&MPT=" + strMpt + "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strFullKey + "&SCR=" + strShortKey + "&MPT=" + strMpt, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMnuId + "&SCR=" + strScrId + "&MPT=" + strMpt, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -206,14 +206,14 @@ Partial Public Class UL_AcctSchDetl_View
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Reject")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then 'This means Call of Reject Scr is from View Mode, Disp msg and force to Edit Mode
-                        Session.Add(strShortKey + "CALLED", "R")
+                        Session.Add(strScrId + "CALLED", "R")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strFullKey + "&SCR=" + strShortKey + "&MPT=" + strMpt + "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMnuId + "&SCR=" + strScrId + "&MPT=" + strMpt + "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strFullKey + "&SCR=" + strShortKey + "&MPT=" + strMpt, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMnuId + "&SCR=" + strScrId + "&MPT=" + strMpt, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -227,14 +227,14 @@ Partial Public Class UL_AcctSchDetl_View
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Clear")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then 'This means Call of Clear Scr is from View Mode, Disp msg and force to Edit Mode
-                        Session.Add(strShortKey + "CALLED", "L")
+                        Session.Add(strScrId + "CALLED", "L")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strFullKey + "&SCR=" + strShortKey + "&MPT=" + strMpt + "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMnuId + "&SCR=" + strScrId + "&MPT=" + strMpt + "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strFullKey + "&SCR=" + strShortKey + "&MPT=" + strMpt, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMnuId + "&SCR=" + strScrId + "&MPT=" + strMpt, False)
                         End If
                     Else
                         ProcClearAction()
@@ -253,14 +253,14 @@ Partial Public Class UL_AcctSchDetl_View
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "History")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then 'This means Call of History Scr is from View Mode, Disp msg and force to Edit Mode
-                        Session.Add(strShortKey + "CALLED", "H")
+                        Session.Add(strScrId + "CALLED", "H")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strFullKey + "&SCR=" + strShortKey + "&MPT=" + strMpt + "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMnuId + "&SCR=" + strScrId + "&MPT=" + strMpt + "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strFullKey + "&SCR=" + strShortKey + "&MPT=" + strMpt, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMnuId + "&SCR=" + strScrId + "&MPT=" + strMpt, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -271,14 +271,14 @@ Partial Public Class UL_AcctSchDetl_View
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "GetDraft")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then 'This means Call of Draft Scr is from View Mode, Disp msg and force to Edit Mode
-                        Session.Add(strShortKey + "CALLED", "G")
+                        Session.Add(strScrId + "CALLED", "G")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strFullKey + "&SCR=" + strShortKey + "&MPT=" + strMpt + "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMnuId + "&SCR=" + strScrId + "&MPT=" + strMpt + "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strFullKey + "&SCR=" + strShortKey + "&MPT=" + strMpt, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMnuId + "&SCR=" + strScrId + "&MPT=" + strMpt, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -291,14 +291,14 @@ Partial Public Class UL_AcctSchDetl_View
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "GetUnauthorised")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then 'This means Call of Unauth Scr is from View Mode, Disp msg and force to Edit Mode
-                        Session.Add(strShortKey + "CALLED", "U")
+                        Session.Add(strScrId + "CALLED", "U")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strFullKey + "&SCR=" + strShortKey + "&MPT=" + strMpt + "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMnuId + "&SCR=" + strScrId + "&MPT=" + strMpt + "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strFullKey + "&SCR=" + strShortKey + "&MPT=" + strMpt, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMnuId + "&SCR=" + strScrId + "&MPT=" + strMpt, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -309,14 +309,14 @@ Partial Public Class UL_AcctSchDetl_View
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Execute")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then 'This means Call of Execute Scr is from View Mode, Disp msg and force to Edit Mode
-                        Session.Add(strShortKey + "CALLED", "E")
+                        Session.Add(strScrId + "CALLED", "E")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strFullKey + "&SCR=" + strShortKey + "&MPT=" + strMpt + "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMnuId + "&SCR=" + strScrId + "&MPT=" + strMpt + "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strFullKey + "&SCR=" + strShortKey + "&MPT=" + strMpt, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMnuId + "&SCR=" + strScrId + "&MPT=" + strMpt, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)

@@ -126,14 +126,14 @@ Partial Public Class UL_AcctSchDetl_View
 
     Private Sub ProcMainPgOpenAction()
         Try
-            Dim strMenuId, strActn, StrMainNonNumerickey As String
+            Dim strMenuId, strAccRights, StrMainNonNumerickey As String
             Dim strScrCode As String
             Dim ObjRetVal As Object, Qrystr As String
-            Dim ScrLinkNo As String
+            Dim strMnuPath As String
             strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
             strScrCode = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
-            ScrLinkNo = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
-            strActn = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
+            strMnuPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
+            strAccRights = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
             ObjRetVal = FnRetValues()
             If ObjRetVal <> "-1" Then
                 FnShowMsgPage(ToolTxt.Value.Trim, False)
@@ -152,9 +152,9 @@ Partial Public Class UL_AcctSchDetl_View
                 ' so the page lifecycle goes on and the Try block sees no thread abort. CHILD=YES
                 ' is the only difference between the two branches and tells the target page it
                 ' runs as a child.
-                Response.Redirect(StrOpenPageName + "?ACR=" & strActn & "&MID=" & strMenuId & "&SCR=" & strScrCode & "&MPT=" & ScrLinkNo & "&CHILD=YES", False)
+                Response.Redirect(StrOpenPageName + "?ACR=" & strAccRights & "&MID=" & strMenuId & "&SCR=" & strScrCode & "&MPT=" & strMnuPath & "&CHILD=YES", False)
             Else
-                Response.Redirect(StrOpenPageName + "?ACR=" & strActn & "&MID=" & strMenuId & "&SCR=" & strScrCode & "&MPT=" & ScrLinkNo, False)
+                Response.Redirect(StrOpenPageName + "?ACR=" & strAccRights & "&MID=" & strMenuId & "&SCR=" & strScrCode & "&MPT=" & strMnuPath, False)
             End If
 
         Catch
@@ -339,14 +339,14 @@ Partial Public Class UL_AcctSchDetl_View
     ''' </summary>
     Private Function FnGHUToolBarAction(ByVal Action As String, Optional ByVal blnFrmShowMsg As Boolean = False) As Object
         Try
-            Dim strMenuId, strActn, StrMainNonNumerickey As String
+            Dim strMenuId, strAccRights, StrMainNonNumerickey As String
             Dim strScrCode As String
             Dim ObjRetVal, Qrystr As String
-            Dim ScrLinkNo As String
+            Dim strMnuPath As String
             strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
             strScrCode = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
-            ScrLinkNo = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
-            strActn = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
+            strMnuPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
+            strAccRights = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
             If ToolTxt.Value.Trim = "G" Then
                 ' blnFrmShowMsg is True when the call comes back from the message page. Skipping
                 ' the audit then keeps one user action from producing a second entry.
@@ -365,9 +365,9 @@ Partial Public Class UL_AcctSchDetl_View
                     AsgnEntColintoStorage()
                     AsgnDsfldsintoSession()
                     If IsChildPage Then
-                        Response.Redirect(StrAddPageName + "?ACR=" & strActn & "&MID=" & strMenuId & "&SCR=" & strScrCode & "&MPT=" & ScrLinkNo & "&CHILD=YES", False)
+                        Response.Redirect(StrAddPageName + "?ACR=" & strAccRights & "&MID=" & strMenuId & "&SCR=" & strScrCode & "&MPT=" & strMnuPath & "&CHILD=YES", False)
                     Else
-                        Response.Redirect(StrAddPageName + "?ACR=" & strActn & "&MID=" & strMenuId & "&SCR=" & strScrCode & "&MPT=" & ScrLinkNo, False)
+                        Response.Redirect(StrAddPageName + "?ACR=" & strAccRights & "&MID=" & strMenuId & "&SCR=" & strScrCode & "&MPT=" & strMnuPath, False)
                     End If
                 Else
                     FnChangeColValues("evOprtnTag", "G", False)
@@ -388,9 +388,9 @@ Partial Public Class UL_AcctSchDetl_View
                     AsgnEntColintoStorage()
                     AsgnDsfldsintoSession()
                     If IsChildPage Then
-                        Response.Redirect(StrAddPageName + "?ACR=" & strActn & "&MID=" & strMenuId & "&SCR=" & strScrCode & "&MPT=" & ScrLinkNo & "&CHILD=YES", False)
+                        Response.Redirect(StrAddPageName + "?ACR=" & strAccRights & "&MID=" & strMenuId & "&SCR=" & strScrCode & "&MPT=" & strMnuPath & "&CHILD=YES", False)
                     Else
-                        Response.Redirect(StrAddPageName + "?ACR=" & strActn & "&MID=" & strMenuId & "&SCR=" & strScrCode & "&MPT=" & ScrLinkNo, False)
+                        Response.Redirect(StrAddPageName + "?ACR=" & strAccRights & "&MID=" & strMenuId & "&SCR=" & strScrCode & "&MPT=" & strMnuPath, False)
                     End If
                 Else
                     FnChangeColValues("evOprtnTag", "H", False)
@@ -408,9 +408,9 @@ Partial Public Class UL_AcctSchDetl_View
                     AsgnEntColintoStorage()
                     AsgnDsfldsintoSession()
                     If IsChildPage Then
-                        Response.Redirect(StrAddPageName + "?ACR=" & strActn & "&MID=" & strMenuId & "&SCR=" & strScrCode & "&MPT=" & ScrLinkNo & "&CHILD=YES", False)
+                        Response.Redirect(StrAddPageName + "?ACR=" & strAccRights & "&MID=" & strMenuId & "&SCR=" & strScrCode & "&MPT=" & strMnuPath & "&CHILD=YES", False)
                     Else
-                        Response.Redirect(StrAddPageName + "?ACR=" & strActn & "&MID=" & strMenuId & "&SCR=" & strScrCode & "&MPT=" & ScrLinkNo, False)
+                        Response.Redirect(StrAddPageName + "?ACR=" & strAccRights & "&MID=" & strMenuId & "&SCR=" & strScrCode & "&MPT=" & strMnuPath, False)
                     End If
                 Else
                     FnChangeColValues("evOprtnTag", "U", False)

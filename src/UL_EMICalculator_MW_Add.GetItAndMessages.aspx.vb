@@ -78,21 +78,21 @@ Partial Public Class UL_EMICalculator_MW_Add
 
     Private Sub ProcAsgnValToCaptn(ByRef xmlDoc As System.Xml.XmlDocument)
         Try
-            Dim StrPgPrefix As String
+            Dim strMenuId As String
             ' The first segment of the hidden value, the menu id, is used as the resource key
             ' prefix.
-            StrPgPrefix = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            LTXTPGCaption.Text = FnAsgnCaptn(xmlDoc, "Repayment List", "PGCaption", objTdll.FNReadResource(StrPgPrefix & "_PGCaption", strlang, "CAPTION"))
-            LLBLLoanAmount.Text = FnAsgnCaptn(xmlDoc, "Loan Amount", "LoanAmount", objTdll.FNReadResource(StrPgPrefix & "_LoanAmount", strlang, "CAPTION"))
-            LLBLRateofInterest.Text = FnAsgnCaptn(xmlDoc, "Rate of Interest", "RateofInterest", objTdll.FNReadResource(StrPgPrefix & "_RateofInterest", strlang, "CAPTION"))
+            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            LTXTPGCaption.Text = FnAsgnCaptn(xmlDoc, "Repayment List", "PGCaption", objTdll.FNReadResource(strMenuId & "_PGCaption", strlang, "CAPTION"))
+            LLBLLoanAmount.Text = FnAsgnCaptn(xmlDoc, "Loan Amount", "LoanAmount", objTdll.FNReadResource(strMenuId & "_LoanAmount", strlang, "CAPTION"))
+            LLBLRateofInterest.Text = FnAsgnCaptn(xmlDoc, "Rate of Interest", "RateofInterest", objTdll.FNReadResource(strMenuId & "_RateofInterest", strlang, "CAPTION"))
 
-            LLBLFrequency.Text = FnAsgnCaptn(xmlDoc, "Frequency", "Frequency", objTdll.FNReadResource(StrPgPrefix & "_Frequency", strlang, "CAPTION"))
+            LLBLFrequency.Text = FnAsgnCaptn(xmlDoc, "Frequency", "Frequency", objTdll.FNReadResource(strMenuId & "_Frequency", strlang, "CAPTION"))
             ' The default caption here is "Repayment Method", even though the label and key are
             ' StartDate.
-            LLBLStartDate.Text = FnAsgnCaptn(xmlDoc, "Repayment Method", "StartDate", objTdll.FNReadResource(StrPgPrefix & "_StartDate", strlang, "CAPTION"))
+            LLBLStartDate.Text = FnAsgnCaptn(xmlDoc, "Repayment Method", "StartDate", objTdll.FNReadResource(strMenuId & "_StartDate", strlang, "CAPTION"))
 
-            LLBLDurMon.Text = FnAsgnCaptn(xmlDoc, "Duration Month", "DurMon", objTdll.FNReadResource(StrPgPrefix & "_DurMon", strlang, "CAPTION"))
-            LLBLDurDay.Text = FnAsgnCaptn(xmlDoc, "Duration Day", "DurDay", objTdll.FNReadResource(StrPgPrefix & "_DurDay", strlang, "CAPTION"))
+            LLBLDurMon.Text = FnAsgnCaptn(xmlDoc, "Duration Month", "DurMon", objTdll.FNReadResource(strMenuId & "_DurMon", strlang, "CAPTION"))
+            LLBLDurDay.Text = FnAsgnCaptn(xmlDoc, "Duration Day", "DurDay", objTdll.FNReadResource(strMenuId & "_DurDay", strlang, "CAPTION"))
 
         Catch
             Throw

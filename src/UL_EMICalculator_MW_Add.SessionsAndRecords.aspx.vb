@@ -392,15 +392,15 @@ Partial Public Class UL_EMICalculator_MW_Add
 
                 Case "U"
                     Dim StrSesHduPkId() As String = {Nothing, Nothing, Nothing}
-                    Dim strLvlId As String
+                    Dim StrMnuId As String
                     Dim strCtlIds As String
                     
-                    strLvlId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+                    StrMnuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
                     strCtlIds = ""
                     '******************************************************************************
                     ' This function will be used for  updating the Control Definition Versioning
                     '************************************************************************************
-                    StrSesHduPkId = FnGetUnAuthorizedId(strLvlId, strCtlIds)
+                    StrSesHduPkId = FnGetUnAuthorizedId(StrMnuId, strCtlIds)
                     ' A first element of "-1" means the second element carries the id to keep. Any
                     ' other result stores "-1" and flags the page as coming from postback.
                     If StrSesHduPkId(0) = "-1" Then

@@ -18,8 +18,8 @@ Partial Class UL_EMICalculator_MW_Add
 
             Dim strMenuID As String
             Dim strFormID As String
-            Dim StrMainPageName As String
-            Dim StrMPTagFrmQueryString As String
+            Dim StrMnuPath As String
+            Dim StrAccRights As String
 
             ' A second click of the action already held in the last character of evOprtnTag is
             ' ignored, unless the call comes with blnFrmShowMsg set. The previous action letter is
@@ -37,8 +37,8 @@ Partial Class UL_EMICalculator_MW_Add
             ' HdnPageQryStrVal is built.
             strMenuID = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
             strFormID = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            StrMainPageName = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
-            StrMPTagFrmQueryString = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            StrMnuPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+            StrAccRights = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
 
             ' In most branches, when the page is in view mode ("V"), the action is not run here.
             ' The letter is parked in Session under the form ID plus "CALLED", and the user is
@@ -65,9 +65,9 @@ Partial Class UL_EMICalculator_MW_Add
                             ' Redirect is called with False, so the response is not ended.
                             ' Execution carries on and also reaches the storage calls after the
                             ' Select.
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrMPTagFrmQueryString & "&MID=" & strMenuID & "&SCR=" & strFormID & "&MPT=" & StrMainPageName & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRights & "&MID=" & strMenuID & "&SCR=" & strFormID & "&MPT=" & StrMnuPath & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrMPTagFrmQueryString & "&MID=" & strMenuID & "&SCR=" & strFormID & "&MPT=" & StrMainPageName, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRights & "&MID=" & strMenuID & "&SCR=" & strFormID & "&MPT=" & StrMnuPath, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, True)
@@ -86,9 +86,9 @@ Partial Class UL_EMICalculator_MW_Add
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrMPTagFrmQueryString & "&MID=" & strMenuID & "&SCR=" & strFormID & "&MPT=" & StrMainPageName & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRights & "&MID=" & strMenuID & "&SCR=" & strFormID & "&MPT=" & StrMnuPath & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrMPTagFrmQueryString & "&MID=" & strMenuID & "&SCR=" & strFormID & "&MPT=" & StrMainPageName, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRights & "&MID=" & strMenuID & "&SCR=" & strFormID & "&MPT=" & StrMnuPath, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, False)
@@ -103,9 +103,9 @@ Partial Class UL_EMICalculator_MW_Add
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrMPTagFrmQueryString & "&MID=" & strMenuID & "&SCR=" & strFormID & "&MPT=" & StrMainPageName & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRights & "&MID=" & strMenuID & "&SCR=" & strFormID & "&MPT=" & StrMnuPath & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrMPTagFrmQueryString & "&MID=" & strMenuID & "&SCR=" & strFormID & "&MPT=" & StrMainPageName, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRights & "&MID=" & strMenuID & "&SCR=" & strFormID & "&MPT=" & StrMnuPath, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, False)
@@ -120,9 +120,9 @@ Partial Class UL_EMICalculator_MW_Add
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrMPTagFrmQueryString & "&MID=" & strMenuID & "&SCR=" & strFormID & "&MPT=" & StrMainPageName & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRights & "&MID=" & strMenuID & "&SCR=" & strFormID & "&MPT=" & StrMnuPath & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrMPTagFrmQueryString & "&MID=" & strMenuID & "&SCR=" & strFormID & "&MPT=" & StrMainPageName, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRights & "&MID=" & strMenuID & "&SCR=" & strFormID & "&MPT=" & StrMnuPath, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, False)
@@ -141,7 +141,7 @@ Partial Class UL_EMICalculator_MW_Add
                         ' In view mode a child page does not redirect; it falls through to the
                         ' child-page handling below.
                         If Not IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrMPTagFrmQueryString & "&MID=" & strMenuID & "&SCR=" & strFormID & "&MPT=" & StrMainPageName, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRights & "&MID=" & strMenuID & "&SCR=" & strFormID & "&MPT=" & StrMnuPath, False)
                             ' Exiting here skips the final storage calls, which already ran just
                             ' above.
                             Exit Function
@@ -169,9 +169,9 @@ Partial Class UL_EMICalculator_MW_Add
                         AsgnDsfldsintoSession()
 
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrMPTagFrmQueryString & "&MID=" & strMenuID & "&SCR=" & strFormID & "&MPT=" & StrMainPageName & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRights & "&MID=" & strMenuID & "&SCR=" & strFormID & "&MPT=" & StrMnuPath & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrMPTagFrmQueryString & "&MID=" & strMenuID & "&SCR=" & strFormID & "&MPT=" & StrMainPageName, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRights & "&MID=" & strMenuID & "&SCR=" & strFormID & "&MPT=" & StrMnuPath, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, True)
@@ -186,9 +186,9 @@ Partial Class UL_EMICalculator_MW_Add
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrMPTagFrmQueryString & "&MID=" & strMenuID & "&SCR=" & strFormID & "&MPT=" & StrMainPageName & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRights & "&MID=" & strMenuID & "&SCR=" & strFormID & "&MPT=" & StrMnuPath & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrMPTagFrmQueryString & "&MID=" & strMenuID & "&SCR=" & strFormID & "&MPT=" & StrMainPageName, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRights & "&MID=" & strMenuID & "&SCR=" & strFormID & "&MPT=" & StrMnuPath, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, False)
@@ -203,9 +203,9 @@ Partial Class UL_EMICalculator_MW_Add
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrMPTagFrmQueryString & "&MID=" & strMenuID & "&SCR=" & strFormID & "&MPT=" & StrMainPageName & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRights & "&MID=" & strMenuID & "&SCR=" & strFormID & "&MPT=" & StrMnuPath & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrMPTagFrmQueryString & "&MID=" & strMenuID & "&SCR=" & strFormID & "&MPT=" & StrMainPageName, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRights & "&MID=" & strMenuID & "&SCR=" & strFormID & "&MPT=" & StrMnuPath, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, False)
@@ -219,9 +219,9 @@ Partial Class UL_EMICalculator_MW_Add
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrMPTagFrmQueryString & "&MID=" & strMenuID & "&SCR=" & strFormID & "&MPT=" & StrMainPageName & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRights & "&MID=" & strMenuID & "&SCR=" & strFormID & "&MPT=" & StrMnuPath & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrMPTagFrmQueryString & "&MID=" & strMenuID & "&SCR=" & strFormID & "&MPT=" & StrMainPageName, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRights & "&MID=" & strMenuID & "&SCR=" & strFormID & "&MPT=" & StrMnuPath, False)
                         End If
 
                     Else
@@ -245,9 +245,9 @@ Partial Class UL_EMICalculator_MW_Add
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrMPTagFrmQueryString & "&MID=" & strMenuID & "&SCR=" & strFormID & "&MPT=" & StrMainPageName & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRights & "&MID=" & strMenuID & "&SCR=" & strFormID & "&MPT=" & StrMnuPath & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrMPTagFrmQueryString & "&MID=" & strMenuID & "&SCR=" & strFormID & "&MPT=" & StrMainPageName, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRights & "&MID=" & strMenuID & "&SCR=" & strFormID & "&MPT=" & StrMnuPath, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, False)
@@ -262,9 +262,9 @@ Partial Class UL_EMICalculator_MW_Add
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrMPTagFrmQueryString & "&MID=" & strMenuID & "&SCR=" & strFormID & "&MPT=" & StrMainPageName & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRights & "&MID=" & strMenuID & "&SCR=" & strFormID & "&MPT=" & StrMnuPath & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrMPTagFrmQueryString & "&MID=" & strMenuID & "&SCR=" & strFormID & "&MPT=" & StrMainPageName, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRights & "&MID=" & strMenuID & "&SCR=" & strFormID & "&MPT=" & StrMnuPath, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, False)
@@ -279,9 +279,9 @@ Partial Class UL_EMICalculator_MW_Add
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrMPTagFrmQueryString & "&MID=" & strMenuID & "&SCR=" & strFormID & "&MPT=" & StrMainPageName & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRights & "&MID=" & strMenuID & "&SCR=" & strFormID & "&MPT=" & StrMnuPath & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrMPTagFrmQueryString & "&MID=" & strMenuID & "&SCR=" & strFormID & "&MPT=" & StrMainPageName, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRights & "&MID=" & strMenuID & "&SCR=" & strFormID & "&MPT=" & StrMnuPath, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, False)
@@ -296,9 +296,9 @@ Partial Class UL_EMICalculator_MW_Add
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrMPTagFrmQueryString & "&MID=" & strMenuID & "&SCR=" & strFormID & "&MPT=" & StrMainPageName & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRights & "&MID=" & strMenuID & "&SCR=" & strFormID & "&MPT=" & StrMnuPath & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrMPTagFrmQueryString & "&MID=" & strMenuID & "&SCR=" & strFormID & "&MPT=" & StrMainPageName, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRights & "&MID=" & strMenuID & "&SCR=" & strFormID & "&MPT=" & StrMnuPath, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, False)

@@ -13,25 +13,25 @@ Partial Public Class UL_LON_ERT
 
     Private Function FnGHUToolBarAction(ByVal Action As String, Optional ByVal blnFrmShowMsg As Boolean = False)
         Try
-            Dim StrPrevScreen, StrPrevMenu, StrPrevPath, StrPrevRights As String
-            StrPrevMenu = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            StrPrevScreen = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            StrPrevPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
-            StrPrevRights = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            Dim StrScrId, StrMnuId, StrMnuPath, StrAccRights As String
+            StrMnuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            StrMnuPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+            StrAccRights = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
 
             If ToolTxt.Value.Trim = ("G") Then 'Do get draft
                 If blnFrmShowMsg = False Then
                     objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "GetDraft")
                 End If
                 If FnRtnColValue("evOprtnTag") = "V" Then
-                    Session.Add(StrPrevScreen + "CALLED", "G")
+                    Session.Add(StrScrId + "CALLED", "G")
                     FnChangeColValues("evOprtnTag", "G")
                     Call AsgnEntColintoStorage()
                     Call AsgnDsfldsintoSession()
                     If IsChildPage Then
-                        Response.Redirect(StrAddPageName & "?ACR=" + StrPrevRights + "&MID=" + StrPrevMenu + "&SCR=" + StrPrevScreen + "&MPT=" + StrPrevPath + "&CHILD=YES", False)
+                        Response.Redirect(StrAddPageName & "?ACR=" + StrAccRights + "&MID=" + StrMnuId + "&SCR=" + StrScrId + "&MPT=" + StrMnuPath + "&CHILD=YES", False)
                     Else
-                        Response.Redirect(StrAddPageName & "?ACR=" + StrPrevRights + "&MID=" + StrPrevMenu + "&SCR=" + StrPrevScreen + "&MPT=" + StrPrevPath, False)
+                        Response.Redirect(StrAddPageName & "?ACR=" + StrAccRights + "&MID=" + StrMnuId + "&SCR=" + StrScrId + "&MPT=" + StrMnuPath, False)
                     End If
                 Else
                     FnChangeColValues("evOprtnTag", "G")
@@ -44,14 +44,14 @@ Partial Public Class UL_LON_ERT
                     objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "History")
                 End If
                 If FnRtnColValue("evOprtnTag") = "V" Then
-                    Session.Add(StrPrevScreen + "CALLED", "H")
+                    Session.Add(StrScrId + "CALLED", "H")
                     FnChangeColValues("evOprtnTag", "H")
                     Call AsgnEntColintoStorage()
                     Call AsgnDsfldsintoSession()
                     If IsChildPage Then
-                        Response.Redirect(StrAddPageName & "?ACR=" + StrPrevRights + "&MID=" + StrPrevMenu + "&SCR=" + StrPrevScreen + "&MPT=" + StrPrevPath + "&CHILD=YES", False)
+                        Response.Redirect(StrAddPageName & "?ACR=" + StrAccRights + "&MID=" + StrMnuId + "&SCR=" + StrScrId + "&MPT=" + StrMnuPath + "&CHILD=YES", False)
                     Else
-                        Response.Redirect(StrAddPageName & "?ACR=" + StrPrevRights + "&MID=" + StrPrevMenu + "&SCR=" + StrPrevScreen + "&MPT=" + StrPrevPath, False)
+                        Response.Redirect(StrAddPageName & "?ACR=" + StrAccRights + "&MID=" + StrMnuId + "&SCR=" + StrScrId + "&MPT=" + StrMnuPath, False)
                     End If
                 Else
                     FnChangeColValues("evOprtnTag", "H")
@@ -64,14 +64,14 @@ Partial Public Class UL_LON_ERT
                     objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "GetUnauthorised")
                 End If
                 If FnRtnColValue("evOprtnTag") = "V" Then
-                    Session.Add(StrPrevScreen + "CALLED", "U")
+                    Session.Add(StrScrId + "CALLED", "U")
                     FnChangeColValues("evOprtnTag", "U")
                     Call AsgnEntColintoStorage()
                     Call AsgnDsfldsintoSession()
                     If IsChildPage Then
-                        Response.Redirect(StrAddPageName & "?ACR=" + StrPrevRights + "&MID=" + StrPrevMenu + "&SCR=" + StrPrevScreen + "&MPT=" + StrPrevPath + "&CHILD=YES", False)
+                        Response.Redirect(StrAddPageName & "?ACR=" + StrAccRights + "&MID=" + StrMnuId + "&SCR=" + StrScrId + "&MPT=" + StrMnuPath + "&CHILD=YES", False)
                     Else
-                        Response.Redirect(StrAddPageName & "?ACR=" + StrPrevRights + "&MID=" + StrPrevMenu + "&SCR=" + StrPrevScreen + "&MPT=" + StrPrevPath, False)
+                        Response.Redirect(StrAddPageName & "?ACR=" + StrAccRights + "&MID=" + StrMnuId + "&SCR=" + StrScrId + "&MPT=" + StrMnuPath, False)
                     End If
                 Else
                     FnChangeColValues("evOprtnTag", "U")

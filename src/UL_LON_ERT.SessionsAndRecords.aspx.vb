@@ -97,11 +97,11 @@ Partial Public Class UL_LON_ERT
     ''' </summary>
     Private Function FnGetItAction()
         Try
-            Dim BckUpHelp As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            If Not Session(BckUpHelp & "PrntTlBarAXN") Is Nothing Then
-                If Not Session(BckUpHelp & "CALLED") Is Nothing Then
-                    FnChangeColValues("evOprtnTag", Session(BckUpHelp & "PrntTlBarAXN"), False)
-                    ProcRetKeyFldValFrmSes(Session(BckUpHelp & "CALLED"))
+            Dim StrScrId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            If Not Session(StrScrId & "PrntTlBarAXN") Is Nothing Then
+                If Not Session(StrScrId & "CALLED") Is Nothing Then
+                    FnChangeColValues("evOprtnTag", Session(StrScrId & "PrntTlBarAXN"), False)
+                    ProcRetKeyFldValFrmSes(Session(StrScrId & "CALLED"))
                 End If
             End If
         Catch

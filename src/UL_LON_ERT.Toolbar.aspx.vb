@@ -49,7 +49,7 @@ Partial Class UL_LON_ERT
             ' Parts 1 to 4 of the hidden query-string value are MID, SCR, MPT and ACR. They are
             ' read once here and used to rebuild the entry-page URL for every redirect below.
             Dim strMId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            Dim strScrainfo As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            Dim strScrId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
             Dim strMPT As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
             Dim strAcr As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
             Select Case Action
@@ -64,18 +64,18 @@ Partial Class UL_LON_ERT
                     ' stored before redirecting, so the entry page can pick up which button
                     ' started it.
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(strScrainfo + "CALLED", "F")
+                        Session.Add(strScrId + "CALLED", "F")
                         FnChangeColValues("evOprtnTag", Action) 'Draft button pressed
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage Then
                             ' Child pages add CHILD=YES so the entry page opens in child mode.
-                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMId & "&SCR=" & strScrainfo & "&MPT=" & strMPT & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMId & "&SCR=" & strScrId & "&MPT=" & strMPT & "&CHILD=YES", False)
                         Else
                             ' Redirect is called with False, so the response is not ended.
                             ' Execution falls through to the storage calls after the Select, which
                             ' run a second time.
-                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMId & "&SCR=" & strScrainfo & "&MPT=" & strMPT, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMId & "&SCR=" & strScrId & "&MPT=" & strMPT, False)
                         End If
                     Else
                         ' Draft and Confirm pass True as the third argument when changing the tag
@@ -96,14 +96,14 @@ Partial Class UL_LON_ERT
                         objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Delete")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(strScrainfo + "CALLED", "D")
+                        Session.Add(strScrId + "CALLED", "D")
                         FnChangeColValues("evOprtnTag", Action) 'Delete button pressed
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMId & "&SCR=" & strScrainfo & "&MPT=" & strMPT & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMId & "&SCR=" & strScrId & "&MPT=" & strMPT & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMId & "&SCR=" & strScrainfo & "&MPT=" & strMPT, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMId & "&SCR=" & strScrId & "&MPT=" & strMPT, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action) 'Delete button pressed
@@ -114,14 +114,14 @@ Partial Class UL_LON_ERT
                         objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Add")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(strScrainfo + "CALLED", "N")
+                        Session.Add(strScrId + "CALLED", "N")
                         FnChangeColValues("evOprtnTag", Action) 'New Add pressed
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMId & "&SCR=" & strScrainfo & "&MPT=" & strMPT & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMId & "&SCR=" & strScrId & "&MPT=" & strMPT & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMId & "&SCR=" & strScrainfo & "&MPT=" & strMPT, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMId & "&SCR=" & strScrId & "&MPT=" & strMPT, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action) 'New Add pressed
@@ -132,14 +132,14 @@ Partial Class UL_LON_ERT
                         objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Modify")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(strScrainfo + "CALLED", "M")
+                        Session.Add(strScrId + "CALLED", "M")
                         FnChangeColValues("evOprtnTag", Action) 'Modify Data pressed
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMId & "&SCR=" & strScrainfo & "&MPT=" & strMPT & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMId & "&SCR=" & strScrId & "&MPT=" & strMPT & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMId & "&SCR=" & strScrainfo & "&MPT=" & strMPT, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMId & "&SCR=" & strScrId & "&MPT=" & strMPT, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action) 'Modify Data pressed
@@ -152,7 +152,7 @@ Partial Class UL_LON_ERT
                         objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Cancel")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(strScrainfo + "CALLED", "Z")
+                        Session.Add(strScrId + "CALLED", "Z")
                         FnChangeColValues("evOprtnTag", Action) 'Cancel Button Pressed
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
@@ -160,7 +160,7 @@ Partial Class UL_LON_ERT
                         ' above, so Exit Function skips the final storage calls without losing
                         ' anything.
                         If Not IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMId & "&SCR=" & strScrainfo & "&MPT=" & strMPT, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMId & "&SCR=" & strScrId & "&MPT=" & strMPT, False)
                             Exit Function
                         End If
                     End If
@@ -181,14 +181,14 @@ Partial Class UL_LON_ERT
                         objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Confirm")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(strScrainfo + "CALLED", "C")
+                        Session.Add(strScrId + "CALLED", "C")
                         FnChangeColValues("evOprtnTag", Action) 'Confirm Button Pressed
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMId & "&SCR=" & strScrainfo & "&MPT=" & strMPT & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMId & "&SCR=" & strScrId & "&MPT=" & strMPT & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMId & "&SCR=" & strScrainfo & "&MPT=" & strMPT, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMId & "&SCR=" & strScrId & "&MPT=" & strMPT, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, True) 'Confirm Button Pressed
@@ -200,14 +200,14 @@ Partial Class UL_LON_ERT
                         objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Approval")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(strScrainfo + "CALLED", "A")
+                        Session.Add(strScrId + "CALLED", "A")
                         FnChangeColValues("evOprtnTag", Action) 'Approve Button Pressed
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMId & "&SCR=" & strScrainfo & "&MPT=" & strMPT & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMId & "&SCR=" & strScrId & "&MPT=" & strMPT & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMId & "&SCR=" & strScrainfo & "&MPT=" & strMPT, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMId & "&SCR=" & strScrId & "&MPT=" & strMPT, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action) 'Approve Button Pressed
@@ -218,14 +218,14 @@ Partial Class UL_LON_ERT
                         objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Reject")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(strScrainfo + "CALLED", "R")
+                        Session.Add(strScrId + "CALLED", "R")
                         FnChangeColValues("evOprtnTag", Action) 'Reject Button Pressed
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMId & "&SCR=" & strScrainfo & "&MPT=" & strMPT & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMId & "&SCR=" & strScrId & "&MPT=" & strMPT & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMId & "&SCR=" & strScrainfo & "&MPT=" & strMPT, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMId & "&SCR=" & strScrId & "&MPT=" & strMPT, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action) 'Reject Button Pressed
@@ -236,14 +236,14 @@ Partial Class UL_LON_ERT
                         objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Clear")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(strScrainfo + "CALLED", "L")
+                        Session.Add(strScrId + "CALLED", "L")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMId & "&SCR=" & strScrainfo & "&MPT=" & strMPT & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMId & "&SCR=" & strScrId & "&MPT=" & strMPT & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMId & "&SCR=" & strScrainfo & "&MPT=" & strMPT, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMId & "&SCR=" & strScrId & "&MPT=" & strMPT, False)
                         End If
                     Else
                         ' Clear outside "V" leaves the tag at its previous value, unlike the other
@@ -266,14 +266,14 @@ Partial Class UL_LON_ERT
                         objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "History")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(strScrainfo + "CALLED", "H")
+                        Session.Add(strScrId + "CALLED", "H")
                         FnChangeColValues("evOprtnTag", Action) 'History Button Pressed
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMId & "&SCR=" & strScrainfo & "&MPT=" & strMPT & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMId & "&SCR=" & strScrId & "&MPT=" & strMPT & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMId & "&SCR=" & strScrainfo & "&MPT=" & strMPT, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMId & "&SCR=" & strScrId & "&MPT=" & strMPT, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action) 'History Button Pressed
@@ -284,14 +284,14 @@ Partial Class UL_LON_ERT
                         objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "GetDraft")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(strScrainfo + "CALLED", "G")
+                        Session.Add(strScrId + "CALLED", "G")
                         FnChangeColValues("evOprtnTag", Action) 'GetDraft Button Pressed
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMId & "&SCR=" & strScrainfo & "&MPT=" & strMPT & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMId & "&SCR=" & strScrId & "&MPT=" & strMPT & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMId & "&SCR=" & strScrainfo & "&MPT=" & strMPT, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMId & "&SCR=" & strScrId & "&MPT=" & strMPT, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action) 'GetDraft Button Pressed
@@ -302,14 +302,14 @@ Partial Class UL_LON_ERT
                         objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "GetUnauthorised")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(strScrainfo + "CALLED", "U")
+                        Session.Add(strScrId + "CALLED", "U")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMId & "&SCR=" & strScrainfo & "&MPT=" & strMPT & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMId & "&SCR=" & strScrId & "&MPT=" & strMPT & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMId & "&SCR=" & strScrainfo & "&MPT=" & strMPT, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMId & "&SCR=" & strScrId & "&MPT=" & strMPT, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -323,14 +323,14 @@ Partial Class UL_LON_ERT
                         objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Execute")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(strScrainfo + "CALLED", "E")
+                        Session.Add(strScrId + "CALLED", "E")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMId & "&SCR=" & strScrainfo & "&MPT=" & strMPT & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMId & "&SCR=" & strScrId & "&MPT=" & strMPT & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMId & "&SCR=" & strScrainfo & "&MPT=" & strMPT, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMId & "&SCR=" & strScrId & "&MPT=" & strMPT, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)

@@ -380,7 +380,7 @@ Partial Public Class UL_LON_ERT
             ' below. Segment 1 is also the prefix for caption resource keys.
             Dim StrScreenNo As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
             Dim strMPTCode As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
-            Dim strActionScr As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            Dim strAccRights As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
             Dim strReturnValue As Object
             strReturnValue = FnRetValues()
 
@@ -401,9 +401,9 @@ Partial Public Class UL_LON_ERT
             If IsChildPage Then
                 ' Passing False to Redirect does not end the response, so the rest of this
                 ' request's page cycle still runs. Only a child page adds CHILD=YES.
-                Response.Redirect(StrOpenPageName + "?ACR=" & strActionScr & "&MID=" & strMenuID & "&SCR=" & StrScreenNo & "&MPT=" & strMPTCode & "&CHILD=YES", False)
+                Response.Redirect(StrOpenPageName + "?ACR=" & strAccRights & "&MID=" & strMenuID & "&SCR=" & StrScreenNo & "&MPT=" & strMPTCode & "&CHILD=YES", False)
             Else
-                Response.Redirect(StrOpenPageName + "?ACR=" & strActionScr & "&MID=" & strMenuID & "&SCR=" & StrScreenNo & "&MPT=" & strMPTCode, False)
+                Response.Redirect(StrOpenPageName + "?ACR=" & strAccRights & "&MID=" & strMenuID & "&SCR=" & StrScreenNo & "&MPT=" & strMPTCode, False)
             End If
         Catch
             Throw
@@ -594,41 +594,41 @@ Partial Public Class UL_LON_ERT
 #Region "Asigning  alll XMLkey Related Captions"
 
     Private Sub ProcAsgnValToCaptn(ByRef xmlDoc As XmlDocument)
-        Dim strPageID As String
+        Dim strMenuId As String
         Try
-            strPageID = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
             ' Each caption call passes an English default, the control key and a resource read in
             ' strlang. The resource key is the menu ID, an underscore and the key; menu ID M12
             ' gives M12_PGCaption.
-            LTXTPGCaption.Text = FnAsgnCaptn(xmlDoc, "Loan Restriction", "PGCaption", objTdll.FNReadResource(strPageID & "_PGCaption", strlang, "CAPTION"))
+            LTXTPGCaption.Text = FnAsgnCaptn(xmlDoc, "Loan Restriction", "PGCaption", objTdll.FNReadResource(strMenuId & "_PGCaption", strlang, "CAPTION"))
 
-            LCBOPurpose.Text = FnAsgnCaptn(xmlDoc, "Purpose", "Purpose", objTdll.FNReadResource(strPageID & "_Purpose", strlang, "CAPTION"))
-            LTXTBrID.Text = FnAsgnCaptn(xmlDoc, "Branch ID", "BrID", objTdll.FNReadResource(strPageID & "_BrID", strlang, "CAPTION"))
-            LTXTPrdID.Text = FnAsgnCaptn(xmlDoc, "Product ID", "PrdID", objTdll.FNReadResource(strPageID & "_PrdID", strlang, "CAPTION"))
-            LTXTAcctID.Text = FnAsgnCaptn(xmlDoc, "Account ID", "AcctID", objTdll.FNReadResource(strPageID & "_AcctID", strlang, "CAPTION"))
-            LTXTSanctnAmt.Text = FnAsgnCaptn(xmlDoc, "Sanction Amount", "SancAmt", objTdll.FNReadResource(strPageID & "_SancAmt", strlang, "CAPTION"))
-            LTXTLnAmt.Text = FnAsgnCaptn(xmlDoc, "Loan Amount", "LnAmt", objTdll.FNReadResource(strPageID & "_LnAmt", strlang, "CAPTION"))
-            LTXTRevLnAmt.Text = FnAsgnCaptn(xmlDoc, "Revised Loan Amount", "RevLnAmt", objTdll.FNReadResource(strPageID & "_RevLnAmt", strlang, "CAPTION"))
-            LTXTRevEMI.Text = FnAsgnCaptn(xmlDoc, "Revised EMI", "RevEMI", objTdll.FNReadResource(strPageID & "_RevEMI", strlang, "CAPTION"))
-            LTXTRevROI.Text = FnAsgnCaptn(xmlDoc, "Revised ROI", "RevROI", objTdll.FNReadResource(strPageID & "_RevROI", strlang, "CAPTION"))
-            LTXTRevTenure.Text = FnAsgnCaptn(xmlDoc, "Revised Tenure", "RevTenr", objTdll.FNReadResource(strPageID & "_RevTenr", strlang, "CAPTION"))
+            LCBOPurpose.Text = FnAsgnCaptn(xmlDoc, "Purpose", "Purpose", objTdll.FNReadResource(strMenuId & "_Purpose", strlang, "CAPTION"))
+            LTXTBrID.Text = FnAsgnCaptn(xmlDoc, "Branch ID", "BrID", objTdll.FNReadResource(strMenuId & "_BrID", strlang, "CAPTION"))
+            LTXTPrdID.Text = FnAsgnCaptn(xmlDoc, "Product ID", "PrdID", objTdll.FNReadResource(strMenuId & "_PrdID", strlang, "CAPTION"))
+            LTXTAcctID.Text = FnAsgnCaptn(xmlDoc, "Account ID", "AcctID", objTdll.FNReadResource(strMenuId & "_AcctID", strlang, "CAPTION"))
+            LTXTSanctnAmt.Text = FnAsgnCaptn(xmlDoc, "Sanction Amount", "SancAmt", objTdll.FNReadResource(strMenuId & "_SancAmt", strlang, "CAPTION"))
+            LTXTLnAmt.Text = FnAsgnCaptn(xmlDoc, "Loan Amount", "LnAmt", objTdll.FNReadResource(strMenuId & "_LnAmt", strlang, "CAPTION"))
+            LTXTRevLnAmt.Text = FnAsgnCaptn(xmlDoc, "Revised Loan Amount", "RevLnAmt", objTdll.FNReadResource(strMenuId & "_RevLnAmt", strlang, "CAPTION"))
+            LTXTRevEMI.Text = FnAsgnCaptn(xmlDoc, "Revised EMI", "RevEMI", objTdll.FNReadResource(strMenuId & "_RevEMI", strlang, "CAPTION"))
+            LTXTRevROI.Text = FnAsgnCaptn(xmlDoc, "Revised ROI", "RevROI", objTdll.FNReadResource(strMenuId & "_RevROI", strlang, "CAPTION"))
+            LTXTRevTenure.Text = FnAsgnCaptn(xmlDoc, "Revised Tenure", "RevTenr", objTdll.FNReadResource(strMenuId & "_RevTenr", strlang, "CAPTION"))
 
             'RADIO buttens 
-            RB1.Text = FnAsgnCaptn(xmlDoc, "EMI Change", "RB1", objTdll.FNReadResource(strPageID & "_RB1", strlang, "CAPTION"))
-            RB2.Text = FnAsgnCaptn(xmlDoc, "Tenure Change", "RB2", objTdll.FNReadResource(strPageID & "_RB2", strlang, "CAPTION"))
+            RB1.Text = FnAsgnCaptn(xmlDoc, "EMI Change", "RB1", objTdll.FNReadResource(strMenuId & "_RB1", strlang, "CAPTION"))
+            RB2.Text = FnAsgnCaptn(xmlDoc, "Tenure Change", "RB2", objTdll.FNReadResource(strMenuId & "_RB2", strlang, "CAPTION"))
 
-            RBROI1.Text = FnAsgnCaptn(xmlDoc, "EMI Change", "RBROI1", objTdll.FNReadResource(strPageID & "_RBROI1", strlang, "CAPTION"))
-            RBROI2.Text = FnAsgnCaptn(xmlDoc, "Tenure Change", "RBROI2", objTdll.FNReadResource(strPageID & "_RBROI2", strlang, "CAPTION"))
+            RBROI1.Text = FnAsgnCaptn(xmlDoc, "EMI Change", "RBROI1", objTdll.FNReadResource(strMenuId & "_RBROI1", strlang, "CAPTION"))
+            RBROI2.Text = FnAsgnCaptn(xmlDoc, "Tenure Change", "RBROI2", objTdll.FNReadResource(strMenuId & "_RBROI2", strlang, "CAPTION"))
 
-            RBEMI1.Text = FnAsgnCaptn(xmlDoc, "ROI Change", "RBEMI1", objTdll.FNReadResource(strPageID & "_RBEMI1", strlang, "CAPTION"))
-            RBEMI2.Text = FnAsgnCaptn(xmlDoc, "Tenure Change", "RBEMI2", objTdll.FNReadResource(strPageID & "_RBEMI2", strlang, "CAPTION"))
+            RBEMI1.Text = FnAsgnCaptn(xmlDoc, "ROI Change", "RBEMI1", objTdll.FNReadResource(strMenuId & "_RBEMI1", strlang, "CAPTION"))
+            RBEMI2.Text = FnAsgnCaptn(xmlDoc, "Tenure Change", "RBEMI2", objTdll.FNReadResource(strMenuId & "_RBEMI2", strlang, "CAPTION"))
 
-            RBTenr1.Text = FnAsgnCaptn(xmlDoc, "EMI Change", "RBTenr1", objTdll.FNReadResource(strPageID & "_RBTenr1", strlang, "CAPTION"))
-            RBTenr2.Text = FnAsgnCaptn(xmlDoc, "ROI Change", "RBTenr2", objTdll.FNReadResource(strPageID & "_RBTenr2", strlang, "CAPTION"))
-            RBEMI3.Text = FnAsgnCaptn(xmlDoc, "No Change", "RBEMI3", objTdll.FNReadResource(strPageID & "_RBEMI3", strlang, "CAPTION"))
-            RBROI3.Text = FnAsgnCaptn(xmlDoc, "No Change", "RBROI3", objTdll.FNReadResource(strPageID & "_RBROI3", strlang, "CAPTION"))
-            RBTenr3.Text = FnAsgnCaptn(xmlDoc, "No Change", "RBTenr3", objTdll.FNReadResource(strPageID & "_RBTenr3", strlang, "CAPTION"))
-            RB3.Text = FnAsgnCaptn(xmlDoc, "No Change", "RB3", objTdll.FNReadResource(strPageID & "_RB3", strlang, "CAPTION"))
+            RBTenr1.Text = FnAsgnCaptn(xmlDoc, "EMI Change", "RBTenr1", objTdll.FNReadResource(strMenuId & "_RBTenr1", strlang, "CAPTION"))
+            RBTenr2.Text = FnAsgnCaptn(xmlDoc, "ROI Change", "RBTenr2", objTdll.FNReadResource(strMenuId & "_RBTenr2", strlang, "CAPTION"))
+            RBEMI3.Text = FnAsgnCaptn(xmlDoc, "No Change", "RBEMI3", objTdll.FNReadResource(strMenuId & "_RBEMI3", strlang, "CAPTION"))
+            RBROI3.Text = FnAsgnCaptn(xmlDoc, "No Change", "RBROI3", objTdll.FNReadResource(strMenuId & "_RBROI3", strlang, "CAPTION"))
+            RBTenr3.Text = FnAsgnCaptn(xmlDoc, "No Change", "RBTenr3", objTdll.FNReadResource(strMenuId & "_RBTenr3", strlang, "CAPTION"))
+            RB3.Text = FnAsgnCaptn(xmlDoc, "No Change", "RB3", objTdll.FNReadResource(strMenuId & "_RB3", strlang, "CAPTION"))
         Catch
             Throw
         End Try
