@@ -209,7 +209,7 @@ Partial Public Class UL_AcctPayOutsDetl_Add
     End Function
 
     Private Function FnShowMsgPage(ByVal Action As String, Optional ByVal AfterTbAction As Boolean = False)
-        Dim StrNoButton As String, StrYesButton As String, StrChildMsg As String, StrOkButton As String
+        Dim StrDefEvent As String, StrDefFocus As String, StrChildMsg As String, StrBtnType As String
         Try
             Dim XNdSingleListNodes As XmlNode, StrState As String
             Dim StrScript As String
@@ -218,24 +218,24 @@ Partial Public Class UL_AcctPayOutsDetl_Add
             XDoc.LoadXml(StrRtnErrMsg)
             XNdSingleListNodes = XDoc.SelectSingleNode("ERRMSG")
             If XNdSingleListNodes.SelectNodes("MSGBOXSET").Count > 0 Then
-                FnMsgBoxSettings(XDoc, StrOkButton, StrYesButton, StrNoButton)
+                FnMsgBoxSettings(XDoc, StrBtnType, StrDefFocus, StrDefEvent)
             Else
                 Select Case Action
                     Case "F", "V", "D", "N", "M", "R", "H", "G", "U", "PB", "Z", "AP", "P"
-                        StrOkButton = "ok" : StrYesButton = "ok" : StrNoButton = "ok"
+                        StrBtnType = "ok" : StrDefFocus = "ok" : StrDefEvent = "ok"
                     Case "C", "A", "E"  'close
                         If FnIsMsgTypeExist(UCase(StrRtnErrMsg), UCase("BRExceptions")) = True Then
                             StrRtnErrMsg = FnSetTagValue(StrRtnErrMsg, "MSGVALUE", objTdll.FNReadResource("P038", strlang, "MSG"))
-                            StrOkButton = "yesno" : StrYesButton = "yes" : StrNoButton = "no"
+                            StrBtnType = "yesno" : StrDefFocus = "yes" : StrDefEvent = "no"
                         Else
-                            StrOkButton = "ok" : StrYesButton = "ok" : StrNoButton = "ok"
+                            StrBtnType = "ok" : StrDefFocus = "ok" : StrDefEvent = "ok"
                         End If
                     Case "CN"
                         If blnHasChildPage Then
                             StrChildMsg = objTdll.FNReadResource("P039", strlang, "MSG")
-                            StrOkButton = "yesno" : StrYesButton = "yes" : StrNoButton = "yes"
+                            StrBtnType = "yesno" : StrDefFocus = "yes" : StrDefEvent = "yes"
                         Else
-                            StrOkButton = "ok" : StrYesButton = "ok" : StrNoButton = "ok"
+                            StrBtnType = "ok" : StrDefFocus = "ok" : StrDefEvent = "ok"
                         End If
                 End Select
             End If
@@ -244,8 +244,8 @@ Partial Public Class UL_AcctPayOutsDetl_Add
             If Action = "E" And FnGetTagValue(StrRtnErrMsg, "MSGVALUE") = "" Then
                 FnRetriveFromDs()
             Else
-                StrScript = "<SCRIPT language='javascript'>FnDispMsg('" & HttpUtility.JavaScriptStringEncode(StrRtnErrMsg) & "','','','" & StrOkButton & "', " &
-               "'Alert',true,'" & StrYesButton & "','" & StrNoButton & "','" & StrChildMsg & "');"
+                StrScript = "<SCRIPT language='javascript'>FnDispMsg('" & HttpUtility.JavaScriptStringEncode(StrRtnErrMsg) & "','','','" & StrBtnType & "', " &
+               "'Alert',true,'" & StrDefFocus & "','" & StrDefEvent & "','" & StrChildMsg & "');"
 
                 If AfterTbAction And (FnIsMsgTypeExist(UCase(StrRtnErrMsg), UCase("Process"))) Then
                     If ViewState("ScrType") <> Nothing Then

@@ -228,36 +228,36 @@ Partial Public Class UL_AcctSchDetl_Add
             Dim StrShwMsgScr As String
             Dim ObjXMLDoc As XmlDocument
             Dim ObjNode As XmlNode
-            Dim StrYesBtnVal As String, StrNoBtnVal As String, StrOkBtnVal As String, NextScr As String, StrCnclBtnVal As String
+            Dim StrDefEvent As String, StrDefFocus As String, StrOkBtnVal As String, NextScr As String, StrBtnType As String
             ObjXMLDoc = New XmlDocument
             ObjXMLDoc.LoadXml(StrRtnErrMsg)
             ObjNode = ObjXMLDoc.SelectSingleNode("ERRMSG")
             If ObjNode.SelectNodes("MSGBOXSET").Count > 0 Then
-                FnMsgBoxSettings(ObjXMLDoc, StrCnclBtnVal, StrNoBtnVal, StrYesBtnVal)
+                FnMsgBoxSettings(ObjXMLDoc, StrBtnType, StrDefFocus, StrDefEvent)
             Else
                 Select Case Action
                     Case "F", "V", "D", "N", "M", "R", "H", "G", "U", "PB", "Z", "AP", "P"
-                        StrCnclBtnVal = "ok" : StrNoBtnVal = "ok" : StrYesBtnVal = "ok"
+                        StrBtnType = "ok" : StrDefFocus = "ok" : StrDefEvent = "ok"
                     Case "C", "A", "E"
                         If FnIsMsgTypeExist(UCase(StrRtnErrMsg), UCase("BRExceptions")) = True Then
                             StrRtnErrMsg = FnSetTagValue(StrRtnErrMsg, "MSGVALUE", objTdll.FNReadResource("P038", strlang, "MSG"))
-                            StrCnclBtnVal = "yesno" : StrNoBtnVal = "yes" : StrYesBtnVal = "no"
-                        Else : StrCnclBtnVal = "ok" : StrNoBtnVal = "ok" : StrYesBtnVal = "ok"
+                            StrBtnType = "yesno" : StrDefFocus = "yes" : StrDefEvent = "no"
+                        Else : StrBtnType = "ok" : StrDefFocus = "ok" : StrDefEvent = "ok"
                         End If
                     Case "CN"
                         If blnHasChildPage = True Then
                             NextScr = objTdll.FNReadResource("P039", strlang, "MSG")
 
-                            StrCnclBtnVal = "yesno" : StrNoBtnVal = "yes" : StrYesBtnVal = "yes"
+                            StrBtnType = "yesno" : StrDefFocus = "yes" : StrDefEvent = "yes"
                         Else
-                            StrCnclBtnVal = "ok" : StrNoBtnVal = "ok" : StrYesBtnVal = "ok"
+                            StrBtnType = "ok" : StrDefFocus = "ok" : StrDefEvent = "ok"
                         End If
                 End Select
             End If
             If Action = "E" And FnGetTagValue(StrRtnErrMsg, "MSGVALUE") = "" Then
                 FnRetriveFromDs()
             Else
-                StrShwMsgScr = "<SCRIPT language='javascript'>FnDispMsg('" & Replace(Replace(Replace(Replace(StrRtnErrMsg, "\", "\\"), "'", "\'"), vbCr, "\r"), vbLf, "\n") & "','','','" & StrCnclBtnVal & "', 'Alert',true,'" & StrNoBtnVal & "','" & StrYesBtnVal & "','" & NextScr & "');"
+                StrShwMsgScr = "<SCRIPT language='javascript'>FnDispMsg('" & Replace(Replace(Replace(Replace(StrRtnErrMsg, "\", "\\"), "'", "\'"), vbCr, "\r"), vbLf, "\n") & "','','','" & StrBtnType & "', 'Alert',true,'" & StrDefFocus & "','" & StrDefEvent & "','" & NextScr & "');"
                 If AfterTbAction = True And FnIsMsgTypeExist(UCase(StrRtnErrMsg), UCase("Process")) = True Then
 
 

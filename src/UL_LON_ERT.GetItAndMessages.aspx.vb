@@ -216,7 +216,7 @@ Partial Public Class UL_LON_ERT
             Dim XMLDoc As New XmlDocument
             Dim XMRootNode As XmlNode
             Dim intCnt As Integer
-            Dim strBtnTyp, strDefFocus, strDefEvent, strScrType, temp As String
+            Dim strBtnTyp, strDefEvent, strDefFocus, strScrType, temp As String
             Dim blnNeedDefaultVal As Boolean
             XMLDoc.XmlResolver = Nothing
             XMLDoc.LoadXml(StrRtnErrMsg)
@@ -224,24 +224,24 @@ Partial Public Class UL_LON_ERT
             xmlNdLst = XMRootNode.SelectNodes("MSGBOXSET")
             intCnt = xmlNdLst.Count
             If intCnt > 0 Then
-                Call FnMsgBoxSettings(XMLDoc, strBtnTyp, strDefEvent, strDefFocus)
+                Call FnMsgBoxSettings(XMLDoc, strBtnTyp, strDefFocus, strDefEvent)
             Else
                 Select Case Action
                     Case "F", "V", "D", "N", "M", "R", "H", "G", "U", "PB", "Z", "CN", "AP"
                         strBtnTyp = "ok"
-                        strDefEvent = "ok"
                         strDefFocus = "ok"
+                        strDefEvent = "ok"
                     Case "C", "A", "E"
                         blnNeedDefaultVal = FnIsMsgTypeExist(UCase(StrRtnErrMsg), UCase("BRExceptions"))
                         If blnNeedDefaultVal Then
                             StrRtnErrMsg = FnSetTagValue(StrRtnErrMsg, "MSGVALUE", " Do You Want to Continue? ")
                             strBtnTyp = "yesno"
-                            strDefEvent = "yes"
-                            strDefFocus = "no"
+                            strDefFocus = "yes"
+                            strDefEvent = "no"
                         Else
                             strBtnTyp = "ok"
-                            strDefEvent = "ok"
                             strDefFocus = "ok"
+                            strDefEvent = "ok"
                         End If
                 End Select
             End If
@@ -253,7 +253,7 @@ Partial Public Class UL_LON_ERT
                 Call FnRetriveFromDs()
                 Exit Function
             Else
-                StrScript = "<SCRIPT language='javascript'>" & "FnDispMsg('" & System.Web.HttpUtility.JavaScriptStringEncode(StrRtnErrMsg) & "','','','" & strBtnTyp & "', 'Alert',true,'" & strDefEvent & "','" & strDefFocus & "');"
+                StrScript = "<SCRIPT language='javascript'>" & "FnDispMsg('" & System.Web.HttpUtility.JavaScriptStringEncode(StrRtnErrMsg) & "','','','" & strBtnTyp & "', 'Alert',true,'" & strDefFocus & "','" & strDefEvent & "');"
             End If
 
             If AfterTbAction And FnIsMsgTypeExist(UCase(StrRtnErrMsg), UCase("Process")) Then
