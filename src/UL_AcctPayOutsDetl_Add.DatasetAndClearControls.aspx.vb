@@ -134,32 +134,32 @@ Partial Class UL_AcctPayOutsDetl_Add
                 dsFlds.Tables("SAM_tAcctPayOuts").Rows.Add(dwr)
             End If
             With dsFlds.Tables("SAM_tAcctPayOuts").Rows(0)
-                .Item("DBrID") = CType(DTXTBrID.Text.ToString(), String)
-                .Item("BrID") = CType(TXTBrID.Text.ToString(), String)
-                .Item("DPrdID") = CType(DTXTPrdID.Text.ToString(), String)
-                .Item("PrdID") = CType(TXTPrdID.Text.ToString(), String)
-                .Item("AcctID") = CType(TXTAcctID.Text.ToString(), String)
+                .Item("DBrID") = DTXTBrID.Text
+                .Item("BrID") = TXTBrID.Text
+                .Item("DPrdID") = DTXTPrdID.Text
+                .Item("PrdID") = TXTPrdID.Text
+                .Item("AcctID") = TXTAcctID.Text
                 ' Checkbox state is stored as a string through FnRtnBlnValue. FnSetBlnValue reads
                 ' it back in FnRetriveFromDs, so both sides must keep the same form.
                 .Item("Remove") = FnRtnBlnValue(CHKRemove)
-                .Item("PayOutID") = CType(HDNPayOutID.Value.ToString(), String)
-                .Item("DPayOutType") = CType(DTXTPayOutType.Text.ToString(), String)
-                .Item("PayOutType") = CType(TXTPayOutType.Text.ToString(), String)
+                .Item("PayOutID") = HDNPayOutID.Value
+                .Item("DPayOutType") = DTXTPayOutType.Text
+                .Item("PayOutType") = TXTPayOutType.Text
                 ' NumericValue is used rather than Text, because the column is Double.
                 .Item("SequenceNo") = TTNSequenceNo.NumericValue
-                .Item("IsOwnBank") = CType(HDNIsOwnBank.Value.ToString(), String)
-                .Item("DPayOutBrID") = CType(DTXTPayOutBrID.Text.ToString(), String)
-                .Item("PayOutBrID") = CType(TXTPayOutBrID.Text.ToString(), String)
-                .Item("DPayOutPrdID") = CType(DLBLPayOutPrdID.Text.ToString(), String)
-                .Item("PayOutPrdID") = CType(LBLPayOutPrdID.Text.ToString(), String)
-                .Item("PayOutAcctID") = CType(TXTPayOutAcctID.Text.ToString(), String)
+                .Item("IsOwnBank") = HDNIsOwnBank.Value
+                .Item("DPayOutBrID") = DTXTPayOutBrID.Text
+                .Item("PayOutBrID") = TXTPayOutBrID.Text
+                .Item("DPayOutPrdID") = DLBLPayOutPrdID.Text
+                .Item("PayOutPrdID") = LBLPayOutPrdID.Text
+                .Item("PayOutAcctID") = TXTPayOutAcctID.Text
                 .Item("ExcessAmtCredit") = FnRtnBlnValue(CHKExcessAmtCredit)
                 .Item("CreditPercentage") = TTNCreditPercentage.NumericValue
-                .Item("DestMicrNo") = CType(TXTDestMicrNo.Text.ToString(), String)
-                .Item("DestPrdID") = CType(TXTDestPrdID.Text.ToString(), String)
-                .Item("DestLdgrFolioNo") = CType(TXTDestLdgrFolioNo.Text.ToString(), String)
-                .Item("DestAcctNo") = CType(TXTDestAcctNo.Text.ToString(), String)
-                .Item("DestAcctName") = CType(TXTDestAcctName.Text.ToString(), String)
+                .Item("DestMicrNo") = TXTDestMicrNo.Text
+                .Item("DestPrdID") = TXTDestPrdID.Text
+                .Item("DestLdgrFolioNo") = TXTDestLdgrFolioNo.Text
+                .Item("DestAcctNo") = TXTDestAcctNo.Text
+                .Item("DestAcctName") = TXTDestAcctName.Text
             End With
             'TBLCONTROL Tab
             If dsFlds.Tables("TBLCONTROL").Rows.Count <= 0 Then
@@ -167,19 +167,19 @@ Partial Class UL_AcctPayOutsDetl_Add
                 dsFlds.Tables("TBLCONTROL").Rows.Add(dwr2)
             End If
             With dsFlds.Tables("TBLCONTROL").Rows(0)
-                .Item("AcctName") = CType(LBLAcctName.Text.ToString(), String)
+                .Item("AcctName") = LBLAcctName.Text
                 ' The grid content is written alongside the header fields. A save therefore
                 ' carries the full payout list and its deletions in one dataset.
                 .Item("GrdAcctPayOut_GrdXml") = CType(GRDGrdAcctPayOut.GetGridXml, String)
                 .Item("GrdAcctPayOut_TotXml") = CType(GRDGrdAcctPayOut.GetTotXml, String)
                 .Item("GrdAcctPayOut_DelRows") = CType(GRDGrdAcctPayOut.GetDelRows, String)
                 .Item("GrdAcctPayOut_GridRecCnt") = CType(GRDGrdAcctPayOut.GetRecCnt, Integer)
-                .Item("PayoutAcctName") = CType(LBLPayoutAcctName.Text.ToString(), String)
-                .Item("MnuID") = CType(HDNMnuID.Value.ToString(), String)
-                .Item("ScrMVal") = CType(HDNScrMVal.Value.ToString(), String)
-                .Item("OprBrID") = CType(HDNOprBrID.Value.ToString(), String)
-                .Item("AmtLdgr") = CType(HDNAmtLdgr.Value.ToString(), String)
-                .Item("PayoutAcctValue") = CType(HDNPayoutAcctValue.Value.ToString(), String)
+                .Item("PayoutAcctName") = LBLPayoutAcctName.Text
+                .Item("MnuID") = HDNMnuID.Value
+                .Item("ScrMVal") = HDNScrMVal.Value
+                .Item("OprBrID") = HDNOprBrID.Value
+                .Item("AmtLdgr") = HDNAmtLdgr.Value
+                .Item("PayoutAcctValue") = HDNPayoutAcctValue.Value
             End With
 
             'Added to Store the Extra Control Properties
@@ -188,11 +188,11 @@ Partial Class UL_AcctPayOutsDetl_Add
                 dsFlds.Tables("TBLCONTROLDEF").Rows.Add(dwr3)
             End If
             With dsFlds.Tables("TBLCONTROLDEF").Rows(0)
-                .Item("HDU_PK_ID") = CType(HDN_HDU_PK_ID.Value.ToString(), String)
-                .Item("URL") = CType(HDN_URL.Value.ToString(), String)
-                .Item("DynTlBrChange") = CType(HdnDynTlBrChange.Value.ToString(), String)
+                .Item("HDU_PK_ID") = HDN_HDU_PK_ID.Value
+                .Item("URL") = HDN_URL.Value
+                .Item("DynTlBrChange") = HdnDynTlBrChange.Value
 
-                .Item("DisableAll") = CType(HDNDisableAll.Value.ToString(), String)
+                .Item("DisableAll") = HDNDisableAll.Value
             End With
 
             ' The row is ensured before ProcClearOMTaskDS is called, which keeps the one-row shape

@@ -169,7 +169,7 @@ Partial Public Class UL_AcctPayOutsDetl_Add
                     End If
                 Next
             End If
-            Return CStr(Val)
+            Return Val
         Catch
             Throw
         End Try

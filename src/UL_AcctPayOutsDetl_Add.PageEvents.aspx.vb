@@ -107,7 +107,7 @@ Partial Class UL_AcctPayOutsDetl_Add
                 StrDetXmlSchema = dsFlds.GetXmlSchema                           '/* Get the Schema of the XML data for other validations later */
                 objOMan.ScrXmlSchema = StrDetXmlSchema
                 Me.ViewState("StrDetXmlSchema") = StrDetXmlSchema
-                objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), CStr(FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)), Format(Now.Date(), Global_asax.DateFormat), "PageLoad")
+                objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date(), Global_asax.DateFormat), "PageLoad")
                 TXTPayOutType.AutoPostBack = True                               '/*  Txt Box lost focus  event is automatically called */
                 '/* Do the required action to handle a view page open mode */
                 If Left(FnRtnColValue("evOprtnTag"), 1) = "V" Then ProcViewPgOpenAction()

@@ -101,7 +101,7 @@ Partial Public Class UL_AcctPayOutsDetl_View
                 StrDetXmlSchema = dsFlds.GetXmlSchema                           '/* Get the Schema of the XML data for other validations later */
                 objOMan.ScrXmlSchema = StrDetXmlSchema
                 Me.ViewState("StrDetXmlSchema") = StrDetXmlSchema
-                objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), CStr(FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)), Format(Now.Date(), Global_asax.DateFormat), "PageLoad")
+                objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date(), Global_asax.DateFormat), "PageLoad")
                 '/* Do the required action to handle a view page open mode */
                 If Left(FnRtnColValue("evOprtnTag"), 1) = "V" Then ProcViewPgOpenAction()
                 '/*   If the user chooses an option from Get list ,The following block of code will execute */
@@ -420,31 +420,31 @@ Partial Public Class UL_AcctPayOutsDetl_View
                 dsFlds.Tables("SAM_tAcctPayOuts").Rows.Add(dwr)
             End If
             With dsFlds.Tables("SAM_tAcctPayOuts").Rows(0)
-                .Item("DBrID") = CType(DTXTBrID.Text.ToString(), String)
-                .Item("BrID") = CType(TXTBrID.Text.ToString(), String)
-                .Item("DPrdID") = CType(DTXTPrdID.Text.ToString(), String)
-                .Item("PrdID") = CType(TXTPrdID.Text.ToString(), String)
-                .Item("AcctID") = CType(TXTAcctID.Text.ToString(), String)
+                .Item("DBrID") = DTXTBrID.Text
+                .Item("BrID") = TXTBrID.Text
+                .Item("DPrdID") = DTXTPrdID.Text
+                .Item("PrdID") = TXTPrdID.Text
+                .Item("AcctID") = TXTAcctID.Text
                 ' Checkbox state is stored as a string through FnRtnBlnValue. FnSetBlnValue reads
                 ' it back in FnRetriveFromDs, so both sides must keep the same form.
                 .Item("Remove") = FnRtnBlnValue(CHKRemove)
-                .Item("PayOutID") = CType(HDNPayOutID.Value.ToString(), String)
-                .Item("DPayOutType") = CType(DVLBPayOutType.Text.ToString(), String)
-                .Item("PayOutType") = CType(VLBPayOutType.Text.ToString(), String)
-                .Item("SequenceNo") = CType(VLBSequenceNo.Text.ToString(), String)
-                .Item("IsOwnBank") = CType(HDNIsOwnBank.Value.ToString(), String)
-                .Item("DPayOutBrID") = CType(DVLBPayOutBrID.Text.ToString(), String)
-                .Item("PayOutBrID") = CType(VLBPayOutBrID.Text.ToString(), String)
-                .Item("DPayOutPrdID") = CType(DVLBPayOutPrdID.Text.ToString(), String)
-                .Item("PayOutPrdID") = CType(VLBPayOutPrdID.Text.ToString(), String)
-                .Item("PayOutAcctID") = CType(VLBPayOutAcctID.Text.ToString(), String)
+                .Item("PayOutID") = HDNPayOutID.Value
+                .Item("DPayOutType") = DVLBPayOutType.Text
+                .Item("PayOutType") = VLBPayOutType.Text
+                .Item("SequenceNo") = VLBSequenceNo.Text
+                .Item("IsOwnBank") = HDNIsOwnBank.Value
+                .Item("DPayOutBrID") = DVLBPayOutBrID.Text
+                .Item("PayOutBrID") = VLBPayOutBrID.Text
+                .Item("DPayOutPrdID") = DVLBPayOutPrdID.Text
+                .Item("PayOutPrdID") = VLBPayOutPrdID.Text
+                .Item("PayOutAcctID") = VLBPayOutAcctID.Text
                 .Item("ExcessAmtCredit") = FnRtnBlnValue(CHKExcessAmtCredit)
-                .Item("CreditPercentage") = CType(VLBCreditPercentage.Text.ToString(), String)
-                .Item("DestMicrNo") = CType(VLBDestMicrNo.Text.ToString(), String)
-                .Item("DestPrdID") = CType(VLBDestPrdID.Text.ToString(), String)
-                .Item("DestLdgrFolioNo") = CType(VLBDestLdgrFolioNo.Text.ToString(), String)
-                .Item("DestAcctNo") = CType(VLBDestAcctNo.Text.ToString(), String)
-                .Item("DestAcctName") = CType(VLBDestAcctName.Text.ToString(), String)
+                .Item("CreditPercentage") = VLBCreditPercentage.Text
+                .Item("DestMicrNo") = VLBDestMicrNo.Text
+                .Item("DestPrdID") = VLBDestPrdID.Text
+                .Item("DestLdgrFolioNo") = VLBDestLdgrFolioNo.Text
+                .Item("DestAcctNo") = VLBDestAcctNo.Text
+                .Item("DestAcctName") = VLBDestAcctName.Text
             End With
             'TBLCONTROL Tab
             If dsFlds.Tables("TBLCONTROL").Rows.Count <= 0 Then
@@ -452,19 +452,19 @@ Partial Public Class UL_AcctPayOutsDetl_View
                 dsFlds.Tables("TBLCONTROL").Rows.Add(dwr2)
             End If
             With dsFlds.Tables("TBLCONTROL").Rows(0)
-                .Item("AcctName") = CType(VLBAcctName.Text.ToString(), String)
+                .Item("AcctName") = VLBAcctName.Text
                 ' The grid content is written alongside the header fields. A save therefore
                 ' carries the full payout list and its deletions in one dataset.
                 .Item("GrdAcctPayOut_GrdXml") = CType(GRDGrdAcctPayOut.GetGridXml, String)
                 .Item("GrdAcctPayOut_TotXml") = CType(GRDGrdAcctPayOut.GetTotXml, String)
                 .Item("GrdAcctPayOut_DelRows") = CType(GRDGrdAcctPayOut.GetDelRows, String)
                 .Item("GrdAcctPayOut_GridRecCnt") = CType(GRDGrdAcctPayOut.GetRecCnt, Integer)
-                .Item("PayoutAcctName") = CType(VLBPayoutAcctName.Text.ToString(), String)
-                .Item("MnuID") = CType(HDNMnuID.Value.ToString(), String)
-                .Item("ScrMVal") = CType(HDNScrMVal.Value.ToString(), String)
-                .Item("OprBrID") = CType(HDNOprBrID.Value.ToString(), String)
-                .Item("AmtLdgr") = CType(HDNAmtLdgr.Value.ToString(), String)
-                .Item("PayoutAcctValue") = CType(HDNPayoutAcctValue.Value.ToString(), String)
+                .Item("PayoutAcctName") = VLBPayoutAcctName.Text
+                .Item("MnuID") = HDNMnuID.Value
+                .Item("ScrMVal") = HDNScrMVal.Value
+                .Item("OprBrID") = HDNOprBrID.Value
+                .Item("AmtLdgr") = HDNAmtLdgr.Value
+                .Item("PayoutAcctValue") = HDNPayoutAcctValue.Value
             End With
 
             'Added to Store the Extra Control Properties
@@ -473,11 +473,11 @@ Partial Public Class UL_AcctPayOutsDetl_View
                 dsFlds.Tables("TBLCONTROLDEF").Rows.Add(dwr3)
             End If
             With dsFlds.Tables("TBLCONTROLDEF").Rows(0)
-                .Item("HDU_PK_ID") = CType(HDN_HDU_PK_ID.Value.ToString(), String)
-                .Item("URL") = CType(HDN_URL.Value.ToString(), String)
-                .Item("DynTlBrChange") = CType(HdnDynTlBrChange.Value.ToString(), String)
+                .Item("HDU_PK_ID") = HDN_HDU_PK_ID.Value
+                .Item("URL") = HDN_URL.Value
+                .Item("DynTlBrChange") = HdnDynTlBrChange.Value
 
-                .Item("DisableAll") = CType(HDNDisableAll.Value.ToString(), String)
+                .Item("DisableAll") = HDNDisableAll.Value
             End With
 
             ' The row is ensured before ProcClearOMTaskDS is called, which keeps the one-row shape

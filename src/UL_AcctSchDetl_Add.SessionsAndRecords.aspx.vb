@@ -436,17 +436,13 @@ Partial Public Class UL_AcctSchDetl_Add
             For i = 3 To KeyWordsSplit.Length - 1
                 Select Case i
                     Case 3
-                        Dim txtID As TextBox = TXTBrID
-                        txtID.Text = KeyWordsSplit(3).ToString
+                        TXTBrID.Text = KeyWordsSplit(3)
                     Case 4
-                        Dim txtID As TextBox = TXTPrdID
-                        txtID.Text = KeyWordsSplit(4).ToString
+                        TXTPrdID.Text = KeyWordsSplit(4)
                     Case 5
-                        Dim txtID As TextBox = TXTAcctID
-                        txtID.Text = KeyWordsSplit(5).ToString
+                        TXTAcctID.Text = KeyWordsSplit(5)
                     Case 6
-                        Dim txtID As TextBox = TXTRevID
-                        txtID.Text = KeyWordsSplit(6).ToString
+                        TXTRevID.Text = KeyWordsSplit(6)
                 End Select
             Next
 

@@ -144,7 +144,7 @@ Partial Public Class UL_LON_ERT
             ' The control and event names let the business tier choose which handler to run.
             strResult = objOMan.FnCallFrmUIEvent(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), CtlName, EventName, blnAllowOverride)
             objXmlMsg.FuncGetXMLString(strResult(1), ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema)
-            FnUIEventRtnFuncs = CStr(strResult(0))
+            FnUIEventRtnFuncs = strResult(0)
             FnExecuteTask()
         Catch
             Throw
@@ -159,7 +159,7 @@ Partial Public Class UL_LON_ERT
             Dim strResult() As String ' Array Is used To hold multiple return values from Middle tier.
             strResult = objOMan.FnInitPage(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
             objXmlMsg.FuncGetXMLString(strResult(1), ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema)
-            FnPageInitFuncs = CStr(strResult(0))
+            FnPageInitFuncs = strResult(0)
             FnExecuteTask()
         Catch
             Throw
