@@ -111,10 +111,10 @@ Partial Public Class UL_AcctSchDetl_Add
 
     Private Function FnGetIt()
         Try
-            Dim txtGetIt As String
+            Dim strGetIt As String
             Dim objColl As New Collection
-            txtGetIt = (Request.Form("txtGetIt")).ToUpper
-            objColl = objUIFunctions.FnGetItCommon(txtGetIt, FnRetPageHdnVal(HdnPageQryStrVal.Value, 2), Session("evUsrId"), Session("evJobRole"))
+            strGetIt = (Request.Form("txtGetIt")).ToUpper
+            objColl = objUIFunctions.FnGetItCommon(strGetIt, FnRetPageHdnVal(HdnPageQryStrVal.Value, 2), Session("evUsrId"), Session("evJobRole"))
 
             If IsNothing(objColl) Then
                 SetFocus("txtGetIt")

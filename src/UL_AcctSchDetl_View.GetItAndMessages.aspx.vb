@@ -8,35 +8,35 @@ Partial Public Class UL_AcctSchDetl_View
         Try
             Dim StrItComb As String
             StrItComb = Request.Form("txtGetIt").ToUpper
-            Dim G As New Collection
-            G = objUIFunctions.FnGetItCommon(StrItComb, FnRetPageHdnVal(HdnPageQryStrVal.Value, enmPageQryStr.Screen), Session("evUsrId"), Session("evJobRole"))
-            If IsNothing(G) Then
+            Dim ColGetIt As New Collection
+            ColGetIt = objUIFunctions.FnGetItCommon(StrItComb, FnRetPageHdnVal(HdnPageQryStrVal.Value, enmPageQryStr.Screen), Session("evUsrId"), Session("evJobRole"))
+            If IsNothing(ColGetIt) Then
                 SetFocus("txtGetIt")
             Else
                 Session("BtnTriggered") = "btnGetIt" 'To Check Getit Is Trigerred By Button Click Or Enter Key(In case of ENTER Key,Focus to be set)
-                If G("HasValues") = -1 Then
-                    HdnPageQryStrVal.Value = G("MnuId") + "|"
-                    HdnPageQryStrVal.Value += G("ScreenId") + "|"
-                    HdnPageQryStrVal.Value += G("MenuPath") + "|"
-                    HdnPageQryStrVal.Value += G("AccessRights")
-                    Session(G("ScreenId") & "CALLED") = G("ScrAcronym") + StrSeperator 'SetSessionSecurity
-                    Session(G("ScreenId") & "CALLED") += G("ScrType") + StrSeperator 'SetSessionSecurity
-                    Session(G("ScreenId") & "CALLED") += G("Mode") + StrSeperator 'SetSessionSecurity
-                    Session(G("ScreenId") & "CALLED") += G("KeyFields") 'SetSessionSecurity
-                    Session(G("ScreenId") & "PrntTlBarAXN") = G("Mode")
+                If ColGetIt("HasValues") = -1 Then
+                    HdnPageQryStrVal.Value = ColGetIt("MnuId") + "|"
+                    HdnPageQryStrVal.Value += ColGetIt("ScreenId") + "|"
+                    HdnPageQryStrVal.Value += ColGetIt("MenuPath") + "|"
+                    HdnPageQryStrVal.Value += ColGetIt("AccessRights")
+                    Session(ColGetIt("ScreenId") & "CALLED") = ColGetIt("ScrAcronym") + StrSeperator 'SetSessionSecurity
+                    Session(ColGetIt("ScreenId") & "CALLED") += ColGetIt("ScrType") + StrSeperator 'SetSessionSecurity
+                    Session(ColGetIt("ScreenId") & "CALLED") += ColGetIt("Mode") + StrSeperator 'SetSessionSecurity
+                    Session(ColGetIt("ScreenId") & "CALLED") += ColGetIt("KeyFields") 'SetSessionSecurity
+                    Session(ColGetIt("ScreenId") & "PrntTlBarAXN") = ColGetIt("Mode")
 
-                    If G("SplitLength") > 1 Then
-                        Select Case UCase(G("ScrType"))
+                    If ColGetIt("SplitLength") > 1 Then
+                        Select Case UCase(ColGetIt("ScrType"))
                             Case "EV"
                                 Session("evScrType") = "EV" 'CHANGE01 - EV Action Screens Are Opened As Popup
-                                RegisterStartupScript("OpenNewWindow", G("PageType")) 'CHANGE01 - EV Action Screens Are Opened As Popup
+                                RegisterStartupScript("OpenNewWindow", ColGetIt("PageType")) 'CHANGE01 - EV Action Screens Are Opened As Popup
                             Case "N"
-                                RegisterStartupScript("OpenNewWindow", G("PageType")) 'CHANGE01 - New Action Screens(MOD,AUFT,VR(Later)) Are Opened As Popup
+                                RegisterStartupScript("OpenNewWindow", ColGetIt("PageType")) 'CHANGE01 - New Action Screens(MOD,AUFT,VR(Later)) Are Opened As Popup
                             Case Else
-                                Response.Redirect(G("PageType"), False)
+                                Response.Redirect(ColGetIt("PageType"), False)
                         End Select
                     Else
-                        Response.Redirect(G("PageType"), False)
+                        Response.Redirect(ColGetIt("PageType"), False)
                     End If
                 End If
             End If
