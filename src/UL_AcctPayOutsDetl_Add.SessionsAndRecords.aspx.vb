@@ -370,9 +370,9 @@ Partial Public Class UL_AcctPayOutsDetl_Add
             ' boxes unchanged.
             For intCtr = 3 To intLmtVal
                 Select Case intCtr
-                    Case 3 : TXTBrID.Text = ArrKeyVal(3).ToString
-                    Case 4 : TXTPrdID.Text = ArrKeyVal(4).ToString
-                    Case 5 : TXTAcctID.Text = ArrKeyVal(5).ToString
+                    Case 3 : TXTBrID.Text = ArrKeyVal(3)
+                    Case 4 : TXTPrdID.Text = ArrKeyVal(4)
+                    Case 5 : TXTAcctID.Text = ArrKeyVal(5)
                 End Select
             Next
             If ArrKeyVal.Length > 2 Then

@@ -352,11 +352,11 @@ Partial Public Class UL_AcctPayOutsDetl_View : Inherits System.Web.UI.Page
             For i = 3 To iCount
                 Select Case i
                     Case 3
-                        CType(TXTBrID, TTtext.FRW.TTtext).Text = StrSessionVar(3).ToString
+                        TXTBrID.Text = StrSessionVar(3)
                     Case 4
-                        CType(TXTPrdID, TTtext.FRW.TTtext).Text = StrSessionVar(4).ToString
+                        TXTPrdID.Text = StrSessionVar(4)
                     Case 5
-                        CType(TXTAcctID, TTtext.FRW.TTtext).Text = StrSessionVar(5).ToString
+                        TXTAcctID.Text = StrSessionVar(5)
                 End Select
             Next i
             If StrSessionVar.Length > 2 Then
@@ -406,9 +406,9 @@ Partial Public Class UL_AcctPayOutsDetl_View : Inherits System.Web.UI.Page
 
     Public Function FnRetSessionVar()
         Try
-            CType(TXTBrID, TTtext.FRW.TTtext).Text = Session.Item("BrID_LON")
-            CType(TXTPrdID, TTtext.FRW.TTtext).Text = Session.Item("PrdID_LON")
-            CType(TXTAcctID, TTtext.FRW.TTtext).Text = Session.Item("AcctID_LON")
+            TXTBrID.Text = Session.Item("BrID_LON")
+            TXTPrdID.Text = Session.Item("PrdID_LON")
+            TXTAcctID.Text = Session.Item("AcctID_LON")
             ' Screen type V always forces view mode, whatever the parent page's action was.
             If StrScrType = "V" Then
                 ToolTxt.Value = "V"
@@ -434,7 +434,7 @@ Partial Public Class UL_AcctPayOutsDetl_View : Inherits System.Web.UI.Page
                     StrMnuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
                     ' The lookup key is branch, product and account joined by "|", for example
                     ' 001|L1|A100.
-                    strTmp = New String() {CType(TXTBrID, TTtext.FRW.TTtext).Text, "|", CType(TXTPrdID, TTtext.FRW.TTtext).Text, "|", CType(TXTAcctID, TTtext.FRW.TTtext).Text}
+                    strTmp = New String() {TXTBrID.Text, "|", TXTPrdID.Text, "|", TXTAcctID.Text}
                     strResults = String.Concat(strTmp)
                     strUnAuthId = CType(FnGetUnAuthorizedId(StrMnuId, strResults), String())
                     ' A first element of -1 means the second element holds the unauthorised

@@ -289,36 +289,36 @@ Partial Class UL_AcctSchDetl_Add
                 dsFlds.Tables("LON_tAcctSchDetl").Rows.Add(thisRow)
             End If
             VarLON_tAcctSchDetl = dsFlds.Tables("LON_tAcctSchDetl").Rows(0)
-            VarLON_tAcctSchDetl("DBrID") = DTXTBrID.Text.ToString()
-            VarLON_tAcctSchDetl("BrID") = TXTBrID.Text.ToString()
-            VarLON_tAcctSchDetl("DPrdID") = DTXTPrdID.Text.ToString()
-            VarLON_tAcctSchDetl("PrdID") = TXTPrdID.Text.ToString()
-            VarLON_tAcctSchDetl("DAcctID") = DTXTAcctID.Text.ToString()
-            VarLON_tAcctSchDetl("AcctID") = TXTAcctID.Text.ToString()
-            VarLON_tAcctSchDetl("DRevID") = DTXTRevID.Text.ToString()
-            VarLON_tAcctSchDetl("RevID") = TXTRevID.Text.ToString()
+            VarLON_tAcctSchDetl("DBrID") = DTXTBrID.Text
+            VarLON_tAcctSchDetl("BrID") = TXTBrID.Text
+            VarLON_tAcctSchDetl("DPrdID") = DTXTPrdID.Text
+            VarLON_tAcctSchDetl("PrdID") = TXTPrdID.Text
+            VarLON_tAcctSchDetl("DAcctID") = DTXTAcctID.Text
+            VarLON_tAcctSchDetl("AcctID") = TXTAcctID.Text
+            VarLON_tAcctSchDetl("DRevID") = DTXTRevID.Text
+            VarLON_tAcctSchDetl("RevID") = TXTRevID.Text
             ' SelectedItem is Nothing when a list has no items. Every DropDownList read in this
             ' method must hold at least one item, or the read throws NullReferenceException.
-            VarLON_tAcctSchDetl("PurPose") = CBOPurPose.SelectedItem.Value.ToString()
-            VarLON_tAcctSchDetl("RevType") = CBORevType.SelectedItem.Value.ToString()
-            VarLON_tAcctSchDetl("ConPrepay") = CBOConPrepay.SelectedItem.Value.ToString()
-            VarLON_tAcctSchDetl("conEMI") = CBOconEMI.SelectedItem.Value.ToString()
+            VarLON_tAcctSchDetl("PurPose") = CBOPurPose.SelectedItem.Value
+            VarLON_tAcctSchDetl("RevType") = CBORevType.SelectedItem.Value
+            VarLON_tAcctSchDetl("ConPrepay") = CBOConPrepay.SelectedItem.Value
+            VarLON_tAcctSchDetl("conEMI") = CBOconEMI.SelectedItem.Value
             ' EMINew is taken from TXTRevEMI, and CurrEMI in TBLCONTROL from TXTEmiAmt. These two
             ' columns do not follow their control names, so check both ends when renaming.
-            VarLON_tAcctSchDetl("EMINew") = TXTRevEMI.Text.ToString()
-            VarLON_tAcctSchDetl("RevDate") = TTDRevDate.Text.ToString()
-            VarLON_tAcctSchDetl("EffDate") = HDNEffDate.Value.ToString()
-            VarLON_tAcctSchDetl("RevLnAmt") = LBLRevLnAmt.Text.ToString()
-            VarLON_tAcctSchDetl("RevDays") = HDNRevDays.Value.ToString()
-            VarLON_tAcctSchDetl("RevMonths") = HDNRevMonths.Value.ToString()
-            VarLON_tAcctSchDetl("RevExpDate") = LBLRevExpDate.Text.ToString()
-            VarLON_tAcctSchDetl("RevIntVariance") = CBORevIntVariance.SelectedItem.Value.ToString()
+            VarLON_tAcctSchDetl("EMINew") = TXTRevEMI.Text
+            VarLON_tAcctSchDetl("RevDate") = TTDRevDate.Text
+            VarLON_tAcctSchDetl("EffDate") = HDNEffDate.Value
+            VarLON_tAcctSchDetl("RevLnAmt") = LBLRevLnAmt.Text
+            VarLON_tAcctSchDetl("RevDays") = HDNRevDays.Value
+            VarLON_tAcctSchDetl("RevMonths") = HDNRevMonths.Value
+            VarLON_tAcctSchDetl("RevExpDate") = LBLRevExpDate.Text
+            VarLON_tAcctSchDetl("RevIntVariance") = CBORevIntVariance.SelectedItem.Value
             ' This goes into a Double column, so the value must convert to a number or the
             ' assignment throws.
             VarLON_tAcctSchDetl("RevIntVarRate") = TTNRevIntVarRate.NumericValue()
             ' Remarks is the only value passed through objEncoder before storage, and objEncoder
             ' must be set before this runs. All other text goes in as entered.
-            VarLON_tAcctSchDetl("Remarks") = objEncoder.Encode(MULRemarks.Text.ToString)
+            VarLON_tAcctSchDetl("Remarks") = objEncoder.Encode(MULRemarks.Text)
             ' ======================================================================================
             '  TBLCONTROL
             ' ======================================================================================
@@ -327,42 +327,42 @@ Partial Class UL_AcctSchDetl_Add
                 dsFlds.Tables("TBLCONTROL").Rows.Add(TBLCONTROL)
             End If
             VarTBLCONTROL = dsFlds.Tables("TBLCONTROL").Rows(0)
-            VarTBLCONTROL("AcctName") = LBLAcctName.Text.ToString()
-            VarTBLCONTROL("PrdName") = LBLPrdName.Text.ToString()
-            VarTBLCONTROL("Scheme") = LBLScheme.Text.ToString()
-            VarTBLCONTROL("CurrEMI") = TXTEmiAmt.Text.ToString()
-            VarTBLCONTROL("CurROI") = LBLCurROI.Text.ToString()
-            VarTBLCONTROL("ProROI") = LBLProROI.Text.ToString()
-            VarTBLCONTROL("CurTenure") = LBLCurTenure.Text.ToString()
-            VarTBLCONTROL("ReOptn") = CBOReOptn.SelectedItem.Value.ToString()
-            VarTBLCONTROL("RevEMi") = LBLRevEMi.Text.ToString()
-            VarTBLCONTROL("RevTenure") = LBLRevTenure.Text.ToString()
-            VarTBLCONTROL("Emidt") = LBLEmidt.Text.ToString()
+            VarTBLCONTROL("AcctName") = LBLAcctName.Text
+            VarTBLCONTROL("PrdName") = LBLPrdName.Text
+            VarTBLCONTROL("Scheme") = LBLScheme.Text
+            VarTBLCONTROL("CurrEMI") = TXTEmiAmt.Text
+            VarTBLCONTROL("CurROI") = LBLCurROI.Text
+            VarTBLCONTROL("ProROI") = LBLProROI.Text
+            VarTBLCONTROL("CurTenure") = LBLCurTenure.Text
+            VarTBLCONTROL("ReOptn") = CBOReOptn.SelectedItem.Value
+            VarTBLCONTROL("RevEMi") = LBLRevEMi.Text
+            VarTBLCONTROL("RevTenure") = LBLRevTenure.Text
+            VarTBLCONTROL("Emidt") = LBLEmidt.Text
             VarTBLCONTROL("ExtendAmt") = TTNExtendAmt.NumericValue()
-            VarTBLCONTROL("TenureOptn") = CBOTenureOptn.SelectedItem.Value.ToString()
+            VarTBLCONTROL("TenureOptn") = CBOTenureOptn.SelectedItem.Value
             VarTBLCONTROL("ExtendedDays") = TTNExtendedDays.NumericValue()
             VarTBLCONTROL("ExtendedMonths") = TTNExtendedMonths.NumericValue()
-            VarTBLCONTROL("TmpRevDays") = LBLTmpRevDays.Text.ToString()
-            VarTBLCONTROL("TmpRevMon") = LBLTmpRevMon.Text.ToString()
-            VarTBLCONTROL("PreviousRevisedDate") = HDNPreviousRevisedDate.Value.ToString()
-            VarTBLCONTROL("ROI") = HDNROI.Value.ToString()
-            VarTBLCONTROL("RepayTemp") = HDNRepayTemp.Value.ToString()
-            VarTBLCONTROL("RepaymentCalc") = HDNRepaymentCalc.Value.ToString()
-            VarTBLCONTROL("RepaySch") = HDNRepaySch.Value.ToString()
-            VarTBLCONTROL("BusnsDate") = HDNBusnsDate.Value.ToString()
-            VarTBLCONTROL("OprBrID") = HDNOprBrID.Value.ToString()
-            VarTBLCONTROL("IntParam") = HDNIntParam.Value.ToString()
-            VarTBLCONTROL("SplRate") = HDNSplRate.Value.ToString()
-            VarTBLCONTROL("AdvColln") = HDNAdvColln.Value.ToString()
-            VarTBLCONTROL("Rate") = HDNRate.Value.ToString()
-            VarTBLCONTROL("EMI") = HDNEMI.Value.ToString()
+            VarTBLCONTROL("TmpRevDays") = LBLTmpRevDays.Text
+            VarTBLCONTROL("TmpRevMon") = LBLTmpRevMon.Text
+            VarTBLCONTROL("PreviousRevisedDate") = HDNPreviousRevisedDate.Value
+            VarTBLCONTROL("ROI") = HDNROI.Value
+            VarTBLCONTROL("RepayTemp") = HDNRepayTemp.Value
+            VarTBLCONTROL("RepaymentCalc") = HDNRepaymentCalc.Value
+            VarTBLCONTROL("RepaySch") = HDNRepaySch.Value
+            VarTBLCONTROL("BusnsDate") = HDNBusnsDate.Value
+            VarTBLCONTROL("OprBrID") = HDNOprBrID.Value
+            VarTBLCONTROL("IntParam") = HDNIntParam.Value
+            VarTBLCONTROL("SplRate") = HDNSplRate.Value
+            VarTBLCONTROL("AdvColln") = HDNAdvColln.Value
+            VarTBLCONTROL("Rate") = HDNRate.Value
+            VarTBLCONTROL("EMI") = HDNEMI.Value
             ' EmiRevision is a string column, so the checkbox state is converted through
             ' FnRtnBlnValue before it is stored.
             VarTBLCONTROL("EmiRevision") = FnRtnBlnValue(CHKEmiRevision)
-            VarTBLCONTROL("EFI") = LBLEFI.Text.ToString()
-            VarTBLCONTROL("PrinRepayamt") = LBLPrinRepayamt.Text.ToString()
-            VarTBLCONTROL("FirstmonInstAmt") = LBLFirstmonInstAmt.Text.ToString()
-            VarTBLCONTROL("RestMonInstAmt") = LBLRestMonInstAmt.Text.ToString()
+            VarTBLCONTROL("EFI") = LBLEFI.Text
+            VarTBLCONTROL("PrinRepayamt") = LBLPrinRepayamt.Text
+            VarTBLCONTROL("FirstmonInstAmt") = LBLFirstmonInstAmt.Text
+            VarTBLCONTROL("RestMonInstAmt") = LBLRestMonInstAmt.Text
             '==========================================================================================
             ' LON_tInstEnt
             '==========================================================================================
@@ -371,13 +371,13 @@ Partial Class UL_AcctSchDetl_Add
                 dsFlds.Tables("LON_tInstEnt").Rows.Add(LON_tInstEnt)
             End If
             VarLON_tInstEnt = dsFlds.Tables("LON_tInstEnt").Rows(0)
-            VarLON_tInstEnt("LnAmt") = LBLLnAmt.Text.ToString()
-            VarLON_tInstEnt("TenureDays") = LBLTenureDays.Text.ToString()
-            VarLON_tInstEnt("TenureMonths") = LBLTenureMonths.Text.ToString()
-            VarLON_tInstEnt("OpeningDt") = LBLOpeningDt.Text.ToString()
-            VarLON_tInstEnt("ExpiryDt") = LBLExpiryDt.Text.ToString()
-            VarLON_tInstEnt("IntVariance") = LBLIntVariance.Text.ToString()
-            VarLON_tInstEnt("IntVarRate") = LBLIntVarRate.Text.ToString()
+            VarLON_tInstEnt("LnAmt") = LBLLnAmt.Text
+            VarLON_tInstEnt("TenureDays") = LBLTenureDays.Text
+            VarLON_tInstEnt("TenureMonths") = LBLTenureMonths.Text
+            VarLON_tInstEnt("OpeningDt") = LBLOpeningDt.Text
+            VarLON_tInstEnt("ExpiryDt") = LBLExpiryDt.Text
+            VarLON_tInstEnt("IntVariance") = LBLIntVariance.Text
+            VarLON_tInstEnt("IntVarRate") = LBLIntVarRate.Text
             '   ======================================================================================
             '    LON_tAcctBaln
             '   ======================================================================================
@@ -386,9 +386,9 @@ Partial Class UL_AcctSchDetl_Add
                 dsFlds.Tables("LON_tAcctBaln").Rows.Add(LON_tAcctBaln)
             End If
             VarLON_tAcctBaln = dsFlds.Tables("LON_tAcctBaln").Rows(0)
-            VarLON_tAcctBaln("TotOS") = LBLTotOS.Text.ToString()
-            VarLON_tAcctBaln("LstDmdDt") = HDNLstDmdDt.Value.ToString()
-            VarLON_tAcctBaln("NxtDmdDt") = HDNNxtDmdDt.Value.ToString()
+            VarLON_tAcctBaln("TotOS") = LBLTotOS.Text
+            VarLON_tAcctBaln("LstDmdDt") = HDNLstDmdDt.Value
+            VarLON_tAcctBaln("NxtDmdDt") = HDNNxtDmdDt.Value
             '   ========================================================================================
             '     TBLCONTROLDEF
             '   ========================================================================================
@@ -397,10 +397,10 @@ Partial Class UL_AcctSchDetl_Add
                 dsFlds.Tables("TBLCONTROLDEF").Rows.Add(TBLCONTROLDEF)
             End If
             VarTBLCONTROLDEF = dsFlds.Tables("TBLCONTROLDEF").Rows(0)
-            VarTBLCONTROLDEF("HDU_PK_ID") = HDN_HDU_PK_ID.Value.ToString()
-            VarTBLCONTROLDEF("URL") = HDN_URL.Value.ToString()
-            VarTBLCONTROLDEF("DynTlBrChange") = HDNDynTlBrChange.Value.ToString()
-            VarTBLCONTROLDEF("DisableAll") = HDNDisableAll.Value.ToString()
+            VarTBLCONTROLDEF("HDU_PK_ID") = HDN_HDU_PK_ID.Value
+            VarTBLCONTROLDEF("URL") = HDN_URL.Value
+            VarTBLCONTROLDEF("DynTlBrChange") = HDNDynTlBrChange.Value
+            VarTBLCONTROLDEF("DisableAll") = HDNDisableAll.Value
             '   ===========================================================================================
             '   TBLOMTASK
             '   ===========================================================================================

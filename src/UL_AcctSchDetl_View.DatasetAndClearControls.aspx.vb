@@ -38,34 +38,32 @@ Partial Public Class UL_AcctSchDetl_View
             End If
 
             With dsFlds.Tables("LON_tAcctSchDetl").Rows(0)
-                .Item("DBrID") = DTXTBrID.Text.ToString
-                ' Each key is stored twice: the D-prefixed display text and the key text box. The
-                ' CType to TextBox fails with an InvalidCastException if the control is not a
-                ' TextBox.
-                .Item("BrID") = CType(TXTBrID, TextBox).Text.ToString
-                .Item("DPrdID") = DTXTPrdID.Text.ToString
-                .Item("PrdID") = CType(TXTPrdID, TextBox).Text.ToString
-                .Item("DAcctID") = DTXTAcctID.Text.ToString
-                .Item("AcctID") = CType(TXTAcctID, TextBox).Text.ToString
-                .Item("DRevID") = DTXTRevID.Text.ToString
-                .Item("RevID") = CType(TXTRevID, TextBox).Text.ToString
+                .Item("DBrID") = DTXTBrID.Text
+                ' Each key is stored twice: the D-prefixed display text and the key text box.
+                .Item("BrID") = TXTBrID.Text
+                .Item("DPrdID") = DTXTPrdID.Text
+                .Item("PrdID") = TXTPrdID.Text
+                .Item("DAcctID") = DTXTAcctID.Text
+                .Item("AcctID") = TXTAcctID.Text
+                .Item("DRevID") = DTXTRevID.Text
+                .Item("RevID") = TXTRevID.Text
 
-                .Item("PurPose") = VLBPurPose.Text.ToString
-                .Item("RevDate") = VLBRevDate.Text.ToString
+                .Item("PurPose") = VLBPurPose.Text
+                .Item("RevDate") = VLBRevDate.Text
 
                 ' The effective date comes from a hidden field, so it is posted back even though
                 ' it is not shown in a label.
-                .Item("EffDate") = HDNEffDate.Value.ToString
+                .Item("EffDate") = HDNEffDate.Value
 
-                .Item("RevLnAmt") = VLBRevLnAmt.Text.ToString
-                .Item("RevDays") = VLBRevDays.Text.ToString
-                .Item("RevMonths") = VLBRevMonths.Text.ToString
-                .Item("RevExpDate") = VLBRevExpDate.Text.ToString
-                .Item("RevIntVariance") = VLBRevIntVariance.Text.ToString
-                .Item("RevIntVarRate") = VLBRevIntVarRate.Text.ToString
+                .Item("RevLnAmt") = VLBRevLnAmt.Text
+                .Item("RevDays") = VLBRevDays.Text
+                .Item("RevMonths") = VLBRevMonths.Text
+                .Item("RevExpDate") = VLBRevExpDate.Text
+                .Item("RevIntVariance") = VLBRevIntVariance.Text
+                .Item("RevIntVarRate") = VLBRevIntVarRate.Text
                 ' Remarks are stored encoded. FnRetriveFromDs decodes them, so the two calls must
                 ' stay paired or the remarks will not come back as typed.
-                .Item("Remarks") = objEncoder.Encode(MULRemarks.Text.ToString)
+                .Item("Remarks") = objEncoder.Encode(MULRemarks.Text)
             End With
 
             If dsFlds.Tables("TBLCONTROL").Rows.Count <= 0 Then
@@ -74,23 +72,23 @@ Partial Public Class UL_AcctSchDetl_View
             End If
 
             With dsFlds.Tables("TBLCONTROL").Rows(0)
-                .Item("AcctName") = VLBAcctName.Text.ToString
-                .Item("ExtendAmt") = VLBExtendAmt.Text.ToString
-                .Item("ExtendedDays") = VLBExtendedDays.Text.ToString
-                .Item("ExtendedMonths") = VLBExtendedMonths.Text.ToString
-                .Item("PreviousRevisedDate") = HDNPreviousRevisedDate.Value.ToString
-                .Item("ROI") = HDNROI.Value.ToString
+                .Item("AcctName") = VLBAcctName.Text
+                .Item("ExtendAmt") = VLBExtendAmt.Text
+                .Item("ExtendedDays") = VLBExtendedDays.Text
+                .Item("ExtendedMonths") = VLBExtendedMonths.Text
+                .Item("PreviousRevisedDate") = HDNPreviousRevisedDate.Value
+                .Item("ROI") = HDNROI.Value
 
-                .Item("RepayTemp") = HDNRepayTemp.Value.ToString
-                .Item("RepaymentCalc") = HDNRepaymentCalc.Value.ToString
-                .Item("RepaySch") = HDNRepaySch.Value.ToString
-                .Item("BusnsDate") = HDNBusnsDate.Value.ToString
-                .Item("OprBrID") = HDNOprBrID.Value.ToString
-                .Item("IntParam") = HDNIntParam.Value.ToString
-                .Item("EFI") = VLBEFI.Text.ToString
-                .Item("PrinRepayamt") = VLBPrinRepayamt.Text.ToString
-                .Item("FirstmonInstAmt") = VLBFirstmonInstAmt.Text.ToString
-                .Item("RestMonInstAmt") = VLBRestMonInstAmt.Text.ToString
+                .Item("RepayTemp") = HDNRepayTemp.Value
+                .Item("RepaymentCalc") = HDNRepaymentCalc.Value
+                .Item("RepaySch") = HDNRepaySch.Value
+                .Item("BusnsDate") = HDNBusnsDate.Value
+                .Item("OprBrID") = HDNOprBrID.Value
+                .Item("IntParam") = HDNIntParam.Value
+                .Item("EFI") = VLBEFI.Text
+                .Item("PrinRepayamt") = VLBPrinRepayamt.Text
+                .Item("FirstmonInstAmt") = VLBFirstmonInstAmt.Text
+                .Item("RestMonInstAmt") = VLBRestMonInstAmt.Text
             End With
             If dsFlds.Tables("LON_tInstEnt").Rows.Count <= 0 Then
                 nrowLnaInstenT = dsFlds.Tables("LON_tInstEnt").NewRow
@@ -98,13 +96,13 @@ Partial Public Class UL_AcctSchDetl_View
             End If
 
             With dsFlds.Tables("LON_tInstEnt").Rows(0)
-                .Item("LnAmt") = VLBLnAmt.Text.ToString
-                .Item("TenureDays") = VLBTenureDays.Text.ToString
-                .Item("TenureMonths") = VLBTenureMonths.Text.ToString
-                .Item("OpeningDt") = VLBOpeningDt.Text.ToString
-                .Item("ExpiryDt") = VLBExpiryDt.Text.ToString
-                .Item("IntVariance") = VLBIntVariance.Text.ToString
-                .Item("IntVarRate") = VLBIntVarRate.Text.ToString
+                .Item("LnAmt") = VLBLnAmt.Text
+                .Item("TenureDays") = VLBTenureDays.Text
+                .Item("TenureMonths") = VLBTenureMonths.Text
+                .Item("OpeningDt") = VLBOpeningDt.Text
+                .Item("ExpiryDt") = VLBExpiryDt.Text
+                .Item("IntVariance") = VLBIntVariance.Text
+                .Item("IntVarRate") = VLBIntVarRate.Text
 
             End With
 
@@ -115,7 +113,7 @@ Partial Public Class UL_AcctSchDetl_View
             End If
 
             With dsFlds.Tables("LON_tAcctBaln").Rows(0)
-                .Item("TotOS") = VLBTotOS.Text.ToString
+                .Item("TotOS") = VLBTotOS.Text
             End With
 
             If dsFlds.Tables("TBLCONTROLDEF").Rows.Count <= 0 Then
@@ -124,7 +122,7 @@ Partial Public Class UL_AcctSchDetl_View
             End If
 
             With dsFlds.Tables("TBLCONTROLDEF").Rows(0)
-                .Item("HDU_PK_ID") = HDN_HDU_PK_ID.Value.ToString
+                .Item("HDU_PK_ID") = HDN_HDU_PK_ID.Value
             End With
 
             ' Only the row is ensured here; no columns are set. The row exists before
@@ -172,13 +170,13 @@ Partial Public Class UL_AcctSchDetl_View
             With dsFlds.Tables("LON_tAcctSchDetl").Rows(0)
 
                 DTXTBrID.Text = FnChkDBNull(.Item("DBrID"), "String")
-                CType(TXTBrID, TextBox).Text = FnChkDBNull(.Item("BrID"), "String")
+                TXTBrID.Text = FnChkDBNull(.Item("BrID"), "String")
                 DTXTPrdID.Text = FnChkDBNull(.Item("DPrdID"), "String")
-                CType(TXTPrdID, TextBox).Text = FnChkDBNull(.Item("PrdID"), "String")
+                TXTPrdID.Text = FnChkDBNull(.Item("PrdID"), "String")
                 DTXTAcctID.Text = FnChkDBNull(.Item("DAcctID"), "String")
-                CType(TXTAcctID, TextBox).Text = FnChkDBNull(.Item("AcctID"), "String")
+                TXTAcctID.Text = FnChkDBNull(.Item("AcctID"), "String")
                 DTXTRevID.Text = FnChkDBNull(.Item("DRevID"), "String")
-                CType(TXTRevID, TextBox).Text = FnChkDBNull(.Item("RevID"), "String")
+                TXTRevID.Text = FnChkDBNull(.Item("RevID"), "String")
 
                 VLBPurPose.Text = FnChkDBNull(.Item("PurPose"), "String")
                 VLBRevDate.Text = FnChkDBNull(.Item("RevDate"), "String")
@@ -347,13 +345,13 @@ Partial Public Class UL_AcctSchDetl_View
     Public Function FnClearKeyCtls() As Object
         Try
             DTXTBrID.Text = ""
-            CType(TXTBrID, TextBox).Text = ""
+            TXTBrID.Text = ""
             DTXTPrdID.Text = ""
-            CType(TXTPrdID, TextBox).Text = ""
+            TXTPrdID.Text = ""
             DTXTAcctID.Text = ""
-            CType(TXTAcctID, TextBox).Text = ""
+            TXTAcctID.Text = ""
             DTXTRevID.Text = ""
-            CType(TXTRevID, TextBox).Text = ""
+            TXTRevID.Text = ""
         Catch ex As Exception
             Throw
         End Try
@@ -467,15 +465,12 @@ Partial Public Class UL_AcctSchDetl_View
         End Try
         Return Nothing
     End Function
-    ''' <summary>
-    ''' The key controls are cast to WebControl to reach the Enabled property.
-    ''' </summary>
     Public Function FnEnableKeyCtls(ByVal Enabled As Boolean) As Object
         Try
-            CType(TXTBrID, WebControl).Enabled = Enabled
-            CType(TXTPrdID, WebControl).Enabled = Enabled
-            CType(TXTAcctID, WebControl).Enabled = Enabled
-            CType(TXTRevID, WebControl).Enabled = Enabled
+            TXTBrID.Enabled = Enabled
+            TXTPrdID.Enabled = Enabled
+            TXTAcctID.Enabled = Enabled
+            TXTRevID.Enabled = Enabled
 
 
         Catch ex As Exception

@@ -208,13 +208,13 @@ Partial Public Class UL_AcctSchDetl_View
             For ACnt As Integer = 3 To StrScr.Length - 1
                 Select Case ACnt
                     Case 3
-                        TXTBrID.Text = StrScr(3).ToString()
+                        TXTBrID.Text = StrScr(3)
                     Case 4
-                        TXTPrdID.Text = StrScr(4).ToString()
+                        TXTPrdID.Text = StrScr(4)
                     Case 5
-                        TXTAcctID.Text = StrScr(5).ToString()
+                        TXTAcctID.Text = StrScr(5)
                     Case 6
-                        TXTRevID.Text = StrScr(6).ToString()
+                        TXTRevID.Text = StrScr(6)
                 End Select
             Next
 

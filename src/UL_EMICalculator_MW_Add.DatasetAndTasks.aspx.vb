@@ -16,11 +16,11 @@ Partial Public Class UL_EMICalculator_MW_Add
                 dsFlds.Tables("TBLCONTROL").Rows.Add(_dRowControl)
             End If
             With dsFlds.Tables("TBLCONTROL").Rows(0)
-                .Item("LoanAmount") = LBLLoanAmount.Text.ToString
-                .Item("RateofInterest") = LBLRateofInterest.Text.ToString
-                .Item("DurMon") = LBLDurMon.Text.ToString
-                .Item("DurDay") = LBLDurDay.Text.ToString
-                .Item("Frequency") = LBLFrequency.Text.ToString
+                .Item("LoanAmount") = LBLLoanAmount.Text
+                .Item("RateofInterest") = LBLRateofInterest.Text
+                .Item("DurMon") = LBLDurMon.Text
+                .Item("DurDay") = LBLDurDay.Text
+                .Item("Frequency") = LBLFrequency.Text
 
                 ' The grid's state is saved as four separate values. FnRetriveFromDs restores them
                 ' from these same four columns.
@@ -29,13 +29,13 @@ Partial Public Class UL_EMICalculator_MW_Add
                 .Item("ShowResult_DelRows") = GRDShowResult.GetDelRows()
                 .Item("ShowResult_GridRecCnt") = GRDShowResult.GetRecCnt()
 
-                .Item("Date") = HDNDate.Value.ToString
-                .Item("EMI") = HDNEMI.Value.ToString
-                .Item("PrincipalDemand") = HDNPrincipalDemand.Value.ToString
-                .Item("InterestDemand") = HDNInterestDemand.Value.ToString
-                .Item("Balance") = HDNBalance.Value.ToString
+                .Item("Date") = HDNDate.Value
+                .Item("EMI") = HDNEMI.Value
+                .Item("PrincipalDemand") = HDNPrincipalDemand.Value
+                .Item("InterestDemand") = HDNInterestDemand.Value
+                .Item("Balance") = HDNBalance.Value
 
-                .Item("DurYr") = HDNDurYr.Value.ToString
+                .Item("DurYr") = HDNDurYr.Value
 
             End With
 
@@ -45,7 +45,7 @@ Partial Public Class UL_EMICalculator_MW_Add
                 dsFlds.Tables("TBLCONTROLDEF").Rows.Add(_dRowControl)
             End If
             With dsFlds.Tables("TBLCONTROLDEF").Rows(0)
-                .Item("HDU_PK_ID") = HDN_HDU_PK_ID.Value.ToString
+                .Item("HDU_PK_ID") = HDN_HDU_PK_ID.Value
             End With
 
             If dsFlds.Tables("TBLOMTASK").Rows.Count <= 0 Then

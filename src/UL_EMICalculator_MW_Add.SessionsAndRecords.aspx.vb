@@ -314,13 +314,13 @@ Partial Public Class UL_EMICalculator_MW_Add
             For c = 3 To strKeySplit.Length - 1
                 Select Case c
                     Case 4
-                        LBLLoanAmount.Text = strKeySplit(4).ToString & StrSeperator
+                        LBLLoanAmount.Text = strKeySplit(4) & StrSeperator
                     Case 5
-                        LBLRateofInterest.Text = strKeySplit(5).ToString & StrSeperator
+                        LBLRateofInterest.Text = strKeySplit(5) & StrSeperator
                     Case 6
-                        LBLFrequency.Text = strKeySplit(6).ToString & StrSeperator
+                        LBLFrequency.Text = strKeySplit(6) & StrSeperator
                     Case 7
-                        LBLStartDate.Text = strKeySplit(7).ToString & StrSeperator
+                        LBLStartDate.Text = strKeySplit(7) & StrSeperator
 
                 End Select
             Next

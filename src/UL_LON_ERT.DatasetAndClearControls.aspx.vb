@@ -32,32 +32,32 @@ Partial Public Class UL_LON_ERT
                 .Item("RBEMI2") = FnRtnBlnValue(RBEMI2)
                 .Item("RBTenr1") = FnRtnBlnValue(RBTenr1)
                 .Item("RBTenr2") = FnRtnBlnValue(RBTenr2)
-                .Item("DBrID") = DTXTBrID.Text.ToString
-                .Item("BrID") = TXTBrID.Text.ToString
-                .Item("DPrdID") = DTXTPrdID.Text.ToString
-                .Item("PrdID") = TXTPrdID.Text.ToString
-                .Item("DAcctID") = DTXTAcctID.Text.ToString
-                .Item("AcctID") = TXTAcctID.Text.ToString
+                .Item("DBrID") = DTXTBrID.Text
+                .Item("BrID") = TXTBrID.Text
+                .Item("DPrdID") = DTXTPrdID.Text
+                .Item("PrdID") = TXTPrdID.Text
+                .Item("DAcctID") = DTXTAcctID.Text
+                .Item("AcctID") = TXTAcctID.Text
                 ' SelectedItem is Nothing when the list has no selection, so CBOPurpose must have
                 ' a selected item before this runs.
-                .Item("Purpose") = CBOPurpose.SelectedItem.Value.ToString
-                .Item("SancAmt") = TXTSanctnAmt.Text.ToString
-                .Item("LnAmt") = TXTLnAmt.Text.ToString
-                .Item("RevLnAmt") = TXTRevLnAmt.Text.ToString
-                .Item("RevEMI") = TXTRevEMI.Text.ToString
-                .Item("RevROI") = TXTRevROI.Text.ToString
-                .Item("RevTenr") = TXTRevTenure.Text.ToString
+                .Item("Purpose") = CBOPurpose.SelectedItem.Value
+                .Item("SancAmt") = TXTSanctnAmt.Text
+                .Item("LnAmt") = TXTLnAmt.Text
+                .Item("RevLnAmt") = TXTRevLnAmt.Text
+                .Item("RevEMI") = TXTRevEMI.Text
+                .Item("RevROI") = TXTRevROI.Text
+                .Item("RevTenr") = TXTRevTenure.Text
                 ' ROI, EMI and Tenr are taken from hidden fields, not text boxes. The ExROI, ExEMI
                 ' and ExTenr columns below are filled from the visible boxes instead.
-                .Item("ROI") = HDNROI.Value.ToString
-                .Item("EMI") = HDNEMI.Value.ToString
-                .Item("Tenr") = HDNTENR.Value.ToString
-                .Item("ExEMI") = TXTEMI.Text.ToString
-                .Item("ExTenr") = TXTETENR.Text.ToString
-                .Item("ExROI") = TXTEROI.Text.ToString
-                .Item("NewROI") = TXTNewROI.Text.ToString
-                .Item("NewEMI") = TXTNewEMI.Text.ToString
-                .Item("NewTenr") = TXTNewTenr.Text.ToString
+                .Item("ROI") = HDNROI.Value
+                .Item("EMI") = HDNEMI.Value
+                .Item("Tenr") = HDNTENR.Value
+                .Item("ExEMI") = TXTEMI.Text
+                .Item("ExTenr") = TXTETENR.Text
+                .Item("ExROI") = TXTEROI.Text
+                .Item("NewROI") = TXTNewROI.Text
+                .Item("NewEMI") = TXTNewEMI.Text
+                .Item("NewTenr") = TXTNewTenr.Text
             End With
             'tblControl Data Fields
             If dsFlds.Tables("TBLCONTROL").Rows.Count <= 0 Then
@@ -65,7 +65,7 @@ Partial Public Class UL_LON_ERT
                 dsFlds.Tables("TBLCONTROL").Rows.Add(dcontROL)
             End If
             With dsFlds.Tables("TBLCONTROL").Rows(0)
-                .Item("OprBrID") = HDNOprBrID.Value.ToString
+                .Item("OprBrID") = HDNOprBrID.Value
             End With
             'tblControlDef Fields
             If dsFlds.Tables("TBLCONTROLDEF").Rows.Count <= 0 Then
@@ -73,9 +73,9 @@ Partial Public Class UL_LON_ERT
                 dsFlds.Tables("TBLCONTROLDEF").Rows.Add(dcontROLDef)
             End If
             With dsFlds.Tables("TBLCONTROLDEF").Rows(0)
-                .Item("HDU_PK_ID") = HDN_HDU_PK_ID.Value.ToString
-                .Item("URL") = HDN_URL.Value.ToString
-                .Item("DynTlBrChange") = HdnDynTlBrChange.Value.ToString
+                .Item("HDU_PK_ID") = HDN_HDU_PK_ID.Value
+                .Item("URL") = HDN_URL.Value
+                .Item("DynTlBrChange") = HdnDynTlBrChange.Value
             End With
             'OMTASk Data Fields
             If dsFlds.Tables("TBLOMTASK").Rows.Count <= 0 Then

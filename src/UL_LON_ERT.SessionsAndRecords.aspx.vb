@@ -363,11 +363,11 @@ Partial Public Class UL_LON_ERT
             For intj = 3 To intListCount
                 Select Case intj
                     Case 3
-                        DirectCast(TXTBrID, TEXTBOX).Text = ArrKeyWordValues(3).ToString()
+                        TXTBrID.Text = ArrKeyWordValues(3)
                     Case 4
-                        DirectCast(TXTPrdID, TEXTBOX).Text = ArrKeyWordValues(4).ToString()
+                        TXTPrdID.Text = ArrKeyWordValues(4)
                     Case 5
-                        DirectCast(TXTAcctID, TEXTBOX).Text = ArrKeyWordValues(5).ToString()
+                        TXTAcctID.Text = ArrKeyWordValues(5)
 
                 End Select
             Next
