@@ -28,10 +28,10 @@ Partial Public Class UL_AcctSchDetl_View
                     If ColGetIt("SplitLength") > 1 Then
                         Select Case UCase(ColGetIt("ScrType"))
                             Case "EV"
-                                Session("evScrType") = "EV" 'CHANGE01 - EV Action Screens Are Opened As Popup
-                                RegisterStartupScript("OpenNewWindow", ColGetIt("PageType")) 'CHANGE01 - EV Action Screens Are Opened As Popup
+                                Session("evScrType") = "EV" 'EV Action Screens Are Opened As Popup
+                                RegisterStartupScript("OpenNewWindow", ColGetIt("PageType")) 'EV Action Screens Are Opened As Popup
                             Case "N"
-                                RegisterStartupScript("OpenNewWindow", ColGetIt("PageType")) 'CHANGE01 - New Action Screens(MOD,AUFT,VR(Later)) Are Opened As Popup
+                                RegisterStartupScript("OpenNewWindow", ColGetIt("PageType")) 'New Action Screens(MOD,AUFT,VR(Later)) Are Opened As Popup
                             Case Else
                                 Response.Redirect(ColGetIt("PageType"), False)
                         End Select
@@ -126,7 +126,7 @@ Partial Public Class UL_AcctSchDetl_View
             Dim StrBtnType As String
             Dim StrDefFocus As String
             Dim StrDefEvent As String
-            Dim strScrType As String 'CHANGE03-AFTER DELETE ACTION - SETS STRSCRTYPE ACCORDING TO ACTION AFTER TB ACTION WAS PERFORMED
+            Dim strScrType As String 'AFTER DELETE ACTION - SETS STRSCRTYPE ACCORDING TO ACTION AFTER TB ACTION WAS PERFORMED
             Dim XrDoc As New XmlDocument
             Dim XrRoot As XmlNode
             XrDoc.XmlResolver = Nothing
@@ -159,7 +159,7 @@ Partial Public Class UL_AcctSchDetl_View
                 StrMsgBoxScript = "<SCRIPT language='javascript'>" & "FnDispMsg('" & Replace(Replace(Replace(Replace(StrRtnErrMsg, "\", "\\"), "'", "\'"), vbCr, "\r"), vbLf, "\n") & "','','','" & StrBtnType & "', 'Alert',true,'" & StrDefFocus & "','" & StrDefEvent & "');"
 
                 If AfterTbAction = True And FnIsMsgTypeExist(UCase(StrRtnErrMsg), UCase("Process")) = True Then
-                    If Not ViewState("ScrType") = Nothing Then 'CHANGE03-AFTER DELETE ACTION - SETS STRSCRTYPE ACCORDING TO ACTION AFTER TB ACTION WAS PERFORMED
+                    If Not ViewState("ScrType") = Nothing Then 'AFTER DELETE ACTION - SETS STRSCRTYPE ACCORDING TO ACTION AFTER TB ACTION WAS PERFORMED
                         strScrType = ViewState("ScrType")
                     Else
                         If blnHasChildPage = True Then
@@ -173,7 +173,7 @@ Partial Public Class UL_AcctSchDetl_View
 
                 ElseIf FnIsMsgTypeExist(UCase(StrRtnErrMsg), UCase("Validations")) = True Then
                     ToolTxt.Value = ViewState("PreTBAction") 'Revertback The TBAction
-                    'CHANGE03-AFTER DELETE ACTION - SETS STRSCRTYPE ACCORDING TO ACTION AFTER TB ACTION WAS PERFORMED
+                    'AFTER DELETE ACTION - SETS STRSCRTYPE ACCORDING TO ACTION AFTER TB ACTION WAS PERFORMED
                     If Not ViewState("ScrType") = Nothing Then
                         strScrType = ViewState("ScrType")
                     Else
