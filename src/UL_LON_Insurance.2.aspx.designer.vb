@@ -1,3 +1,0 @@
-Partial Public Class UL_LON_Insurance
-
-End Class
