@@ -409,11 +409,11 @@ Partial Public Class UL_ColtRltDetls_Add
 
     Private Function FnGetItAction()
         Try
-            Dim StrMenuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            If Session(StrMenuId + "PrntTlBarAXN") IsNot Nothing Then
-                If Session(StrMenuId + "CALLED") IsNot Nothing Then
-                    FnChangeColValues("evOprtnTag", Session(StrMenuId + "PrntTlBarAXN"))
-                    ProcRetKeyFldValFrmSes(Session(StrMenuId + "CALLED"))
+            Dim StrScrId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            If Session(StrScrId + "PrntTlBarAXN") IsNot Nothing Then
+                If Session(StrScrId + "CALLED") IsNot Nothing Then
+                    FnChangeColValues("evOprtnTag", Session(StrScrId + "PrntTlBarAXN"))
+                    ProcRetKeyFldValFrmSes(Session(StrScrId + "CALLED"))
                 End If
             End If
         Catch

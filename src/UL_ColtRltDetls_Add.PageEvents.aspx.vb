@@ -60,13 +60,13 @@ Partial Public Class UL_ColtRltDetls_Add
     Private Sub Page_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
 
-            Dim Serassem As String
+            Dim StrSessionExpScript As String
             Dim SerJavaScript As String
             ' Session.Timeout is in minutes and setTimeout wants milliseconds, so a 20-minute
             ' session gives 20 * 60 * 1000 = 1200000 ms before FnSessionEnded runs in the browser.
-            Serassem = "<script language=javascript> " & "window.setTimeout('FnSessionEnded()'," & CStr(Session.Timeout * 60 * 1000) & ")" & "</script>"
+            StrSessionExpScript = "<script language=javascript> " & "window.setTimeout('FnSessionEnded()'," & CStr(Session.Timeout * 60 * 1000) & ")" & "</script>"
             'Client Sript Manager will write the script in the HTML file of the page
-            RegisterStartupScript("SessionExp", Serassem)
+            RegisterStartupScript("SessionExp", StrSessionExpScript)
             ' With no user id in session, only the login redirect script is written and the rest
             ' of the load is skipped, including the state saving at the end.
             If CStr(Session("evUsrId")) = "" Then
@@ -284,17 +284,17 @@ Partial Public Class UL_ColtRltDetls_Add
     Private Sub Page_PreRender(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.PreRender
         Try
             Dim strOnStart As String
-            Dim PrePageId As String
+            Dim StrScrId As String
 
-            PrePageId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
             If Not IsPostBack Then
                 ' These parent keys are read during Load. Removing them here on first load keeps a
                 ' later screen from acting on them again.
-                If Not Session(PrePageId & "PrntTlBarAXN") Is Nothing Then
-                    Session.Remove((PrePageId & "PrntTlBarAXN"))
+                If Not Session(StrScrId & "PrntTlBarAXN") Is Nothing Then
+                    Session.Remove((StrScrId & "PrntTlBarAXN"))
                 End If
-                If Not Session(PrePageId & "CALLED") Is Nothing Then
-                    Session.Remove((PrePageId & "CALLED"))
+                If Not Session(StrScrId & "CALLED") Is Nothing Then
+                    Session.Remove((StrScrId & "CALLED"))
                 End If
 
 

@@ -423,7 +423,7 @@ Partial Public Class UL_ColtRltDetls_Add
     '----------------- Below function is used to retrieve the session variables 
     Public Function FnRetSessionVar()
         Try
-            Dim StrTempAuthId As String
+            Dim StrMenuId As String
             Dim StrSplitAuthIDVal() As String
             Dim strTempUrl As String
             Dim IsUnAuthoirised As Boolean
@@ -455,13 +455,13 @@ Partial Public Class UL_ColtRltDetls_Add
 
                     ReDim StrSplitAuthIDVal(2)
 
-                    StrTempAuthId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+                    StrMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
 
                     ' Key string for the pending-approval lookup, e.g. branch 01, product LN and
                     ' account 100 give "01|LN|100".
                     StrtempSesVar = TXTBrID.Text & "|" & TXTPrdID.Text & "|" & TXTAcctID.Text
 
-                    StrSplitAuthIDVal = FnGetUnAuthorizedId(StrTempAuthId, StrtempSesVar)
+                    StrSplitAuthIDVal = FnGetUnAuthorizedId(StrMenuId, StrtempSesVar)
                     ' A first element of "-1" supplies the record ID in the second element. Any
                     ' other result sets the ID to "-1" and marks the page as coming from a
                     ' postback.

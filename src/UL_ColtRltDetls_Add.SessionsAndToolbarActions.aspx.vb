@@ -579,9 +579,9 @@ Partial Public Class UL_ColtRltDetls_Add
     End Sub
 
     Private Sub ProcAsgnCaptn(ByRef xmlDoc As XmlDocument, ByVal DView As DataView)
-        Dim NODvCtlName As String
+        Dim strMenuId As String
         Try
-            NODvCtlName = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
 
             Dim NoOfCtls As Integer = DView.Count - 1
             Dim CtlInd As Integer = 0
@@ -591,7 +591,7 @@ Partial Public Class UL_ColtRltDetls_Add
             ' For each view row, the matching Table node under DETAIL gets the row's Value as its
             ' first PageCtlCaption. Rows with no matching node are skipped.
             For CtlInd = 0 To NoOfCtls
-                NodevPath = "DETAIL/Table[PageCtlName='" & Mid(CStr(DView.Item(CtlInd).Item("Name")), NODvCtlName.Length + 2) & "']/PageCtlName"
+                NodevPath = "DETAIL/Table[PageCtlName='" & Mid(CStr(DView.Item(CtlInd).Item("Name")), strMenuId.Length + 2) & "']/PageCtlName"
                 node = xmlDoc.SelectSingleNode(NodevPath)
                 If Not IsNothing(node) Then
                     xmlAllNodes = node.ParentNode.SelectNodes("PageCtlCaption")

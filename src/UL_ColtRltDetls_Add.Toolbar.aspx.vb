@@ -41,7 +41,7 @@ Partial Public Class UL_ColtRltDetls_Add
             ' Dispatches one toolbar action code (F, V, D, N, M, Z, C, A, R, L, P, H, G, U, E)
             ' against the current operation tag. An unknown code matches no case and only saves
             ' the storage at the end.
-            Dim strModid As String, strSubModId As String, strMenuPos As String, strAcr As String
+            Dim strMenuId As String, strScrId As String, strMenuPath As String, strAcr As String
             If blnFrmShowMsg = False And Right(FnRtnColValue("evOprtnTag"), 1) = Action Then
             End If
 
@@ -52,9 +52,9 @@ Partial Public Class UL_ColtRltDetls_Add
             ' Positions 1 to 4 of the hidden query-string value are read into these four
             ' variables. The redirects rebuild the add-page URL from them in the order ACR, MID,
             ' SCR, MPT.
-            strModid = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            strSubModId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            strMenuPos = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            strMenuPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
             strAcr = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
 
 
@@ -74,7 +74,7 @@ Partial Public Class UL_ColtRltDetls_Add
                         ' The key is prefixed with the sub-module id, so each screen keeps its own
                         ' pending action. Session.Add replaces any earlier value under the same
                         ' key.
-                        Session.Add(strSubModId & "CALLED", Action)
+                        Session.Add(strScrId & "CALLED", Action)
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
@@ -83,9 +83,9 @@ Partial Public Class UL_ColtRltDetls_Add
                             ' code after the Select still runs, so the storage calls at the end
                             ' repeat after the redirect is queued. CHILD=YES is added only on a
                             ' child page, so the reopened page keeps that state.
-                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strModid & "&SCR=" & strSubModId & "&MPT=" & strMenuPos & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strModid & "&SCR=" & strSubModId & "&MPT=" & strMenuPos, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath, False)
 
                         End If
 
@@ -112,14 +112,14 @@ Partial Public Class UL_ColtRltDetls_Add
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
 
-                        Session.Add(strSubModId & "CALLED", Action)
+                        Session.Add(strScrId & "CALLED", Action)
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strModid & "&SCR=" & strSubModId & "&MPT=" & strMenuPos & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strModid & "&SCR=" & strSubModId & "&MPT=" & strMenuPos, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath, False)
                         End If
 
                     Else
@@ -132,14 +132,14 @@ Partial Public Class UL_ColtRltDetls_Add
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Add")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(strSubModId & "CALLED", Action)
+                        Session.Add(strScrId & "CALLED", Action)
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strModid & "&SCR=" & strSubModId & "&MPT=" & strMenuPos & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strModid & "&SCR=" & strSubModId & "&MPT=" & strMenuPos, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath, False)
                         End If
 
                     Else
@@ -152,14 +152,14 @@ Partial Public Class UL_ColtRltDetls_Add
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Modify")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(strSubModId & "CALLED", Action)
+                        Session.Add(strScrId & "CALLED", Action)
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strModid & "&SCR=" & strSubModId & "&MPT=" & strMenuPos & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strModid & "&SCR=" & strSubModId & "&MPT=" & strMenuPos, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath, False)
                         End If
 
                     Else
@@ -172,12 +172,12 @@ Partial Public Class UL_ColtRltDetls_Add
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Cancel")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(strSubModId & "CALLED", Action)
+                        Session.Add(strScrId & "CALLED", Action)
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If Not IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strModid & "&SCR=" & strSubModId & "&MPT=" & strMenuPos, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath, False)
                             ' Leaves before the closing storage calls. The other redirects from
                             ' view mode fall through to those calls instead.
                             Exit Function
@@ -204,14 +204,14 @@ Partial Public Class UL_ColtRltDetls_Add
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Confirm")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(strSubModId & "CALLED", Action)
+                        Session.Add(strScrId & "CALLED", Action)
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strModid & "&SCR=" & strSubModId & "&MPT=" & strMenuPos & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strModid & "&SCR=" & strSubModId & "&MPT=" & strMenuPos, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath, False)
                         End If
 
                     Else
@@ -224,14 +224,14 @@ Partial Public Class UL_ColtRltDetls_Add
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Approval")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(strSubModId & "CALLED", Action)
+                        Session.Add(strScrId & "CALLED", Action)
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strModid & "&SCR=" & strSubModId & "&MPT=" & strMenuPos & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strModid & "&SCR=" & strSubModId & "&MPT=" & strMenuPos, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -243,14 +243,14 @@ Partial Public Class UL_ColtRltDetls_Add
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Reject")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(strSubModId & "CALLED", Action)
+                        Session.Add(strScrId & "CALLED", Action)
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strModid & "&SCR=" & strSubModId & "&MPT=" & strMenuPos & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strModid & "&SCR=" & strSubModId & "&MPT=" & strMenuPos, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath, False)
                         End If
 
                     Else
@@ -263,15 +263,15 @@ Partial Public Class UL_ColtRltDetls_Add
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Clear")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(strSubModId & "CALLED", Action)
+                        Session.Add(strScrId & "CALLED", Action)
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strModid & "&SCR=" & strSubModId & "&MPT=" & strMenuPos & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath & "&CHILD=YES", False)
 
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strModid & "&SCR=" & strSubModId & "&MPT=" & strMenuPos, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath, False)
                         End If
                     Else
                         ' Clear leaves the operation tag unchanged, so ProcClearAction runs under
@@ -291,14 +291,14 @@ Partial Public Class UL_ColtRltDetls_Add
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "History")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(strSubModId & "CALLED", Action)
+                        Session.Add(strScrId & "CALLED", Action)
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strModid & "&SCR=" & strSubModId & "&MPT=" & strMenuPos & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strModid & "&SCR=" & strSubModId & "&MPT=" & strMenuPos, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath, False)
                         End If
 
                     Else
@@ -311,14 +311,14 @@ Partial Public Class UL_ColtRltDetls_Add
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "GetDraft")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(strSubModId & "CALLED", Action)
+                        Session.Add(strScrId & "CALLED", Action)
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strModid & "&SCR=" & strSubModId & "&MPT=" & strMenuPos & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strModid & "&SCR=" & strSubModId & "&MPT=" & strMenuPos, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath, False)
                         End If
 
                     Else
@@ -331,14 +331,14 @@ Partial Public Class UL_ColtRltDetls_Add
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "GetUnauthorised")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(strSubModId & "CALLED", Action)
+                        Session.Add(strScrId & "CALLED", Action)
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strModid & "&SCR=" & strSubModId & "&MPT=" & strMenuPos & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strModid & "&SCR=" & strSubModId & "&MPT=" & strMenuPos, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath, False)
                         End If
 
                     Else
@@ -351,14 +351,14 @@ Partial Public Class UL_ColtRltDetls_Add
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Execute")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(strSubModId & "CALLED", Action)
+                        Session.Add(strScrId & "CALLED", Action)
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strModid & "&SCR=" & strSubModId & "&MPT=" & strMenuPos & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strModid & "&SCR=" & strSubModId & "&MPT=" & strMenuPos, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath, False)
                         End If
 
                     Else

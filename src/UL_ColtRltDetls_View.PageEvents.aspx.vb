@@ -194,15 +194,15 @@ Partial Public Class UL_ColtRltDetls_View
 #Region "Page_PreRender"
     Private Sub Page_PreRender(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.PreRender
         Try
-            Dim strItemLitCode As String
+            Dim strScrId As String
             Dim strScript As String
-            strItemLitCode = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
             If Not IsPostBack Then
-                If Not Session(strItemLitCode & "PrntTlBarAXN") Is Nothing Then
-                    Session.Remove(strItemLitCode & "PrntTlBarAXN")
+                If Not Session(strScrId & "PrntTlBarAXN") Is Nothing Then
+                    Session.Remove(strScrId & "PrntTlBarAXN")
                 End If
-                If Not Session(strItemLitCode & "CALLED") Is Nothing Then
-                    Session.Remove(strItemLitCode & "CALLED")
+                If Not Session(strScrId & "CALLED") Is Nothing Then
+                    Session.Remove(strScrId & "CALLED")
                 End If
 
             End If

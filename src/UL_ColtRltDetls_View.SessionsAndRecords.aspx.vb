@@ -93,14 +93,14 @@ Partial Public Class UL_ColtRltDetls_View
     ''' <remarks></remarks>
     Private Function FnGetItAction()
         Try
-            Dim PrntScrPath As String
-            PrntScrPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            Dim strScrId As String
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
             ' Both parent session entries must exist. The operation tag is set before the key
             ' fields are parsed, and that parsing also runs the toolbar actions.
-            If Not Session(PrntScrPath & "PrntTlBarAXN") Is Nothing Then
-                If Not Session(PrntScrPath & "CALLED") Is Nothing Then
-                    FnChangeColValues("evOprtnTag", Session(PrntScrPath & "PrntTlBarAXN"), False)
-                    ProcRetKeyFldValFrmSes(Session(PrntScrPath & "CALLED"))
+            If Not Session(strScrId & "PrntTlBarAXN") Is Nothing Then
+                If Not Session(strScrId & "CALLED") Is Nothing Then
+                    FnChangeColValues("evOprtnTag", Session(strScrId & "PrntTlBarAXN"), False)
+                    ProcRetKeyFldValFrmSes(Session(strScrId & "CALLED"))
                 End If
             End If
 
@@ -406,13 +406,13 @@ Partial Public Class UL_ColtRltDetls_View
                     FnEnableBtnCtls(True)
                 Case "U"
                     Dim StrArr(2) As String
-                    Dim PgId As String
-                    PgId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+                    Dim strMenuId As String
+                    strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
                     Dim UnAuthID As String
                     ' The unauthorised lookup key is "branch|product|account", for example
                     ' "001|L1|12345".
                     UnAuthID = DirectCast(TXTBrID, TextBox).Text & "|" & DirectCast(TXTPrdID, TextBox).Text & "|" & DirectCast(TXTAcctID, TextBox).Text
-                    StrArr = FnGetUnAuthorizedId(PgId, UnAuthID)
+                    StrArr = FnGetUnAuthorizedId(strMenuId, UnAuthID)
                     ' When element 0 is "-1", element 1 is kept as the record key. Any other
                     ' result stores "-1" and sets IsFromPostBack.
                     If StrArr(0) = "-1" Then

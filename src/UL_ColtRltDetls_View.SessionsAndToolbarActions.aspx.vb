@@ -206,13 +206,13 @@ Partial Public Class UL_ColtRltDetls_View
     ''''''''''''' This Sub used to Assign EntCol into Sesion Storage
     Private Sub AsgnEntColintoStorage()
         Try
-            Dim StrMenuName As String
+            Dim StrScrId As String
 
-            StrMenuName = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            If Session(StrMenuName + "EntColl") Is Nothing Then
-                Session.Add(StrMenuName + "EntColl", ColnEntVar)
+            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            If Session(StrScrId + "EntColl") Is Nothing Then
+                Session.Add(StrScrId + "EntColl", ColnEntVar)
             Else
-                Session(StrMenuName + "EntColl") = ColnEntVar
+                Session(StrScrId + "EntColl") = ColnEntVar
             End If
         Catch
             Throw
@@ -221,11 +221,11 @@ Partial Public Class UL_ColtRltDetls_View
     ''''''''''''' This Sub used to Get EntCol From Sesion Storage
     Private Sub GetEntColFrmStorage()
         Try
-            Dim StrMenuName As String
+            Dim StrScrId As String
 
-            StrMenuName = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            If Not Session(StrMenuName + "EntColl") Is Nothing Then
-                ColnEntVar = CType(Session(StrMenuName + "EntColl"), Collection())
+            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            If Not Session(StrScrId + "EntColl") Is Nothing Then
+                ColnEntVar = CType(Session(StrScrId + "EntColl"), Collection())
             Else
                 procInitEntVar()
             End If
@@ -236,12 +236,12 @@ Partial Public Class UL_ColtRltDetls_View
     ''''''''''''''' This Sub used to Assign Dsflds into Sesion Storage
     Private Sub AsgnDsfldsintoSession()
         Try
-            Dim StrMenuName As String
-            StrMenuName = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            If Session(StrMenuName + "Dsflds") Is Nothing Then
-                Session.Add(StrMenuName + "Dsflds", dsFlds)
+            Dim StrScrId As String
+            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            If Session(StrScrId + "Dsflds") Is Nothing Then
+                Session.Add(StrScrId + "Dsflds", dsFlds)
             Else
-                Session(StrMenuName + "Dsflds") = dsFlds
+                Session(StrScrId + "Dsflds") = dsFlds
             End If
         Catch
             Throw
@@ -250,11 +250,11 @@ Partial Public Class UL_ColtRltDetls_View
     ''''''''''''' This Sub used to Get Dsflds From Sesion Storage
     Private Sub GetDsfldsFrmSession()
         Try
-            Dim StrMenuName As String
+            Dim StrScrId As String
 
-            StrMenuName = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            If Not Session(StrMenuName + "Dsflds") Is Nothing Then
-                dsFlds = CType(Session(StrMenuName + "Dsflds"), DataSet)
+            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            If Not Session(StrScrId + "Dsflds") Is Nothing Then
+                dsFlds = CType(Session(StrScrId + "Dsflds"), DataSet)
             End If
         Catch
             Throw

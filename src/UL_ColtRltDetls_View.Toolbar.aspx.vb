@@ -45,17 +45,17 @@ Partial Public Class UL_ColtRltDetls_View
             Me.ViewState("PreTBAction") = Right(FnRtnColValue("evOprtnTag"), 1)
 
 
-            Dim strMPgID As String
+            Dim strMenuId As String
             Dim strScrID As String
-            Dim strModType As String
-            Dim strUsrActn As String
+            Dim strMenuPath As String
+            Dim strAcr As String
 
             ' Positions 1 to 4 of the hidden query-string value are read here. They are passed on
             ' to the entry page as MID, SCR, MPT and ACR.
-            strMPgID = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
             strScrID = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            strModType = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
-            strUsrActn = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            strMenuPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+            strAcr = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
 
             strAsgnedAction = Action
             Select Case strAsgnedAction
@@ -96,9 +96,9 @@ Partial Public Class UL_ColtRltDetls_View
                             ' method keeps running. Control leaves the Select and reaches the
                             ' AsgnEntColintoStorage and AsgnDsfldsintoSession calls at the end,
                             ' which run a second time after the ones just before this redirect.
-                            Response.Redirect(StrAddPageName & "?ACR=" & strUsrActn & "&MID=" & strMPgID & "&SCR=" & strScrID & "&MPT=" & strModType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMenuId & "&SCR=" & strScrID & "&MPT=" & strMenuPath & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & strUsrActn & "&MID=" & strMPgID & "&SCR=" & strScrID & "&MPT=" & strModType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMenuId & "&SCR=" & strScrID & "&MPT=" & strMenuPath, False)
                         End If
                     Else
                         ' Draft and Confirm are the only branches that pass True as the third
@@ -136,9 +136,9 @@ Partial Public Class UL_ColtRltDetls_View
                         AsgnDsfldsintoSession()
 
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & strUsrActn & "&MID=" & strMPgID & "&SCR=" & strScrID & "&MPT=" & strModType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMenuId & "&SCR=" & strScrID & "&MPT=" & strMenuPath & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & strUsrActn & "&MID=" & strMPgID & "&SCR=" & strScrID & "&MPT=" & strModType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMenuId & "&SCR=" & strScrID & "&MPT=" & strMenuPath, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -160,9 +160,9 @@ Partial Public Class UL_ColtRltDetls_View
                         AsgnDsfldsintoSession()
 
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & strUsrActn & "&MID=" & strMPgID & "&SCR=" & strScrID & "&MPT=" & strModType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMenuId & "&SCR=" & strScrID & "&MPT=" & strMenuPath & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & strUsrActn & "&MID=" & strMPgID & "&SCR=" & strScrID & "&MPT=" & strModType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMenuId & "&SCR=" & strScrID & "&MPT=" & strMenuPath, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -185,9 +185,9 @@ Partial Public Class UL_ColtRltDetls_View
                         AsgnDsfldsintoSession()
 
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & strUsrActn & "&MID=" & strMPgID & "&SCR=" & strScrID & "&MPT=" & strModType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMenuId & "&SCR=" & strScrID & "&MPT=" & strMenuPath & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & strUsrActn & "&MID=" & strMPgID & "&SCR=" & strScrID & "&MPT=" & strModType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMenuId & "&SCR=" & strScrID & "&MPT=" & strMenuPath, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -213,7 +213,7 @@ Partial Public Class UL_ColtRltDetls_View
                         ' mode. A non-child page redirects and exits at once. A child page falls
                         ' through to ProcBtnUp, even though the tag has already been changed to Z.
                         If Not IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & strUsrActn & "&MID=" & strMPgID & "&SCR=" & strScrID & "&MPT=" & strModType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMenuId & "&SCR=" & strScrID & "&MPT=" & strMenuPath, False)
                             Exit Function
                         End If
                     End If
@@ -247,9 +247,9 @@ Partial Public Class UL_ColtRltDetls_View
                         AsgnDsfldsintoSession()
 
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & strUsrActn & "&MID=" & strMPgID & "&SCR=" & strScrID & "&MPT=" & strModType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMenuId & "&SCR=" & strScrID & "&MPT=" & strMenuPath & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & strUsrActn & "&MID=" & strMPgID & "&SCR=" & strScrID & "&MPT=" & strModType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMenuId & "&SCR=" & strScrID & "&MPT=" & strMenuPath, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, True)
@@ -272,9 +272,9 @@ Partial Public Class UL_ColtRltDetls_View
                         AsgnDsfldsintoSession()
 
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & strUsrActn & "&MID=" & strMPgID & "&SCR=" & strScrID & "&MPT=" & strModType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMenuId & "&SCR=" & strScrID & "&MPT=" & strMenuPath & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & strUsrActn & "&MID=" & strMPgID & "&SCR=" & strScrID & "&MPT=" & strModType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMenuId & "&SCR=" & strScrID & "&MPT=" & strMenuPath, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -296,9 +296,9 @@ Partial Public Class UL_ColtRltDetls_View
                         AsgnDsfldsintoSession()
 
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & strUsrActn & "&MID=" & strMPgID & "&SCR=" & strScrID & "&MPT=" & strModType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMenuId & "&SCR=" & strScrID & "&MPT=" & strMenuPath & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & strUsrActn & "&MID=" & strMPgID & "&SCR=" & strScrID & "&MPT=" & strModType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMenuId & "&SCR=" & strScrID & "&MPT=" & strMenuPath, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -321,9 +321,9 @@ Partial Public Class UL_ColtRltDetls_View
                         AsgnDsfldsintoSession()
 
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & strUsrActn & "&MID=" & strMPgID & "&SCR=" & strScrID & "&MPT=" & strModType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMenuId & "&SCR=" & strScrID & "&MPT=" & strMenuPath & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & strUsrActn & "&MID=" & strMPgID & "&SCR=" & strScrID & "&MPT=" & strModType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMenuId & "&SCR=" & strScrID & "&MPT=" & strMenuPath, False)
                         End If
 
                     Else
@@ -359,9 +359,9 @@ Partial Public Class UL_ColtRltDetls_View
                         AsgnDsfldsintoSession()
 
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & strUsrActn & "&MID=" & strMPgID & "&SCR=" & strScrID & "&MPT=" & strModType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMenuId & "&SCR=" & strScrID & "&MPT=" & strMenuPath & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & strUsrActn & "&MID=" & strMPgID & "&SCR=" & strScrID & "&MPT=" & strModType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMenuId & "&SCR=" & strScrID & "&MPT=" & strMenuPath, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -382,9 +382,9 @@ Partial Public Class UL_ColtRltDetls_View
                         AsgnDsfldsintoSession()
 
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & strUsrActn & "&MID=" & strMPgID & "&SCR=" & strScrID & "&MPT=" & strModType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMenuId & "&SCR=" & strScrID & "&MPT=" & strMenuPath & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & strUsrActn & "&MID=" & strMPgID & "&SCR=" & strScrID & "&MPT=" & strModType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMenuId & "&SCR=" & strScrID & "&MPT=" & strMenuPath, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -405,9 +405,9 @@ Partial Public Class UL_ColtRltDetls_View
                         AsgnDsfldsintoSession()
 
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & strUsrActn & "&MID=" & strMPgID & "&SCR=" & strScrID & "&MPT=" & strModType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMenuId & "&SCR=" & strScrID & "&MPT=" & strMenuPath & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & strUsrActn & "&MID=" & strMPgID & "&SCR=" & strScrID & "&MPT=" & strModType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMenuId & "&SCR=" & strScrID & "&MPT=" & strMenuPath, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -428,9 +428,9 @@ Partial Public Class UL_ColtRltDetls_View
                         AsgnDsfldsintoSession()
 
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & strUsrActn & "&MID=" & strMPgID & "&SCR=" & strScrID & "&MPT=" & strModType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMenuId & "&SCR=" & strScrID & "&MPT=" & strMenuPath & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & strUsrActn & "&MID=" & strMPgID & "&SCR=" & strScrID & "&MPT=" & strModType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMenuId & "&SCR=" & strScrID & "&MPT=" & strMenuPath, False)
                         End If
                     Else
                         

@@ -184,16 +184,16 @@ Partial Public Class UL_ColtRltDetls_View
 
             Dim strMenuID As String
             Dim strScrID As String
-            Dim strMPTyp As String
-            Dim strApprVisibility As String
+            Dim strMenuPath As String
+            Dim strAcr As String
             Dim strErrMsg As Object
 
             ' The page value carries four parts: 1 menu ID, 2 screen ID, 3 the MPT value, 4
             ' approval visibility. All four are passed on in the redirect query string.
             strMenuID = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
             strScrID = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            strMPTyp = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
-            strApprVisibility = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            strMenuPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+            strAcr = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
 
 
             strErrMsg = FnRetValues()
@@ -216,9 +216,9 @@ Partial Public Class UL_ColtRltDetls_View
                 ' Passing False to Redirect does not end the response, so the rest of the page
                 ' lifecycle still runs after this call. A child page adds "&CHILD=YES", for
                 ' example "...&MPT=X&CHILD=YES".
-                Response.Redirect(StrOpenPageName & "?ACR=" & strApprVisibility & "&MID=" & strMenuID & "&SCR=" & strScrID & "&MPT=" & strMPTyp & "&CHILD=YES", False)
+                Response.Redirect(StrOpenPageName & "?ACR=" & strAcr & "&MID=" & strMenuID & "&SCR=" & strScrID & "&MPT=" & strMenuPath & "&CHILD=YES", False)
             Else
-                Response.Redirect(StrOpenPageName & "?ACR=" & strApprVisibility & "&MID=" & strMenuID & "&SCR=" & strScrID & "&MPT=" & strMPTyp, False)
+                Response.Redirect(StrOpenPageName & "?ACR=" & strAcr & "&MID=" & strMenuID & "&SCR=" & strScrID & "&MPT=" & strMenuPath, False)
             End If
 
         Catch
@@ -350,7 +350,7 @@ Partial Public Class UL_ColtRltDetls_View
     End Sub
 
     Private Sub ProcAsgnCaptn(ByRef xmlDoc As XmlDocument, ByVal DView As DataView)
-        Dim strPrefix As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+        Dim strMenuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
 
         Try
             Dim intI As Integer
@@ -361,7 +361,7 @@ Partial Public Class UL_ColtRltDetls_View
             For intI = 0 To DView.Count - 1
                 ' Looks for the DETAIL/Table entry whose PageCtlName matches the control name.
                 ' View rows with no matching entry are skipped.
-                strXPath = "DETAIL/Table" & "[PageCtlName='" & Mid(DView(intI)("Name"), strPrefix.Length + 2) & "']/PageCtlName"
+                strXPath = "DETAIL/Table" & "[PageCtlName='" & Mid(DView(intI)("Name"), strMenuId.Length + 2) & "']/PageCtlName"
                 xmlNode = xmlDoc.SelectSingleNode(strXPath)
 
                 If Not IsNothing(xmlNode) Then

@@ -92,9 +92,9 @@ Partial Public Class UL_LON_Insurance
             ' Adds an empty row when the table has none, so that Rows(0) below has something to
             ' refer to.
             If dsFlds.Tables("SAM_tERT").Rows.Count <= 0 Then
-                Dim rowFIN_tL_nUMBER As DataRow
-                rowFIN_tL_nUMBER = dsFlds.Tables("SAM_tERT").NewRow
-                dsFlds.Tables("SAM_tERT").Rows.Add(rowFIN_tL_nUMBER)
+                Dim rowSAM_tERT As DataRow
+                rowSAM_tERT = dsFlds.Tables("SAM_tERT").NewRow
+                dsFlds.Tables("SAM_tERT").Rows.Add(rowSAM_tERT)
             End If
             With dsFlds.Tables("SAM_tERT").Rows(0)
 

@@ -26,25 +26,25 @@ Partial Public Class UL_LON_Insurance
 
     Private Function FnGHUToolBarAction(ByVal Action As String, Optional ByVal blnFrmShowMsg As Boolean = False)
         Try
-            Dim StrCalledByScrId As String
-            Dim ScrId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            StrCalledByScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            Dim MPT As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
-            Dim ACR As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            Dim strScrId As String
+            Dim strMenuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            Dim strMenuPath As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+            Dim strAcr As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
             If ToolTxt.Value.Trim() = "G" Then
                 If Not blnFrmShowMsg Then
                     objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(DateTime.Now.Date, Global_asax.DateFormat), "GetDraft")
                 End If
                 'If the tool bar text is jst viewm pass the scrid to next page and redirect
                 If FnRtnColValue("evOprtnTag") = "V" Then
-                    Session.Add(StrCalledByScrId & "CALLED", "G")
+                    Session.Add(strScrId & "CALLED", "G")
                     FnChangeColValues("evOprtnTag", "G")
                     AsgnEntColintoStorage()
                     AsgnDsfldsintoSession()
                     If IsChildPage Then
-                        Response.Redirect(StrAddPageName + "?ACR=" + ACR + "&MID=" + ScrId + "&SCR=" + StrCalledByScrId + "&MPT=" + MPT + "&CHILD=YES", False)
+                        Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMenuId + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&CHILD=YES", False)
                     Else
-                        Response.Redirect(StrAddPageName + "?ACR=" + ACR + "&MID=" + ScrId + "&SCR=" + StrCalledByScrId + "&MPT=" + MPT, False)
+                        Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMenuId + "&SCR=" + strScrId + "&MPT=" + strMenuPath, False)
                     End If
                 Else
                     FnChangeColValues("evOprtnTag", "G")
@@ -58,14 +58,14 @@ Partial Public Class UL_LON_Insurance
                 End If
                 If FnRtnColValue("evOprtnTag") = "V" Then
 
-                    Session.Add(StrCalledByScrId & "CALLED", "H")
+                    Session.Add(strScrId & "CALLED", "H")
                     FnChangeColValues("evOprtnTag", "H")
                     AsgnEntColintoStorage()
                     AsgnDsfldsintoSession()
                     If IsChildPage Then
-                        Response.Redirect(StrAddPageName + "?ACR=" + ACR + "&MID=" + ScrId + "&SCR=" + StrCalledByScrId + "&MPT=" + MPT + "&CHILD=YES", False)
+                        Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMenuId + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&CHILD=YES", False)
                     Else
-                        Response.Redirect(StrAddPageName + "?ACR=" + ACR + "&MID=" + ScrId + "&SCR=" + StrCalledByScrId + "&MPT=" + MPT, False)
+                        Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMenuId + "&SCR=" + strScrId + "&MPT=" + strMenuPath, False)
                     End If
                 Else
                     FnChangeColValues("evOprtnTag", "H")
@@ -80,14 +80,14 @@ Partial Public Class UL_LON_Insurance
                 End If
                 If FnRtnColValue("evOprtnTag") = "V" Then
 
-                    Session.Add(StrCalledByScrId & "CALLED", "U")
+                    Session.Add(strScrId & "CALLED", "U")
                     FnChangeColValues("evOprtnTag", "U")
                     AsgnEntColintoStorage()
                     AsgnDsfldsintoSession()
                     If IsChildPage Then
-                        Response.Redirect(StrAddPageName + "?ACR=" + ACR + "&MID=" + ScrId + "&SCR=" + StrCalledByScrId + "&MPT=" + MPT + "&CHILD=YES", False)
+                        Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMenuId + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&CHILD=YES", False)
                     Else
-                        Response.Redirect(StrAddPageName + "?ACR=" + ACR + "&MID=" + ScrId + "&SCR=" + StrCalledByScrId + "&MPT=" + MPT, False)
+                        Response.Redirect(StrAddPageName + "?ACR=" + strAcr + "&MID=" + strMenuId + "&SCR=" + strScrId + "&MPT=" + strMenuPath, False)
                     End If
                 Else
                     FnChangeColValues("evOprtnTag", "U")

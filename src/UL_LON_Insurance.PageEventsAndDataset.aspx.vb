@@ -222,16 +222,16 @@ Partial Public Class UL_LON_Insurance
     Private Sub Page_PreRender(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.PreRender
         Try
             Dim StrdynJs As String            'A string that contain js fro dynamically
-            Dim StrCalledPage As String
-            StrCalledPage = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            Dim StrScrId As String
+            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
             If IsPostBack = False Then   'checking weather the page is loaded for the first time or being postbacked, if postbacked than IsPostBack is true
                 ' These keys are removed here only after Page_Load has already read them on the
                 ' first load.
-                If (Not Session(StrCalledPage & "PrntTlBarAXN") Is Nothing) Then
-                    Session.Remove(StrCalledPage & "PrntTlBarAXN")
+                If (Not Session(StrScrId & "PrntTlBarAXN") Is Nothing) Then
+                    Session.Remove(StrScrId & "PrntTlBarAXN")
                 End If
-                If (Not Session(StrCalledPage & "CALLED") Is Nothing) Then
-                    Session.Remove(StrCalledPage & "CALLED")
+                If (Not Session(StrScrId & "CALLED") Is Nothing) Then
+                    Session.Remove(StrScrId & "CALLED")
                 End If
             End If
             'Execute the task

@@ -69,17 +69,17 @@ Partial Public Class UL_LON_Insurance
 
     'This function will be helpful for inquiring automatically at page load time
     Private Function FnGetItAction()
-        Dim DestnPgHdnVal As String
+        Dim strScrId As String
         Try
-            DestnPgHdnVal = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
             ' Both session entries must exist under this page's prefix, or no automatic inquiry
             ' runs.
-            If Session(DestnPgHdnVal & "PrntTlBarAXN") IsNot Nothing Then
-                If Session(DestnPgHdnVal & "CALLED") IsNot Nothing Then
+            If Session(strScrId & "PrntTlBarAXN") IsNot Nothing Then
+                If Session(strScrId & "CALLED") IsNot Nothing Then
                     ' The parent's action tag is stored before the key fields are restored and the
                     ' toolbar action runs.
-                    FnChangeColValues("evOprtnTag", Session(DestnPgHdnVal & "PrntTlBarAXN"), False)
-                    ProcRetKeyFldValFrmSes(Session(DestnPgHdnVal & "CALLED"))
+                    FnChangeColValues("evOprtnTag", Session(strScrId & "PrntTlBarAXN"), False)
+                    ProcRetKeyFldValFrmSes(Session(strScrId & "CALLED"))
                 End If
             End If
         Catch

@@ -202,12 +202,12 @@ Partial Public Class UL_LON_Insurance
 #Region "Session and Storage Variables Assignment"
     Private Sub AsgnEntColintoStorage()
         Try
-            Dim strStoreId As String
-            strStoreId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            If Session(strStoreId + "EntColl") Is Nothing Then
-                Session.Add(strStoreId + "EntColl", ColnEntVar)
+            Dim strScrId As String
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            If Session(strScrId + "EntColl") Is Nothing Then
+                Session.Add(strScrId + "EntColl", ColnEntVar)
             Else
-                Session(strStoreId + "EntColl") = ColnEntVar
+                Session(strScrId + "EntColl") = ColnEntVar
             End If
         Catch ex As Exception
             Throw
@@ -216,10 +216,10 @@ Partial Public Class UL_LON_Insurance
 
     Private Sub GetEntColFrmStorage()
         Try
-            Dim strStoreId As String
-            strStoreId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            If Not Session(strStoreId + "EntColl") Is Nothing Then
-                ColnEntVar = Session(strStoreId + "EntColl")
+            Dim strScrId As String
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            If Not Session(strScrId + "EntColl") Is Nothing Then
+                ColnEntVar = Session(strScrId + "EntColl")
             Else
                 procInitEntVar()
             End If
@@ -230,12 +230,12 @@ Partial Public Class UL_LON_Insurance
 
     Private Sub AsgnDsfldsintoSession()
         Try
-            Dim strStoreId As String
-            strStoreId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            If Session(strStoreId + "Dsflds") Is Nothing Then
-                Session.Add(strStoreId + "Dsflds", dsFlds)
+            Dim strScrId As String
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            If Session(strScrId + "Dsflds") Is Nothing Then
+                Session.Add(strScrId + "Dsflds", dsFlds)
             Else
-                Session(strStoreId + "Dsflds") = dsFlds
+                Session(strScrId + "Dsflds") = dsFlds
             End If
         Catch ex As Exception
             Throw
@@ -244,10 +244,10 @@ Partial Public Class UL_LON_Insurance
 
     Private Sub GetDsfldsFrmSession()
         Try
-            Dim strStoreId As String
-            strStoreId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            If Not Session(strStoreId + "Dsflds") Is Nothing Then
-                dsFlds = Session(strStoreId + "Dsflds")
+            Dim strScrId As String
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            If Not Session(strScrId + "Dsflds") Is Nothing Then
+                dsFlds = Session(strScrId + "Dsflds")
             End If
         Catch ex As Exception
             Throw

@@ -25,10 +25,10 @@ Partial Public Class UL_LON_Insurance
         Try
 
             'Decalaring The variables
-            Dim MPT_id As String
-            Dim mpt_scn As String
-            Dim ACR_id As String
-            Dim Syskey As String
+            Dim strMenuId As String
+            Dim strScrId As String
+            Dim strAcr As String
+            Dim strMenuPath As String
 
             Dim strAction As String
 
@@ -39,13 +39,12 @@ Partial Public Class UL_LON_Insurance
             ' after they run so the screen returns to its earlier mode, so this must run before
             ' any case changes the tag.
             Me.ViewState("PreTBAction") = Right(FnRtnColValue("evOprtnTag"), 1)
-            ' The hidden field holds four values by position: 1 feeds MPT_id, 2 mpt_scn, 3 Syskey,
-            ' 4 ACR_id. The query string sends them as MID, SCR, MPT and ACR, so MPT carries
-            ' Syskey, not MPT_id.
-            MPT_id = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            mpt_scn = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            Syskey = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
-            ACR_id = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            ' The hidden field holds the menu id, screen id, menu path and access rights at positions
+            ' 1 to 4. The query string sends them as MID, SCR, MPT and ACR.
+            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            strMenuPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+            strAcr = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
 
             strAction = Action
 
@@ -66,7 +65,7 @@ Partial Public Class UL_LON_Insurance
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         ' Records which action opened the entry page, keyed by screen value plus
                         ' CALLED. Session.Add overwrites any earlier value under the same key.
-                        Session.Add(mpt_scn & "CALLED", "F")
+                        Session.Add(strScrId & "CALLED", "F")
                         FnChangeColValues("evOprtnTag", Action, False)
 
                         ' State is stored after the tag change so the stored copy already holds
@@ -77,9 +76,9 @@ Partial Public Class UL_LON_Insurance
                             ' Redirect with False does not end the request, so the code keeps
                             ' running down to the storing calls after End Select and stores the
                             ' screen state a second time before the response goes out.
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACR_id & "&MID=" & MPT_id & "&SCR=" & mpt_scn & "&MPT=" & Syskey & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACR_id & "&MID=" & MPT_id & "&SCR=" & mpt_scn & "&MPT=" & Syskey, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath, False)
                         End If
                     Else
                         ' Only Draft and Confirm pass True as the third argument here. Every other
@@ -104,15 +103,15 @@ Partial Public Class UL_LON_Insurance
                     End If
 
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(mpt_scn & "CALLED", "D")
+                        Session.Add(strScrId & "CALLED", "D")
                         FnChangeColValues("evOprtnTag", Action, False)
 
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACR_id & "&MID=" & MPT_id & "&SCR=" & mpt_scn & "&MPT=" & Syskey & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACR_id & "&MID=" & MPT_id & "&SCR=" & mpt_scn & "&MPT=" & Syskey, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, False)
@@ -125,15 +124,15 @@ Partial Public Class UL_LON_Insurance
                     End If
 
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(mpt_scn & "CALLED", "N")
+                        Session.Add(strScrId & "CALLED", "N")
                         FnChangeColValues("evOprtnTag", Action, False)
 
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACR_id & "&MID=" & MPT_id & "&SCR=" & mpt_scn & "&MPT=" & Syskey & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACR_id & "&MID=" & MPT_id & "&SCR=" & mpt_scn & "&MPT=" & Syskey, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, False)
@@ -146,15 +145,15 @@ Partial Public Class UL_LON_Insurance
                     End If
 
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(mpt_scn & "CALLED", "M")
+                        Session.Add(strScrId & "CALLED", "M")
                         FnChangeColValues("evOprtnTag", Action, False)
 
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACR_id & "&MID=" & MPT_id & "&SCR=" & mpt_scn & "&MPT=" & Syskey & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACR_id & "&MID=" & MPT_id & "&SCR=" & mpt_scn & "&MPT=" & Syskey, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, False)
@@ -167,13 +166,13 @@ Partial Public Class UL_LON_Insurance
                     End If
 
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(mpt_scn & "CALLED", "Z")
+                        Session.Add(strScrId & "CALLED", "Z")
                         FnChangeColValues("evOprtnTag", Action, False)
 
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = False Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACR_id & "&MID=" & MPT_id & "&SCR=" & mpt_scn & "&MPT=" & Syskey, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath, False)
                             ' Exit Function skips the storing calls after End Select. This
                             ' redirect never adds CHILD=YES because only non-child pages reach it.
                             Exit Function
@@ -197,15 +196,15 @@ Partial Public Class UL_LON_Insurance
                     End If
 
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(mpt_scn & "CALLED", "C")
+                        Session.Add(strScrId & "CALLED", "C")
                         FnChangeColValues("evOprtnTag", Action, False)
 
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACR_id & "&MID=" & MPT_id & "&SCR=" & mpt_scn & "&MPT=" & Syskey & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACR_id & "&MID=" & MPT_id & "&SCR=" & mpt_scn & "&MPT=" & Syskey, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, True)
@@ -218,15 +217,15 @@ Partial Public Class UL_LON_Insurance
                     End If
 
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(mpt_scn & "CALLED", "A")
+                        Session.Add(strScrId & "CALLED", "A")
                         FnChangeColValues("evOprtnTag", Action, False)
 
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACR_id & "&MID=" & MPT_id & "&SCR=" & mpt_scn & "&MPT=" & Syskey & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACR_id & "&MID=" & MPT_id & "&SCR=" & mpt_scn & "&MPT=" & Syskey, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, False)
@@ -238,14 +237,14 @@ Partial Public Class UL_LON_Insurance
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Reject")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(mpt_scn & "CALLED", "R")
+                        Session.Add(strScrId & "CALLED", "R")
                         FnChangeColValues("evOprtnTag", Action, False)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACR_id & "&MID=" & MPT_id & "&SCR=" & mpt_scn & "&MPT=" & Syskey & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACR_id & "&MID=" & MPT_id & "&SCR=" & mpt_scn & "&MPT=" & Syskey, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, False)
@@ -258,14 +257,14 @@ Partial Public Class UL_LON_Insurance
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Clear")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(mpt_scn & "CALLED", "L")
+                        Session.Add(strScrId & "CALLED", "L")
                         FnChangeColValues("evOprtnTag", Action, False)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACR_id & "&MID=" & MPT_id & "&SCR=" & mpt_scn & "&MPT=" & Syskey & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACR_id & "&MID=" & MPT_id & "&SCR=" & mpt_scn & "&MPT=" & Syskey, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath, False)
                         End If
                     Else
                         ' Clear leaves the tag unchanged when it runs in place, while every other
@@ -293,14 +292,14 @@ Partial Public Class UL_LON_Insurance
                     End If
 
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(mpt_scn & "CALLED", "H")
+                        Session.Add(strScrId & "CALLED", "H")
                         FnChangeColValues("evOprtnTag", Action, False)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACR_id & "&MID=" & MPT_id & "&SCR=" & mpt_scn & "&MPT=" & Syskey & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACR_id & "&MID=" & MPT_id & "&SCR=" & mpt_scn & "&MPT=" & Syskey, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath, False)
                         End If
 
                     Else
@@ -315,14 +314,14 @@ Partial Public Class UL_LON_Insurance
 
 
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(mpt_scn & "CALLED", "G")
+                        Session.Add(strScrId & "CALLED", "G")
                         FnChangeColValues("evOprtnTag", Action, False)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACR_id & "&MID=" & MPT_id & "&SCR=" & mpt_scn & "&MPT=" & Syskey & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACR_id & "&MID=" & MPT_id & "&SCR=" & mpt_scn & "&MPT=" & Syskey, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath, False)
                         End If
 
                     Else
@@ -335,14 +334,14 @@ Partial Public Class UL_LON_Insurance
                     End If
 
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(mpt_scn & "CALLED", "U")
+                        Session.Add(strScrId & "CALLED", "U")
                         FnChangeColValues("evOprtnTag", Action, False)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACR_id & "&MID=" & MPT_id & "&SCR=" & mpt_scn & "&MPT=" & Syskey & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACR_id & "&MID=" & MPT_id & "&SCR=" & mpt_scn & "&MPT=" & Syskey, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, False)
@@ -355,14 +354,14 @@ Partial Public Class UL_LON_Insurance
                     End If
 
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(mpt_scn & "CALLED", "E")
+                        Session.Add(strScrId & "CALLED", "E")
                         FnChangeColValues("evOprtnTag", Action, False)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACR_id & "&MID=" & MPT_id & "&SCR=" & mpt_scn & "&MPT=" & Syskey & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACR_id & "&MID=" & MPT_id & "&SCR=" & mpt_scn & "&MPT=" & Syskey, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAcr & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, False)

@@ -125,17 +125,17 @@ Partial Public Class UL_LON_Insurance
 
     Private Sub ProcMainPgOpenAction()
         Try
-            Dim Mod_ID As String
-            Dim Scr_TYP As String
-            Dim Menu_TYP As String
-            Dim Acr_Sht_Cd As String
+            Dim strMenuId As String
+            Dim strScrId As String
+            Dim strMenuPath As String
+            Dim strAcr As String
             Dim strVal As Object
-            ' The hidden value holds module ID, screen type, menu type and short code at positions
+            ' The hidden value holds menu ID, screen ID, menu path and access rights at positions
             ' 1 to 4. They are passed on unchanged in the query string.
-            Mod_ID = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            Scr_TYP = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            Menu_TYP = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
-            Acr_Sht_Cd = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            strMenuPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+            strAcr = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
             strVal = FnRetValues()
             If strVal <> "-1" Then
                 FnShowMsgPage(ToolTxt.Value.Trim, False)
@@ -151,9 +151,9 @@ Partial Public Class UL_LON_Insurance
             If IsChildPage Then
                 ' Passing False does not end the response, so the rest of this request's page
                 ' lifecycle still runs after the redirect.
-                Response.Redirect(StrOpenPageName & "?ACR=" & Acr_Sht_Cd & "&MID=" & Mod_ID & "&SCR=" & Scr_TYP & "&MPT=" & Menu_TYP & "&CHILD=YES", False)
+                Response.Redirect(StrOpenPageName & "?ACR=" & strAcr & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath & "&CHILD=YES", False)
             Else
-                Response.Redirect(StrOpenPageName & "?ACR=" & Acr_Sht_Cd & "&MID=" & Mod_ID & "&SCR=" & Scr_TYP & "&MPT=" & Menu_TYP, False)
+                Response.Redirect(StrOpenPageName & "?ACR=" & strAcr & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath, False)
             End If
         Catch
             Throw
@@ -187,21 +187,21 @@ Partial Public Class UL_LON_Insurance
     Private Sub FnChangeToPreTBAction()
         Try
             Dim strADPToolBar As String
-            Dim lngScrType As String
+            Dim strScrType As String
             ' A stored screen type takes priority. Otherwise "Y" or "N" follows whether the page
             ' has a child page.
             If ViewState("ScrType") <> Nothing Then
-                lngScrType = ViewState("ScrType")
+                strScrType = ViewState("ScrType")
             Else
                 If blnHasChildPage Then
-                    lngScrType = "Y"
+                    strScrType = "Y"
                 Else
-                    lngScrType = "N"
+                    strScrType = "N"
                 End If
             End If
 
-            HdnScrType.Value = Trim(lngScrType)
-            strADPToolBar = "<SCRIPT language='javascript'>objTB.Build('" & Trim(lngScrType) & "');objTB.fnChangeTBBtn('" & Trim(lngScrType) & "');" & "</SCRIPT>"
+            HdnScrType.Value = Trim(strScrType)
+            strADPToolBar = "<SCRIPT language='javascript'>objTB.Build('" & Trim(strScrType) & "');objTB.fnChangeTBBtn('" & Trim(strScrType) & "');" & "</SCRIPT>"
             RegisterStartupScript("ChangeToPreTBAction", strADPToolBar)
         Catch
             Throw
@@ -267,11 +267,11 @@ Partial Public Class UL_LON_Insurance
         Try
             Dim xmlNodlist As XmlNodeList
             Dim xmlNod As XmlNode
-            Dim Ctrl, XmlString As String
+            Dim strMenuId, XmlString As String
             Dim ind As Integer
-            Ctrl = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
             For ind = 0 To DView.Count - 1
-                XmlString = "DETAIL/Table[PageCtlName='" & Mid(DView.Item(ind).Item("Name"), Ctrl.Length + 2) & "']/PageCtlName"
+                XmlString = "DETAIL/Table[PageCtlName='" & Mid(DView.Item(ind).Item("Name"), strMenuId.Length + 2) & "']/PageCtlName"
                 xmlNod = xmlDoc.SelectSingleNode(XmlString)
                 If IsNothing(xmlNod) = False Then
                     xmlNodlist = xmlNod.ParentNode.SelectNodes("PageCtlCaption")
@@ -304,14 +304,14 @@ Partial Public Class UL_LON_Insurance
     Private Sub ProcAsgnValToCaptn(ByRef xmlDoc As System.Xml.XmlDocument)
 
         Try
-            Dim Mod_ID As String
-            Mod_ID = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            Dim strMenuId As String
+            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
             ' The resource key is the module ID plus "_" and the control key, for example "LN"
             ' gives "LN_PGCaption". The English text is passed alongside the resource value.
-            LTXTPGCaption.Text = FnAsgnCaptn(xmlDoc, "Insurance Details", "PGCaption", objTdll.FNReadResource(Mod_ID & "_PGCaption", strlang, "CAPTION"))
-            LTXTBrID.Text = FnAsgnCaptn(xmlDoc, "Branch ID", "BrID", objTdll.FNReadResource(Mod_ID & "_BrID", strlang, "CAPTION"))
-            LTXTPrdID.Text = FnAsgnCaptn(xmlDoc, "Product ID", "PrdID", objTdll.FNReadResource(Mod_ID & "_PrdID", strlang, "CAPTION"))
-            LTXTAcctID.Text = FnAsgnCaptn(xmlDoc, "Account ID", "AcctID", objTdll.FNReadResource(Mod_ID & "_AcctID", strlang, "CAPTION"))
+            LTXTPGCaption.Text = FnAsgnCaptn(xmlDoc, "Insurance Details", "PGCaption", objTdll.FNReadResource(strMenuId & "_PGCaption", strlang, "CAPTION"))
+            LTXTBrID.Text = FnAsgnCaptn(xmlDoc, "Branch ID", "BrID", objTdll.FNReadResource(strMenuId & "_BrID", strlang, "CAPTION"))
+            LTXTPrdID.Text = FnAsgnCaptn(xmlDoc, "Product ID", "PrdID", objTdll.FNReadResource(strMenuId & "_PrdID", strlang, "CAPTION"))
+            LTXTAcctID.Text = FnAsgnCaptn(xmlDoc, "Account ID", "AcctID", objTdll.FNReadResource(strMenuId & "_AcctID", strlang, "CAPTION"))
 
         Catch
             Throw

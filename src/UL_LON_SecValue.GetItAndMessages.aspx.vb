@@ -19,8 +19,8 @@ Partial Public Class UL_LON_SecValue
     Private Function FnGHUToolBarAction(ByVal Action As String, Optional ByVal blnFrmShowMsg As Boolean = False)
         Try
 
-            Dim QrystrScrId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            Dim QrystrPreSeScrId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            Dim QrystrMenuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            Dim QrystrScrId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
             Dim QrystrMPN As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
             Dim QrystrACR As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
 
@@ -30,15 +30,15 @@ Partial Public Class UL_LON_SecValue
                 End If
 
                 If (FnRtnColValue("evOprtnTag") = "V") Then
-                    Session.Add(QrystrPreSeScrId + "CALLED", "G")
+                    Session.Add(QrystrScrId + "CALLED", "G")
                     FnChangeColValues("evOprtnTag", "G")
                     AsgnEntColintoStorage()
                     AsgnDsfldsintoSession()
                     If IsChildPage Then
-                        Response.Redirect(StrAddPageName & "?ACR=" & QrystrACR & "&MID=" & QrystrScrId & "&SCR=" & QrystrPreSeScrId & "&MPT=" & QrystrMPN & "&CHILD=YES", False)
+                        Response.Redirect(StrAddPageName & "?ACR=" & QrystrACR & "&MID=" & QrystrMenuId & "&SCR=" & QrystrScrId & "&MPT=" & QrystrMPN & "&CHILD=YES", False)
                     Else
 
-                        Response.Redirect(StrAddPageName & "?ACR=" & QrystrACR & "&MID=" & QrystrScrId & "&SCR=" & QrystrPreSeScrId & "&MPT=" & QrystrMPN, False)
+                        Response.Redirect(StrAddPageName & "?ACR=" & QrystrACR & "&MID=" & QrystrMenuId & "&SCR=" & QrystrScrId & "&MPT=" & QrystrMPN, False)
 
                     End If
                 Else
@@ -54,15 +54,15 @@ Partial Public Class UL_LON_SecValue
                 End If
 
                 If (FnRtnColValue("evOprtnTag") = "V") Then
-                    Session.Add(QrystrPreSeScrId + "CALLED", "H")
+                    Session.Add(QrystrScrId + "CALLED", "H")
                     FnChangeColValues("evOprtnTag", "H")
                     AsgnEntColintoStorage()
                     AsgnDsfldsintoSession()
                     If IsChildPage Then
-                        Response.Redirect(StrAddPageName & "?ACR=" & QrystrACR & "&MID=" & QrystrScrId & "&SCR=" & QrystrPreSeScrId & "&MPT=" & QrystrMPN & "&CHILD=YES", False)
+                        Response.Redirect(StrAddPageName & "?ACR=" & QrystrACR & "&MID=" & QrystrMenuId & "&SCR=" & QrystrScrId & "&MPT=" & QrystrMPN & "&CHILD=YES", False)
                     Else
 
-                        Response.Redirect(StrAddPageName & "?ACR=" & QrystrACR & "&MID=" & QrystrScrId & "&SCR=" & QrystrPreSeScrId & "&MPT=" & QrystrMPN, False)
+                        Response.Redirect(StrAddPageName & "?ACR=" & QrystrACR & "&MID=" & QrystrMenuId & "&SCR=" & QrystrScrId & "&MPT=" & QrystrMPN, False)
                     End If
                 Else
 
@@ -79,15 +79,15 @@ Partial Public Class UL_LON_SecValue
                 End If
 
                 If (FnRtnColValue("evOprtnTag") = "V") Then
-                    Session.Add(QrystrPreSeScrId + "CALLED", "U")
+                    Session.Add(QrystrScrId + "CALLED", "U")
                     FnChangeColValues("evOprtnTag", "U")
                     AsgnEntColintoStorage()
                     AsgnDsfldsintoSession()
                     If IsChildPage Then
-                        Response.Redirect(StrAddPageName & "?ACR=" & QrystrACR & "&MID=" & QrystrScrId & "&SCR=" & QrystrPreSeScrId & "&MPT=" & QrystrMPN & "&CHILD=YES", False)
+                        Response.Redirect(StrAddPageName & "?ACR=" & QrystrACR & "&MID=" & QrystrMenuId & "&SCR=" & QrystrScrId & "&MPT=" & QrystrMPN & "&CHILD=YES", False)
                     Else
 
-                        Response.Redirect(StrAddPageName & "?ACR=" & QrystrACR & "&MID=" & QrystrScrId & "&SCR=" & QrystrPreSeScrId & "&MPT=" & QrystrMPN, False)
+                        Response.Redirect(StrAddPageName & "?ACR=" & QrystrACR & "&MID=" & QrystrMenuId & "&SCR=" & QrystrScrId & "&MPT=" & QrystrMPN, False)
                     End If
                 Else
 

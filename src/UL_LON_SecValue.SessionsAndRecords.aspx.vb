@@ -84,15 +84,15 @@ Partial Public Class UL_LON_SecValue
 
     Private Function FnGetItAction()
         Try
-            Dim StrHdnPgQryVal As String
-            StrHdnPgQryVal = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            Dim StrScrId As String
+            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
             ' Both session keys, prefixed with field 2 of the page's hidden query value, must
             ' exist. The parent's toolbar action goes into evOprtnTag before the key fields and
             ' toolbar are applied.
-            If Session(StrHdnPgQryVal & "PrntTlBarAXN") IsNot Nothing Then
-                If Session(StrHdnPgQryVal & "CALLED") IsNot Nothing Then
-                    FnChangeColValues("evOprtnTag", Session(StrHdnPgQryVal & "PrntTlBarAXN"), False)
-                    ProcRetKeyFldValFrmSes(Session(StrHdnPgQryVal & "CALLED"))
+            If Session(StrScrId & "PrntTlBarAXN") IsNot Nothing Then
+                If Session(StrScrId & "CALLED") IsNot Nothing Then
+                    FnChangeColValues("evOprtnTag", Session(StrScrId & "PrntTlBarAXN"), False)
+                    ProcRetKeyFldValFrmSes(Session(StrScrId & "CALLED"))
                 End If
             End If
         Catch

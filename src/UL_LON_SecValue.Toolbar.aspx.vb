@@ -14,18 +14,18 @@ Partial Public Class UL_LON_SecValue
     ''' </summary>
     Private Function FnToolbarActions(ByVal Action As String, Optional ByVal blnFrmShowMsg As Boolean = False) As Object
         Try
-            Dim strScrName As String, strMeuId As String, StrSubMenuId As String  'CLEAR  V/N MUST NOT ALLOWED IN CLEAR
+            Dim strScrId As String, strMenuId As String, strMenuPath As String  'CLEAR  V/N MUST NOT ALLOWED IN CLEAR
             Dim strAccRight As String
             If Not blnFrmShowMsg And Right(FnRtnColValue("evOprtnTag"), 1) = Action Then
             End If
             ' This captures the last character of the operation tag before any case changes it.
             ' Print and Execute use it to put the tag back after their step runs.
             ViewState.Add("PreTBAction", Right(FnRtnColValue("evOprtnTag"), 1))
-            ' Positions 1 to 4 of the hidden page value are the menu id, screen name, submenu id
+            ' Positions 1 to 4 of the hidden page value are the menu id, screen id, menu path
             ' and access right. All four are passed on in the entry page query string.
-            strMeuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            strScrName = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            StrSubMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            strMenuPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
             strAccRight = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
             Select Case Action
                 Case "F"
@@ -37,7 +37,7 @@ Partial Public Class UL_LON_SecValue
                     ' carries the new action. The CALLED session key, prefixed by screen name,
                     ' tells the entry page which action to run.
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(strScrName & "CALLED", "F")
+                        Session.Add(strScrId & "CALLED", "F")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
@@ -47,9 +47,9 @@ Partial Public Class UL_LON_SecValue
                             ' menu 12, screen S1, submenu 3, right R gives
                             ' ?ACR=R&MID=12&SCR=S1&MPT=3&CHILD=YES. The CHILD part is added only
                             ' for child pages.
-                            Response.Redirect(StrAddPageName & "?ACR=" + strAccRight & "&MID=" & strMeuId & "&SCR=" & strScrName & "&MPT=" & StrSubMenuId & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" + strAccRight & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" + strAccRight & "&MID=" & strMeuId & "&SCR=" & strScrName & "&MPT=" & StrSubMenuId, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" + strAccRight & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath, False)
                         End If
                     Else
                         ' Draft and Confirm pass True as the third argument here. All other
@@ -67,14 +67,14 @@ Partial Public Class UL_LON_SecValue
                 Case "D"
                     If Not blnFrmShowMsg Then objAudTrl.FnCallFrmUIInsertAudit(CType(Session("UNQID"), String), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date(), Global_asax.DateFormat), "Delete")
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(strScrName & "CALLED", "D")
+                        Session.Add(strScrId & "CALLED", "D")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" + strAccRight & "&MID=" & strMeuId & "&SCR=" & strScrName & "&MPT=" & StrSubMenuId & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" + strAccRight & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" + strAccRight & "&MID=" & strMeuId & "&SCR=" & strScrName & "&MPT=" & StrSubMenuId, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" + strAccRight & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -84,14 +84,14 @@ Partial Public Class UL_LON_SecValue
                 Case "N"
                     If Not blnFrmShowMsg Then objAudTrl.FnCallFrmUIInsertAudit(CType(Session("UNQID"), String), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date(), Global_asax.DateFormat), "Add")
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(strScrName & "CALLED", "N")
+                        Session.Add(strScrId & "CALLED", "N")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" + strAccRight & "&MID=" & strMeuId & "&SCR=" & strScrName & "&MPT=" & StrSubMenuId & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" + strAccRight & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" + strAccRight & "&MID=" & strMeuId & "&SCR=" & strScrName & "&MPT=" & StrSubMenuId, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" + strAccRight & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -101,14 +101,14 @@ Partial Public Class UL_LON_SecValue
                 Case "M"
                     If Not blnFrmShowMsg Then objAudTrl.FnCallFrmUIInsertAudit(CType(Session("UNQID"), String), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date(), Global_asax.DateFormat), "Modify")
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(strScrName & "CALLED", "M")
+                        Session.Add(strScrId & "CALLED", "M")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" + strAccRight & "&MID=" & strMeuId & "&SCR=" & strScrName & "&MPT=" & StrSubMenuId & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" + strAccRight & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" + strAccRight & "&MID=" & strMeuId & "&SCR=" & strScrName & "&MPT=" & StrSubMenuId, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" + strAccRight & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -120,14 +120,14 @@ Partial Public Class UL_LON_SecValue
                 Case "Z"
                     If Not blnFrmShowMsg Then objAudTrl.FnCallFrmUIInsertAudit(CType(Session("UNQID"), String), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date(), Global_asax.DateFormat), "Cancel")
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(strScrName & "CALLED", "Z")
+                        Session.Add(strScrId & "CALLED", "Z")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         ' The non-child redirect returns at once, so the final storage calls are
                         ' skipped. They already ran just above.
                         If IsChildPage = False Then 'for dialog mode cancel button
-                            Response.Redirect(StrAddPageName & "?ACR=" + strAccRight & "&MID=" & strMeuId & "&SCR=" & strScrName & "&MPT=" & StrSubMenuId, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" + strAccRight & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath, False)
                             Return Nothing
                         End If
                     End If
@@ -149,14 +149,14 @@ Partial Public Class UL_LON_SecValue
                 Case "C"
                     If Not blnFrmShowMsg Then objAudTrl.FnCallFrmUIInsertAudit(CType(Session("UNQID"), String), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date(), Global_asax.DateFormat), "Confirm")
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(strScrName & "CALLED", "C")
+                        Session.Add(strScrId & "CALLED", "C")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" + strAccRight & "&MID=" & strMeuId & "&SCR=" & strScrName & "&MPT=" & StrSubMenuId & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" + strAccRight & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" + strAccRight & "&MID=" & strMeuId & "&SCR=" & strScrName & "&MPT=" & StrSubMenuId, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" + strAccRight & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, True)
@@ -166,14 +166,14 @@ Partial Public Class UL_LON_SecValue
                 Case "A"
                     If Not blnFrmShowMsg Then objAudTrl.FnCallFrmUIInsertAudit(CType(Session("UNQID"), String), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date(), Global_asax.DateFormat), "Approval")
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(strScrName & "CALLED", "A")
+                        Session.Add(strScrId & "CALLED", "A")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" + strAccRight & "&MID=" & strMeuId & "&SCR=" & strScrName & "&MPT=" & StrSubMenuId & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" + strAccRight & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" + strAccRight & "&MID=" & strMeuId & "&SCR=" & strScrName & "&MPT=" & StrSubMenuId, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" + strAccRight & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -183,14 +183,14 @@ Partial Public Class UL_LON_SecValue
                 Case "R"
                     If Not blnFrmShowMsg Then objAudTrl.FnCallFrmUIInsertAudit(CType(Session("UNQID"), String), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date(), Global_asax.DateFormat), "Reject")
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(strScrName & "CALLED", "R")
+                        Session.Add(strScrId & "CALLED", "R")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" + strAccRight & "&MID=" & strMeuId & "&SCR=" & strScrName & "&MPT=" & StrSubMenuId & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" + strAccRight & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" + strAccRight & "&MID=" & strMeuId & "&SCR=" & strScrName & "&MPT=" & StrSubMenuId, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" + strAccRight & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -201,14 +201,14 @@ Partial Public Class UL_LON_SecValue
                 Case "L"
                     If Not blnFrmShowMsg Then objAudTrl.FnCallFrmUIInsertAudit(CType(Session("UNQID"), String), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date(), Global_asax.DateFormat), "Clear")
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(strScrName & "CALLED", "L")
+                        Session.Add(strScrId & "CALLED", "L")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" + strAccRight & "&MID=" & strMeuId & "&SCR=" & strScrName & "&MPT=" & StrSubMenuId & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" + strAccRight & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" + strAccRight & "&MID=" & strMeuId & "&SCR=" & strScrName & "&MPT=" & StrSubMenuId, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" + strAccRight & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath, False)
                         End If
                     Else
                         ' In edit mode Clear leaves the operation tag as it was, so the screen
@@ -229,14 +229,14 @@ Partial Public Class UL_LON_SecValue
                 Case "H"
                     If Not blnFrmShowMsg Then objAudTrl.FnCallFrmUIInsertAudit(CType(Session("UNQID"), String), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date(), Global_asax.DateFormat), "History")
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(strScrName & "CALLED", "H")
+                        Session.Add(strScrId & "CALLED", "H")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" + strAccRight & "&MID=" & strMeuId & "&SCR=" & strScrName & "&MPT=" & StrSubMenuId & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" + strAccRight & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" + strAccRight & "&MID=" & strMeuId & "&SCR=" & strScrName & "&MPT=" & StrSubMenuId, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" + strAccRight & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -247,14 +247,14 @@ Partial Public Class UL_LON_SecValue
                 Case "G"
                     If Not blnFrmShowMsg Then objAudTrl.FnCallFrmUIInsertAudit(CType(Session("UNQID"), String), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date(), Global_asax.DateFormat), "GetDraft")
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(strScrName & "CALLED", "G")
+                        Session.Add(strScrId & "CALLED", "G")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" + strAccRight & "&MID=" & strMeuId & "&SCR=" & strScrName & "&MPT=" & StrSubMenuId & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" + strAccRight & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" + strAccRight & "&MID=" & strMeuId & "&SCR=" & strScrName & "&MPT=" & StrSubMenuId, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" + strAccRight & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -264,14 +264,14 @@ Partial Public Class UL_LON_SecValue
                 Case "U"
                     If Not blnFrmShowMsg Then objAudTrl.FnCallFrmUIInsertAudit(CType(Session("UNQID"), String), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date(), Global_asax.DateFormat), "GetUnauthorised")
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(strScrName & "CALLED", "U")
+                        Session.Add(strScrId & "CALLED", "U")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" + strAccRight & "&MID=" & strMeuId & "&SCR=" & strScrName & "&MPT=" & StrSubMenuId & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" + strAccRight & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" + strAccRight & "&MID=" & strMeuId & "&SCR=" & strScrName & "&MPT=" & StrSubMenuId, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" + strAccRight & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -282,14 +282,14 @@ Partial Public Class UL_LON_SecValue
                 Case "E"
                     If Not blnFrmShowMsg Then objAudTrl.FnCallFrmUIInsertAudit(CType(Session("UNQID"), String), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date(), Global_asax.DateFormat), "Execute")
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(strScrName & "CALLED", "E")
+                        Session.Add(strScrId & "CALLED", "E")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" + strAccRight & "&MID=" & strMeuId & "&SCR=" & strScrName & "&MPT=" & StrSubMenuId & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" + strAccRight & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" + strAccRight & "&MID=" & strMeuId & "&SCR=" & strScrName & "&MPT=" & StrSubMenuId, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" + strAccRight & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)

@@ -145,18 +145,18 @@ Partial Public Class UL_LON_SecValue
         Try
 
             Dim strMId As String
-            Dim strScrType As String
-            Dim strPageMode As String
-            Dim strAction As String
+            Dim strScrId As String
+            Dim strMenuPath As String
+            Dim strAcr As String
             Dim objAction As Object
 
 
-            ' The hidden value holds positional segments: 1 menu id, 2 screen type, 3 page mode, 4
-            ' action. They are passed on as MID, SCR, MPT and ACR.
+            ' The hidden value holds positional segments: 1 menu id, 2 screen id, 3 menu path, 4
+            ' access rights. They are passed on as MID, SCR, MPT and ACR.
             strMId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            strScrType = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            strPageMode = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
-            strAction = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            strMenuPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+            strAcr = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
 
             objAction = FnRetValues()
             If objAction <> "-1" Then
@@ -173,9 +173,9 @@ Partial Public Class UL_LON_SecValue
             If IsChildPage = True Then
                 ' Passing False to Redirect keeps the response running, so no thread abort reaches
                 ' the Catch. CHILD=YES is added only for child pages.
-                Response.Redirect(StrOpenPageName & "?ACR=" & strAction & "&MID=" & strMId & "&SCR=" & strScrType & "&MPT=" & strPageMode & "&CHILD=YES", False)
+                Response.Redirect(StrOpenPageName & "?ACR=" & strAcr & "&MID=" & strMId & "&SCR=" & strScrId & "&MPT=" & strMenuPath & "&CHILD=YES", False)
             Else
-                Response.Redirect(StrOpenPageName & "?ACR=" & strAction & "&MID=" & strMId & "&SCR=" & strScrType & "&MPT=" & strPageMode, False)
+                Response.Redirect(StrOpenPageName & "?ACR=" & strAcr & "&MID=" & strMId & "&SCR=" & strScrId & "&MPT=" & strMenuPath, False)
             End If
         Catch
             Throw
@@ -282,13 +282,13 @@ Partial Public Class UL_LON_SecValue
     End Sub
 
     Private Sub ProcAsgnCaptn(ByRef xmlDoc As XmlDocument, ByVal DView As DataView)
-        Dim strCtlPrefix As String
+        Dim strMenuId As String
         Try
             Dim intctr As Integer
-            strCtlPrefix = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
 
             For intctr = 0 To DView.Count - 1
-                Dim strlev As String = "DETAIL/Table[PageCtlName=" & "'" & Mid(DView.Item(intctr)("Name"), strCtlPrefix.Length + 2) & "'" & "]/PageCtlName"
+                Dim strlev As String = "DETAIL/Table[PageCtlName=" & "'" & Mid(DView.Item(intctr)("Name"), strMenuId.Length + 2) & "'" & "]/PageCtlName"
                 Dim objNode As XmlNode = xmlDoc.SelectSingleNode(strlev)
                 If Not IsNothing(objNode) Then
                     Dim NL As XmlNodeList = objNode.ParentNode.SelectNodes("PageCtlCaption")
@@ -325,16 +325,16 @@ Partial Public Class UL_LON_SecValue
 
     Private Sub ProcAsgnValToCaptn(ByRef xmlDoc As XmlDocument)
         Try
-            Dim strPGCption As String
+            Dim strMenuId As String
             ' Resource keys combine the menu id with a control suffix, as "<MID>_BrID". Each call
             ' also passes the English caption used as the default text.
-            strPGCption = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            LTXTPGCaption.Text = FnAsgnCaptn(xmlDoc, "Loan Security Value", "PGCaption", objTdll.FNReadResource(strPGCption & "_PGCaption", strlang, "CAPTION"))
-            LTXTBrID.Text = FnAsgnCaptn(xmlDoc, "Branch ID", "BrID", objTdll.FNReadResource(strPGCption & "_BrID", strlang, "CAPTION"))
-            LTXTPrdID.Text = FnAsgnCaptn(xmlDoc, "Product ID", "PrdID", objTdll.FNReadResource(strPGCption & "_PrdID", strlang, "CAPTION"))
-            LTXTAcctID.Text = FnAsgnCaptn(xmlDoc, "Account ID", "AcctID", objTdll.FNReadResource(strPGCption & "_AcctID", strlang, "CAPTION"))
-            LTXTSecID.Text = FnAsgnCaptn(xmlDoc, "Security ID", "SecID", objTdll.FNReadResource(strPGCption & "_SecID", strlang, "CAPTION"))
-            LTXTPropID.Text = FnAsgnCaptn(xmlDoc, "Property ID", "PropID", objTdll.FNReadResource(strPGCption & "_PropID", strlang, "CAPTION"))
+            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            LTXTPGCaption.Text = FnAsgnCaptn(xmlDoc, "Loan Security Value", "PGCaption", objTdll.FNReadResource(strMenuId & "_PGCaption", strlang, "CAPTION"))
+            LTXTBrID.Text = FnAsgnCaptn(xmlDoc, "Branch ID", "BrID", objTdll.FNReadResource(strMenuId & "_BrID", strlang, "CAPTION"))
+            LTXTPrdID.Text = FnAsgnCaptn(xmlDoc, "Product ID", "PrdID", objTdll.FNReadResource(strMenuId & "_PrdID", strlang, "CAPTION"))
+            LTXTAcctID.Text = FnAsgnCaptn(xmlDoc, "Account ID", "AcctID", objTdll.FNReadResource(strMenuId & "_AcctID", strlang, "CAPTION"))
+            LTXTSecID.Text = FnAsgnCaptn(xmlDoc, "Security ID", "SecID", objTdll.FNReadResource(strMenuId & "_SecID", strlang, "CAPTION"))
+            LTXTPropID.Text = FnAsgnCaptn(xmlDoc, "Property ID", "PropID", objTdll.FNReadResource(strMenuId & "_PropID", strlang, "CAPTION"))
         Catch
             Throw
         End Try

@@ -81,11 +81,11 @@ Partial Class UL_LoanMort_Add
                 ProcBtnUp()
                 If IsChildPage = True Then Session("BtnTriggered") = "BtnUp"
                 ViewState("IsFromPostBack") = "False"
-                Dim strValueForEntColl As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+                Dim strScrId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
 
-                Session(strValueForEntColl & "EntColl") = Nothing
+                Session(strScrId & "EntColl") = Nothing
 
-                Session(strValueForEntColl & "Dsflds") = Nothing
+                Session(strScrId & "Dsflds") = Nothing
                 Exit Try
             End If
             If Not IsNothing(ViewState("IsFromEvent")) Then

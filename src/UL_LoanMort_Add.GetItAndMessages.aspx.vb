@@ -55,11 +55,11 @@ Partial Public Class UL_LoanMort_Add
         Try
             Dim StrMenuId As String
             Dim StrScrId As String
-            Dim StrScrEvTr As String
+            Dim StrMenuPath As String
             Dim StrMnuOptSetting As String
             StrMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
             StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            StrScrEvTr = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+            StrMenuPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
             StrMnuOptSetting = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
             ' Any ToolTxt value other than G, H or U does nothing.
             If ToolTxt.Value.Trim = "G" Then
@@ -82,9 +82,9 @@ Partial Public Class UL_LoanMort_Add
 					' CHILD=YES is added only for child screens, so the reopened page stays a
 					' child.
 					If IsChildPage Then
-                        Response.Redirect(StrAddPageName & "?ACR=" & StrMnuOptSetting & "&MID=" & StrMenuId & "&SCR=" & StrScrId & "&MPT=" & StrScrEvTr & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                        Response.Redirect(StrAddPageName & "?ACR=" & StrMnuOptSetting & "&MID=" & StrMenuId & "&SCR=" & StrScrId & "&MPT=" & StrMenuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
 					Else
-                        Response.Redirect(StrAddPageName & "?ACR=" & StrMnuOptSetting & "&MID=" & StrMenuId & "&SCR=" & StrScrId & "&MPT=" & StrScrEvTr & "&SCRTYP=" & StrScrType, False)
+                        Response.Redirect(StrAddPageName & "?ACR=" & StrMnuOptSetting & "&MID=" & StrMenuId & "&SCR=" & StrScrId & "&MPT=" & StrMenuPath & "&SCRTYP=" & StrScrType, False)
 					End If
 
                 Else
@@ -104,9 +104,9 @@ Partial Public Class UL_LoanMort_Add
                     AsgnEntColintoStorage()
                     AsgnDsfldsintoSession()
 					If IsChildPage Then
-                        Response.Redirect(StrAddPageName & "?ACR=" & StrMnuOptSetting & "&MID=" & StrMenuId & "&SCR=" & StrScrId & "&MPT=" & StrScrEvTr & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                        Response.Redirect(StrAddPageName & "?ACR=" & StrMnuOptSetting & "&MID=" & StrMenuId & "&SCR=" & StrScrId & "&MPT=" & StrMenuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
 					Else
-                        Response.Redirect(StrAddPageName & "?ACR=" & StrMnuOptSetting & "&MID=" & StrMenuId & "&SCR=" & StrScrId & "&MPT=" & StrScrEvTr & "&SCRTYP=" & StrScrType, False)
+                        Response.Redirect(StrAddPageName & "?ACR=" & StrMnuOptSetting & "&MID=" & StrMenuId & "&SCR=" & StrScrId & "&MPT=" & StrMenuPath & "&SCRTYP=" & StrScrType, False)
 					End If
                 Else
                     FnChangeColValues("evOprtnTag", "H")
@@ -124,9 +124,9 @@ Partial Public Class UL_LoanMort_Add
                     AsgnEntColintoStorage()
                     AsgnDsfldsintoSession()
 					If IsChildPage Then
-                        Response.Redirect(StrAddPageName & "?ACR=" & StrMnuOptSetting & "&MID=" & StrMenuId & "&SCR=" & StrScrId & "&MPT=" & StrScrEvTr & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                        Response.Redirect(StrAddPageName & "?ACR=" & StrMnuOptSetting & "&MID=" & StrMenuId & "&SCR=" & StrScrId & "&MPT=" & StrMenuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
 					Else
-                        Response.Redirect(StrAddPageName & "?ACR=" & StrMnuOptSetting & "&MID=" & StrMenuId & "&SCR=" & StrScrId & "&MPT=" & StrScrEvTr & "&SCRTYP=" & StrScrType, False)
+                        Response.Redirect(StrAddPageName & "?ACR=" & StrMnuOptSetting & "&MID=" & StrMenuId & "&SCR=" & StrScrId & "&MPT=" & StrMenuPath & "&SCRTYP=" & StrScrType, False)
 					End If
                 Else
                     FnChangeColValues("evOprtnTag", "U")
@@ -328,7 +328,7 @@ Partial Public Class UL_LoanMort_Add
         Dim TypeArr(6) As String
         Dim StrErrMsg As String
         Dim objNode As XmlNode
-        Dim StrBtnFish As String
+        Dim StrChildMsg As String
         Dim StrTypeDtls As String
         Dim StrDefFocus As String
         Dim StrDefEvent As String
@@ -369,7 +369,7 @@ Partial Public Class UL_LoanMort_Add
                         ' Only with child page blocks does CN ask yes/no. Resource P039 is passed
                         ' as the last argument of FnDispMsg.
                         If blnHasChildPage = True Then
-                            StrBtnFish = objTdll.FNReadResource("P039", strlang, "MSG")
+                            StrChildMsg = objTdll.FNReadResource("P039", strlang, "MSG")
                             StrBtnType = "yesno"
                             StrDefFocus = "yes"
                             StrDefEvent = "yes"
@@ -386,7 +386,7 @@ Partial Public Class UL_LoanMort_Add
             If Action = "E" And FnGetTagValue(StrRtnErrMsg, "MSGVALUE") = "" Then
                 FnRetriveFromDs()
             Else
-                StrErrMsg = "<SCRIPT language='javascript'>FnDispMsg('" + HttpUtility.JavaScriptStringEncode(StrRtnErrMsg) + "','','','" + StrBtnType + "', 'Alert',true,'" + StrDefFocus + "','" + StrDefEvent + "','" + StrBtnFish + "');"
+                StrErrMsg = "<SCRIPT language='javascript'>FnDispMsg('" + HttpUtility.JavaScriptStringEncode(StrRtnErrMsg) + "','','','" + StrBtnType + "', 'Alert',true,'" + StrDefFocus + "','" + StrDefEvent + "','" + StrChildMsg + "');"
 
                 If AfterTbAction = True And FnIsMsgTypeExist(StrRtnErrMsg, "Process") = True Then
                     ' Screen type comes first from ViewState, then "Y" when the page has child

@@ -255,18 +255,18 @@ Partial Public Class UL_LoanMort_Add
     'Description:       This Event is raised just before the page is rendered.
     '************************************************************************************************
     Private Sub Page_PreRender(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.PreRender
-        Dim strScript, strPgQrStr As String
+        Dim strScript, strScrId As String
         Try
-            strPgQrStr = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
             If Not Page.IsPostBack Then
                 ' These prefixed keys are cleared on first load only after Page_Load has read
                 ' PrntTlBarAXN. A parent action is therefore used by one load and then
                 ' dropped.
-                If Not Session(strPgQrStr & "PrntTlBarAXN") Is Nothing Then
-                    Session.Remove(strPgQrStr & "PrntTlBarAXN")
+                If Not Session(strScrId & "PrntTlBarAXN") Is Nothing Then
+                    Session.Remove(strScrId & "PrntTlBarAXN")
                 End If
-                If Not Session(strPgQrStr & "CALLED") Is Nothing Then
-                    Session.Remove(strPgQrStr & "CALLED")
+                If Not Session(strScrId & "CALLED") Is Nothing Then
+                    Session.Remove(strScrId & "CALLED")
                 End If
             End If
             ' FnExecuteTask(True) runs only when nothing earlier in this request has

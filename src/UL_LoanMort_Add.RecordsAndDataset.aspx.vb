@@ -140,24 +140,24 @@ Partial Public Class UL_LoanMort_Add : Inherits System.Web.UI.Page
 
 #Region "Function To Assign key values to session"
     ''' <summary>
-    ''' This builds one separator-joined string under the session key StrCalledStack &amp; "CALLED".
-    ''' The fields are the stack name, "E", the parent toolbar action, branch, product and account,
+    ''' This builds one separator-joined string under the session key StrScrId &amp; "CALLED".
+    ''' The fields are the screen id, "E", the parent toolbar action, branch, product and account,
     ''' in that order. Anything that splits this string depends on the order. The account is last
     ''' and has no trailing separator.
     ''' </summary>
     Public Function ProcAsgnKeyFldValToSes()
         Try
-            ' The stack name is field 2 of the hidden query-string value. It is both the key
+            ' The screen id is field 2 of the hidden query-string value. It is both the key
             ' prefix and the first field of the string.
-            Dim StrCalledStack As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            Session(StrCalledStack & "CALLED") = StrCalledStack & StrSeperator
-            Session(StrCalledStack & "CALLED") += "E" & StrSeperator
+            Dim StrScrId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            Session(StrScrId & "CALLED") = StrScrId & StrSeperator
+            Session(StrScrId & "CALLED") += "E" & StrSeperator
             ' This copies the parent's stored toolbar action as it stands at this moment. A later
             ' change to that session value does not reach this string.
-            Session(StrCalledStack & "CALLED") += Session(StrCalledStack & "PrntTlBarAXN") + StrSeperator
-            Session(StrCalledStack & "CALLED") += TXTBrID.Text.ToString & StrSeperator
-            Session(StrCalledStack & "CALLED") += TXTPrdID.Text.ToString & StrSeperator
-            Session(StrCalledStack & "CALLED") += TXTAcctID.Text.ToString
+            Session(StrScrId & "CALLED") += Session(StrScrId & "PrntTlBarAXN") + StrSeperator
+            Session(StrScrId & "CALLED") += TXTBrID.Text.ToString & StrSeperator
+            Session(StrScrId & "CALLED") += TXTPrdID.Text.ToString & StrSeperator
+            Session(StrScrId & "CALLED") += TXTAcctID.Text.ToString
 
 
         Catch Ex As Exception

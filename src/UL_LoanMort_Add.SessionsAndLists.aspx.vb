@@ -441,35 +441,35 @@ Partial Class UL_LoanMort_Add
     ''' </summary>
     Public Function ProcRetKeyFldValFrmSes(ByVal KeyWords As String)
         Dim intCnt As Integer
-        Dim Sores() As String
-        Dim SoresCnt As Integer
+        Dim StrKeyWords() As String
+        Dim IntKeyWord As Integer
 
         Try
-            Sores = Split(KeyWords, StrSeperator)
-            intCnt = Sores.Length - 1
-            For SoresCnt = 3 To intCnt
-                Select Case SoresCnt
+            StrKeyWords = Split(KeyWords, StrSeperator)
+            intCnt = StrKeyWords.Length - 1
+            For IntKeyWord = 3 To intCnt
+                Select Case IntKeyWord
                     Case 3
-                        CType(TXTBrID, TextBox).Text = Sores(3).ToString
+                        CType(TXTBrID, TextBox).Text = StrKeyWords(3).ToString
                     Case 4
-                        TXTPrdID.Text = Sores(4).ToString
+                        TXTPrdID.Text = StrKeyWords(4).ToString
                     Case 5
-                        CType(TXTAcctID, TextBox).Text = Sores(5).ToString
+                        CType(TXTAcctID, TextBox).Text = StrKeyWords(5).ToString
                 End Select
             Next
             Dim strTemp As String
-            If Sores.Length > 2 Then
-                strTemp = Sores(2)
+            If StrKeyWords.Length > 2 Then
+                strTemp = StrKeyWords(2)
                 ' Action "C" is shown as "C" but runs the "M" toolbar actions. An empty action
                 ' becomes "Z".
                 If strTemp = "C" Then
-                    ToolTxt.Value = Sores(2)
+                    ToolTxt.Value = StrKeyWords(2)
                     FnToolbarActions("M", True)
                 ElseIf strTemp = "" Then
                     ToolTxt.Value = "Z"
                     FnToolbarActions("Z", True)
                 Else
-                    ToolTxt.Value = Sores(2)
+                    ToolTxt.Value = StrKeyWords(2)
                     FnToolbarActions(ToolTxt.Value, True)
                 End If
             Else

@@ -121,14 +121,14 @@ Partial Class UL_LoanMort_Add
     Private Sub AsgnEntColintoStorage()
         'in FnAddNewMnuBtn in FnChangeTB, after reloading brLink page
         Try
-            Dim sttSessio As String
+            Dim strScrId As String
             ' Session entries are prefixed with the screen id (field 2), so different screens in
             ' one session keep separate copies.
-            sttSessio = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            If Session(sttSessio + "EntColl") Is Nothing Then
-                Session.Add(sttSessio + "EntColl", ColnEntVar)
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            If Session(strScrId + "EntColl") Is Nothing Then
+                Session.Add(strScrId + "EntColl", ColnEntVar)
             Else
-                Session(sttSessio + "EntColl") = ColnEntVar
+                Session(strScrId + "EntColl") = ColnEntVar
             End If
         Catch
             Throw
@@ -137,10 +137,10 @@ Partial Class UL_LoanMort_Add
     Private Sub GetEntColFrmStorage()
         'in fnlngjscriptmsg in fnadmjscriptmsg(if place other than cbwin),after reloading brLink page
         Try
-            Dim sttSessio As String
-            sttSessio = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            If Session(sttSessio + "EntColl") IsNot Nothing Then
-                ColnEntVar = Session(sttSessio + "EntColl")
+            Dim strScrId As String
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            If Session(strScrId + "EntColl") IsNot Nothing Then
+                ColnEntVar = Session(strScrId + "EntColl")
             Else
                 ' If nothing is stored for this screen, the entity collection is rebuilt from
                 ' scratch.
@@ -154,12 +154,12 @@ Partial Class UL_LoanMort_Add
     Private Sub AsgnDsfldsintoSession()
         'In refreshsession of same page
         Try
-            Dim sttSessio As String
-            sttSessio = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            If Session(sttSessio + "Dsflds") Is Nothing Then
-                Session.Add(sttSessio + "Dsflds", dsFlds)
+            Dim strScrId As String
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            If Session(strScrId + "Dsflds") Is Nothing Then
+                Session.Add(strScrId + "Dsflds", dsFlds)
             Else
-                Session(sttSessio + "Dsflds") = dsFlds
+                Session(strScrId + "Dsflds") = dsFlds
             End If
         Catch
             Throw
@@ -169,12 +169,12 @@ Partial Class UL_LoanMort_Add
     Private Sub GetDsfldsFrmSession()
         'In page preint,refreshsession of same page
         Try
-            Dim sttSessio As String
-            sttSessio = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            If Session(sttSessio + "Dsflds") IsNot Nothing Then
+            Dim strScrId As String
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            If Session(strScrId + "Dsflds") IsNot Nothing Then
                 ' If nothing is stored, dsFlds is left as it is. There is no fallback here, unlike
                 ' GetEntColFrmStorage.
-                dsFlds = Session(sttSessio + "Dsflds")
+                dsFlds = Session(strScrId + "Dsflds")
             End If
         Catch
             Throw

@@ -106,15 +106,15 @@ Partial Public Class UL_LoanMort_Add
 
         Try
             Dim IntOMCap As Integer
-            Dim strCtlNm As String
+            Dim strMenuId As String
             Dim xmlNdLst As XmlNodeList
             Dim xmlNode As XmlNode
             Dim strFilter As String
 
-            strCtlNm = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
             For IntOMCap = 0 To DView.Count - 1
                 strFilter = "DETAIL/Table[PageCtlName='" & _
-                            Mid(DView(IntOMCap)("Name"), strCtlNm.Length + 2) & "']/PageCtlName"
+                            Mid(DView(IntOMCap)("Name"), strMenuId.Length + 2) & "']/PageCtlName"
                 xmlNode = xmlDoc.SelectSingleNode(strFilter)
                 If Not IsNothing(xmlNode) Then
                     ' Only the first PageCtlCaption under a matching entry is overwritten. Names

@@ -46,9 +46,9 @@ Partial Public Class UL_LoanMort_Add
             ViewState("PreTBAction") = Right(FnRtnColValue("evOprtnTag"), 1)
 
             ' The first four parts of the hidden query-string value go into the redirect as MID,
-            ' SCR, MPT and ACR, in that order. The first part is also the screen id sent to the
+            ' SCR, MPT and ACR, in that order. The first part is also the menu id sent to the
             ' audit trail.
-            Dim sagy As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            Dim sMid As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
             Dim sScr As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
             Dim sMp As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
             Dim sAcr As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
@@ -78,9 +78,9 @@ Partial Public Class UL_LoanMort_Add
                             ' The redirect is called with endResponse False, so the request does
                             ' not stop here. Execution continues past End Select and runs the two
                             ' storage calls again.
-                            Response.Redirect(StrAddPageName & "?ACR=" & sAcr & "&MID=" & sagy & "&SCR=" & sScr & "&MPT=" & sMp & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & sAcr & "&MID=" & sMid & "&SCR=" & sScr & "&MPT=" & sMp & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & sAcr & "&MID=" & sagy & "&SCR=" & sScr & "&MPT=" & sMp & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & sAcr & "&MID=" & sMid & "&SCR=" & sScr & "&MPT=" & sMp & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         ' Draft and Confirm pass True as the third argument of FnChangeColValues.
@@ -106,9 +106,9 @@ Partial Public Class UL_LoanMort_Add
                         AsgnDsfldsintoSession()
 
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & sAcr & "&MID=" & sagy & "&SCR=" & sScr & "&MPT=" & sMp & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & sAcr & "&MID=" & sMid & "&SCR=" & sScr & "&MPT=" & sMp & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & sAcr & "&MID=" & sagy & "&SCR=" & sScr & "&MPT=" & sMp & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & sAcr & "&MID=" & sMid & "&SCR=" & sScr & "&MPT=" & sMp & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -127,9 +127,9 @@ Partial Public Class UL_LoanMort_Add
                         AsgnDsfldsintoSession()
 
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & sAcr & "&MID=" & sagy & "&SCR=" & sScr & "&MPT=" & sMp & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & sAcr & "&MID=" & sMid & "&SCR=" & sScr & "&MPT=" & sMp & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & sAcr & "&MID=" & sagy & "&SCR=" & sScr & "&MPT=" & sMp & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & sAcr & "&MID=" & sMid & "&SCR=" & sScr & "&MPT=" & sMp & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -148,9 +148,9 @@ Partial Public Class UL_LoanMort_Add
                         AsgnDsfldsintoSession()
 
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & sAcr & "&MID=" & sagy & "&SCR=" & sScr & "&MPT=" & sMp & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & sAcr & "&MID=" & sMid & "&SCR=" & sScr & "&MPT=" & sMp & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & sAcr & "&MID=" & sagy & "&SCR=" & sScr & "&MPT=" & sMp & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & sAcr & "&MID=" & sMid & "&SCR=" & sScr & "&MPT=" & sMp & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -172,7 +172,7 @@ Partial Public Class UL_LoanMort_Add
 
                         ' Only a non-child page redirects from view mode.
                         If IsChildPage = False Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & sAcr & "&MID=" & sagy & "&SCR=" & sScr & "&MPT=" & sMp & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & sAcr & "&MID=" & sMid & "&SCR=" & sScr & "&MPT=" & sMp & "&SCRTYP=" & StrScrType, False)
                             ' Leaving here skips the storage calls after End Select. They already
                             ' ran just above.
                             Exit Function
@@ -203,9 +203,9 @@ Partial Public Class UL_LoanMort_Add
                         AsgnDsfldsintoSession()
 
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & sAcr & "&MID=" & sagy & "&SCR=" & sScr & "&MPT=" & sMp & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & sAcr & "&MID=" & sMid & "&SCR=" & sScr & "&MPT=" & sMp & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & sAcr & "&MID=" & sagy & "&SCR=" & sScr & "&MPT=" & sMp & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & sAcr & "&MID=" & sMid & "&SCR=" & sScr & "&MPT=" & sMp & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, True)
@@ -223,9 +223,9 @@ Partial Public Class UL_LoanMort_Add
                         AsgnDsfldsintoSession()
 
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & sAcr & "&MID=" & sagy & "&SCR=" & sScr & "&MPT=" & sMp & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & sAcr & "&MID=" & sMid & "&SCR=" & sScr & "&MPT=" & sMp & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & sAcr & "&MID=" & sagy & "&SCR=" & sScr & "&MPT=" & sMp & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & sAcr & "&MID=" & sMid & "&SCR=" & sScr & "&MPT=" & sMp & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -243,9 +243,9 @@ Partial Public Class UL_LoanMort_Add
                         AsgnDsfldsintoSession()
 
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & sAcr & "&MID=" & sagy & "&SCR=" & sScr & "&MPT=" & sMp & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & sAcr & "&MID=" & sMid & "&SCR=" & sScr & "&MPT=" & sMp & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & sAcr & "&MID=" & sagy & "&SCR=" & sScr & "&MPT=" & sMp & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & sAcr & "&MID=" & sMid & "&SCR=" & sScr & "&MPT=" & sMp & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -263,9 +263,9 @@ Partial Public Class UL_LoanMort_Add
                         AsgnDsfldsintoSession()
 
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & sAcr & "&MID=" & sagy & "&SCR=" & sScr & "&MPT=" & sMp & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & sAcr & "&MID=" & sMid & "&SCR=" & sScr & "&MPT=" & sMp & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & sAcr & "&MID=" & sagy & "&SCR=" & sScr & "&MPT=" & sMp & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & sAcr & "&MID=" & sMid & "&SCR=" & sScr & "&MPT=" & sMp & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         ' Clear does not change evOprtnTag outside view mode, so the page keeps
@@ -295,9 +295,9 @@ Partial Public Class UL_LoanMort_Add
                         AsgnDsfldsintoSession()
 
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & sAcr & "&MID=" & sagy & "&SCR=" & sScr & "&MPT=" & sMp & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & sAcr & "&MID=" & sMid & "&SCR=" & sScr & "&MPT=" & sMp & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & sAcr & "&MID=" & sagy & "&SCR=" & sScr & "&MPT=" & sMp & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & sAcr & "&MID=" & sMid & "&SCR=" & sScr & "&MPT=" & sMp & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -315,9 +315,9 @@ Partial Public Class UL_LoanMort_Add
                         AsgnDsfldsintoSession()
 
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & sAcr & "&MID=" & sagy & "&SCR=" & sScr & "&MPT=" & sMp & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & sAcr & "&MID=" & sMid & "&SCR=" & sScr & "&MPT=" & sMp & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & sAcr & "&MID=" & sagy & "&SCR=" & sScr & "&MPT=" & sMp & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & sAcr & "&MID=" & sMid & "&SCR=" & sScr & "&MPT=" & sMp & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -336,9 +336,9 @@ Partial Public Class UL_LoanMort_Add
                         AsgnDsfldsintoSession()
 
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & sAcr & "&MID=" & sagy & "&SCR=" & sScr & "&MPT=" & sMp & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & sAcr & "&MID=" & sMid & "&SCR=" & sScr & "&MPT=" & sMp & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & sAcr & "&MID=" & sagy & "&SCR=" & sScr & "&MPT=" & sMp & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & sAcr & "&MID=" & sMid & "&SCR=" & sScr & "&MPT=" & sMp & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -356,9 +356,9 @@ Partial Public Class UL_LoanMort_Add
                         AsgnDsfldsintoSession()
 
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & sAcr & "&MID=" & sagy & "&SCR=" & sScr & "&MPT=" & sMp & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & sAcr & "&MID=" & sMid & "&SCR=" & sScr & "&MPT=" & sMp & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & sAcr & "&MID=" & sagy & "&SCR=" & sScr & "&MPT=" & sMp & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & sAcr & "&MID=" & sMid & "&SCR=" & sScr & "&MPT=" & sMp & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
