@@ -71,7 +71,7 @@ Partial Public Class UL_ColtRltDetls_Add
                     ' the add page is reopened with the same query values. Every case except View
                     ' and Print follows this pattern.
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        ' The key is prefixed with the sub-module id, so each screen keeps its own
+                        ' The key is prefixed with the screen id, so each screen keeps its own
                         ' pending action. Session.Add replaces any earlier value under the same
                         ' key.
                         Session.Add(strScrId & "CALLED", Action)

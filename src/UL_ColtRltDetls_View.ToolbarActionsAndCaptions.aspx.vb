@@ -189,7 +189,7 @@ Partial Public Class UL_ColtRltDetls_View
             Dim strErrMsg As Object
 
             ' The page value carries four parts: 1 menu ID, 2 screen ID, 3 the MPT value, 4
-            ' approval visibility. All four are passed on in the redirect query string.
+            ' access rights. All four are passed on in the redirect query string.
             strMenuID = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
             strScrID = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
             strMenuPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)

@@ -306,7 +306,7 @@ Partial Public Class UL_LON_Insurance
         Try
             Dim strMenuId As String
             strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            ' The resource key is the module ID plus "_" and the control key, for example "LN"
+            ' The resource key is the menu ID plus "_" and the control key, for example "LN"
             ' gives "LN_PGCaption". The English text is passed alongside the resource value.
             LTXTPGCaption.Text = FnAsgnCaptn(xmlDoc, "Insurance Details", "PGCaption", objTdll.FNReadResource(strMenuId & "_PGCaption", strlang, "CAPTION"))
             LTXTBrID.Text = FnAsgnCaptn(xmlDoc, "Branch ID", "BrID", objTdll.FNReadResource(strMenuId & "_BrID", strlang, "CAPTION"))

@@ -34,7 +34,7 @@ Partial Public Class UL_LON_SecValue
                     If Not blnFrmShowMsg Then objAudTrl.FnCallFrmUIInsertAudit(CType(Session("UNQID"), String), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date(), Global_asax.DateFormat), "Draft")
                     ' From view mode the action is handed to the entry page instead of run here.
                     ' The tag is changed before the storage calls so the stored state already
-                    ' carries the new action. The CALLED session key, prefixed by screen name,
+                    ' carries the new action. The CALLED session key, prefixed by screen id,
                     ' tells the entry page which action to run.
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(strScrId & "CALLED", "F")
@@ -44,7 +44,7 @@ Partial Public Class UL_LON_SecValue
                         If IsChildPage = True Then
                             ' Passing False does not end the response, so execution goes on
                             ' through Exit Select and stores the state again at the end. Example:
-                            ' menu 12, screen S1, submenu 3, right R gives
+                            ' menu 12, screen S1, menu path 3, right R gives
                             ' ?ACR=R&MID=12&SCR=S1&MPT=3&CHILD=YES. The CHILD part is added only
                             ' for child pages.
                             Response.Redirect(StrAddPageName & "?ACR=" + strAccRight & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath & "&CHILD=YES", False)

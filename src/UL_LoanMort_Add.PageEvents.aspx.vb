@@ -171,7 +171,7 @@ Partial Public Class UL_LoanMort_Add
                             Session("Dsflds") = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "Dsflds")
                             FnExecuteTask(False)
                             FnRetriveFromDs()
-                            ToolTxt.Value = CType(Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "PrntTlBarAXN"), String) 'Modified for Bug #244
+                            ToolTxt.Value = CType(Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "PrntTlBarAXN"), String)
                             FnToolbarActions(ToolTxt.Value, True)
                             ' Session("Dsflds") was loaded from the parent-prefixed key above,
                             ' and the two calls before this may have changed it. It is read
