@@ -267,13 +267,11 @@ Partial Class UL_ColtRltDetls_Add
                 ' D-prefixed columns take values from DTXT controls, and the plain columns from
                 ' TXT controls. Both values are kept side by side.
                 .Item("DBrID") = DTXTBrID.Text.ToString()
-                ' CType raises InvalidCastException if TXTBrID is not a TextBox at run time. The
-                ' same applies to every CType(..., TextBox) below.
-                .Item("BrID") = CType(TXTBrID, TextBox).Text.ToString()
+                .Item("BrID") = TXTBrID.Text.ToString()
                 .Item("DPrdID") = DTXTPrdID.Text.ToString()
-                .Item("PrdID") = CType(TXTPrdID, TextBox).Text.ToString()
+                .Item("PrdID") = TXTPrdID.Text.ToString()
                 .Item("DAcctID") = DTXTAcctID.Text.ToString()
-                .Item("AcctID") = CType(TXTAcctID, TextBox).Text.ToString()
+                .Item("AcctID") = TXTAcctID.Text.ToString()
                 ' The _FK values come from hidden fields, so they carry whatever the page last put
                 ' there rather than anything typed in this form.
                 .Item("BrID_FK") = HDNBrID_FK.Value.ToString()
@@ -312,11 +310,11 @@ Partial Class UL_ColtRltDetls_Add
             End If
             With dsFlds.Tables("LON_tCollatDetl").Rows(0)
                 .Item("DSecCode") = DTXTSecCode.Text.ToString()
-                .Item("SecCode") = CType(TXTSecCode, TextBox).Text.ToString()
+                .Item("SecCode") = TXTSecCode.Text.ToString()
                 ' Only LON_tCollatDetl takes its Coll_ID from a visible text box. Each other
                 ' detail table fills its own suffixed Coll_ID column from a hidden field.
-                .Item("Coll_ID") = CType(TXTColl_ID, TextBox).Text.ToString()
-                .Item("ColDetail") = CType(TXTColDetail, TextBox).Text.ToString()
+                .Item("Coll_ID") = TXTColl_ID.Text.ToString()
+                .Item("ColDetail") = TXTColDetail.Text.ToString()
                 .Item("CollType") = HDNCollType.Value.ToString()
                 ' Multiline fields (Descr, InsurDesc, LegalOpinion, DocDetails) are stored as
                 ' objEncoder.Encode returns them, not as typed. Single-line boxes are stored raw.
@@ -338,16 +336,16 @@ Partial Class UL_ColtRltDetls_Add
                 ' New_or_Old, Type and SalesPeriod.
                 .Item("SecOwnedBy") = CBOSecOwnedBy.SelectedItem.Value.ToString()
                 .Item("DSecOwnerBrID") = DTXTSecOwnerBrID.Text.ToString()
-                .Item("SecOwnerBrID") = CType(TXTSecOwnerBrID, TextBox).Text.ToString()
-                .Item("SecOwnerCusID") = CType(TXTSecOwnerCusID, TextBox).Text.ToString()
+                .Item("SecOwnerBrID") = TXTSecOwnerBrID.Text.ToString()
+                .Item("SecOwnerCusID") = TXTSecOwnerCusID.Text.ToString()
                 .Item("InsurReq") = FnRtnBlnValue(CHKInsurReq)
-                .Item("InsurNo") = CType(TXTInsurNo, TextBox).Text.ToString()
+                .Item("InsurNo") = TXTInsurNo.Text.ToString()
                 .Item("Status") = CBOStatus.SelectedItem.Value.ToString()
                 .Item("InsurFrm") = TTDInsurFrm.Text.ToString()
                 .Item("InsurTo") = TTDInsurTo.Text.ToString()
                 .Item("InsurAmt") = TTCInsurAmt.NumericValue
                 .Item("InsurPremAmt") = TTCInsurPremAmt.NumericValue
-                .Item("InsurCoName") = CType(TXTInsurCoName, TextBox).Text.ToString()
+                .Item("InsurCoName") = TXTInsurCoName.Text.ToString()
                 .Item("InsurDesc") = objEncoder.Encode(MULInsurDesc.Text.ToString())
             End With
             If dsFlds.Tables("LON_tCollatProp").Rows.Count <= 0 Then
@@ -359,13 +357,13 @@ Partial Class UL_ColtRltDetls_Add
                 ' HDNColl_ID_LON_tCollatProp. The other detail tables follow the same pattern.
                 .Item("Coll_ID_LON_tCollatProp") = HDNColl_ID_LON_tCollatProp.Value.ToString()
                 .Item("DAssetType") = DTXTAssetType.Text.ToString()
-                .Item("AssetType") = CType(TXTAssetType, TextBox).Text.ToString()
-                .Item("Location") = CType(TXTLocation, TextBox).Text.ToString()
+                .Item("AssetType") = TXTAssetType.Text.ToString()
+                .Item("Location") = TXTLocation.Text.ToString()
                 .Item("UnitSqfeet_Meter") = CBOUnitSqfeet_Meter.SelectedItem.Value.ToString()
                 .Item("Area") = TTNArea.NumericValue
                 .Item("LegalOpinion") = objEncoder.Encode(MULLegalOpinion.Text.ToString())
                 .Item("DAuditorName") = DTXTAuditorName.Text.ToString()
-                .Item("AuditorName") = CType(TXTAuditorName, TextBox).Text.ToString()
+                .Item("AuditorName") = TXTAuditorName.Text.ToString()
                 .Item("IncomeEarned") = FnRtnBlnValue(CHKIncomeEarned)
                 .Item("IncomePeriod") = CBOIncomePeriod.SelectedItem.Value.ToString()
                 .Item("Income") = TTCIncome.NumericValue
@@ -377,19 +375,19 @@ Partial Class UL_ColtRltDetls_Add
             End If
             With dsFlds.Tables("LON_tCollatAMDetl").Rows(0)
                 .Item("Coll_ID_LON_tCollatAMDetl") = HDNColl_ID_LON_tCollatAMDetl.Value.ToString()
-                .Item("RegnNo") = CType(TXTRegnNo, TextBox).Text.ToString()
-                .Item("VehicleType") = CType(TXTVehicleType, TextBox).Text.ToString()
+                .Item("RegnNo") = TXTRegnNo.Text.ToString()
+                .Item("VehicleType") = TXTVehicleType.Text.ToString()
                 .Item("ModelYear") = TTNModelYear.NumericValue
-                .Item("ModelType") = CType(TXTModelType, TextBox).Text.ToString()
+                .Item("ModelType") = TXTModelType.Text.ToString()
                 .Item("New_or_Old") = CBONew_or_Old.SelectedItem.Value.ToString()
                 .Item("Date_Of_Purchase") = TTDDate_Of_Purchase.Text.ToString()
                 .Item("EngineNo") = TTNEngineNo.NumericValue
                 .Item("ChassisNo") = TTNChassisNo.NumericValue
                 .Item("RtOfDupKey") = FnRtnBlnValue(CHKRtOfDupKey)
                 .Item("RtOfRCBook") = FnRtnBlnValue(CHKRtOfRCBook)
-                .Item("RCBookNo") = CType(TXTRCBookNo, TextBox).Text.ToString()
+                .Item("RCBookNo") = TXTRCBookNo.Text.ToString()
                 .Item("NoOfPrevOwners") = TTNNoOfPrevOwners.NumericValue
-                .Item("ManufactureBy") = CType(TXTManufactureBy, TextBox).Text.ToString()
+                .Item("ManufactureBy") = TXTManufactureBy.Text.ToString()
                 .Item("ManufactureDate") = TTDManufactureDate.Text.ToString()
             End With
             If dsFlds.Tables("LON_tCollatPSDetl").Rows.Count <= 0 Then
@@ -399,7 +397,7 @@ Partial Class UL_ColtRltDetls_Add
             With dsFlds.Tables("LON_tCollatPSDetl").Rows(0)
                 .Item("Coll_ID_LON_tCollatPSDetl") = HDNColl_ID_LON_tCollatPSDetl.Value.ToString()
                 .Item("Type") = CBOType.SelectedItem.Value.ToString()
-                .Item("DocNo") = CType(TXTDocNo, TextBox).Text.ToString()
+                .Item("DocNo") = TXTDocNo.Text.ToString()
                 .Item("No_Of_Units") = TTNNo_Of_Units.NumericValue
                 .Item("Value_per_Unit") = TTCValue_per_Unit.NumericValue
                 .Item("PurchaseDate") = TTDPurchaseDate.Text.ToString()
@@ -418,9 +416,9 @@ Partial Class UL_ColtRltDetls_Add
                 ' TTNArticleType and lands in a Double column.
                 .Item("DArticleType") = DTTNArticleType.Text.ToString()
                 .Item("ArticleType") = TTNArticleType.NumericValue
-                .Item("MakerName") = CType(TXTMakerName, TextBox).Text.ToString()
-                .Item("Model") = CType(TXTModel, TextBox).Text.ToString()
-                .Item("ArticleDesc") = CType(TXTArticleDesc, TextBox).Text.ToString()
+                .Item("MakerName") = TXTMakerName.Text.ToString()
+                .Item("Model") = TXTModel.Text.ToString()
+                .Item("ArticleDesc") = TXTArticleDesc.Text.ToString()
                 .Item("PurchaseDate_LON_tConsArtDetl") = TTDPurchaseDate_LON_tConsArtDetl.Text.ToString()
                 .Item("ArticleValue") = TTCArticleValue.NumericValue
                 .Item("Coll_ID_LON_tConsArtDetl") = HDNColl_ID_LON_tConsArtDetl.Value.ToString()
@@ -435,7 +433,7 @@ Partial Class UL_ColtRltDetls_Add
                 .Item("Quantity") = TTNQuantity.NumericValue
                 .Item("SalesPeriod") = CBOSalesPeriod.SelectedItem.Value.ToString()
                 .Item("SalesTrnOver") = TTCSalesTrnOver.NumericValue
-                .Item("HypothecationDetl") = CType(TXTHypothecationDetl, TextBox).Text.ToString()
+                .Item("HypothecationDetl") = TXTHypothecationDetl.Text.ToString()
                 .Item("Coll_ID_LON_tStkTrdDetl") = HDNColl_ID_LON_tStkTrdDetl.Value.ToString()
             End With
             If dsFlds.Tables("LON_tFurnMchDetl").Rows.Count <= 0 Then
@@ -444,7 +442,7 @@ Partial Class UL_ColtRltDetls_Add
             End If
             With dsFlds.Tables("LON_tFurnMchDetl").Rows(0)
                 .Item("ValueDate") = TTDValueDate.Text.ToString()
-                .Item("ItemDesc") = CType(TXTItemDesc, TextBox).Text.ToString()
+                .Item("ItemDesc") = TXTItemDesc.Text.ToString()
                 .Item("Quantity_LON_tFurnMchDetl") = TTNQuantity_LON_tFurnMchDetl.NumericValue
                 .Item("TotValue") = TTCTotValue.NumericValue
                 .Item("Coll_ID_LON_tFurnMchDetl") = HDNColl_ID_LON_tFurnMchDetl.Value.ToString()
@@ -456,12 +454,12 @@ Partial Class UL_ColtRltDetls_Add
             With dsFlds.Tables("LON_tCollatDocuments").Rows(0)
                 .Item("Coll_ID_LON_tCollatDocuments") = HDNColl_ID_LON_tCollatDocuments.Value.ToString()
                 .Item("Date_Title_Deeds") = TTDDate_Title_Deeds.Text.ToString()
-                .Item("Doc_In") = CType(TXTDoc_In, TextBox).Text.ToString()
+                .Item("Doc_In") = TXTDoc_In.Text.ToString()
                 .Item("DocDt") = TTDDocDt.Text.ToString()
-                .Item("ElecFilePath") = CType(TXTElecFilePath, TextBox).Text.ToString()
-                .Item("ElecFileName") = CType(TXTElecFileName, TextBox).Text.ToString()
-                .Item("DocLocation") = CType(TXTDocLocation, TextBox).Text.ToString()
-                .Item("DocName") = CType(TXTDocName, TextBox).Text.ToString()
+                .Item("ElecFilePath") = TXTElecFilePath.Text.ToString()
+                .Item("ElecFileName") = TXTElecFileName.Text.ToString()
+                .Item("DocLocation") = TXTDocLocation.Text.ToString()
+                .Item("DocName") = TXTDocName.Text.ToString()
                 .Item("DocDueDt") = TTDDocDueDt.Text.ToString()
                 .Item("DocDetails") = objEncoder.Encode(MULDocDetails.Text.ToString())
                 .Item("EncumFrmDt") = TTDEncumFrmDt.Text.ToString()

@@ -300,7 +300,7 @@ Partial Public Class UL_ColtRltDetls_Add
             ' The current selection is read before the list is cleared so it can be selected again
             ' after reloading.
             If Not IsNothing(ctrlName.SelectedItem) Then
-                StrSelected = (CType(ctrlName.SelectedItem, System.Web.UI.WebControls.ListItem)).Text
+                StrSelected = ctrlName.SelectedItem.Text
                 StrSelValue = ctrlName.SelectedItem.Value
             End If
 

@@ -41,11 +41,11 @@ Partial Public Class UL_ColtRltDetls_View
             ' column on the next line.
             DTXTBrID.Text = FnChkDBNull(DRFnRetriveFromDs("DBrID"), "String")  'To populate the Branch Desc 
             ' The cast throws InvalidCastException if TXTBrID is not a TextBox.
-            CType(TXTBrID, TextBox).Text = FnChkDBNull(DRFnRetriveFromDs("BrID"), "String")
+            TXTBrID.Text = FnChkDBNull(DRFnRetriveFromDs("BrID"), "String")
             DTXTPrdID.Text = FnChkDBNull(DRFnRetriveFromDs("DPrdID"), "String") 'To populate the Loan-Product Desc 
-            CType(TXTPrdID, TextBox).Text = FnChkDBNull(DRFnRetriveFromDs("PrdID"), "String")
+            TXTPrdID.Text = FnChkDBNull(DRFnRetriveFromDs("PrdID"), "String")
             DTXTAcctID.Text = FnChkDBNull(DRFnRetriveFromDs("DAcctID"), "String") 'To populate the Loan Account holder Name
-            CType(TXTAcctID, TextBox).Text = FnChkDBNull(DRFnRetriveFromDs("AcctID"), "String")
+            TXTAcctID.Text = FnChkDBNull(DRFnRetriveFromDs("AcctID"), "String")
             HDNBrID_FK.Value = FnChkDBNull(DRFnRetriveFromDs("BrID_FK"), "String")
             HDNAcctID_FK.Value = FnChkDBNull(DRFnRetriveFromDs("AcctID_FK"), "String")
             HDNPrdID_FK.Value = FnChkDBNull(DRFnRetriveFromDs("PrdID_FK"), "String")

@@ -555,11 +555,11 @@ Partial Public Class UL_LON_Insurance
             End If
             With dsFlds.Tables("SAM_tERT").Rows(0)
                 .Item("DBrID") = DTXTBrID.Text.ToString()
-                .Item("BrID") = CType(TXTBrID, TextBox).Text.ToString()
+                .Item("BrID") = TXTBrID.Text.ToString()
                 .Item("DPrdID") = DTXTPrdID.Text.ToString()
-                .Item("PrdID") = CType(TXTPrdID, TextBox).Text.ToString()
+                .Item("PrdID") = TXTPrdID.Text.ToString()
                 .Item("DAcctID") = DTXTAcctID.Text.ToString()
-                .Item("AcctID") = CType(TXTAcctID, TextBox).Text.ToString()
+                .Item("AcctID") = TXTAcctID.Text.ToString()
                 .Item("cusid") = TXTcusid.Text.ToString()
                 .Item("Acctname") = TXTAcctname.Text.ToString()
                 .Item("Accstatus") = TxtAccstatus.Text.ToString()
@@ -602,16 +602,16 @@ Partial Public Class UL_LON_Insurance
                 dsFlds.Tables("TBLCONTROL").Rows.Add(wrkdr)
             End If
             With dsFlds.Tables("TBLCONTROL").Rows(0)
-                .Item("OprBrID") = CType(HDNOprBrID, System.Web.UI.HtmlControls.HtmlInputHidden).Value.ToString()
+                .Item("OprBrID") = HDNOprBrID.Value.ToString()
             End With
             If dsFlds.Tables("TBLCONTROLDEF").Rows.Count <= 0 Then
                 wrkdr = dsFlds.Tables("TBLCONTROLDEF").NewRow()
                 dsFlds.Tables("TBLCONTROLDEF").Rows.Add(wrkdr)
             End If
             With dsFlds.Tables("TBLCONTROLDEF").Rows(0)
-                .Item("HDU_PK_ID") = CType(HDN_HDU_PK_ID, System.Web.UI.HtmlControls.HtmlInputHidden).Value.ToString()
-                .Item("URL") = CType(HDN_URL, System.Web.UI.HtmlControls.HtmlInputHidden).Value.ToString()
-                .Item("DynTlBrChange") = CType(HdnDynTlBrChange, System.Web.UI.HtmlControls.HtmlInputHidden).Value.ToString()
+                .Item("HDU_PK_ID") = HDN_HDU_PK_ID.Value.ToString()
+                .Item("URL") = HDN_URL.Value.ToString()
+                .Item("DynTlBrChange") = HdnDynTlBrChange.Value.ToString()
             End With
             If dsFlds.Tables("TBLOMTASK").Rows.Count <= 0 Then
                 wrkdr = dsFlds.Tables("TBLOMTASK").NewRow()
@@ -635,11 +635,11 @@ Partial Public Class UL_LON_Insurance
             End If
             With dsFlds.Tables("SAM_tERT").Rows(0)
                 DTXTBrID.Text = FnChkDBNull(.Item("DBrID"), "String")
-                CType(TXTBrID, TextBox).Text = FnChkDBNull(.Item("BrID"), "String")
+                TXTBrID.Text = FnChkDBNull(.Item("BrID"), "String")
                 DTXTPrdID.Text = FnChkDBNull(.Item("DPrdID"), "String")
-                CType(TXTPrdID, TextBox).Text = FnChkDBNull(.Item("PrdID"), "String")
+                TXTPrdID.Text = FnChkDBNull(.Item("PrdID"), "String")
                 DTXTAcctID.Text = FnChkDBNull(.Item("DAcctID"), "String")
-                CType(TXTAcctID, TextBox).Text = FnChkDBNull(.Item("AcctID"), "String")
+                TXTAcctID.Text = FnChkDBNull(.Item("AcctID"), "String")
                 TXTcusid.Text = FnChkDBNull(.Item("cusid"), "String")
                 TXTAcctname.Text = FnChkDBNull(.Item("Acctname"), "String")
                 TxtAccstatus.Text = FnChkDBNull(.Item("Accstatus"), "String")
@@ -687,16 +687,16 @@ Partial Public Class UL_LON_Insurance
                 dsFlds.Tables("TBLCONTROL").Rows.Add(wrkdr)
             End If
             With dsFlds.Tables("TBLCONTROL").Rows(0)
-                CType(HDNOprBrID, System.Web.UI.HtmlControls.HtmlInputHidden).Value = FnChkDBNull(.Item("OprBrID"), "String")
+                HDNOprBrID.Value = FnChkDBNull(.Item("OprBrID"), "String")
             End With
             If dsFlds.Tables("TBLCONTROLDEF").Rows.Count <= 0 Then
                 wrkdr = dsFlds.Tables("TBLCONTROLDEF").NewRow()
                 dsFlds.Tables("TBLCONTROLDEF").Rows.Add(wrkdr)
             End If
             With dsFlds.Tables("TBLCONTROLDEF").Rows(0)
-                CType(HDN_HDU_PK_ID, System.Web.UI.HtmlControls.HtmlInputHidden).Value = FnChkDBNull(.Item("HDU_PK_ID"), "String")
-                CType(HDN_URL, System.Web.UI.HtmlControls.HtmlInputHidden).Value = FnChkDBNull(.Item("URL"), "String")
-                CType(HdnDynTlBrChange, System.Web.UI.HtmlControls.HtmlInputHidden).Value = FnChkDBNull(.Item("DynTlBrChange"), "String")
+                HDN_HDU_PK_ID.Value = FnChkDBNull(.Item("HDU_PK_ID"), "String")
+                HDN_URL.Value = FnChkDBNull(.Item("URL"), "String")
+                HdnDynTlBrChange.Value = FnChkDBNull(.Item("DynTlBrChange"), "String")
             End With
             If dsFlds.Tables("TBLOMTASK").Rows.Count <= 0 Then
                 wrkdr = dsFlds.Tables("TBLOMTASK").NewRow()
@@ -718,9 +718,9 @@ Partial Public Class UL_LON_Insurance
 
     Function FnClearCtls()
         Try
-            CType(HDN_HDU_PK_ID, System.Web.UI.HtmlControls.HtmlInputHidden).Value = ""
-            CType(HDN_URL, System.Web.UI.HtmlControls.HtmlInputHidden).Value = ""
-            CType(HdnDynTlBrChange, System.Web.UI.HtmlControls.HtmlInputHidden).Value = ""
+            HDN_HDU_PK_ID.Value = ""
+            HDN_URL.Value = ""
+            HdnDynTlBrChange.Value = ""
         Catch
             Throw
         End Try
@@ -739,9 +739,9 @@ Partial Public Class UL_LON_Insurance
     Function FnClearKeyCtls()
         Try
             DTXTPrdID.Text = ""
-            CType(TXTPrdID, TextBox).Text = ""
+            TXTPrdID.Text = ""
             DTXTAcctID.Text = ""
-            CType(TXTAcctID, TextBox).Text = ""
+            TXTAcctID.Text = ""
             TXTcusid.Text = ""
             TXTAcctname.Text = ""
             TxtAccstatus.Text = ""

@@ -340,11 +340,11 @@ Partial Public Class UL_LON_SecValue
             For LpVar = 3 To LenArr
                 Select Case LpVar
                     Case 3
-                        CType(TXTBrID, TTText.FRW.TTText).Text = Arr(3).ToString
+                        TXTBrID.Text = Arr(3).ToString
                     Case 4
-                        CType(TXTPrdID, TTText.FRW.TTText).Text = Arr(4).ToString
+                        TXTPrdID.Text = Arr(4).ToString
                     Case 5
-                        CType(TXTAcctID, TTText.FRW.TTText).Text = Arr(5).ToString
+                        TXTAcctID.Text = Arr(5).ToString
                 End Select
             Next
             If Arr.Length > 2 Then

@@ -221,7 +221,7 @@ Partial Public Class UL_LoanMort_Add
                     ' The current tool action is put in front of the existing value, with "#"
                     ' between them. With ToolTxt "A" and an existing value "B", the field
                     ' becomes "A#B".
-                    HdnDynTlBrChange.Value = (ToolTxt.Value) & "#" & CStr(HdnDynTlBrChange.Value)
+                    HdnDynTlBrChange.Value = (ToolTxt.Value) & "#" & HdnDynTlBrChange.Value
                     ViewState("DefaultOMTask") = ViewState("OMTaskGroup")
                 End If
             Else

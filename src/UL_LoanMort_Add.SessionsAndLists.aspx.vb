@@ -450,11 +450,11 @@ Partial Class UL_LoanMort_Add
             For IntKeyWord = 3 To intCnt
                 Select Case IntKeyWord
                     Case 3
-                        CType(TXTBrID, TextBox).Text = StrKeyWords(3).ToString
+                        TXTBrID.Text = StrKeyWords(3).ToString
                     Case 4
                         TXTPrdID.Text = StrKeyWords(4).ToString
                     Case 5
-                        CType(TXTAcctID, TextBox).Text = StrKeyWords(5).ToString
+                        TXTAcctID.Text = StrKeyWords(5).ToString
                 End Select
             Next
             Dim strTemp As String
@@ -483,9 +483,9 @@ Partial Class UL_LoanMort_Add
 
     Public Function FnAsgnSessionVar()
         Try
-            Session("BrID_LON") = CType(TXTBrID, TextBox).Text.ToString
+            Session("BrID_LON") = TXTBrID.Text.ToString
             Session("PrdID_LON") = TXTPrdID.Text.ToString
-            Session("AcctID_LON") = CType(TXTAcctID, TextBox).Text.ToString
+            Session("AcctID_LON") = TXTAcctID.Text.ToString
             ' The action letter comes from OprtnTagTemp when set, else from evOprtnTag, and "G" is
             ' passed on as "N".
             If Me.ViewState("OprtnTagTemp") <> Nothing Then
