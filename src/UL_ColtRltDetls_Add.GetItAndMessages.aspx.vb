@@ -117,7 +117,6 @@ Partial Public Class UL_ColtRltDetls_Add
         Try
             Dim XDoc As New XmlDocument
             Dim XNode As XmlNode
-            Dim XNodeList As XmlNodeList
             Dim NodeCount As Integer
             XDoc.XmlResolver = Nothing
             XDoc.LoadXml(StrXML)
@@ -144,7 +143,6 @@ Partial Public Class UL_ColtRltDetls_Add
         Try
             Dim XDoc As New XmlDocument
             Dim XNode As XmlNode
-            Dim XNodeList As XmlNodeList
             Dim StrClientScript As String
             Dim StrBtnType As String
             Dim StrDefFocus As String

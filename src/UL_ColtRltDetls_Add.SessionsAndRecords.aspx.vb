@@ -34,10 +34,7 @@ Partial Public Class UL_ColtRltDetls_Add
             Dim StrRowHide As String
             Dim StrReadOnly As String
             Dim StrVisual As String
-            Dim StrAutoCode As String
             Dim StrClearCtls As String
-            Dim StrTimeStamp As String
-            Dim StrRefreshScreen As String
             Dim StrFocusToCtrl As String
 
             ' Builds one client call per TBLOMTASK row, each ending in CRLF. The enable, visible,
@@ -46,9 +43,7 @@ Partial Public Class UL_ColtRltDetls_Add
             For i = 0 To dsFlds.Tables("TBLOMTASK").Rows.Count - 1
 
                 Dim drTaskRow As DataRow = dsFlds.Tables("TBLOMTASK").Rows(i)
-                Dim strCtlValues As String
 
-                Dim argButtonName As String
                 CntlID = ""
 
                 CntlID = Trim(FnChkDBNull(drTaskRow("CTLID"), TypeName("")))
@@ -156,7 +151,6 @@ Partial Public Class UL_ColtRltDetls_Add
 
         Try
 
-            Dim StrTemp As String
             Dim intCount As Integer
             Dim strSplit() As String
             Dim strSplitValue() As String
@@ -280,9 +274,7 @@ Partial Public Class UL_ColtRltDetls_Add
 
         Try
             Dim DSCode As DataSet
-            Dim drowCode As DataRow
             Dim DTCode As DataTable
-            Dim DColCode As DataColumn
             Dim IntCtr As Integer
             Dim IntMaxCtr As Integer
             Dim StrSelected As String
@@ -425,9 +417,6 @@ Partial Public Class UL_ColtRltDetls_Add
         Try
             Dim StrMenuId As String
             Dim StrSplitAuthIDVal() As String
-            Dim strTempUrl As String
-            Dim IsUnAuthoirised As Boolean
-            Dim strTempTXTBoxVal As String
 
             TXTBrID.Text = Session("BrID_LON")  ' BRID
             TXTPrdID.Text = Session("PrdID_LON") ' PRDID
@@ -450,8 +439,6 @@ Partial Public Class UL_ColtRltDetls_Add
                 Case "U"
 
                     Dim StrtempSesVar As String
-                    Dim TempUnAuthID As String
-                    Dim StrTempAuthorID As String
 
                     ReDim StrSplitAuthIDVal(2)
 
@@ -526,7 +513,6 @@ Partial Public Class UL_ColtRltDetls_Add
         Try
 
             Dim StrSerMsg(1) As String
-            Dim strRowTag As String
 
             '--------- change thru Spread - sync the data set  
             FnAssignToDataset()
@@ -559,7 +545,6 @@ Partial Public Class UL_ColtRltDetls_Add
         Try
 
             Dim StrSerMsg(1) As String
-            Dim strRowTag As String
 
             '--------- change thru Spread - sync the data set  
             FnAssignToDataset()
@@ -592,7 +577,6 @@ Partial Public Class UL_ColtRltDetls_Add
         Try
 
             Dim StrSerMsg(1) As String
-            Dim strRowTag As String
 
             '--------- change thru Spread - sync the data set  
             FnAssignToDataset()
@@ -625,7 +609,6 @@ Partial Public Class UL_ColtRltDetls_Add
         Try
 
             Dim StrSerMsg(1) As String
-            Dim strRowTag As String
 
             '--------- change thru Spread - sync the data set  
             FnAssignToDataset()
@@ -658,7 +641,6 @@ Partial Public Class UL_ColtRltDetls_Add
         Try
 
             Dim StrSerMsg(1) As String
-            Dim strRowTag As String
 
             '--------- change thru Spread - sync the data set  
             FnAssignToDataset()

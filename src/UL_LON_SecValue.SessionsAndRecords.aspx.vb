@@ -162,10 +162,8 @@ Partial Public Class UL_LON_SecValue
 
     Private Function FnAsgnCaptn(ByRef xmlDoc As XmlDocument, ByVal strCaptn As String, ByVal StrName As String, ByVal ResValue As String) As String
         Try
-            Dim i As Integer
             Dim xmlNdLst As XmlNodeList, xmlNd As XmlNode, SelNode As String
             Dim StrParentNd As String = "DETAIL/Table"
-            Dim objSubLbl As Label
             Dim blnFound As Boolean = False
             SelNode = ""
             xmlNd = Nothing : xmlNdLst = Nothing
@@ -283,7 +281,7 @@ Partial Public Class UL_LON_SecValue
             Dim LPVar As Integer, objTbl As DataTable
             Dim lenTbl As Integer
 
-            Dim strDetailsFld As String, dsDetails As DataSet, Msg As String
+            Dim strDetailsFld As String, dsDetails As DataSet
 
             ' Stamp looks like "<date>  14:05:09.1234567": the date in Global_asax.DateFormat, two
             ' spaces, then TimeOfDay.

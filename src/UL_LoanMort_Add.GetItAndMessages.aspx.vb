@@ -272,10 +272,7 @@ Partial Public Class UL_LoanMort_Add
     Private Function FnIsMsgTypeExist(ByVal StrXML As String, ByVal MsgType As String) As Boolean
         Dim xmlDoc As XmlDocument
         Dim objNode As XmlNode
-        Dim pStrMsgType As String
         Dim intcnt As Integer
-        Dim AllBusExcepNodes As XmlNodeList
-        Dim justID As XmlNode
         Try
 
             xmlDoc = New XmlDocument
@@ -334,7 +331,6 @@ Partial Public Class UL_LoanMort_Add
         Dim StrDefEvent As String
         Dim StrBtnType As String
 
-        Dim blnaction As Boolean
         Try
             Dim xmlDoc As XmlDocument
             xmlDoc = New XmlDocument

@@ -158,7 +158,6 @@ Partial Class UL_LoanMort_Add
 
             Dim intRowCnt As Integer
             Dim strTemp As String
-            Dim ctrlId As String
             Dim ctrlName As String
             Dim CtrlVisible As String
             Dim CtrlRdOnly As String
@@ -231,7 +230,6 @@ Partial Class UL_LoanMort_Add
         Dim blnBool As Boolean
         Dim XMLNodes As XmlNodeList
         Dim XmlNode As XmlNode
-        Dim ua As String
         Try
             blnBool = False
             Dim strModPath As String

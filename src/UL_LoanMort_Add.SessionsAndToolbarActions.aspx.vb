@@ -32,7 +32,7 @@ Partial Class UL_LoanMort_Add
     Private Sub ProcBtnUp()
         Dim dsTp As New DataSet
         Dim StrLink As String
-        Dim StrPath, StrBrLink As String
+        Dim StrBrLink As String
         Dim StrScrName As String
         Dim StrMnuTyp As String
         Dim StrTabToLoad As String
@@ -82,7 +82,7 @@ Partial Class UL_LoanMort_Add
     Private Sub ProcBtnClose()
         Dim dsTp As New DataSet
         Dim StrLink As String
-        Dim StrPath, StrBrLink As String
+        Dim StrBrLink As String
         Dim StrScrName As String
         Dim StrMnuTyp As String
         Dim StrTabToLoad As String
@@ -507,7 +507,7 @@ Partial Class UL_LoanMort_Add
     End Sub
     Private Sub ProcMainPgOpenAction()
         Try
-            Dim StrScrName, StrMId, StrScrId, StrMPath, StrAcr As String : Dim ReValue As Object
+            Dim StrMId, StrScrId, StrMPath, StrAcr As String : Dim ReValue As Object
 
             StrMId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1) : StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
             StrMPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3) : StrAcr = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
