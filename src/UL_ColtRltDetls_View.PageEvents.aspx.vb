@@ -23,7 +23,7 @@ Partial Public Class UL_ColtRltDetls_View
 #Region "Page_Load"
     Private Sub Page_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim LoadJavaScript As String
-        Dim strKey As String
+        Dim strLogin As String
         Try
 
             'On every postback at pageload, this javascript is used to redirect the page to the login page which registers the flag which notifies the session expiration
@@ -33,8 +33,8 @@ Partial Public Class UL_ColtRltDetls_View
             ' A missing session value compares equal to "" here, so an absent user id also sends
             ' the user to login.
             If Session("evUsrId") = "" Then
-                strKey = "<SCRIPT language='javascript'>FnLinkUp('/UI_login.aspx')</SCRIPT>"
-                RegisterStartupScript("Login", strKey)
+                strLogin = "<SCRIPT language='javascript'>FnLinkUp('/UI_login.aspx')</SCRIPT>"
+                RegisterStartupScript("Login", strLogin)
                 blnStopPageActions = True
                 Exit Sub
             End If

@@ -131,7 +131,7 @@ Partial Public Class UL_LON_Insurance
             Dim strLink As String
             Dim strMnuType As String
             Dim strScrName As String
-            Dim strParRes As String
+            Dim strUpScript As String
             dsMenu = New DataSet
             dsMenu = ObjOmMgr.FnGetUpMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Session("evUsrId") + Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Session("evUsrId"), Session("evJobRole"))
             If dsMenu.Tables.Count > 0 Then
@@ -150,8 +150,8 @@ Partial Public Class UL_LON_Insurance
                 End If
                 HdnPageQryStrVal.Value = strScrName
                 drow = Nothing
-                strParRes = "<SCRIPT language='javascript'>FnLinkUp('" & strDispLink & "')</SCRIPT>"
-                RegisterStartupScript("UpMenu", strParRes)
+                strUpScript = "<SCRIPT language='javascript'>FnLinkUp('" & strDispLink & "')</SCRIPT>"
+                RegisterStartupScript("UpMenu", strUpScript)
             End If
         Catch ex As Exception
             Throw
@@ -168,7 +168,7 @@ Partial Public Class UL_LON_Insurance
             Dim strLink As String
             Dim strMnuType As String
             Dim strScrName As String
-            Dim strParRes As String
+            Dim strCloseScript As String
             dsMenu = New DataSet
             dsMenu = ObjOmMgr.FnGetTopMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Session("evUsrId") + Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Session("evUsrId"), Session("evJobRole"))
             If dsMenu.Tables.Count > 0 Then
@@ -187,8 +187,8 @@ Partial Public Class UL_LON_Insurance
                 End If
                 HdnPageQryStrVal.Value = strScrName
                 drow = Nothing
-                strParRes = "<SCRIPT language='javascript'>FnLinkUp('" & strDispLink & "')</SCRIPT>"
-                RegisterStartupScript("CloseMenu", strParRes)
+                strCloseScript = "<SCRIPT language='javascript'>FnLinkUp('" & strDispLink & "')</SCRIPT>"
+                RegisterStartupScript("CloseMenu", strCloseScript)
             End If
         Catch ex As Exception
             Throw

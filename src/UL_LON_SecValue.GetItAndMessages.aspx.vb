@@ -242,7 +242,7 @@ Partial Public Class UL_LON_SecValue
         Try
 
             Dim StrBtnType, StrDefFocus, StrDefEvent As String
-            Dim StrTB As String
+            Dim StrMsgScript As String
             Dim rdoc As New XmlDocument
             Dim root_node As XmlNode
             rdoc.LoadXml(StrRtnErrMsg)
@@ -275,7 +275,7 @@ Partial Public Class UL_LON_SecValue
                 FnRetriveFromDs()
                 Exit Function
             End If
-            StrTB = "<SCRIPT language='javascript'>FnDispMsg('" & System.Web.HttpUtility.JavaScriptStringEncode(StrRtnErrMsg) & "','','','" & System.Web.HttpUtility.JavaScriptStringEncode(StrBtnType) & "', 'Alert',true,'" & System.Web.HttpUtility.JavaScriptStringEncode(StrDefFocus) & "','" & System.Web.HttpUtility.JavaScriptStringEncode(StrDefEvent) & "');"
+            StrMsgScript = "<SCRIPT language='javascript'>FnDispMsg('" & System.Web.HttpUtility.JavaScriptStringEncode(StrRtnErrMsg) & "','','','" & System.Web.HttpUtility.JavaScriptStringEncode(StrBtnType) & "', 'Alert',true,'" & System.Web.HttpUtility.JavaScriptStringEncode(StrDefFocus) & "','" & System.Web.HttpUtility.JavaScriptStringEncode(StrDefEvent) & "');"
             If AfterTbAction And FnIsMsgTypeExist(StrRtnErrMsg, "Process") Then
                 Dim strScrType As String
                 If Not Me.ViewState("ScrType") = Nothing Then
@@ -288,7 +288,7 @@ Partial Public Class UL_LON_SecValue
                     End If
                 End If
                 Me.HdnScrType.Value = Trim(strScrType)
-                StrTB &= "FnAfterTBaction('" & Trim(strScrType) & "');"
+                StrMsgScript &= "FnAfterTBaction('" & Trim(strScrType) & "');"
             ElseIf FnIsMsgTypeExist(StrRtnErrMsg, "Validations") Then
                 Me.ToolTxt.Value = CType(Me.ViewState("PreTBAction"), String)
                 Dim strScrType As String
@@ -302,10 +302,10 @@ Partial Public Class UL_LON_SecValue
                     End If
                 End If
                 Me.HdnScrType.Value = Trim(strScrType)
-                StrTB &= "objTB.Build('" & Trim(strScrType) & "');objTB.fnChangeTBBtn('" & Trim(strScrType) & "');"
+                StrMsgScript &= "objTB.Build('" & Trim(strScrType) & "');objTB.fnChangeTBBtn('" & Trim(strScrType) & "');"
             End If
-            StrTB &= "</SCRIPT>"
-            RegisterStartupScript("ErrorMsg", StrTB)
+            StrMsgScript &= "</SCRIPT>"
+            RegisterStartupScript("ErrorMsg", StrMsgScript)
             Me.ViewState("StrRtnErrMsg") = StrRtnErrMsg
         Catch
             Throw

@@ -33,7 +33,7 @@ Partial Class UL_LoanMort_Add
         Dim dsTp As New DataSet
         Dim StrLink As String
         Dim StrBrLink As String
-        Dim StrScrName As String
+        Dim StrUpScript As String
         Dim StrMnuTyp As String
         Dim StrTabToLoad As String
 
@@ -68,10 +68,10 @@ Partial Class UL_LoanMort_Add
                 ' the parent menu's ids and access rights.
                 HdnPageQryStrVal.Value = StrTabToLoad
                 DRTp = Nothing
-                StrScrName = "<SCRIPT language='javascript'>" + "FnLinkUp('" + StrLink + "')" + "</SCRIPT>"
+                StrUpScript = "<SCRIPT language='javascript'>" + "FnLinkUp('" + StrLink + "')" + "</SCRIPT>"
                 ' A startup script key is registered once per request, so a second "UpMenu"
                 ' registration in the same request has no effect.
-                Page.RegisterStartupScript("UpMenu", StrScrName)
+                Page.RegisterStartupScript("UpMenu", StrUpScript)
             End If
         Catch ex As Exception
             ' A bare Throw keeps the original stack trace.
@@ -83,7 +83,7 @@ Partial Class UL_LoanMort_Add
         Dim dsTp As New DataSet
         Dim StrLink As String
         Dim StrBrLink As String
-        Dim StrScrName As String
+        Dim StrCloseScript As String
         Dim StrMnuTyp As String
         Dim StrTabToLoad As String
 
@@ -108,8 +108,8 @@ Partial Class UL_LoanMort_Add
                 End If
                 HdnPageQryStrVal.Value = StrTabToLoad
                 DRTp = Nothing
-                StrScrName = "<SCRIPT language='javascript'>" + "FnLinkUp('" + StrLink + "')" + "</SCRIPT>"
-                Page.RegisterStartupScript("CloseMenu", StrScrName)
+                StrCloseScript = "<SCRIPT language='javascript'>" + "FnLinkUp('" + StrLink + "')" + "</SCRIPT>"
+                Page.RegisterStartupScript("CloseMenu", StrCloseScript)
             End If
         Catch ex As Exception
             Throw

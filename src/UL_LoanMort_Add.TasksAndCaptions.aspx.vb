@@ -14,7 +14,7 @@ Partial Public Class UL_LoanMort_Add
     Private Sub FnChangeToPreTBAction()
 
         Try
-            Dim StrConStr As String
+            Dim StrTBScript As String
             Dim strScrTyp As String
 
             ' A screen type kept in ViewState wins. Otherwise it is "Y" when the page has a child
@@ -31,11 +31,11 @@ Partial Public Class UL_LoanMort_Add
             HdnScrType.Value = Trim(strScrTyp)
             ' Build runs before fnChangeTBBtn, so the buttons are changed only after the toolbar
             ' exists.
-            StrConStr = "<SCRIPT language='javascript'>objTB.Build('" & Trim(strScrTyp) _
+            StrTBScript = "<SCRIPT language='javascript'>objTB.Build('" & Trim(strScrTyp) _
                         & "');objTB.fnChangeTBBtn('" & Trim(strScrTyp) & "');</SCRIPT>"
             ' Startup scripts are keyed by name, and a second registration under the same key in
             ' one request is ignored. The same applies to the other Register calls below.
-            Page.RegisterStartupScript("ChangeToPreTBAction", StrConStr)
+            Page.RegisterStartupScript("ChangeToPreTBAction", StrTBScript)
 
         Catch
             Throw
@@ -44,13 +44,13 @@ Partial Public Class UL_LoanMort_Add
     Private Sub SetFocus(ByVal ctrl As String)
 
         Try
-            Dim StrConStrSF As String
+            Dim StrFocusScript As String
 
             ' ctrl must be the client id of an element on the rendered page. A disabled control is
             ' left without focus.
-            StrConStrSF = "<SCRIPT language='javascript'>if (document.getElementById('" & ctrl & "').disabled == false){document.getElementById('" & ctrl & "').focus()};</SCRIPT>"
+            StrFocusScript = "<SCRIPT language='javascript'>if (document.getElementById('" & ctrl & "').disabled == false){document.getElementById('" & ctrl & "').focus()};</SCRIPT>"
 
-            Page.RegisterStartupScript("focus", StrConStrSF)
+            Page.RegisterStartupScript("focus", StrFocusScript)
 
         Catch
             Throw
@@ -59,16 +59,16 @@ Partial Public Class UL_LoanMort_Add
     Private Sub ProcRegStartOMTask(ByVal strTaskGroup As String, Optional ByVal IsFromPB As Boolean = False)
 
         Try
-            Dim StrConStrOM As String
+            Dim StrOMScript As String
 
             ' strTaskGroup is inserted as script text without any change.
-            StrConStrOM = "<SCRIPT language='javascript'>" + strTaskGroup + "</SCRIPT>"
+            StrOMScript = "<SCRIPT language='javascript'>" + strTaskGroup + "</SCRIPT>"
 
             ' Separate keys let a default task and an ordinary task both run in the same request.
             If Not (IsFromPB) Then
-                Page.RegisterStartupScript("OMTask", StrConStrOM)
+                Page.RegisterStartupScript("OMTask", StrOMScript)
             Else
-                Page.RegisterStartupScript("DefaultOMTask", StrConStrOM)
+                Page.RegisterStartupScript("DefaultOMTask", StrOMScript)
             End If
 
         Catch
@@ -225,15 +225,15 @@ Partial Public Class UL_LoanMort_Add
     Private Sub ProcGenerateRpt(ByVal StrReportPath As String)
 
         Try
-            Dim StrConStr2 As String
+            Dim StrReportScript As String
 
             ' The path is placed inside a single-quoted JavaScript string, where a backslash is an
             ' escape character, so each one is doubled. For example, C:\r\a becomes C:\\r\\a.
             StrReportPath = StrReportPath.Replace("\", "\\")
             ' The fixed window name OpenReport means later reports load into the same pop-up
             ' window.
-            StrConStr2 = "<script language='javascript'>window.open('" & StrReportPath & "','OpenReport','width=450,height=400,menubar=yes,resizable=yes,status=no,location=no,titlebar=no,scrollbars=yes,modal=yes')</script>"
-            Page.RegisterStartupScript("OpenReport", StrConStr2)
+            StrReportScript = "<script language='javascript'>window.open('" & StrReportPath & "','OpenReport','width=450,height=400,menubar=yes,resizable=yes,status=no,location=no,titlebar=no,scrollbars=yes,modal=yes')</script>"
+            Page.RegisterStartupScript("OpenReport", StrReportScript)
 
         Catch
             Throw
