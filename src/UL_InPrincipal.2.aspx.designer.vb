@@ -1,4 +1,0 @@
-Partial Public Class UL_InPrincipal
-    Inherits System.Web.UI.Page
-
-End Class
