@@ -26,15 +26,15 @@ Partial Public Class UL_InPrincipal
 
     Private Function FnGHUToolBarAction(ByVal Action As String, Optional ByVal blnFrmShowMsg As Boolean = False)
 
-        Dim strMnuId, strScrId, strMnuPath, StrAccRts As String
+        Dim strMnuId, strScrId, StrAccRts, strMnuPath As String
 
         Try
 
             'Page Querry String Value in MnuId^ScrId^ScrType^MenuPath^Acr
             strMnuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
             strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            StrAccRts = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
-            strMnuPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            strMnuPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+            StrAccRts = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
 
             If ToolTxt.Value.Trim = "G" Then
 
@@ -54,11 +54,11 @@ Partial Public Class UL_InPrincipal
 
                     If IsChildPage Then
 
-                        Response.Redirect(StrAddPageName & "?ACR=" & strMnuPath & "&MID=" & strMnuId & "&SCR=" & strScrId & "&MPT=" & StrAccRts & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                        Response.Redirect(StrAddPageName & "?ACR=" & StrAccRts & "&MID=" & strMnuId & "&SCR=" & strScrId & "&MPT=" & strMnuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
 
                     Else
 
-                        Response.Redirect(StrAddPageName & "?ACR=" & strMnuPath & "&MID=" & strMnuId & "&SCR=" & strScrId & "&MPT=" & StrAccRts & "&SCRTYP=" & StrScrType, False)
+                        Response.Redirect(StrAddPageName & "?ACR=" & StrAccRts & "&MID=" & strMnuId & "&SCR=" & strScrId & "&MPT=" & strMnuPath & "&SCRTYP=" & StrScrType, False)
 
                     End If
 
@@ -87,11 +87,11 @@ Partial Public Class UL_InPrincipal
 
                     If IsChildPage Then
 
-                        Response.Redirect(StrAddPageName & "?ACR=" & strMnuPath & "&MID=" & strMnuId & "&SCR=" & strScrId & "&MPT=" & StrAccRts & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                        Response.Redirect(StrAddPageName & "?ACR=" & StrAccRts & "&MID=" & strMnuId & "&SCR=" & strScrId & "&MPT=" & strMnuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
 
                     Else
 
-                        Response.Redirect(StrAddPageName & "?ACR=" & strMnuPath & "&MID=" & strMnuId & "&SCR=" & strScrId & "&MPT=" & StrAccRts & "&SCRTYP=" & StrScrType, False)
+                        Response.Redirect(StrAddPageName & "?ACR=" & StrAccRts & "&MID=" & strMnuId & "&SCR=" & strScrId & "&MPT=" & strMnuPath & "&SCRTYP=" & StrScrType, False)
 
                     End If
 
@@ -121,11 +121,11 @@ Partial Public Class UL_InPrincipal
 
                     If IsChildPage Then
 
-                        Response.Redirect(StrAddPageName & "?ACR=" & strMnuPath & "&MID=" & strMnuId & "&SCR=" & strScrId & "&MPT=" & StrAccRts & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                        Response.Redirect(StrAddPageName & "?ACR=" & StrAccRts & "&MID=" & strMnuId & "&SCR=" & strScrId & "&MPT=" & strMnuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
 
                     Else
 
-                        Response.Redirect(StrAddPageName & "?ACR=" & strMnuPath & "&MID=" & strMnuId & "&SCR=" & strScrId & "&MPT=" & StrAccRts & "&SCRTYP=" & StrScrType, False)
+                        Response.Redirect(StrAddPageName & "?ACR=" & StrAccRts & "&MID=" & strMnuId & "&SCR=" & strScrId & "&MPT=" & strMnuPath & "&SCRTYP=" & StrScrType, False)
 
                     End If
 

@@ -21,12 +21,12 @@ Partial Public Class UL_InPrincipal
 
     Private Sub AsgnDsfldsintoSession()
         Try
-            Dim State As String
-            State = FnRetPageHdnVal(HdnPageQryStrVal.Value, cSCRID)
-            If Session(State & "Dsflds") Is Nothing Then
-                Session.Add(State & "Dsflds", dsFlds)
+            Dim strScrId As String
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, cSCRID)
+            If Session(strScrId & "Dsflds") Is Nothing Then
+                Session.Add(strScrId & "Dsflds", dsFlds)
             Else
-                Session(State & "Dsflds") = dsFlds
+                Session(strScrId & "Dsflds") = dsFlds
             End If
         Catch
             Throw
@@ -35,12 +35,12 @@ Partial Public Class UL_InPrincipal
 
     Private Sub AsgnEntColintoStorage()
         Try
-            Dim State As String
-            State = FnRetPageHdnVal(HdnPageQryStrVal.Value, cSCRID)
-            If Session(State & "EntColl") Is Nothing Then
-                Session.Add(State & "EntColl", ColnEntVar)
+            Dim strScrId As String
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, cSCRID)
+            If Session(strScrId & "EntColl") Is Nothing Then
+                Session.Add(strScrId & "EntColl", ColnEntVar)
             Else
-                Session(State & "EntColl") = ColnEntVar
+                Session(strScrId & "EntColl") = ColnEntVar
             End If
         Catch
             Throw
@@ -636,10 +636,10 @@ Partial Public Class UL_InPrincipal
 
     Private Sub GetDsfldsFrmSession()
         Try
-            Dim State As String
-            State = FnRetPageHdnVal(HdnPageQryStrVal.Value, cSCRID)
-            If Session(State & "Dsflds") IsNot Nothing Then
-                dsFlds = Session(State & "Dsflds")
+            Dim strScrId As String
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, cSCRID)
+            If Session(strScrId & "Dsflds") IsNot Nothing Then
+                dsFlds = Session(strScrId & "Dsflds")
             End If
         Catch
             Throw
@@ -648,10 +648,10 @@ Partial Public Class UL_InPrincipal
 
     Private Sub GetEntColFrmStorage()
         Try
-            Dim State As String
-            State = FnRetPageHdnVal(HdnPageQryStrVal.Value, cSCRID)
-            If Session(State & "EntColl") IsNot Nothing Then
-                ColnEntVar = Session(State & "EntColl")
+            Dim strScrId As String
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, cSCRID)
+            If Session(strScrId & "EntColl") IsNot Nothing Then
+                ColnEntVar = Session(strScrId & "EntColl")
             Else
                 procInitEntVar()
             End If

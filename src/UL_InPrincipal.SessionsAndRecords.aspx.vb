@@ -160,7 +160,7 @@ Partial Class UL_InPrincipal
         Try
             Dim intRowCount, inti As Integer
             Dim strKeyField As String
-            Dim strPass1, strPass2, strPass3, strPass4, strPass5, strPass6 As String
+            Dim StrClrCtl, StrEnable, StrVisible, StrRdOnly, StrRowHide, StrFcsCtrl As String
 
             intRowCount = dsFlds.Tables("TBLOMTASK").Rows.Count
             For inti = 0 To intRowCount - 1
@@ -168,21 +168,21 @@ Partial Class UL_InPrincipal
                     strKeyField = ""
 
                     strKeyField = Trim(FnChkDBNull(.Item("CTLID"), "String"))
-                    strPass2 = LCase(Trim(FnChkDBNull(.Item("ENABLE"), "String")))
-                    strPass3 = LCase(Trim(FnChkDBNull(.Item("VISIBLE"), "String")))
-                    strPass4 = LCase(Trim(FnChkDBNull(.Item("READONLY"), "String")))
-                    strPass5 = LCase(Trim(FnChkDBNull(.Item("ROWHIDE"), "String")))
-                    strPass1 = LCase(Trim(FnChkDBNull(.Item("CLEARCTL"), "String")))
-                    strPass6 = Trim(FnChkDBNull(.Item("FOCUSTOCTRL"), "String"))
+                    StrEnable = LCase(Trim(FnChkDBNull(.Item("ENABLE"), "String")))
+                    StrVisible = LCase(Trim(FnChkDBNull(.Item("VISIBLE"), "String")))
+                    StrRdOnly = LCase(Trim(FnChkDBNull(.Item("READONLY"), "String")))
+                    StrRowHide = LCase(Trim(FnChkDBNull(.Item("ROWHIDE"), "String")))
+                    StrClrCtl = LCase(Trim(FnChkDBNull(.Item("CLEARCTL"), "String")))
+                    StrFcsCtrl = Trim(FnChkDBNull(.Item("FOCUSTOCTRL"), "String"))
 
                     ' Rows with an empty CTLID are skipped completely, including their
                     ' FOCUSTOCTRL.
                     If Not strKeyField = "" Then
-                        FnOMTaskGroupsProp = FnOMTaskGroupsProp & "FnTaskGroupsProp('" & strKeyField & "','" & strPass2 & "','" & strPass3 & "','" & strPass4 & "','" & strPass5 & "','" & strPass1 & "')" & vbCrLf
-                        If Not strPass6 = "" Then
+                        FnOMTaskGroupsProp = FnOMTaskGroupsProp & "FnTaskGroupsProp('" & strKeyField & "','" & StrEnable & "','" & StrVisible & "','" & StrRdOnly & "','" & StrRowHide & "','" & StrClrCtl & "')" & vbCrLf
+                        If Not StrFcsCtrl = "" Then
                             ' The last non-empty FOCUSTOCTRL wins. It stays in ViewState across
                             ' postbacks because nothing here clears it.
-                            ViewState("FocusToCtrl") = strPass6
+                            ViewState("FocusToCtrl") = StrFcsCtrl
                         End If
                     End If
                 End With

@@ -495,31 +495,31 @@ Partial Public Class UL_InPrincipal
     End Sub
 
     Private Function fnsum()
-        Dim ss As Integer
-        ss = Val(Txttotal.Text)
+        Dim intTotal As Integer
+        intTotal = Val(Txttotal.Text)
 
         ' Val reads each score box as a Double. An empty or non-numeric box counts as 0, and text
         ' such as "12x" counts as 12. The Double sum is rounded to the nearest Integer when stored
-        ' in ss, with halves going to the even number, so 95.5 becomes 96 and grades S2. A sum
+        ' in intTotal, with halves going to the even number, so 95.5 becomes 96 and grades S2. A sum
         ' beyond the Integer range throws OverflowException.
-        ss = Val(TXTOCC1.Text) + Val(TxtPos1.Text) + Val(Txtage1.Text) + Val(TxtEdu1.Text) + Val(Txtser1.Text) + Val(TxtIncase1.Text) + Val(TxtBus1.Text) + Val(TxtGood1.Text) + Val(TxtCib1.Text) + Val(TxtIIr1.Text) + Val(TxtOth1.Text) + Val(TxtNet1.Text) + Val(TxtLtv1.Text) + Val(TxtPrime1.Text) + Val(TxtAdd1.Text) + Val(TxtMode1.Text) + Val(TxtRepay1.Text) + Val(Txtper1.Text) + Val(TxtBorr1.Text) + Val(Txtcheq1.Text)
+        intTotal = Val(TXTOCC1.Text) + Val(TxtPos1.Text) + Val(Txtage1.Text) + Val(TxtEdu1.Text) + Val(Txtser1.Text) + Val(TxtIncase1.Text) + Val(TxtBus1.Text) + Val(TxtGood1.Text) + Val(TxtCib1.Text) + Val(TxtIIr1.Text) + Val(TxtOth1.Text) + Val(TxtNet1.Text) + Val(TxtLtv1.Text) + Val(TxtPrime1.Text) + Val(TxtAdd1.Text) + Val(TxtMode1.Text) + Val(TxtRepay1.Text) + Val(Txtper1.Text) + Val(TxtBorr1.Text) + Val(Txtcheq1.Text)
 
 
         ' The total box is always rewritten from the score boxes; its previous value does not feed
         ' into the new total.
-        Txttotal.Text = ss.ToString()
+        Txttotal.Text = intTotal.ToString()
 
 
-        ' Because ss is an Integer, the bands meet with no gap: 100 and above is S1, 96 to 99 is
+        ' Because intTotal is an Integer, the bands meet with no gap: 100 and above is S1, 96 to 99 is
         ' S2, 91 to 95 is S3, and 90 and below, including negative totals, is S4. For example,
         ' scores adding to 93 grade S3.
-        If ss >= 100 Then
+        If intTotal >= 100 Then
             TxtRisk.Text = "S1"
-        ElseIf ss >= 96 And ss < 100 Then
+        ElseIf intTotal >= 96 And intTotal < 100 Then
             TxtRisk.Text = "S2"
-        ElseIf ss >= 91 And ss <= 95 Then
+        ElseIf intTotal >= 91 And intTotal <= 95 Then
             TxtRisk.Text = "S3"
-        ElseIf ss < 91 Then
+        ElseIf intTotal < 91 Then
             TxtRisk.Text = "S4"
         End If
 

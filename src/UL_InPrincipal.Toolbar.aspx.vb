@@ -24,13 +24,13 @@ Partial Public Class UL_InPrincipal
             ' Saves the last character of the current operation tag before any branch changes it.
             ' Print and Execute restore the tag from this value once their work is done.
             ViewState("PreTBAction") = Microsoft.VisualBasic.Right(FnRtnColValue("evOprtnTag"), 1)
-            Dim strToolbar, strScrName, strPgType, strScrCode As String
+            Dim strMnuId, strScrId, strMnuPath, StrAccRts As String
             ' Positions 1 to 4 of the hidden field are forwarded as MID, SCR, MPT and ACR in the
             ' redirect URLs below.
-            strToolbar = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            strScrName = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            strPgType = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
-            strScrCode = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            strMnuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            strMnuPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+            StrAccRts = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
             Select Case Action
 
                 Case "F"
@@ -47,7 +47,7 @@ Partial Public Class UL_InPrincipal
                     If (FnRtnColValue("evOprtnTag") = "V") Then
                         ' The key is the screen name plus "CALLED". Session.Add replaces any
                         ' earlier value under that key, so only the latest action letter is kept.
-                        Session.Add(strScrName & "CALLED", "F")
+                        Session.Add(strScrId & "CALLED", "F")
                         ' The tag is changed before the storage calls so the stored state already
                         ' carries the new action.
                         FnChangeColValues("evOprtnTag", Action)
@@ -57,9 +57,9 @@ Partial Public Class UL_InPrincipal
                             ' Passing False to Redirect does not end the response. Execution
                             ' continues after the Select, and the storage calls at the end run
                             ' again.
-                            Response.Redirect(StrAddPageName + "?ACR=" + strScrCode + "&MID=" + strToolbar + "&SCR=" + strScrName + "&MPT=" + strPgType + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + StrAccRts + "&MID=" + strMnuId + "&SCR=" + strScrId + "&MPT=" + strMnuPath + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName + "?ACR=" + strScrCode + "&MID=" + strToolbar + "&SCR=" + strScrName + "&MPT=" + strPgType + "&SCRTYP=" + StrScrType, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + StrAccRts + "&MID=" + strMnuId + "&SCR=" + strScrId + "&MPT=" + strMnuPath + "&SCRTYP=" + StrScrType, False)
                         End If
 
                     Else
@@ -83,14 +83,14 @@ Partial Public Class UL_InPrincipal
                     End If
 
                     If (FnRtnColValue("evOprtnTag") = "V") Then
-                        Session.Add(strScrName & "CALLED", "D")
+                        Session.Add(strScrId & "CALLED", "D")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName + "?ACR=" + strScrCode + "&MID=" + strToolbar + "&SCR=" + strScrName + "&MPT=" + strPgType + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + StrAccRts + "&MID=" + strMnuId + "&SCR=" + strScrId + "&MPT=" + strMnuPath + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName + "?ACR=" + strScrCode + "&MID=" + strToolbar + "&SCR=" + strScrName + "&MPT=" + strPgType + "&SCRTYP=" + StrScrType, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + StrAccRts + "&MID=" + strMnuId + "&SCR=" + strScrId + "&MPT=" + strMnuPath + "&SCRTYP=" + StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -118,15 +118,15 @@ Partial Public Class UL_InPrincipal
                     End If
 
                     If (FnRtnColValue("evOprtnTag") = "V") Then
-                        Session.Add(strScrName & "CALLED", "N")
+                        Session.Add(strScrId & "CALLED", "N")
                         FnChangeColValues("evOprtnTag", Action)
 
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName + "?ACR=" + strScrCode + "&MID=" + strToolbar + "&SCR=" + strScrName + "&MPT=" + strPgType + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + StrAccRts + "&MID=" + strMnuId + "&SCR=" + strScrId + "&MPT=" + strMnuPath + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName + "?ACR=" + strScrCode + "&MID=" + strToolbar + "&SCR=" + strScrName + "&MPT=" + strPgType + "&SCRTYP=" + StrScrType, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + StrAccRts + "&MID=" + strMnuId + "&SCR=" + strScrId + "&MPT=" + strMnuPath + "&SCRTYP=" + StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -139,15 +139,15 @@ Partial Public Class UL_InPrincipal
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format((Now.Date), Global_asax.DateFormat), "Modify")
                     End If
                     If (FnRtnColValue("evOprtnTag") = "V") Then
-                        Session.Add(strScrName & "CALLED", "M")
+                        Session.Add(strScrId & "CALLED", "M")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
 
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName + "?ACR=" + strScrCode + "&MID=" + strToolbar + "&SCR=" + strScrName + "&MPT=" + strPgType + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + StrAccRts + "&MID=" + strMnuId + "&SCR=" + strScrId + "&MPT=" + strMnuPath + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName + "?ACR=" + strScrCode + "&MID=" + strToolbar + "&SCR=" + strScrName + "&MPT=" + strPgType + "&SCRTYP=" + StrScrType, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + StrAccRts + "&MID=" + strMnuId + "&SCR=" + strScrId + "&MPT=" + strMnuPath + "&SCRTYP=" + StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -162,12 +162,12 @@ Partial Public Class UL_InPrincipal
 
                     ' Cancel redirects from view mode only on a non-child page.
                     If (FnRtnColValue("evOprtnTag") = "V") Then
-                        Session.Add(strScrName & "CALLED", "Z")
+                        Session.Add(strScrId & "CALLED", "Z")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If (IsChildPage = False) Then
-                            Response.Redirect(StrAddPageName + "?ACR=" + strScrCode + "&MID=" + strToolbar + "&SCR=" + strScrName + "&MPT=" + strPgType + "&SCRTYP=" + StrScrType, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + StrAccRts + "&MID=" + strMnuId + "&SCR=" + strScrId + "&MPT=" + strMnuPath + "&SCRTYP=" + StrScrType, False)
                             ' Exiting skips the storage calls at the end. They have already run
                             ' just above.
                             Exit Function
@@ -193,14 +193,14 @@ Partial Public Class UL_InPrincipal
                     End If
 
                     If (FnRtnColValue("evOprtnTag") = "V") Then
-                        Session.Add(strScrName & "CALLED", "C")
+                        Session.Add(strScrId & "CALLED", "C")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName + "?ACR=" + strScrCode + "&MID=" + strToolbar + "&SCR=" + strScrName + "&MPT=" + strPgType + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + StrAccRts + "&MID=" + strMnuId + "&SCR=" + strScrId + "&MPT=" + strMnuPath + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName + "?ACR=" + strScrCode + "&MID=" + strToolbar + "&SCR=" + strScrName + "&MPT=" + strPgType + "&SCRTYP=" + StrScrType, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + StrAccRts + "&MID=" + strMnuId + "&SCR=" + strScrId + "&MPT=" + strMnuPath + "&SCRTYP=" + StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, True)
@@ -214,14 +214,14 @@ Partial Public Class UL_InPrincipal
                     End If
 
                     If (FnRtnColValue("evOprtnTag") = "V") Then
-                        Session.Add(strScrName & "CALLED", "A")
+                        Session.Add(strScrId & "CALLED", "A")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName + "?ACR=" + strScrCode + "&MID=" + strToolbar + "&SCR=" + strScrName + "&MPT=" + strPgType + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + StrAccRts + "&MID=" + strMnuId + "&SCR=" + strScrId + "&MPT=" + strMnuPath + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName + "?ACR=" + strScrCode + "&MID=" + strToolbar + "&SCR=" + strScrName + "&MPT=" + strPgType + "&SCRTYP=" + StrScrType, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + StrAccRts + "&MID=" + strMnuId + "&SCR=" + strScrId + "&MPT=" + strMnuPath + "&SCRTYP=" + StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -235,14 +235,14 @@ Partial Public Class UL_InPrincipal
 
 
                     If (FnRtnColValue("evOprtnTag") = "V") Then
-                        Session.Add(strScrName & "CALLED", "R")
+                        Session.Add(strScrId & "CALLED", "R")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName + "?ACR=" + strScrCode + "&MID=" + strToolbar + "&SCR=" + strScrName + "&MPT=" + strPgType + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + StrAccRts + "&MID=" + strMnuId + "&SCR=" + strScrId + "&MPT=" + strMnuPath + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName + "?ACR=" + strScrCode + "&MID=" + strToolbar + "&SCR=" + strScrName + "&MPT=" + strPgType + "&SCRTYP=" + StrScrType, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + StrAccRts + "&MID=" + strMnuId + "&SCR=" + strScrId + "&MPT=" + strMnuPath + "&SCRTYP=" + StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -256,14 +256,14 @@ Partial Public Class UL_InPrincipal
 
 
                     If (FnRtnColValue("evOprtnTag") = "V") Then
-                        Session.Add(strScrName & "CALLED", "L")
+                        Session.Add(strScrId & "CALLED", "L")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName + "?ACR=" + strScrCode + "&MID=" + strToolbar + "&SCR=" + strScrName + "&MPT=" + strPgType + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + StrAccRts + "&MID=" + strMnuId + "&SCR=" + strScrId + "&MPT=" + strMnuPath + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName + "?ACR=" + strScrCode + "&MID=" + strToolbar + "&SCR=" + strScrName + "&MPT=" + strPgType + "&SCRTYP=" + StrScrType, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + StrAccRts + "&MID=" + strMnuId + "&SCR=" + strScrId + "&MPT=" + strMnuPath + "&SCRTYP=" + StrScrType, False)
                         End If
                     Else
                         ' Clear runs in place without changing the operation tag, unlike the other
@@ -291,14 +291,14 @@ Partial Public Class UL_InPrincipal
 
 
                     If (FnRtnColValue("evOprtnTag") = "V") Then
-                        Session.Add(strScrName & "CALLED", "H")
+                        Session.Add(strScrId & "CALLED", "H")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName + "?ACR=" + strScrCode + "&MID=" + strToolbar + "&SCR=" + strScrName + "&MPT=" + strPgType + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + StrAccRts + "&MID=" + strMnuId + "&SCR=" + strScrId + "&MPT=" + strMnuPath + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName + "?ACR=" + strScrCode + "&MID=" + strToolbar + "&SCR=" + strScrName + "&MPT=" + strPgType + "&SCRTYP=" + StrScrType, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + StrAccRts + "&MID=" + strMnuId + "&SCR=" + strScrId + "&MPT=" + strMnuPath + "&SCRTYP=" + StrScrType, False)
                         End If
 
                     Else
@@ -313,14 +313,14 @@ Partial Public Class UL_InPrincipal
 
 
                     If (FnRtnColValue("evOprtnTag") = "V") Then
-                        Session.Add(strScrName & "CALLED", "G")
+                        Session.Add(strScrId & "CALLED", "G")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName + "?ACR=" + strScrCode + "&MID=" + strToolbar + "&SCR=" + strScrName + "&MPT=" + strPgType + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + StrAccRts + "&MID=" + strMnuId + "&SCR=" + strScrId + "&MPT=" + strMnuPath + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName + "?ACR=" + strScrCode + "&MID=" + strToolbar + "&SCR=" + strScrName + "&MPT=" + strPgType + "&SCRTYP=" + StrScrType, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + StrAccRts + "&MID=" + strMnuId + "&SCR=" + strScrId + "&MPT=" + strMnuPath + "&SCRTYP=" + StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -334,14 +334,14 @@ Partial Public Class UL_InPrincipal
 
 
                     If (FnRtnColValue("evOprtnTag") = "V") Then
-                        Session.Add(strScrName & "CALLED", "U")
+                        Session.Add(strScrId & "CALLED", "U")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName + "?ACR=" + strScrCode + "&MID=" + strToolbar + "&SCR=" + strScrName + "&MPT=" + strPgType + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + StrAccRts + "&MID=" + strMnuId + "&SCR=" + strScrId + "&MPT=" + strMnuPath + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName + "?ACR=" + strScrCode + "&MID=" + strToolbar + "&SCR=" + strScrName + "&MPT=" + strPgType + "&SCRTYP=" + StrScrType, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + StrAccRts + "&MID=" + strMnuId + "&SCR=" + strScrId + "&MPT=" + strMnuPath + "&SCRTYP=" + StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -355,14 +355,14 @@ Partial Public Class UL_InPrincipal
 
 
                     If (FnRtnColValue("evOprtnTag") = "V") Then
-                        Session.Add(strScrName & "CALLED", "E")
+                        Session.Add(strScrId & "CALLED", "E")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName + "?ACR=" + strScrCode + "&MID=" + strToolbar + "&SCR=" + strScrName + "&MPT=" + strPgType + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + StrAccRts + "&MID=" + strMnuId + "&SCR=" + strScrId + "&MPT=" + strMnuPath + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName + "?ACR=" + strScrCode + "&MID=" + strToolbar + "&SCR=" + strScrName + "&MPT=" + strPgType + "&SCRTYP=" + StrScrType, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + StrAccRts + "&MID=" + strMnuId + "&SCR=" + strScrId + "&MPT=" + strMnuPath + "&SCRTYP=" + StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)

@@ -21,8 +21,6 @@ Partial Public Class UL_InPrincipal
     'Description:             Gets the Unauthorised records 
     '************************************************************************************************
     Private Sub ProcGetUnauthorised()
-        ' The first field of HdnPageQryStrVal is used as the caption language code here, while
-        ' ProcMainPgOpenAction reads the same field as the menu ID.
         Try
             Dim retSt
             ' In every action here a return of "-1" means success; any other value shows the
@@ -276,11 +274,11 @@ Partial Public Class UL_InPrincipal
     Private Sub ProcMainPgOpenAction()
         Try
             Dim retSt
-            ' Fields 1 to 4 of the hidden value are menu ID, screen name, page type and access
+            ' Fields 1 to 4 of the hidden value are menu ID, screen name, menu path and access
             ' code.
             Dim MenuID As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1) ' Retriving MenuID from hidden field 
             Dim strScreenName As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) ' Retriving ScreenName from hidden field 
-            Dim strPageType As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3) 'Retriving PageType from hidden field 
+            Dim strMenuPath As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3) 'Retriving MenuPath from hidden field 
             Dim strAccessCode As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4) 'Retriving AccessCode from hidden field 
 
             retSt = FnRetValues()                           ' Get the values of screen in dataset
@@ -301,9 +299,9 @@ Partial Public Class UL_InPrincipal
             If IsChildPage Then
                 ' Passing False to Response.Redirect lets the request finish without the
                 ' ThreadAbortException that ending the response would raise.
-                Response.Redirect(StrOpenPageName & "?ACR=" & strAccessCode & "&MID=" & MenuID & "&SCR=" & strScreenName & "&MPT=" & strPageType & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                Response.Redirect(StrOpenPageName & "?ACR=" & strAccessCode & "&MID=" & MenuID & "&SCR=" & strScreenName & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
             Else
-                Response.Redirect(StrOpenPageName & "?ACR=" & strAccessCode & "&MID=" & MenuID & "&SCR=" & strScreenName & "&MPT=" & strPageType & "&SCRTYP=" & StrScrType, False)
+                Response.Redirect(StrOpenPageName & "?ACR=" & strAccessCode & "&MID=" & MenuID & "&SCR=" & strScreenName & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType, False)
             End If
         Catch
             Throw
@@ -409,16 +407,16 @@ Partial Public Class UL_InPrincipal
     'Procedure Desc         :   Assigning Caption Function For Form Controls
     '*************************************************************************************************************************
     Private Sub ProcAsgnCaptn(ByRef xmlDoc As XmlDocument, ByVal DView As DataView)
-        Dim StrSbLanCod As String
+        Dim strMenuId As String
         Try
             Dim StrTableNa As String
-            StrSbLanCod = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
             For Cnt As Integer = 0 To DView.Count - 1
                 Dim XmlNde As XmlNode
                 Dim XmlList As XmlNodeList
-                ' The name is cut after the language code plus one separator character; with a
-                ' 4-character code, "xxxx_PrdID" becomes "PrdID".
-                StrTableNa = "DETAIL/Table[PageCtlName='" & Mid(DView.Item(Cnt).Item("Name"), Len(StrSbLanCod) + 2) & "']/PageCtlName"
+                ' The name is cut after the menu id plus one separator character; with a
+                ' 4-character menu id, "xxxx_PrdID" becomes "PrdID".
+                StrTableNa = "DETAIL/Table[PageCtlName='" & Mid(DView.Item(Cnt).Item("Name"), Len(strMenuId) + 2) & "']/PageCtlName"
                 XmlNde = xmlDoc.SelectSingleNode(StrTableNa)
                 ' Names with no matching PageCtlName are skipped without error.
                 If Not IsNothing(XmlNde) Then
@@ -522,30 +520,30 @@ Partial Public Class UL_InPrincipal
     'Procedure Desc         :   Captions assigning Function For Form Controls
     '*************************************************************************************************************************
     Private Sub ProcAsgnValToCaptn(ByRef xmlDoc As XmlDocument)
-        Dim StrSbLanCod As String
+        Dim strMenuId As String
         Try
-            StrSbLanCod = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
             ' Each caption gets a default text, the control name, and a resource read with the key
             ' made of the first hidden-field value plus a control suffix.
-            LTXTPGCaption.Text = FnAsgnCaptn(xmlDoc, "Credit Score Details", "PGCaption", objTdll.FNReadResource(StrSbLanCod & "_PGCaption", strlang, "CAPTION"))
+            LTXTPGCaption.Text = FnAsgnCaptn(xmlDoc, "Credit Score Details", "PGCaption", objTdll.FNReadResource(strMenuId & "_PGCaption", strlang, "CAPTION"))
 
-            LTXTPrdID.Text = FnAsgnCaptn(xmlDoc, "Product ID", "PrdID", objTdll.FNReadResource(StrSbLanCod & "_PrdID", strlang, "CAPTION"))
-            LTXTAmtReq.Text = FnAsgnCaptn(xmlDoc, "Amount Requierd", "TXTAmtReq", objTdll.FNReadResource(StrSbLanCod & "_TXTAmtReq", strlang, "CAPTION"))
-            LTXTCusID.Text = FnAsgnCaptn(xmlDoc, "Customer/Folio NO", "CusID", objTdll.FNReadResource(StrSbLanCod & "_CusID", strlang, "CAPTION"))
-            LTXTCusName.Text = FnAsgnCaptn(xmlDoc, "Customer Name", "LTXTCusName", objTdll.FNReadResource(StrSbLanCod & "_LTXTCusName", strlang, "CAPTION"))
-            LTXTCoapp.Text = FnAsgnCaptn(xmlDoc, "Number Of Coapplicant(s)", "LTXTCoapp", objTdll.FNReadResource(StrSbLanCod & "_LTXTCoapp", strlang, "CAPTION"))
+            LTXTPrdID.Text = FnAsgnCaptn(xmlDoc, "Product ID", "PrdID", objTdll.FNReadResource(strMenuId & "_PrdID", strlang, "CAPTION"))
+            LTXTAmtReq.Text = FnAsgnCaptn(xmlDoc, "Amount Requierd", "TXTAmtReq", objTdll.FNReadResource(strMenuId & "_TXTAmtReq", strlang, "CAPTION"))
+            LTXTCusID.Text = FnAsgnCaptn(xmlDoc, "Customer/Folio NO", "CusID", objTdll.FNReadResource(strMenuId & "_CusID", strlang, "CAPTION"))
+            LTXTCusName.Text = FnAsgnCaptn(xmlDoc, "Customer Name", "LTXTCusName", objTdll.FNReadResource(strMenuId & "_LTXTCusName", strlang, "CAPTION"))
+            LTXTCoapp.Text = FnAsgnCaptn(xmlDoc, "Number Of Coapplicant(s)", "LTXTCoapp", objTdll.FNReadResource(strMenuId & "_LTXTCoapp", strlang, "CAPTION"))
 
-            LTXTTotMonInc.Text = FnAsgnCaptn(xmlDoc, "Total monthly income", "LTXTTotMonInc", objTdll.FNReadResource(StrSbLanCod & "_LTXTTotMonInc", strlang, "CAPTION"))
-            LTXTTotMonDed.Text = FnAsgnCaptn(xmlDoc, "Total monthly deduction", "LTXTTotMonDed", objTdll.FNReadResource(StrSbLanCod & "_LTXTTotMonDed", strlang, "CAPTION"))
-            LTXTProjCost.Text = FnAsgnCaptn(xmlDoc, "Project cost", "LTXTProjCost", objTdll.FNReadResource(StrSbLanCod & "_LTXTProjCost", strlang, "CAPTION"))
-            LTXTbussenp.Text = FnAsgnCaptn(xmlDoc, "In case of Business/SE NP", "LTXTbussenp", objTdll.FNReadResource(StrSbLanCod & "_LTXTbussenp", strlang, "CAPTION"))
-            LTXTfinpapers.Text = FnAsgnCaptn(xmlDoc, "Availability of finacial papers", "LTXTfinpapers", objTdll.FNReadResource(StrSbLanCod & "_LTXTfinpapers", strlang, "CAPTION"))
-            LTXTnbank.Text = FnAsgnCaptn(xmlDoc, "Nbanking transactoin", "LTXTnbank", objTdll.FNReadResource(StrSbLanCod & "_LTXTnbank", strlang, "CAPTION"))
-            LTXTprimesec.Text = FnAsgnCaptn(xmlDoc, "Prime Security", "LTXTprimesec", objTdll.FNReadResource(StrSbLanCod & "_LTXTprimesec", strlang, "CAPTION"))
-            LTXTperfs.Text = FnAsgnCaptn(xmlDoc, "Perfection of security", "LTXTperfs", objTdll.FNReadResource(StrSbLanCod & "_LTXTperfs", strlang, "CAPTION"))
-            LTXTmodofrepay.Text = FnAsgnCaptn(xmlDoc, "Mode of repayment", "LTXTmodofrepay", objTdll.FNReadResource(StrSbLanCod & "_LTXTmodofrepay", strlang, "CAPTION"))
-            LTXTCibil.Text = FnAsgnCaptn(xmlDoc, "Risk Rate", "LTXTCibil", objTdll.FNReadResource(StrSbLanCod & "_LTXTCibil", strlang, "CAPTION"))
-            LTXTLoanPur.Text = FnAsgnCaptn(xmlDoc, "Loan Purpose", "CFPOL", objTdll.FNReadResource(StrSbLanCod & "_CFPOL", strlang, "CAPTION"))
+            LTXTTotMonInc.Text = FnAsgnCaptn(xmlDoc, "Total monthly income", "LTXTTotMonInc", objTdll.FNReadResource(strMenuId & "_LTXTTotMonInc", strlang, "CAPTION"))
+            LTXTTotMonDed.Text = FnAsgnCaptn(xmlDoc, "Total monthly deduction", "LTXTTotMonDed", objTdll.FNReadResource(strMenuId & "_LTXTTotMonDed", strlang, "CAPTION"))
+            LTXTProjCost.Text = FnAsgnCaptn(xmlDoc, "Project cost", "LTXTProjCost", objTdll.FNReadResource(strMenuId & "_LTXTProjCost", strlang, "CAPTION"))
+            LTXTbussenp.Text = FnAsgnCaptn(xmlDoc, "In case of Business/SE NP", "LTXTbussenp", objTdll.FNReadResource(strMenuId & "_LTXTbussenp", strlang, "CAPTION"))
+            LTXTfinpapers.Text = FnAsgnCaptn(xmlDoc, "Availability of finacial papers", "LTXTfinpapers", objTdll.FNReadResource(strMenuId & "_LTXTfinpapers", strlang, "CAPTION"))
+            LTXTnbank.Text = FnAsgnCaptn(xmlDoc, "Nbanking transactoin", "LTXTnbank", objTdll.FNReadResource(strMenuId & "_LTXTnbank", strlang, "CAPTION"))
+            LTXTprimesec.Text = FnAsgnCaptn(xmlDoc, "Prime Security", "LTXTprimesec", objTdll.FNReadResource(strMenuId & "_LTXTprimesec", strlang, "CAPTION"))
+            LTXTperfs.Text = FnAsgnCaptn(xmlDoc, "Perfection of security", "LTXTperfs", objTdll.FNReadResource(strMenuId & "_LTXTperfs", strlang, "CAPTION"))
+            LTXTmodofrepay.Text = FnAsgnCaptn(xmlDoc, "Mode of repayment", "LTXTmodofrepay", objTdll.FNReadResource(strMenuId & "_LTXTmodofrepay", strlang, "CAPTION"))
+            LTXTCibil.Text = FnAsgnCaptn(xmlDoc, "Risk Rate", "LTXTCibil", objTdll.FNReadResource(strMenuId & "_LTXTCibil", strlang, "CAPTION"))
+            LTXTLoanPur.Text = FnAsgnCaptn(xmlDoc, "Loan Purpose", "CFPOL", objTdll.FNReadResource(strMenuId & "_CFPOL", strlang, "CAPTION"))
         Catch
             Throw
         End Try
