@@ -12,14 +12,14 @@ Partial Public Class UL_LetterOfCredit_Add
 
     Private Function FnGHUToolBarAction(ByVal Action As String, Optional ByVal blnFrmShowMsg As Boolean = False)
         Try
-            Dim StrAcronym As String
+            Dim StrAccRts As String
             Dim StrMenuId As String
             Dim StrScreenId As String
-            Dim StrTaskId As String
+            Dim StrMenuPath As String
             StrMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
             StrScreenId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            StrTaskId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
-            StrAcronym = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            StrMenuPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+            StrAccRts = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
             Select Case ToolTxt.Value.Trim
                 Case "G"
                     'Remember ToolTxt triggers only for Tool Bar Actions i.e. F10, Ctrl 8, Ctrl 9 and Ctrl 0. 
@@ -44,9 +44,9 @@ Partial Public Class UL_LetterOfCredit_Add
                         If IsChildPage = True Then
                             ' CHILD=YES is added only for a child page, so the reloaded page keeps
                             ' that role.
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcronym & "&MID=" & StrMenuId & "&SCR=" & StrScreenId & "&MPT=" & StrTaskId & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRts & "&MID=" & StrMenuId & "&SCR=" & StrScreenId & "&MPT=" & StrMenuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcronym & "&MID=" & StrMenuId & "&SCR=" & StrScreenId & "&MPT=" & StrTaskId & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRts & "&MID=" & StrMenuId & "&SCR=" & StrScreenId & "&MPT=" & StrMenuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", "G")
@@ -64,9 +64,9 @@ Partial Public Class UL_LetterOfCredit_Add
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcronym & "&MID=" & StrMenuId & "&SCR=" & StrScreenId & "&MPT=" & StrTaskId & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRts & "&MID=" & StrMenuId & "&SCR=" & StrScreenId & "&MPT=" & StrMenuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcronym & "&MID=" & StrMenuId & "&SCR=" & StrScreenId & "&MPT=" & StrTaskId & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRts & "&MID=" & StrMenuId & "&SCR=" & StrScreenId & "&MPT=" & StrMenuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", "H")
@@ -84,9 +84,9 @@ Partial Public Class UL_LetterOfCredit_Add
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcronym & "&MID=" & StrMenuId & "&SCR=" & StrScreenId & "&MPT=" & StrTaskId & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRts & "&MID=" & StrMenuId & "&SCR=" & StrScreenId & "&MPT=" & StrMenuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcronym & "&MID=" & StrMenuId & "&SCR=" & StrScreenId & "&MPT=" & StrTaskId & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRts & "&MID=" & StrMenuId & "&SCR=" & StrScreenId & "&MPT=" & StrMenuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", "U")

@@ -16,17 +16,17 @@ Partial Public Class UL_LetterOfCredit_Add
     End Sub
 
     Private Sub Page_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
-        Dim strScriptName As String
+        Dim strSessionScript As String
         Dim strArrRetGrpAXN() As String
-        Dim strXmlMsg As String
+        Dim strLoginScript As String
         Dim objSrcXmlDoc As System.Xml.XmlDocument
         Dim strRetTGAction As String
         Try
-            strScriptName = "<script language=javascript> window.setTimeout('FnSessionEnded()'," + CStr(Session.Timeout * 60 * 1000) + ")</script>"
-            RegisterStartupScript("SessionExp", strScriptName)
+            strSessionScript = "<script language=javascript> window.setTimeout('FnSessionEnded()'," + CStr(Session.Timeout * 60 * 1000) + ")</script>"
+            RegisterStartupScript("SessionExp", strSessionScript)
             If Session("evUsrId") = "" Then
-                strXmlMsg = "<SCRIPT language='javascript'>FnLinkUp('/UI_login.aspx')</SCRIPT>"
-                RegisterStartupScript("Login", strXmlMsg)
+                strLoginScript = "<SCRIPT language='javascript'>FnLinkUp('/UI_login.aspx')</SCRIPT>"
+                RegisterStartupScript("Login", strLoginScript)
                 blnStopPageActions = True
                 Return
             End If
@@ -545,12 +545,12 @@ Partial Public Class UL_LetterOfCredit_Add
 
     Private Sub AsgnEntColintoStorage()
         Try
-            Dim strpageAction As String
-            strpageAction = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            If Session(strpageAction + "EntColl") Is Nothing Then
-                Session.Add(strpageAction + "EntColl", ColnEntVar)
+            Dim strScrId As String
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            If Session(strScrId + "EntColl") Is Nothing Then
+                Session.Add(strScrId + "EntColl", ColnEntVar)
             Else
-                Session(strpageAction + "EntColl") = ColnEntVar
+                Session(strScrId + "EntColl") = ColnEntVar
             End If
         Catch
             Throw
@@ -559,10 +559,10 @@ Partial Public Class UL_LetterOfCredit_Add
 
     Private Sub GetEntColFrmStorage()
         Try
-            Dim strpageAction As String
-            strpageAction = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            If Session(strpageAction + "EntColl") IsNot Nothing Then
-                ColnEntVar = CType(Session(strpageAction + "EntColl"), Collection())
+            Dim strScrId As String
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            If Session(strScrId + "EntColl") IsNot Nothing Then
+                ColnEntVar = CType(Session(strScrId + "EntColl"), Collection())
             Else
                 procInitEntVar()
             End If
@@ -573,12 +573,12 @@ Partial Public Class UL_LetterOfCredit_Add
 
     Private Sub AsgnDsfldsintoSession()
         Try
-            Dim strpageAction As String
-            strpageAction = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            If Session(strpageAction + "Dsflds") Is Nothing Then
-                Session.Add(strpageAction + "Dsflds", dsFlds)
+            Dim strScrId As String
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            If Session(strScrId + "Dsflds") Is Nothing Then
+                Session.Add(strScrId + "Dsflds", dsFlds)
             Else
-                Session(strpageAction + "Dsflds") = dsFlds
+                Session(strScrId + "Dsflds") = dsFlds
             End If
         Catch
             Throw
@@ -587,10 +587,10 @@ Partial Public Class UL_LetterOfCredit_Add
 
     Private Sub GetDsfldsFrmSession()
         Try
-            Dim strpageAction As String
-            strpageAction = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            If Session(strpageAction + "Dsflds") IsNot Nothing Then
-                dsFlds = CType(Session(strpageAction + "Dsflds"), DataSet)
+            Dim strScrId As String
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            If Session(strScrId + "Dsflds") IsNot Nothing Then
+                dsFlds = CType(Session(strScrId + "Dsflds"), DataSet)
             End If
         Catch
             Throw

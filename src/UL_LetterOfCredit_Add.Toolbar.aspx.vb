@@ -29,17 +29,17 @@ Partial Class UL_LetterOfCredit_Add
             '--   Previous TBAction To Retain previous ToolbarAction
             ViewState("PreTBAction") = Right(FnRtnColValue("evOprtnTag"), 1)
 
-            Dim strPID As String = ""
-            Dim strSCR As String = ""
-            Dim strMPID As String = ""
-            Dim strCRACR As String = ""
+            Dim strMenuId As String = ""
+            Dim strScrId As String = ""
+            Dim strMenuPath As String = ""
+            Dim strAccRts As String = ""
 
             ' HdnPageQryStrVal holds several values read by position 1 to 4. These four are reused
             ' to rebuild the query string of every redirect below.
-            strPID = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            strSCR = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            strMPID = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
-            strCRACR = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            strMenuPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+            strAccRts = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
 
 #Region "Draft Action"
             Select Case Action
@@ -47,15 +47,15 @@ Partial Class UL_LetterOfCredit_Add
                     If blnFrmShowMsg = False Then
                         ' An audit row is written only when blnFrmShowMsg is False. The date is
                         ' today with no time part, formatted by DateFormat. The page id passed is
-                        ' position 1 of the hidden field, the same value as strPID.
+                        ' position 1 of the hidden field, the same value as strMenuId.
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, DateFormat), "Draft")
                     End If
 
                     ' From view mode the screen is not acted on here. The action code goes into
-                    ' Session under strSCR & "CALLED", the tag is switched, and state is saved
+                    ' Session under strScrId & "CALLED", the tag is switched, and state is saved
                     ' before the redirect. The reopened page can then read that state.
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(strSCR & "CALLED", "F")
+                        Session.Add(strScrId & "CALLED", "F")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
@@ -64,9 +64,9 @@ Partial Class UL_LetterOfCredit_Add
                             ' The query keys carry the hidden-field values in a different order:
                             ' ACR is the 4th, MID the 1st, SCR the 2nd and MPT the 3rd. CHILD=YES
                             ' is added only for child pages.
-                            Response.Redirect(StrAddPageName + "?ACR=" & strCRACR & "&MID=" & strPID & "&SCR=" & strSCR & "&MPT=" & strMPID & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName + "?ACR=" & strAccRts & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName + "?ACR=" & strCRACR & "&MID=" & strPID & "&SCR=" & strSCR & "&MPT=" & strMPID & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" & strAccRts & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType, False)
                         End If
 
                     Else
@@ -99,14 +99,14 @@ Partial Class UL_LetterOfCredit_Add
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         ' The same pattern as Draft applies from view mode: record the action
                         ' under the CALLED key, switch the tag, save, then reopen StrAddPageName.
-                        Session.Add(strSCR & "CALLED", "D")
+                        Session.Add(strScrId & "CALLED", "D")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName + "?ACR=" & strCRACR & "&MID=" & strPID & "&SCR=" & strSCR & "&MPT=" & strMPID & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName + "?ACR=" & strAccRts & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName + "?ACR=" & strCRACR & "&MID=" & strPID & "&SCR=" & strSCR & "&MPT=" & strMPID & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" & strAccRts & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         ' Outside view mode the action runs on the current page under the new tag,
@@ -122,14 +122,14 @@ Partial Class UL_LetterOfCredit_Add
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, DateFormat), "Add")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(strSCR & "CALLED", "N")
+                        Session.Add(strScrId & "CALLED", "N")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName + "?ACR=" & strCRACR & "&MID=" & strPID & "&SCR=" & strSCR & "&MPT=" & strMPID & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName + "?ACR=" & strAccRts & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName + "?ACR=" & strCRACR & "&MID=" & strPID & "&SCR=" & strSCR & "&MPT=" & strMPID & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" & strAccRts & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -143,14 +143,14 @@ Partial Class UL_LetterOfCredit_Add
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, DateFormat), "Modify")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(strSCR & "CALLED", "M")
+                        Session.Add(strScrId & "CALLED", "M")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName + "?ACR=" & strCRACR & "&MID=" & strPID & "&SCR=" & strSCR & "&MPT=" & strMPID & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName + "?ACR=" & strAccRts & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName + "?ACR=" & strCRACR & "&MID=" & strPID & "&SCR=" & strSCR & "&MPT=" & strMPID & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" & strAccRts & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -164,14 +164,14 @@ Partial Class UL_LetterOfCredit_Add
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, DateFormat), "Cancel")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(strSCR & "CALLED", "Z")
+                        Session.Add(strScrId & "CALLED", "Z")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         ' From view mode on a non-child page, Cancel redirects and exits. It also
                         ' skips the final state save, unlike the other actions.
                         If IsChildPage = False Then
-                            Response.Redirect(StrAddPageName + "?ACR=" & strCRACR & "&MID=" & strPID & "&SCR=" & strSCR & "&MPT=" & strMPID & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" & strAccRts & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType, False)
                             Exit Function
                         End If
                     End If
@@ -197,14 +197,14 @@ Partial Class UL_LetterOfCredit_Add
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, DateFormat), "Confirm")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(strSCR & "CALLED", "C")
+                        Session.Add(strScrId & "CALLED", "C")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName + "?ACR=" & strCRACR & "&MID=" & strPID & "&SCR=" & strSCR & "&MPT=" & strMPID & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName + "?ACR=" & strAccRts & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName + "?ACR=" & strCRACR & "&MID=" & strPID & "&SCR=" & strSCR & "&MPT=" & strMPID & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" & strAccRts & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, True)
@@ -218,14 +218,14 @@ Partial Class UL_LetterOfCredit_Add
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, DateFormat), "Approval")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(strSCR & "CALLED", "A")
+                        Session.Add(strScrId & "CALLED", "A")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName + "?ACR=" & strCRACR & "&MID=" & strPID & "&SCR=" & strSCR & "&MPT=" & strMPID & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName + "?ACR=" & strAccRts & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName + "?ACR=" & strCRACR & "&MID=" & strPID & "&SCR=" & strSCR & "&MPT=" & strMPID & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" & strAccRts & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -239,14 +239,14 @@ Partial Class UL_LetterOfCredit_Add
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, DateFormat), "Reject")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(strSCR & "CALLED", "R")
+                        Session.Add(strScrId & "CALLED", "R")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName + "?ACR=" & strCRACR & "&MID=" & strPID & "&SCR=" & strSCR & "&MPT=" & strMPID & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName + "?ACR=" & strAccRts & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName + "?ACR=" & strCRACR & "&MID=" & strPID & "&SCR=" & strSCR & "&MPT=" & strMPID & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" & strAccRts & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -260,14 +260,14 @@ Partial Class UL_LetterOfCredit_Add
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, DateFormat), "Clear")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(strSCR & "CALLED", "L")
+                        Session.Add(strScrId & "CALLED", "L")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName + "?ACR=" & strCRACR & "&MID=" & strPID & "&SCR=" & strSCR & "&MPT=" & strMPID & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName + "?ACR=" & strAccRts & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName + "?ACR=" & strCRACR & "&MID=" & strPID & "&SCR=" & strSCR & "&MPT=" & strMPID & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" & strAccRts & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         ' Clear is the only action that calls its handler without setting
@@ -294,14 +294,14 @@ Partial Class UL_LetterOfCredit_Add
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, DateFormat), "History")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(strSCR & "CALLED", "H")
+                        Session.Add(strScrId & "CALLED", "H")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName + "?ACR=" & strCRACR & "&MID=" & strPID & "&SCR=" & strSCR & "&MPT=" & strMPID & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName + "?ACR=" & strAccRts & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName + "?ACR=" & strCRACR & "&MID=" & strPID & "&SCR=" & strSCR & "&MPT=" & strMPID & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" & strAccRts & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -315,14 +315,14 @@ Partial Class UL_LetterOfCredit_Add
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, DateFormat), "GetDraft")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(strSCR & "CALLED", "G")
+                        Session.Add(strScrId & "CALLED", "G")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName + "?ACR=" & strCRACR & "&MID=" & strPID & "&SCR=" & strSCR & "&MPT=" & strMPID & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName + "?ACR=" & strAccRts & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName + "?ACR=" & strCRACR & "&MID=" & strPID & "&SCR=" & strSCR & "&MPT=" & strMPID & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" & strAccRts & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -336,14 +336,14 @@ Partial Class UL_LetterOfCredit_Add
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, DateFormat), "GetUnauthorised")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(strSCR & "CALLED", "U")
+                        Session.Add(strScrId & "CALLED", "U")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName + "?ACR=" & strCRACR & "&MID=" & strPID & "&SCR=" & strSCR & "&MPT=" & strMPID & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName + "?ACR=" & strAccRts & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName + "?ACR=" & strCRACR & "&MID=" & strPID & "&SCR=" & strSCR & "&MPT=" & strMPID & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" & strAccRts & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -357,14 +357,14 @@ Partial Class UL_LetterOfCredit_Add
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, DateFormat), "Execute")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(strSCR & "CALLED", "E")
+                        Session.Add(strScrId & "CALLED", "E")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName + "?ACR=" & strCRACR & "&MID=" & strPID & "&SCR=" & strSCR & "&MPT=" & strMPID & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName + "?ACR=" & strAccRts & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName + "?ACR=" & strCRACR & "&MID=" & strPID & "&SCR=" & strSCR & "&MPT=" & strMPID & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" & strAccRts & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)

@@ -193,7 +193,7 @@ Partial Public Class UL_LetterOfCredit_Add
         Try
             Dim strMenuId As String = Me.FnRetPageHdnVal(HdnPageQryStrVal.Value, TBWPQS.MID)
             Dim strScrId As String = Me.FnRetPageHdnVal(HdnPageQryStrVal.Value, TBWPQS.SCR)
-            Dim strMenuPosition As String = Me.FnRetPageHdnVal(HdnPageQryStrVal.Value, TBWPQS.MPT)
+            Dim strMenuPath As String = Me.FnRetPageHdnVal(HdnPageQryStrVal.Value, TBWPQS.MPT)
             Dim strAcrId As String = Me.FnRetPageHdnVal(HdnPageQryStrVal.Value, TBWPQS.ACR)
 
             Dim str As Object = FnRetValues()
@@ -214,9 +214,9 @@ Partial Public Class UL_LetterOfCredit_Add
                 If IsChildPage Then
                     ' Passing False lets the rest of the page lifecycle run after the redirect.
                     ' CHILD=YES is added only when this page is itself a child page.
-                    Response.Redirect(StrOpenPageName & "?ACR=" & strAcrId & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPosition & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                    Response.Redirect(StrOpenPageName & "?ACR=" & strAcrId & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                 Else
-                    Response.Redirect(StrOpenPageName & "?ACR=" & strAcrId & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPosition & "&SCRTYP=" & StrScrType, False)
+                    Response.Redirect(StrOpenPageName & "?ACR=" & strAcrId & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType, False)
                 End If
             End If
 
@@ -252,20 +252,20 @@ Partial Public Class UL_LetterOfCredit_Add
 
         Try
 
-            Dim strEntireTLFunctions, StrRemove As String
+            Dim strEntireTLFunctions, StrTBScrType As String
             ' A screen type saved in ViewState takes precedence. Otherwise it is Y when the page
             ' has a child page and N when it has none.
             If ViewState("ScrType") <> Nothing Then
-                StrRemove = ViewState("ScrType")
+                StrTBScrType = ViewState("ScrType")
             ElseIf blnHasChildPage = True Then
-                StrRemove = "Y"
+                StrTBScrType = "Y"
             Else
-                StrRemove = "N"
+                StrTBScrType = "N"
             End If
 
-            HdnScrType.Value = Trim(StrRemove)
+            HdnScrType.Value = Trim(StrTBScrType)
             ' The same Y or N value is passed to both toolbar functions and kept in HdnScrType.
-            strEntireTLFunctions = "<SCRIPT language='javascript'>objTB.Build('" & Trim(StrRemove) & "');objTB.fnChangeTBBtn('" & Trim(StrRemove) & "');</SCRIPT>"
+            strEntireTLFunctions = "<SCRIPT language='javascript'>objTB.Build('" & Trim(StrTBScrType) & "');objTB.fnChangeTBBtn('" & Trim(StrTBScrType) & "');</SCRIPT>"
             RegisterStartupScript("ChangeToPreTBAction", strEntireTLFunctions)
 
         Catch
@@ -328,13 +328,13 @@ Partial Public Class UL_LetterOfCredit_Add
     Private Sub ProcAsgnCaptn(ByRef xmlDoc As XmlDocument, ByVal DView As DataView)
         Try
             Dim intCnt As Integer
-            Dim strStartNamespaceDelimiterPos As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            Dim strMenuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
             Dim XPath As String
             Dim objNode As XmlNode
             Dim xnLst As XmlNodeList
 
             For intCnt = 0 To DView.Count - 1
-                XPath = "DETAIL/Table[PageCtlName='" & Mid(DView(intCnt)("Name"), strStartNamespaceDelimiterPos.Length + 2) & "']/PageCtlName"
+                XPath = "DETAIL/Table[PageCtlName='" & Mid(DView(intCnt)("Name"), strMenuId.Length + 2) & "']/PageCtlName"
                 objNode = xmlDoc.SelectSingleNode(XPath)
                 If Not IsNothing(objNode) Then
                     xnLst = objNode.ParentNode.SelectNodes("PageCtlCaption")
