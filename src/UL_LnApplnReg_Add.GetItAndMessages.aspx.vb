@@ -22,26 +22,26 @@ Partial Public Class UL_LnApplnReg_Add
         Try
 
             '\\ Get Hidden Variable..
-            Dim mPageId As String
-            Dim mScreen As String
-            Dim mSubScreen As String
-            Dim mAccRights As String
-            mPageId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            mScreen = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            mSubScreen = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
-            mAccRights = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            Dim strMenuId As String
+            Dim strScrId As String
+            Dim strMenuPath As String
+            Dim strAccRts As String
+            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            strMenuPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+            strAccRts = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
 
             If ToolTxt.Value.Trim = "G" Then
                 If Not blnFrmShowMsg Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "GetDraft")
                 If FnRtnColValue("evOprtnTag") = "V" Then
-                    Session.Add(mScreen & "CALLED", "G")
+                    Session.Add(strScrId & "CALLED", "G")
                     FnChangeColValues("evOprtnTag", "G")
                     AsgnEntColintoStorage()
                     AsgnDsfldsintoSession()
                     If IsChildPage = True Then
-                        Response.Redirect(StrAddPageName & "?ACR=" & mAccRights & "&MID=" & mPageId & "&SCR=" & mScreen & "&MPT=" & mSubScreen & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                        Response.Redirect(StrAddPageName & "?ACR=" & strAccRts & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                     Else
-                        Response.Redirect(StrAddPageName & "?ACR=" & mAccRights & "&MID=" & mPageId & "&SCR=" & mScreen & "&MPT=" & mSubScreen & "&SCRTYP=" & StrScrType, False)
+                        Response.Redirect(StrAddPageName & "?ACR=" & strAccRts & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType, False)
                     End If
                 Else
                     FnChangeColValues("evOprtnTag", "G")
@@ -52,14 +52,14 @@ Partial Public Class UL_LnApplnReg_Add
             ElseIf ToolTxt.Value.Trim = "H" Then
                 If Not blnFrmShowMsg Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "History")
                 If FnRtnColValue("evOprtnTag") = "V" Then
-                    Session.Add(mScreen & "CALLED", "H")
+                    Session.Add(strScrId & "CALLED", "H")
                     FnChangeColValues("evOprtnTag", "H")
                     AsgnEntColintoStorage()
                     AsgnDsfldsintoSession()
                     If IsChildPage = True Then
-                        Response.Redirect(StrAddPageName & "?ACR=" & mAccRights & "&MID=" & mPageId & "&SCR=" & mScreen & "&MPT=" & mSubScreen & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                        Response.Redirect(StrAddPageName & "?ACR=" & strAccRts & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                     Else
-                        Response.Redirect(StrAddPageName & "?ACR=" & mAccRights & "&MID=" & mPageId & "&SCR=" & mScreen & "&MPT=" & mSubScreen & "&SCRTYP=" & StrScrType, False)
+                        Response.Redirect(StrAddPageName & "?ACR=" & strAccRts & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType, False)
                     End If
                 Else
                     FnChangeColValues("evOprtnTag", "H")
@@ -70,14 +70,14 @@ Partial Public Class UL_LnApplnReg_Add
             ElseIf ToolTxt.Value.Trim = "U" Then
                 If Not blnFrmShowMsg Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "GetUnauthorised")
                 If FnRtnColValue("evOprtnTag") = "V" Then
-                    Session.Add(mScreen & "CALLED", "U")
+                    Session.Add(strScrId & "CALLED", "U")
                     FnChangeColValues("evOprtnTag", "U")
                     AsgnEntColintoStorage()
                     AsgnDsfldsintoSession()
                     If IsChildPage = True Then
-                        Response.Redirect(StrAddPageName & "?ACR=" & mAccRights & "&MID=" & mPageId & "&SCR=" & mScreen & "&MPT=" & mSubScreen & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                        Response.Redirect(StrAddPageName & "?ACR=" & strAccRts & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                     Else
-                        Response.Redirect(StrAddPageName & "?ACR=" & mAccRights & "&MID=" & mPageId & "&SCR=" & mScreen & "&MPT=" & mSubScreen & "&SCRTYP=" & StrScrType, False)
+                        Response.Redirect(StrAddPageName & "?ACR=" & strAccRts & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType, False)
                     End If
                 Else
                     FnChangeColValues("evOprtnTag", "U")
@@ -230,10 +230,10 @@ Partial Public Class UL_LnApplnReg_Add
         Dim XDoc As Xml.XmlDocument
         Dim XRoot As Xml.XmlNode
         Dim StrScript As String
-        Dim strType As String
-        Dim strNo As String
+        Dim StrBtnType As String
+        Dim StrDefEvent As String
         Dim strCnlBtnText As String
-        Dim strYesBtnText As String
+        Dim StrDefFocus As String
         Try
             XDoc = New Xml.XmlDocument()
             XDoc.LoadXml(StrRtnErrMsg)
@@ -242,40 +242,40 @@ Partial Public Class UL_LnApplnReg_Add
             If XRoot.SelectNodes("MSGBOXSET").Count > 0 Then
                 'Code for Save Exceptions
 
-                FnMsgBoxSettings(XDoc, strType, strYesBtnText, strNo)
+                FnMsgBoxSettings(XDoc, StrBtnType, StrDefFocus, StrDefEvent)
             ElseIf (Action = "F") Or (Action = "V") Or (Action = "D") Or (Action = "N") Or (Action = "M") _
                    Or (Action = "R") Or (Action = "H") Or (Action = "G") Or (Action = "U") Or (Action = "PB") Or (Action = "Z") Or (Action = "AP") Or (Action = "P") Then
-                strType = "ok"
-                strYesBtnText = "ok"
-                strNo = "ok"
+                StrBtnType = "ok"
+                StrDefFocus = "ok"
+                StrDefEvent = "ok"
             ElseIf (Action = "C") Or (Action = "A") Or (Action = "E") = True Then
                 If FnIsMsgTypeExist(StrRtnErrMsg, UCase("BRExceptions")) Then
                     StrRtnErrMsg = FnSetTagValue(StrRtnErrMsg, "MSGVALUE", objTdll.FNReadResource("P038", strlang, "MSG"))
-                    strType = "yesno"
-                    strYesBtnText = "yes"
-                    strNo = "no"
+                    StrBtnType = "yesno"
+                    StrDefFocus = "yes"
+                    StrDefEvent = "no"
                 Else
-                    strType = "ok"
-                    strYesBtnText = "ok"
-                    strNo = "ok"
+                    StrBtnType = "ok"
+                    StrDefFocus = "ok"
+                    StrDefEvent = "ok"
                 End If
             ElseIf Action = "CN" = True Then
                 If blnHasChildPage Then
                     strCnlBtnText = objTdll.FNReadResource("P039", strlang, "MSG")
-                    strType = "yesno"
-                    strYesBtnText = "yes"
-                    strNo = "yes"
+                    StrBtnType = "yesno"
+                    StrDefFocus = "yes"
+                    StrDefEvent = "yes"
                 Else
-                    strType = "ok"
-                    strYesBtnText = "ok"
-                    strNo = "ok"
+                    StrBtnType = "ok"
+                    StrDefFocus = "ok"
+                    StrDefEvent = "ok"
                 End If
             End If
             If Action = "E" And FnGetTagValue(StrRtnErrMsg, "MSGVALUE") = "" Then
                 Call FnRetriveFromDs()
                 Exit Function
             Else
-                StrScript = "<SCRIPT language='javascript'>FnDispMsg('" & HttpUtility.JavaScriptStringEncode(StrRtnErrMsg) & "','','','" & strType & "', 'Alert',true,'" & strYesBtnText & "','" & strNo & "','" & strCnlBtnText & "');"
+                StrScript = "<SCRIPT language='javascript'>FnDispMsg('" & HttpUtility.JavaScriptStringEncode(StrRtnErrMsg) & "','','','" & StrBtnType & "', 'Alert',true,'" & StrDefFocus & "','" & StrDefEvent & "','" & strCnlBtnText & "');"
             End If
             Dim strNavType As String
             If AfterTbAction = True And FnIsMsgTypeExist(StrRtnErrMsg, UCase("Process")) Then
@@ -358,9 +358,9 @@ Partial Public Class UL_LnApplnReg_Add
     Private Function FnGetUnAuthorizedId(ByVal ScrId As String, ByVal KeyFields As String)
         Try
             Dim arrVoucherId(2) As String
-            Dim UserId As String
-            UserId = Session("UNQID")
-            arrVoucherId = objUIFunctions.FnGetUnAuthorizedId(UserId, ScrId, KeyFields)
+            Dim strUnqId As String
+            strUnqId = Session("UNQID")
+            arrVoucherId = objUIFunctions.FnGetUnAuthorizedId(strUnqId, ScrId, KeyFields)
             Return arrVoucherId
         Catch
             Throw

@@ -71,12 +71,12 @@ Partial Public Class UL_LnApplnReg_Add
     ''' </summary>
     Private Sub AsgnEntColintoStorage()
         Try
-            Dim strTmp As String
-            strTmp = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            If Session(strTmp & "EntColl") Is Nothing Then
-                Session.Add(strTmp & "EntColl", ColnEntVar)
+            Dim strScrId As String
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            If Session(strScrId & "EntColl") Is Nothing Then
+                Session.Add(strScrId & "EntColl", ColnEntVar)
             Else
-                Session(strTmp & "EntColl") = ColnEntVar
+                Session(strScrId & "EntColl") = ColnEntVar
             End If
         Catch
             Throw
@@ -89,10 +89,10 @@ Partial Public Class UL_LnApplnReg_Add
     ''' </summary>
     Private Sub GetEntColFrmStorage()
         Try
-            Dim strTmp As String
-            strTmp = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            If Not (Session(strTmp & "EntColl") Is Nothing) Then
-                ColnEntVar = CType(Session(strTmp & "EntColl"), Collection())
+            Dim strScrId As String
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            If Not (Session(strScrId & "EntColl") Is Nothing) Then
+                ColnEntVar = CType(Session(strScrId & "EntColl"), Collection())
             Else
                 procInitEntVar()
             End If
@@ -103,12 +103,12 @@ Partial Public Class UL_LnApplnReg_Add
 
     Private Sub AsgnDsfldsintoSession()
         Try
-            Dim strTmp As String
-            strTmp = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            If (Session(strTmp & "Dsflds") Is Nothing) Then
-                Session.Add(strTmp & "Dsflds", dsFlds)
+            Dim strScrId As String
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            If (Session(strScrId & "Dsflds") Is Nothing) Then
+                Session.Add(strScrId & "Dsflds", dsFlds)
             Else
-                Session(strTmp & "Dsflds") = dsFlds
+                Session(strScrId & "Dsflds") = dsFlds
             End If
         Catch
             Throw
@@ -121,10 +121,10 @@ Partial Public Class UL_LnApplnReg_Add
     ''' </summary>
     Private Sub GetDsfldsFrmSession()
         Try
-            Dim strTmp As String
-            strTmp = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            If (Not Session(strTmp & "Dsflds") Is Nothing) Then
-                dsFlds = CType(Session(strTmp & "Dsflds"), DataSet)
+            Dim strScrId As String
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            If (Not Session(strScrId & "Dsflds") Is Nothing) Then
+                dsFlds = CType(Session(strScrId & "Dsflds"), DataSet)
             End If
         Catch
             Throw
@@ -674,7 +674,7 @@ Partial Public Class UL_LnApplnReg_Add
     End Sub
 
     Private Sub ProcAsgnCaptn(ByRef xmlDoc As XmlDocument, ByVal DView As DataView)
-        Dim stmpXml As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+        Dim strMenuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
         Try
 
             Dim ctrl As String
@@ -683,7 +683,7 @@ Partial Public Class UL_LnApplnReg_Add
             Dim xmlNodeList As XmlNodeList
             Dim strpath As String
             For i = 0 To DView.Count - 1
-                ctrl = Mid(CType(DView.Item(i).Item("Name"), String), stmpXml.Length + 2)
+                ctrl = Mid(CType(DView.Item(i).Item("Name"), String), strMenuId.Length + 2)
                 ' Only the first PageCtlCaption under a matching control node is replaced, and
                 ' names with no matching node are skipped.
                 strpath = "DETAIL/Table[PageCtlName='" & ctrl & "']/PageCtlName"

@@ -23,7 +23,7 @@ Partial Public Class UL_LnApplnReg_Add
             ' rebuild the add-page address from them, for example
             ' "?ACR=a&MID=m&SCR=p&MPT=t&SCRTYP=s". A child page also appends "&CHILD=YES".
             Dim StrPgMID As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            Dim StrPgPID As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            Dim StrPgSCR As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
             Dim StrPgMPT As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
             Dim StrPgACR As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
             Select Case Action
@@ -42,7 +42,7 @@ Partial Public Class UL_LnApplnReg_Add
                         ' The session key includes the page id, so separate pages each keep their
                         ' own pending action. Session.Add replaces any earlier value under the
                         ' same key.
-                        Session.Add(StrPgPID & "CALLED", "F")
+                        Session.Add(StrPgSCR & "CALLED", "F")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
@@ -50,9 +50,9 @@ Partial Public Class UL_LnApplnReg_Add
                             ' Because Redirect is passed False, the response is not ended.
                             ' Execution continues past the Select, so the saves after it run a
                             ' second time before the browser follows the redirect.
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrPgACR & "&MID=" & StrPgMID & "&SCR=" & StrPgPID & "&MPT=" & StrPgMPT & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrPgACR & "&MID=" & StrPgMID & "&SCR=" & StrPgSCR & "&MPT=" & StrPgMPT & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrPgACR & "&MID=" & StrPgMID & "&SCR=" & StrPgPID & "&MPT=" & StrPgMPT & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrPgACR & "&MID=" & StrPgMID & "&SCR=" & StrPgSCR & "&MPT=" & StrPgMPT & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         ' Only Draft and Confirm pass True as the third argument when changing the
@@ -73,14 +73,14 @@ Partial Public Class UL_LnApplnReg_Add
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Delete")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(StrPgPID & "CALLED", "D")
+                        Session.Add(StrPgSCR & "CALLED", "D")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrPgACR & "&MID=" & StrPgMID & "&SCR=" & StrPgPID & "&MPT=" & StrPgMPT & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrPgACR & "&MID=" & StrPgMID & "&SCR=" & StrPgSCR & "&MPT=" & StrPgMPT & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrPgACR & "&MID=" & StrPgMID & "&SCR=" & StrPgPID & "&MPT=" & StrPgMPT & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrPgACR & "&MID=" & StrPgMID & "&SCR=" & StrPgSCR & "&MPT=" & StrPgMPT & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -91,14 +91,14 @@ Partial Public Class UL_LnApplnReg_Add
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Add")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(StrPgPID & "CALLED", "N")
+                        Session.Add(StrPgSCR & "CALLED", "N")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrPgACR & "&MID=" & StrPgMID & "&SCR=" & StrPgPID & "&MPT=" & StrPgMPT & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrPgACR & "&MID=" & StrPgMID & "&SCR=" & StrPgSCR & "&MPT=" & StrPgMPT & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrPgACR & "&MID=" & StrPgMID & "&SCR=" & StrPgPID & "&MPT=" & StrPgMPT & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrPgACR & "&MID=" & StrPgMID & "&SCR=" & StrPgSCR & "&MPT=" & StrPgMPT & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -109,14 +109,14 @@ Partial Public Class UL_LnApplnReg_Add
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Modify")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(StrPgPID & "CALLED", "M")
+                        Session.Add(StrPgSCR & "CALLED", "M")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrPgACR & "&MID=" & StrPgMID & "&SCR=" & StrPgPID & "&MPT=" & StrPgMPT & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrPgACR & "&MID=" & StrPgMID & "&SCR=" & StrPgSCR & "&MPT=" & StrPgMPT & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrPgACR & "&MID=" & StrPgMID & "&SCR=" & StrPgPID & "&MPT=" & StrPgMPT & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrPgACR & "&MID=" & StrPgMID & "&SCR=" & StrPgSCR & "&MPT=" & StrPgMPT & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -130,7 +130,7 @@ Partial Public Class UL_LnApplnReg_Add
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Cancel")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(StrPgPID & "CALLED", "Z")
+                        Session.Add(StrPgSCR & "CALLED", "Z")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
@@ -138,7 +138,7 @@ Partial Public Class UL_LnApplnReg_Add
                         ' the method returns at once. The storage and session saves have already
                         ' been done just above.
                         If Not IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrPgACR & "&MID=" & StrPgMID & "&SCR=" & StrPgPID & "&MPT=" & StrPgMPT & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrPgACR & "&MID=" & StrPgMID & "&SCR=" & StrPgSCR & "&MPT=" & StrPgMPT & "&SCRTYP=" & StrScrType, False)
                             Exit Function
                         End If
                     End If
@@ -157,14 +157,14 @@ Partial Public Class UL_LnApplnReg_Add
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Confirm")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(StrPgPID & "CALLED", "C")
+                        Session.Add(StrPgSCR & "CALLED", "C")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrPgACR & "&MID=" & StrPgMID & "&SCR=" & StrPgPID & "&MPT=" & StrPgMPT & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrPgACR & "&MID=" & StrPgMID & "&SCR=" & StrPgSCR & "&MPT=" & StrPgMPT & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrPgACR & "&MID=" & StrPgMID & "&SCR=" & StrPgPID & "&MPT=" & StrPgMPT & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrPgACR & "&MID=" & StrPgMID & "&SCR=" & StrPgSCR & "&MPT=" & StrPgMPT & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, True)
@@ -175,14 +175,14 @@ Partial Public Class UL_LnApplnReg_Add
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Approval")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(StrPgPID & "CALLED", "A")
+                        Session.Add(StrPgSCR & "CALLED", "A")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrPgACR & "&MID=" & StrPgMID & "&SCR=" & StrPgPID & "&MPT=" & StrPgMPT & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrPgACR & "&MID=" & StrPgMID & "&SCR=" & StrPgSCR & "&MPT=" & StrPgMPT & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrPgACR & "&MID=" & StrPgMID & "&SCR=" & StrPgPID & "&MPT=" & StrPgMPT & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrPgACR & "&MID=" & StrPgMID & "&SCR=" & StrPgSCR & "&MPT=" & StrPgMPT & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -193,14 +193,14 @@ Partial Public Class UL_LnApplnReg_Add
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Reject")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(StrPgPID & "CALLED", "R")
+                        Session.Add(StrPgSCR & "CALLED", "R")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrPgACR & "&MID=" & StrPgMID & "&SCR=" & StrPgPID & "&MPT=" & StrPgMPT & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrPgACR & "&MID=" & StrPgMID & "&SCR=" & StrPgSCR & "&MPT=" & StrPgMPT & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrPgACR & "&MID=" & StrPgMID & "&SCR=" & StrPgPID & "&MPT=" & StrPgMPT & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrPgACR & "&MID=" & StrPgMID & "&SCR=" & StrPgSCR & "&MPT=" & StrPgMPT & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -211,14 +211,14 @@ Partial Public Class UL_LnApplnReg_Add
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Clear")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(StrPgPID & "CALLED", "L")
+                        Session.Add(StrPgSCR & "CALLED", "L")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrPgACR & "&MID=" & StrPgMID & "&SCR=" & StrPgPID & "&MPT=" & StrPgMPT & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrPgACR & "&MID=" & StrPgMID & "&SCR=" & StrPgSCR & "&MPT=" & StrPgMPT & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrPgACR & "&MID=" & StrPgMID & "&SCR=" & StrPgPID & "&MPT=" & StrPgMPT & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrPgACR & "&MID=" & StrPgMID & "&SCR=" & StrPgSCR & "&MPT=" & StrPgMPT & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         ' Clear leaves the mode tag untouched outside view mode, so the mode in
@@ -239,14 +239,14 @@ Partial Public Class UL_LnApplnReg_Add
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "History")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(StrPgPID & "CALLED", "H")
+                        Session.Add(StrPgSCR & "CALLED", "H")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrPgACR & "&MID=" & StrPgMID & "&SCR=" & StrPgPID & "&MPT=" & StrPgMPT & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrPgACR & "&MID=" & StrPgMID & "&SCR=" & StrPgSCR & "&MPT=" & StrPgMPT & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrPgACR & "&MID=" & StrPgMID & "&SCR=" & StrPgPID & "&MPT=" & StrPgMPT & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrPgACR & "&MID=" & StrPgMID & "&SCR=" & StrPgSCR & "&MPT=" & StrPgMPT & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -257,14 +257,14 @@ Partial Public Class UL_LnApplnReg_Add
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "GetDraft")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(StrPgPID & "CALLED", "G")
+                        Session.Add(StrPgSCR & "CALLED", "G")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrPgACR & "&MID=" & StrPgMID & "&SCR=" & StrPgPID & "&MPT=" & StrPgMPT & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrPgACR & "&MID=" & StrPgMID & "&SCR=" & StrPgSCR & "&MPT=" & StrPgMPT & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrPgACR & "&MID=" & StrPgMID & "&SCR=" & StrPgPID & "&MPT=" & StrPgMPT & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrPgACR & "&MID=" & StrPgMID & "&SCR=" & StrPgSCR & "&MPT=" & StrPgMPT & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -275,14 +275,14 @@ Partial Public Class UL_LnApplnReg_Add
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "GetUnauthorised")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(StrPgPID & "CALLED", "U")
+                        Session.Add(StrPgSCR & "CALLED", "U")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrPgACR & "&MID=" & StrPgMID & "&SCR=" & StrPgPID & "&MPT=" & StrPgMPT & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrPgACR & "&MID=" & StrPgMID & "&SCR=" & StrPgSCR & "&MPT=" & StrPgMPT & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrPgACR & "&MID=" & StrPgMID & "&SCR=" & StrPgPID & "&MPT=" & StrPgMPT & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrPgACR & "&MID=" & StrPgMID & "&SCR=" & StrPgSCR & "&MPT=" & StrPgMPT & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -293,14 +293,14 @@ Partial Public Class UL_LnApplnReg_Add
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Execute")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(StrPgPID & "CALLED", "E")
+                        Session.Add(StrPgSCR & "CALLED", "E")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrPgACR & "&MID=" & StrPgMID & "&SCR=" & StrPgPID & "&MPT=" & StrPgMPT & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrPgACR & "&MID=" & StrPgMID & "&SCR=" & StrPgSCR & "&MPT=" & StrPgMPT & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrPgACR & "&MID=" & StrPgMID & "&SCR=" & StrPgPID & "&MPT=" & StrPgMPT & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrPgACR & "&MID=" & StrPgMID & "&SCR=" & StrPgSCR & "&MPT=" & StrPgMPT & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
