@@ -234,7 +234,7 @@ Partial Class UL_LnApplnReg_View
     'This function shows message strip as per error list in hidden field
     Private Function FnShowMsgPage(ByVal Action As String, Optional ByVal AfterTbAction As Boolean = False) 'Post changes to tool bar button objects
         Dim NodErrMsg As XmlNode, StrScript As String, StrScrType As String, StrDefEvent As String, StrBtnType As String
-        Dim StrDefFocus As String, bln_ExceptionExists As Boolean, StrChildCoBorr As String
+        Dim StrDefFocus As String, bln_ExceptionExists As Boolean, StrChildMsg As String
         Try
 
             'Checking whether Ret Err Msg contains any error msg or not
@@ -263,7 +263,7 @@ Partial Class UL_LnApplnReg_View
 
                     Case "CN"
                         If blnHasChildPage Then
-                            StrChildCoBorr = objTdll.FNReadResource("P039", strlang, "MSG")
+                            StrChildMsg = objTdll.FNReadResource("P039", strlang, "MSG")
                             StrBtnType = "yesno" : StrDefFocus = "yes" : StrDefEvent = "yes"
                         Else
                             StrBtnType = "ok" : StrDefFocus = "ok" : StrDefEvent = "ok"
@@ -280,7 +280,7 @@ Partial Class UL_LnApplnReg_View
                 Exit Function
             End If
 
-            StrScript = "<SCRIPT language='javascript'>FnDispMsg('" & System.Web.HttpUtility.JavaScriptStringEncode(StrRtnErrMsg) & "','','','" & System.Web.HttpUtility.JavaScriptStringEncode(StrBtnType) & "', 'Alert',true,'" & System.Web.HttpUtility.JavaScriptStringEncode(StrDefFocus) & "','" & System.Web.HttpUtility.JavaScriptStringEncode(StrDefEvent) & "','" & System.Web.HttpUtility.JavaScriptStringEncode(StrChildCoBorr) & "');"
+            StrScript = "<SCRIPT language='javascript'>FnDispMsg('" & System.Web.HttpUtility.JavaScriptStringEncode(StrRtnErrMsg) & "','','','" & System.Web.HttpUtility.JavaScriptStringEncode(StrBtnType) & "', 'Alert',true,'" & System.Web.HttpUtility.JavaScriptStringEncode(StrDefFocus) & "','" & System.Web.HttpUtility.JavaScriptStringEncode(StrDefEvent) & "','" & System.Web.HttpUtility.JavaScriptStringEncode(StrChildMsg) & "');"
             If AfterTbAction And FnIsMsgTypeExist(StrRtnErrMsg, UCase("Process")) Then
                 If ViewState("ScrType") <> Nothing Then
                     StrScrType = ViewState("ScrType")

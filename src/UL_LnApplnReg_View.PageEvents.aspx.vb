@@ -21,21 +21,21 @@ Partial Public Class UL_LnApplnReg_View
 #End Region
 
     Private Sub Page_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
-        Dim strScriptName As String
+        Dim strSessionScript As String
         Dim strArrRetGrpAXN() As String
-        Dim strXmlMsg As String
+        Dim strLoginScript As String
         Dim objSrcXmlDoc As System.Xml.XmlDocument
         Dim strRetTGAction As String
         Try
             ' Session.Timeout is in minutes, so it is scaled to milliseconds for setTimeout. For
             ' example, 20 minutes becomes 20 * 60 * 1000 = 1,200,000.
-            strScriptName = "<script language=javascript> window.setTimeout('FnSessionEnded()'," + CStr(Session.Timeout * 60 * 1000) + ")</script>"
-            RegisterStartupScript("SessionExp", strScriptName)
+            strSessionScript = "<script language=javascript> window.setTimeout('FnSessionEnded()'," + CStr(Session.Timeout * 60 * 1000) + ")</script>"
+            RegisterStartupScript("SessionExp", strSessionScript)
             ' A missing user id only registers the login redirect script and ends the load.
             ' Nothing else on the page is loaded or stored.
             If Session("evUsrId") = "" Then
-                strXmlMsg = "<SCRIPT language='javascript'>FnLinkUp('/UI_login.aspx')</SCRIPT>"
-                RegisterStartupScript("Login", strXmlMsg)
+                strLoginScript = "<SCRIPT language='javascript'>FnLinkUp('/UI_login.aspx')</SCRIPT>"
+                RegisterStartupScript("Login", strLoginScript)
                 blnStopPageActions = True
                 Return
             End If

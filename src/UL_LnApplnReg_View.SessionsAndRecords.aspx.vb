@@ -120,14 +120,14 @@ Partial Public Class UL_LnApplnReg_View
 #Region "Get Action On Parent Call"
     Private Function FnGetItAction() As Object
         Try
-            Dim StrScrTyp As String
+            Dim StrScrId As String
             Dim ActTag As String
-            StrScrTyp = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            If Session(StrScrTyp & "PrntTlBarAXN") IsNot Nothing Then
-                If Session(StrScrTyp & "CALLED") IsNot Nothing Then
-                    ActTag = Session(StrScrTyp & "PrntTlBarAXN")
+            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            If Session(StrScrId & "PrntTlBarAXN") IsNot Nothing Then
+                If Session(StrScrId & "CALLED") IsNot Nothing Then
+                    ActTag = Session(StrScrId & "PrntTlBarAXN")
                     FnChangeColValues("evOprtnTag", ActTag)
-                    ProcRetKeyFldValFrmSes(Session(StrScrTyp & "CALLED"))
+                    ProcRetKeyFldValFrmSes(Session(StrScrId & "CALLED"))
                 End If
             End If
         Catch
@@ -317,33 +317,33 @@ Partial Public Class UL_LnApplnReg_View
 #Region "Redirecting Session Detail Section"
     Public Function ProcRetKeyFldValFrmSes(ByVal KeyWords As String)
         Try
-            Dim intCount, SpaceIntVar As Integer
-            Dim SpaceStrArr() As String
-            SpaceStrArr = Split(KeyWords, StrSeperator)
-            SpaceIntVar = SpaceStrArr.Length - 1
+            Dim intCount, intLastIdx As Integer
+            Dim StrKeyWords() As String
+            StrKeyWords = Split(KeyWords, StrSeperator)
+            intLastIdx = StrKeyWords.Length - 1
             Dim ToolBrChng() As String
-            Dim StrMathod As String
-            For intCount = 3 To SpaceIntVar
+            Dim StrAction As String
+            For intCount = 3 To intLastIdx
                 Select Case intCount
                     Case 3
-                        TXTBrID.Text = SpaceStrArr(3).ToString
+                        TXTBrID.Text = StrKeyWords(3).ToString
                     Case 4
-                        TXTPrdID.Text = SpaceStrArr(4).ToString
+                        TXTPrdID.Text = StrKeyWords(4).ToString
                     Case 5
-                        TXTLANo.Text = SpaceStrArr(5).ToString
+                        TXTLANo.Text = StrKeyWords(5).ToString
                 End Select
             Next
-            If SpaceStrArr.Length > 2 Then
-                StrMathod = SpaceStrArr(2)
-                Select Case StrMathod
+            If StrKeyWords.Length > 2 Then
+                StrAction = StrKeyWords(2)
+                Select Case StrAction
                     Case "C"
-                        ToolTxt.Value = SpaceStrArr(2)
+                        ToolTxt.Value = StrKeyWords(2)
                         FnToolbarActions("M", True)
                     Case ""
                         ToolTxt.Value = "Z"
                         FnToolbarActions("Z", True)
                     Case Else
-                        ToolTxt.Value = SpaceStrArr(2)          'Z,M,V,S,A accordingly the action performed by invoking page
+                        ToolTxt.Value = StrKeyWords(2)          'Z,M,V,S,A accordingly the action performed by invoking page
                         FnToolbarActions(ToolTxt.Value, True)
                 End Select
             Else

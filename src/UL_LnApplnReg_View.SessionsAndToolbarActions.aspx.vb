@@ -207,12 +207,12 @@ Partial Class UL_LnApplnReg_View
     End Sub
     Private Sub AsgnEntColintoStorage()
         Try
-            Dim strpageAction As String
-            strpageAction = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            If Session(strpageAction + "EntColl") Is Nothing Then
-                Session.Add(strpageAction + "EntColl", ColnEntVar)
+            Dim strScrId As String
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            If Session(strScrId + "EntColl") Is Nothing Then
+                Session.Add(strScrId + "EntColl", ColnEntVar)
             Else
-                Session(strpageAction + "EntColl") = ColnEntVar
+                Session(strScrId + "EntColl") = ColnEntVar
             End If
         Catch
             Throw
@@ -220,10 +220,10 @@ Partial Class UL_LnApplnReg_View
     End Sub
     Private Sub GetEntColFrmStorage()
         Try
-            Dim strpageAction As String
-            strpageAction = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            If Session(strpageAction + "EntColl") IsNot Nothing Then
-                ColnEntVar = CType(Session(strpageAction + "EntColl"), Collection())
+            Dim strScrId As String
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            If Session(strScrId + "EntColl") IsNot Nothing Then
+                ColnEntVar = CType(Session(strScrId + "EntColl"), Collection())
             Else
                 procInitEntVar()
             End If
@@ -233,12 +233,12 @@ Partial Class UL_LnApplnReg_View
     End Sub
     Private Sub AsgnDsfldsintoSession()
         Try
-            Dim strpageAction As String
-            strpageAction = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            If Session(strpageAction + "Dsflds") Is Nothing Then
-                Session.Add(strpageAction + "Dsflds", dsFlds)
+            Dim strScrId As String
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            If Session(strScrId + "Dsflds") Is Nothing Then
+                Session.Add(strScrId + "Dsflds", dsFlds)
             Else
-                Session(strpageAction + "Dsflds") = dsFlds
+                Session(strScrId + "Dsflds") = dsFlds
             End If
         Catch
             Throw
@@ -246,10 +246,10 @@ Partial Class UL_LnApplnReg_View
     End Sub
     Private Sub GetDsfldsFrmSession()
         Try
-            Dim strpageAction As String
-            strpageAction = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            If Session(strpageAction + "Dsflds") IsNot Nothing Then
-                dsFlds = CType(Session(strpageAction + "Dsflds"), DataSet)
+            Dim strScrId As String
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            If Session(strScrId + "Dsflds") IsNot Nothing Then
+                dsFlds = CType(Session(strScrId + "Dsflds"), DataSet)
             End If
         Catch
             Throw

@@ -22,16 +22,16 @@ Partial Class UL_LnApplnReg_View
             ' put this value back after they run, so this line must stay ahead of the Select.
             ViewState("PreTBAction") = Right(FnRtnColValue("evOprtnTag"), 1)
             'Initialise page location variables
-            Dim StrNMEmployeeId As String
-            Dim StrNMScreenId As String
-            Dim StrNMMPT As String
-            Dim StrNMAcr As String
-            StrNMEmployeeId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1) 'Send the Employee as for Login and 5 for QueueTransfer screen
+            Dim StrMenuId As String
+            Dim StrScrId As String
+            Dim StrMenuPath As String
+            Dim StrAccRts As String
+            StrMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
             ' Parts 2 to 4 of the hidden field give the screen id, MPT and ACR. These values, with
             ' part 1, are reused unchanged in every redirect query string below.
-            StrNMScreenId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            StrNMMPT = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
-            StrNMAcr = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            StrMenuPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+            StrAccRts = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
             ' An action letter not listed here changes nothing, apart from the storage calls after
             ' the Select.
             Select Case Action
@@ -46,7 +46,7 @@ Partial Class UL_LnApplnReg_View
                         ' stored in session under the screen id plus "CALLED" for the entry page.
                         ' The tag is switched before the two storage calls, so the stored state
                         ' already holds the new action when the redirect happens.
-                        Session.Add(StrNMScreenId & "CALLED", "F")
+                        Session.Add(StrScrId & "CALLED", "F")
                         FnChangeColValues("evOprtnTag", Action, False)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
@@ -54,10 +54,10 @@ Partial Class UL_LnApplnReg_View
                             ' False lets the request finish instead of aborting the thread, so the
                             ' code after the Select still runs. A child page gets CHILD=YES
                             ' appended; otherwise the query string is the same.
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrNMAcr & "&MID=" & StrNMEmployeeId & "&SCR=" & StrNMScreenId & "&MPT=" & StrNMMPT & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRts & "&MID=" & StrMenuId & "&SCR=" & StrScrId & "&MPT=" & StrMenuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
 
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrNMAcr & "&MID=" & StrNMEmployeeId & "&SCR=" & StrNMScreenId & "&MPT=" & StrNMMPT & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRts & "&MID=" & StrMenuId & "&SCR=" & StrScrId & "&MPT=" & StrMenuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         ' Only Draft and Confirm pass True as the third argument when run in
@@ -78,15 +78,15 @@ Partial Class UL_LnApplnReg_View
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Delete")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(StrNMScreenId & "CALLED", "D")
+                        Session.Add(StrScrId & "CALLED", "D")
                         FnChangeColValues("evOprtnTag", Action, False)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrNMAcr & "&MID=" & StrNMEmployeeId & "&SCR=" & StrNMScreenId & "&MPT=" & StrNMMPT & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRts & "&MID=" & StrMenuId & "&SCR=" & StrScrId & "&MPT=" & StrMenuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
 
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrNMAcr & "&MID=" & StrNMEmployeeId & "&SCR=" & StrNMScreenId & "&MPT=" & StrNMMPT & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRts & "&MID=" & StrMenuId & "&SCR=" & StrScrId & "&MPT=" & StrMenuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, False)
@@ -97,15 +97,15 @@ Partial Class UL_LnApplnReg_View
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Add")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(StrNMScreenId & "CALLED", "N")
+                        Session.Add(StrScrId & "CALLED", "N")
                         FnChangeColValues("evOprtnTag", Action, False)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrNMAcr & "&MID=" & StrNMEmployeeId & "&SCR=" & StrNMScreenId & "&MPT=" & StrNMMPT & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRts & "&MID=" & StrMenuId & "&SCR=" & StrScrId & "&MPT=" & StrMenuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
 
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrNMAcr & "&MID=" & StrNMEmployeeId & "&SCR=" & StrNMScreenId & "&MPT=" & StrNMMPT & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRts & "&MID=" & StrMenuId & "&SCR=" & StrScrId & "&MPT=" & StrMenuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, False)
@@ -116,15 +116,15 @@ Partial Class UL_LnApplnReg_View
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Modify")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(StrNMScreenId & "CALLED", "M")
+                        Session.Add(StrScrId & "CALLED", "M")
                         FnChangeColValues("evOprtnTag", Action, False)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrNMAcr & "&MID=" & StrNMEmployeeId & "&SCR=" & StrNMScreenId & "&MPT=" & StrNMMPT & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRts & "&MID=" & StrMenuId & "&SCR=" & StrScrId & "&MPT=" & StrMenuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
 
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrNMAcr & "&MID=" & StrNMEmployeeId & "&SCR=" & StrNMScreenId & "&MPT=" & StrNMMPT & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRts & "&MID=" & StrMenuId & "&SCR=" & StrScrId & "&MPT=" & StrMenuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, False)
@@ -135,7 +135,7 @@ Partial Class UL_LnApplnReg_View
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Cancel")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(StrNMScreenId & "CALLED", "Z")
+                        Session.Add(StrScrId & "CALLED", "Z")
                         FnChangeColValues("evOprtnTag", Action, False)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
@@ -143,7 +143,7 @@ Partial Class UL_LnApplnReg_View
                         ' redirects, and it exits at once, skipping the final storage calls. A
                         ' child page in view mode falls through to the block below.
                         If Not IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrNMAcr & "&MID=" & StrNMEmployeeId & "&SCR=" & StrNMScreenId & "&MPT=" & StrNMMPT & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRts & "&MID=" & StrMenuId & "&SCR=" & StrScrId & "&MPT=" & StrMenuPath & "&SCRTYP=" & StrScrType, False)
                             Exit Function
                         End If
                     End If
@@ -165,15 +165,15 @@ Partial Class UL_LnApplnReg_View
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Confirm")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(StrNMScreenId & "CALLED", "C")
+                        Session.Add(StrScrId & "CALLED", "C")
                         FnChangeColValues("evOprtnTag", Action, False)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrNMAcr & "&MID=" & StrNMEmployeeId & "&SCR=" & StrNMScreenId & "&MPT=" & StrNMMPT & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRts & "&MID=" & StrMenuId & "&SCR=" & StrScrId & "&MPT=" & StrMenuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
 
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrNMAcr & "&MID=" & StrNMEmployeeId & "&SCR=" & StrNMScreenId & "&MPT=" & StrNMMPT & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRts & "&MID=" & StrMenuId & "&SCR=" & StrScrId & "&MPT=" & StrMenuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, True)
@@ -184,15 +184,15 @@ Partial Class UL_LnApplnReg_View
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Approval")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(StrNMScreenId & "CALLED", "A")
+                        Session.Add(StrScrId & "CALLED", "A")
                         FnChangeColValues("evOprtnTag", Action, False)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrNMAcr & "&MID=" & StrNMEmployeeId & "&SCR=" & StrNMScreenId & "&MPT=" & StrNMMPT & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRts & "&MID=" & StrMenuId & "&SCR=" & StrScrId & "&MPT=" & StrMenuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
 
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrNMAcr & "&MID=" & StrNMEmployeeId & "&SCR=" & StrNMScreenId & "&MPT=" & StrNMMPT & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRts & "&MID=" & StrMenuId & "&SCR=" & StrScrId & "&MPT=" & StrMenuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, False)
@@ -203,15 +203,15 @@ Partial Class UL_LnApplnReg_View
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Reject")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(StrNMScreenId & "CALLED", "R")
+                        Session.Add(StrScrId & "CALLED", "R")
                         FnChangeColValues("evOprtnTag", Action, False)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrNMAcr & "&MID=" & StrNMEmployeeId & "&SCR=" & StrNMScreenId & "&MPT=" & StrNMMPT & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRts & "&MID=" & StrMenuId & "&SCR=" & StrScrId & "&MPT=" & StrMenuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
 
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrNMAcr & "&MID=" & StrNMEmployeeId & "&SCR=" & StrNMScreenId & "&MPT=" & StrNMMPT & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRts & "&MID=" & StrMenuId & "&SCR=" & StrScrId & "&MPT=" & StrMenuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, False)
@@ -222,15 +222,15 @@ Partial Class UL_LnApplnReg_View
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Clear")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(StrNMScreenId & "CALLED", "L")
+                        Session.Add(StrScrId & "CALLED", "L")
                         FnChangeColValues("evOprtnTag", Action, False)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrNMAcr & "&MID=" & StrNMEmployeeId & "&SCR=" & StrNMScreenId & "&MPT=" & StrNMMPT & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRts & "&MID=" & StrMenuId & "&SCR=" & StrScrId & "&MPT=" & StrMenuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
 
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrNMAcr & "&MID=" & StrNMEmployeeId & "&SCR=" & StrNMScreenId & "&MPT=" & StrNMMPT & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRts & "&MID=" & StrMenuId & "&SCR=" & StrScrId & "&MPT=" & StrMenuPath & "&SCRTYP=" & StrScrType, False)
                         End If
 
                     Else
@@ -253,15 +253,15 @@ Partial Class UL_LnApplnReg_View
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "History")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(StrNMScreenId & "CALLED", "H")
+                        Session.Add(StrScrId & "CALLED", "H")
                         FnChangeColValues("evOprtnTag", Action, False)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrNMAcr & "&MID=" & StrNMEmployeeId & "&SCR=" & StrNMScreenId & "&MPT=" & StrNMMPT & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRts & "&MID=" & StrMenuId & "&SCR=" & StrScrId & "&MPT=" & StrMenuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
 
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrNMAcr & "&MID=" & StrNMEmployeeId & "&SCR=" & StrNMScreenId & "&MPT=" & StrNMMPT & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRts & "&MID=" & StrMenuId & "&SCR=" & StrScrId & "&MPT=" & StrMenuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, False)
@@ -274,15 +274,15 @@ Partial Class UL_LnApplnReg_View
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "GetDraft")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(StrNMScreenId & "CALLED", "G")
+                        Session.Add(StrScrId & "CALLED", "G")
                         FnChangeColValues("evOprtnTag", Action, False)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrNMAcr & "&MID=" & StrNMEmployeeId & "&SCR=" & StrNMScreenId & "&MPT=" & StrNMMPT & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRts & "&MID=" & StrMenuId & "&SCR=" & StrScrId & "&MPT=" & StrMenuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
 
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrNMAcr & "&MID=" & StrNMEmployeeId & "&SCR=" & StrNMScreenId & "&MPT=" & StrNMMPT & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRts & "&MID=" & StrMenuId & "&SCR=" & StrScrId & "&MPT=" & StrMenuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, False)
@@ -294,15 +294,15 @@ Partial Class UL_LnApplnReg_View
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "GetUnauthorised")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(StrNMScreenId & "CALLED", "U")
+                        Session.Add(StrScrId & "CALLED", "U")
                         FnChangeColValues("evOprtnTag", Action, False)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrNMAcr & "&MID=" & StrNMEmployeeId & "&SCR=" & StrNMScreenId & "&MPT=" & StrNMMPT & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRts & "&MID=" & StrMenuId & "&SCR=" & StrScrId & "&MPT=" & StrMenuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
 
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrNMAcr & "&MID=" & StrNMEmployeeId & "&SCR=" & StrNMScreenId & "&MPT=" & StrNMMPT & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRts & "&MID=" & StrMenuId & "&SCR=" & StrScrId & "&MPT=" & StrMenuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action, False)
@@ -313,14 +313,14 @@ Partial Class UL_LnApplnReg_View
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Execute")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(StrNMScreenId & "CALLED", "E")
+                        Session.Add(StrScrId & "CALLED", "E")
                         FnChangeColValues("evOprtnTag", Action, False)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrNMAcr & "&MID=" & StrNMEmployeeId & "&SCR=" & StrNMScreenId & "&MPT=" & StrNMMPT & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRts & "&MID=" & StrMenuId & "&SCR=" & StrScrId & "&MPT=" & StrMenuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrNMAcr & "&MID=" & StrNMEmployeeId & "&SCR=" & StrNMScreenId & "&MPT=" & StrNMMPT & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & StrAccRts & "&MID=" & StrMenuId & "&SCR=" & StrScrId & "&MPT=" & StrMenuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         ' As with Print, the tag is put back to its earlier value once the execute

@@ -214,10 +214,10 @@ Partial Public Class UL_LnApplnReg_View
 
     Private Sub ProcMainPgOpenAction()
         Try
-            Dim strStorageId, strScrId, strmpt, StrACR As String
+            Dim strMenuId, strScrId, strmpt, StrACR As String
             ' The hidden page value is read by position: 1 is the storage id, 2 the screen id,
             ' 3 mpt and 4 ACR. The same four values are passed to the next page.
-            strStorageId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
             strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
             strmpt = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
             StrACR = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
@@ -239,9 +239,9 @@ Partial Public Class UL_LnApplnReg_View
                 ' Passing False to Redirect does not end the response, so no
                 ' ThreadAbortException is raised and the rest of the request still runs.
                 ' CHILD=YES is only added when this page is itself a child page.
-                Response.Redirect(StrOpenPageName & "?ACR=" & StrACR & "&MID=" & strStorageId & "&SCR=" & strScrId & "&MPT=" & strmpt & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                Response.Redirect(StrOpenPageName & "?ACR=" & StrACR & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strmpt & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
             Else
-                Response.Redirect(StrOpenPageName & "?ACR=" & StrACR & "&MID=" & strStorageId & "&SCR=" & strScrId & "&MPT=" & strmpt & "&SCRTYP=" & StrScrType, False)
+                Response.Redirect(StrOpenPageName & "?ACR=" & StrACR & "&MID=" & strMenuId & "&SCR=" & strScrId & "&MPT=" & strmpt & "&SCRTYP=" & StrScrType, False)
             End If
 
         Catch ex As Exception
@@ -362,11 +362,11 @@ Partial Public Class UL_LnApplnReg_View
         Dim strXmlPath As String
         Dim xmlNode As System.Xml.XmlNode
         Dim XlstCaption As System.Xml.XmlNodeList
-        Dim strControlName As String
+        Dim strMenuId As String
         Try
-            strControlName = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
             For intCnt = 0 To DView.Count - 1
-                strXmlPath = "DETAIL/Table[PageCtlName='" & Mid(DView(intCnt)("Name"), strControlName.Length + 2) & "']/PageCtlName"
+                strXmlPath = "DETAIL/Table[PageCtlName='" & Mid(DView(intCnt)("Name"), strMenuId.Length + 2) & "']/PageCtlName"
                 xmlNode = xmlDoc.SelectSingleNode(strXmlPath)
                 'If selected text is found in dataname in the xml then assign the value of the value field to the corresponding caption
                 If Not IsNothing(xmlNode) Then
@@ -391,16 +391,16 @@ Partial Public Class UL_LnApplnReg_View
             Dim i As Integer
             Dim xmlDoc As New System.Xml.XmlDocument
 
-            Dim StrId As String
+            Dim StrMnuId As String
             ' A MID in the query string takes precedence over slot 1 of the hidden page value.
             If Request.QueryString("MID") <> "" Then
-                StrId = Request.QueryString("MID")
+                StrMnuId = Request.QueryString("MID")
             Else
-                StrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+                StrMnuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
             End If
             '1.Get Child Menu
             Dim dtNow As DateTime = Now
-            dstchildmnu = ObjOmMgr.FnGetChildMnuDetl(Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString(), StrToolTxt, Session("evUsrId"), StrId, Session("evJobRole"))
+            dstchildmnu = ObjOmMgr.FnGetChildMnuDetl(Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString(), StrToolTxt, Session("evUsrId"), StrMnuId, Session("evJobRole"))
             dstchildmnu.DataSetName = "menubars"
             '2.Fill Ds in ChildMenu Normal Form
             If dstchildmnu.Tables.Count > 0 Then
@@ -477,49 +477,49 @@ Partial Public Class UL_LnApplnReg_View
 
     Private Sub ProcAsgnValToCaptn(ByRef xmlDoc As System.Xml.XmlDocument)
         Try
-            Dim StrPgId As String
-            StrPgId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            Dim strMenuId As String
+            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
             ' Each caption is built from a default English text, the control name, and the
             ' resource read under the page id, an underscore and that name, such as the page
             ' id followed by "_LoanNo".
-            LTXTPGCaption.Text = FnAsgnCaptn(xmlDoc, "LOAN APPLICATION REGISTER", "PGCaption", objTdll.FNReadResource(StrPgId & "_PGCaption", strlang, "CAPTION"))
-            LVLBServDate.Text = FnAsgnCaptn(xmlDoc, "Date", "ServDate", objTdll.FNReadResource(StrPgId & "_ServDate", strlang, "CAPTION"))
-            LVLBRecNo.Text = FnAsgnCaptn(xmlDoc, "RecNo", "RecNo", objTdll.FNReadResource(StrPgId & "_RecNo", strlang, "CAPTION"))
-            LVLBLSONO.Text = FnAsgnCaptn(xmlDoc, "LSONO", "LSONO", objTdll.FNReadResource(StrPgId & "_LSONO", strlang, "CAPTION"))
-            LVLBDateoffirstDisb.Text = FnAsgnCaptn(xmlDoc, "Date Of First Disb", "DateoffirstDisb", objTdll.FNReadResource(StrPgId & "_DateoffirstDisb", strlang, "CAPTION"))
-            LVLBAppFName.Text = FnAsgnCaptn(xmlDoc, "FirstName", "AppFName", objTdll.FNReadResource(StrPgId & "_AppFName", strlang, "CAPTION"))
-            LVLBServAmout.Text = FnAsgnCaptn(xmlDoc, "Amout Collected", "ServAmout", objTdll.FNReadResource(StrPgId & "_ServAmout", strlang, "CAPTION"))
-            LVLBServCharge.Text = FnAsgnCaptn(xmlDoc, "ServCharge", "ServCharge", objTdll.FNReadResource(StrPgId & "_ServCharge", strlang, "CAPTION"))
-            LVLBInspectionDate.Text = FnAsgnCaptn(xmlDoc, "InspectionDate", "InspectionDate", objTdll.FNReadResource(StrPgId & "_InspectionDate", strlang, "CAPTION"))
-            LVLBLoanNo.Text = FnAsgnCaptn(xmlDoc, "LoanNo", "LoanNo", objTdll.FNReadResource(StrPgId & "_LoanNo", strlang, "CAPTION"))
-            LVLBInitial.Text = FnAsgnCaptn(xmlDoc, "Initial", "Initial", objTdll.FNReadResource(StrPgId & "_Initial", strlang, "CAPTION"))
-            LVLBSanctionBy.Text = FnAsgnCaptn(xmlDoc, "Sanction By", "SanctionBy", objTdll.FNReadResource(StrPgId & "_SanctionBy", strlang, "CAPTION"))
-            LVLBDateoffinalDisb.Text = FnAsgnCaptn(xmlDoc, "Date Of Final Disb", "DateoffinalDisb", objTdll.FNReadResource(StrPgId & "_DateoffinalDisb", strlang, "CAPTION"))
-            LVLBLoanAmt.Text = FnAsgnCaptn(xmlDoc, "Loan Amount", "LoanAmt", objTdll.FNReadResource(StrPgId & "_LoanAmt", strlang, "CAPTION"))
-            LVLBSancDate.Text = FnAsgnCaptn(xmlDoc, "Sanction Date", "SancDate", objTdll.FNReadResource(StrPgId & "_SancDate", strlang, "CAPTION"))
-            LVLBTitle.Text = FnAsgnCaptn(xmlDoc, "Title", "Title", objTdll.FNReadResource(StrPgId & "_Title", strlang, "CAPTION"))
-            LVLBBCS_Sent_HO.Text = FnAsgnCaptn(xmlDoc, "BCS Sent Date", "BCS_Sent_HO", objTdll.FNReadResource(StrPgId & "_BCS_Sent_HO", strlang, "CAPTION"))
-            LVLBEVC_Sent_HO.Text = FnAsgnCaptn(xmlDoc, "EUC Sent Date", "EVC_Sent_HO", objTdll.FNReadResource(StrPgId & "_EVC_Sent_HO", strlang, "CAPTION"))
-            LVLBSancAmt.Text = FnAsgnCaptn(xmlDoc, "Sanction Amount", "SancAmt", objTdll.FNReadResource(StrPgId & "_SancAmt", strlang, "CAPTION"))
-            LVLBAmtRecommended.Text = FnAsgnCaptn(xmlDoc, "Amount Recommended", "AmtRecommended", objTdll.FNReadResource(StrPgId & "_AmtRecommended", strlang, "CAPTION"))
-            LVLBApplnStatus.Text = FnAsgnCaptn(xmlDoc, "Application Status", "ApplnStatus", objTdll.FNReadResource(StrPgId & "_ApplnStatus", strlang, "CAPTION"))
-            LVLBLSONODate.Text = FnAsgnCaptn(xmlDoc, "LSO  Date", "LSONODate", objTdll.FNReadResource(StrPgId & "_LSONODate", strlang, "CAPTION"))
-            LVLBReceiptDate.Text = FnAsgnCaptn(xmlDoc, "Date of Receipt", "ReceiptDate", objTdll.FNReadResource(StrPgId & "_ReceiptDate", strlang, "CAPTION"))
-            LVLBPurpose.Text = FnAsgnCaptn(xmlDoc, "Purpose of Loan", "Purpose", objTdll.FNReadResource(StrPgId & "_Purpose", strlang, "CAPTION"))
-            LVLBAmtApplied.Text = FnAsgnCaptn(xmlDoc, "Amount Applied", "AmtApplied", objTdll.FNReadResource(StrPgId & "_AmtApplied", strlang, "CAPTION"))
-            LADDNomAdd.Text = FnAsgnCaptn(xmlDoc, "Address", "NomAdd", objTdll.FNReadResource(StrPgId & "_NomAdd", strlang, "CAPTION"))
-            LTXTJointID.Text = FnAsgnCaptn(xmlDoc, "CustomerID", "JointID", objTdll.FNReadResource(StrPgId & "_JointID", strlang, "CAPTION"))
-            LVLBAppLName.Text = FnAsgnCaptn(xmlDoc, "LastName", "AppLName", objTdll.FNReadResource(StrPgId & "_AppLName", strlang, "CAPTION"))
-            LVLBMemberNo.Text = FnAsgnCaptn(xmlDoc, "MemberNo", "MemberNo", objTdll.FNReadResource(StrPgId & "_MemberNo", strlang, "CAPTION"))
-            LADDADDRESS.Text = FnAsgnCaptn(xmlDoc, "ADDRESS", "ADDRESS", objTdll.FNReadResource(StrPgId & "_ADDRESS", strlang, "CAPTION"))
-            LVLBPrdName.Text = FnAsgnCaptn(xmlDoc, "Loan Scheme", "PrdName", objTdll.FNReadResource(StrPgId & "_PrdName", strlang, "CAPTION"))
-            LTXTType.Text = FnAsgnCaptn(xmlDoc, "CusType", "Type", objTdll.FNReadResource(StrPgId & "_Type", strlang, "CAPTION"))
-            LVLBCusID.Text = FnAsgnCaptn(xmlDoc, "Customer/Folio NO", "CusID", objTdll.FNReadResource(StrPgId & "_CusID", strlang, "CAPTION"))
-            LVLBMemLName.Text = FnAsgnCaptn(xmlDoc, "MemberLastName", "MemLName", objTdll.FNReadResource(StrPgId & "_MemLName", strlang, "CAPTION"))
-            LVLBMemNo.Text = FnAsgnCaptn(xmlDoc, "Member No.", "MemNo", objTdll.FNReadResource(StrPgId & "_MemNo", strlang, "CAPTION"))
-            LTXTBrID.Text = FnAsgnCaptn(xmlDoc, "BranchID", "BrID", objTdll.FNReadResource(StrPgId & "_BrID", strlang, "CAPTION"))
-            LTXTPrdID.Text = FnAsgnCaptn(xmlDoc, "ProductID", "PrdID", objTdll.FNReadResource(StrPgId & "_PrdID", strlang, "CAPTION"))
-            LTXTLANo.Text = FnAsgnCaptn(xmlDoc, "LoanApplication No", "LANo", objTdll.FNReadResource(StrPgId & "_LANo", strlang, "CAPTION"))
+            LTXTPGCaption.Text = FnAsgnCaptn(xmlDoc, "LOAN APPLICATION REGISTER", "PGCaption", objTdll.FNReadResource(strMenuId & "_PGCaption", strlang, "CAPTION"))
+            LVLBServDate.Text = FnAsgnCaptn(xmlDoc, "Date", "ServDate", objTdll.FNReadResource(strMenuId & "_ServDate", strlang, "CAPTION"))
+            LVLBRecNo.Text = FnAsgnCaptn(xmlDoc, "RecNo", "RecNo", objTdll.FNReadResource(strMenuId & "_RecNo", strlang, "CAPTION"))
+            LVLBLSONO.Text = FnAsgnCaptn(xmlDoc, "LSONO", "LSONO", objTdll.FNReadResource(strMenuId & "_LSONO", strlang, "CAPTION"))
+            LVLBDateoffirstDisb.Text = FnAsgnCaptn(xmlDoc, "Date Of First Disb", "DateoffirstDisb", objTdll.FNReadResource(strMenuId & "_DateoffirstDisb", strlang, "CAPTION"))
+            LVLBAppFName.Text = FnAsgnCaptn(xmlDoc, "FirstName", "AppFName", objTdll.FNReadResource(strMenuId & "_AppFName", strlang, "CAPTION"))
+            LVLBServAmout.Text = FnAsgnCaptn(xmlDoc, "Amout Collected", "ServAmout", objTdll.FNReadResource(strMenuId & "_ServAmout", strlang, "CAPTION"))
+            LVLBServCharge.Text = FnAsgnCaptn(xmlDoc, "ServCharge", "ServCharge", objTdll.FNReadResource(strMenuId & "_ServCharge", strlang, "CAPTION"))
+            LVLBInspectionDate.Text = FnAsgnCaptn(xmlDoc, "InspectionDate", "InspectionDate", objTdll.FNReadResource(strMenuId & "_InspectionDate", strlang, "CAPTION"))
+            LVLBLoanNo.Text = FnAsgnCaptn(xmlDoc, "LoanNo", "LoanNo", objTdll.FNReadResource(strMenuId & "_LoanNo", strlang, "CAPTION"))
+            LVLBInitial.Text = FnAsgnCaptn(xmlDoc, "Initial", "Initial", objTdll.FNReadResource(strMenuId & "_Initial", strlang, "CAPTION"))
+            LVLBSanctionBy.Text = FnAsgnCaptn(xmlDoc, "Sanction By", "SanctionBy", objTdll.FNReadResource(strMenuId & "_SanctionBy", strlang, "CAPTION"))
+            LVLBDateoffinalDisb.Text = FnAsgnCaptn(xmlDoc, "Date Of Final Disb", "DateoffinalDisb", objTdll.FNReadResource(strMenuId & "_DateoffinalDisb", strlang, "CAPTION"))
+            LVLBLoanAmt.Text = FnAsgnCaptn(xmlDoc, "Loan Amount", "LoanAmt", objTdll.FNReadResource(strMenuId & "_LoanAmt", strlang, "CAPTION"))
+            LVLBSancDate.Text = FnAsgnCaptn(xmlDoc, "Sanction Date", "SancDate", objTdll.FNReadResource(strMenuId & "_SancDate", strlang, "CAPTION"))
+            LVLBTitle.Text = FnAsgnCaptn(xmlDoc, "Title", "Title", objTdll.FNReadResource(strMenuId & "_Title", strlang, "CAPTION"))
+            LVLBBCS_Sent_HO.Text = FnAsgnCaptn(xmlDoc, "BCS Sent Date", "BCS_Sent_HO", objTdll.FNReadResource(strMenuId & "_BCS_Sent_HO", strlang, "CAPTION"))
+            LVLBEVC_Sent_HO.Text = FnAsgnCaptn(xmlDoc, "EUC Sent Date", "EVC_Sent_HO", objTdll.FNReadResource(strMenuId & "_EVC_Sent_HO", strlang, "CAPTION"))
+            LVLBSancAmt.Text = FnAsgnCaptn(xmlDoc, "Sanction Amount", "SancAmt", objTdll.FNReadResource(strMenuId & "_SancAmt", strlang, "CAPTION"))
+            LVLBAmtRecommended.Text = FnAsgnCaptn(xmlDoc, "Amount Recommended", "AmtRecommended", objTdll.FNReadResource(strMenuId & "_AmtRecommended", strlang, "CAPTION"))
+            LVLBApplnStatus.Text = FnAsgnCaptn(xmlDoc, "Application Status", "ApplnStatus", objTdll.FNReadResource(strMenuId & "_ApplnStatus", strlang, "CAPTION"))
+            LVLBLSONODate.Text = FnAsgnCaptn(xmlDoc, "LSO  Date", "LSONODate", objTdll.FNReadResource(strMenuId & "_LSONODate", strlang, "CAPTION"))
+            LVLBReceiptDate.Text = FnAsgnCaptn(xmlDoc, "Date of Receipt", "ReceiptDate", objTdll.FNReadResource(strMenuId & "_ReceiptDate", strlang, "CAPTION"))
+            LVLBPurpose.Text = FnAsgnCaptn(xmlDoc, "Purpose of Loan", "Purpose", objTdll.FNReadResource(strMenuId & "_Purpose", strlang, "CAPTION"))
+            LVLBAmtApplied.Text = FnAsgnCaptn(xmlDoc, "Amount Applied", "AmtApplied", objTdll.FNReadResource(strMenuId & "_AmtApplied", strlang, "CAPTION"))
+            LADDNomAdd.Text = FnAsgnCaptn(xmlDoc, "Address", "NomAdd", objTdll.FNReadResource(strMenuId & "_NomAdd", strlang, "CAPTION"))
+            LTXTJointID.Text = FnAsgnCaptn(xmlDoc, "CustomerID", "JointID", objTdll.FNReadResource(strMenuId & "_JointID", strlang, "CAPTION"))
+            LVLBAppLName.Text = FnAsgnCaptn(xmlDoc, "LastName", "AppLName", objTdll.FNReadResource(strMenuId & "_AppLName", strlang, "CAPTION"))
+            LVLBMemberNo.Text = FnAsgnCaptn(xmlDoc, "MemberNo", "MemberNo", objTdll.FNReadResource(strMenuId & "_MemberNo", strlang, "CAPTION"))
+            LADDADDRESS.Text = FnAsgnCaptn(xmlDoc, "ADDRESS", "ADDRESS", objTdll.FNReadResource(strMenuId & "_ADDRESS", strlang, "CAPTION"))
+            LVLBPrdName.Text = FnAsgnCaptn(xmlDoc, "Loan Scheme", "PrdName", objTdll.FNReadResource(strMenuId & "_PrdName", strlang, "CAPTION"))
+            LTXTType.Text = FnAsgnCaptn(xmlDoc, "CusType", "Type", objTdll.FNReadResource(strMenuId & "_Type", strlang, "CAPTION"))
+            LVLBCusID.Text = FnAsgnCaptn(xmlDoc, "Customer/Folio NO", "CusID", objTdll.FNReadResource(strMenuId & "_CusID", strlang, "CAPTION"))
+            LVLBMemLName.Text = FnAsgnCaptn(xmlDoc, "MemberLastName", "MemLName", objTdll.FNReadResource(strMenuId & "_MemLName", strlang, "CAPTION"))
+            LVLBMemNo.Text = FnAsgnCaptn(xmlDoc, "Member No.", "MemNo", objTdll.FNReadResource(strMenuId & "_MemNo", strlang, "CAPTION"))
+            LTXTBrID.Text = FnAsgnCaptn(xmlDoc, "BranchID", "BrID", objTdll.FNReadResource(strMenuId & "_BrID", strlang, "CAPTION"))
+            LTXTPrdID.Text = FnAsgnCaptn(xmlDoc, "ProductID", "PrdID", objTdll.FNReadResource(strMenuId & "_PrdID", strlang, "CAPTION"))
+            LTXTLANo.Text = FnAsgnCaptn(xmlDoc, "LoanApplication No", "LANo", objTdll.FNReadResource(strMenuId & "_LANo", strlang, "CAPTION"))
         Catch ex As Exception
             Throw
         End Try
