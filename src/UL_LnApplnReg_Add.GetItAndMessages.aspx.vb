@@ -232,7 +232,7 @@ Partial Public Class UL_LnApplnReg_Add
         Dim StrScript As String
         Dim StrBtnType As String
         Dim StrDefEvent As String
-        Dim strCnlBtnText As String
+        Dim StrChildMsg As String
         Dim StrDefFocus As String
         Try
             XDoc = New Xml.XmlDocument()
@@ -261,7 +261,7 @@ Partial Public Class UL_LnApplnReg_Add
                 End If
             ElseIf Action = "CN" = True Then
                 If blnHasChildPage Then
-                    strCnlBtnText = objTdll.FNReadResource("P039", strlang, "MSG")
+                    StrChildMsg = objTdll.FNReadResource("P039", strlang, "MSG")
                     StrBtnType = "yesno"
                     StrDefFocus = "yes"
                     StrDefEvent = "yes"
@@ -275,7 +275,7 @@ Partial Public Class UL_LnApplnReg_Add
                 Call FnRetriveFromDs()
                 Exit Function
             Else
-                StrScript = "<SCRIPT language='javascript'>FnDispMsg('" & HttpUtility.JavaScriptStringEncode(StrRtnErrMsg) & "','','','" & StrBtnType & "', 'Alert',true,'" & StrDefFocus & "','" & StrDefEvent & "','" & strCnlBtnText & "');"
+                StrScript = "<SCRIPT language='javascript'>FnDispMsg('" & HttpUtility.JavaScriptStringEncode(StrRtnErrMsg) & "','','','" & StrBtnType & "', 'Alert',true,'" & StrDefFocus & "','" & StrDefEvent & "','" & StrChildMsg & "');"
             End If
             Dim strNavType As String
             If AfterTbAction = True And FnIsMsgTypeExist(StrRtnErrMsg, UCase("Process")) Then
