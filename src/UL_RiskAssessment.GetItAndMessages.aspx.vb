@@ -35,7 +35,7 @@ Partial Public Class UL_RiskAssessment
     ''' </summary>
     Private Function FnGHUToolBarAction(ByVal Action As String, Optional ByVal blnFrmShowMsg As Boolean = False)
         Try
-            Dim EntId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            Dim MnuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
             Dim ScrId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
             Dim MPT As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
             Dim ACR As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
@@ -52,9 +52,9 @@ Partial Public Class UL_RiskAssessment
                         If IsChildPage Then
                             ' Redirect with False does not end the request, so the code after this
                             ' call and the rest of the page cycle still run.
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACR & "&MID=" & EntId & "&SCR=" & ScrId & "&MPT=" & MPT & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & ACR & "&MID=" & MnuId & "&SCR=" & ScrId & "&MPT=" & MPT & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACR & "&MID=" & EntId & "&SCR=" & ScrId & "&MPT=" & MPT & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & ACR & "&MID=" & MnuId & "&SCR=" & ScrId & "&MPT=" & MPT & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", "G")
@@ -69,9 +69,9 @@ Partial Public Class UL_RiskAssessment
                         FnChangeColValues("evOprtnTag", "H")
                         AsgnEntColintoStorage() : AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACR & "&MID=" & EntId & "&SCR=" & ScrId & "&MPT=" & MPT & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & ACR & "&MID=" & MnuId & "&SCR=" & ScrId & "&MPT=" & MPT & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACR & "&MID=" & EntId & "&SCR=" & ScrId & "&MPT=" & MPT & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & ACR & "&MID=" & MnuId & "&SCR=" & ScrId & "&MPT=" & MPT & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", "H")
@@ -86,9 +86,9 @@ Partial Public Class UL_RiskAssessment
                         FnChangeColValues("evOprtnTag", "U")
                         AsgnEntColintoStorage() : AsgnDsfldsintoSession()
                         If IsChildPage Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACR & "&MID=" & EntId & "&SCR=" & ScrId & "&MPT=" & MPT & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & ACR & "&MID=" & MnuId & "&SCR=" & ScrId & "&MPT=" & MPT & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & ACR & "&MID=" & EntId & "&SCR=" & ScrId & "&MPT=" & MPT & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & ACR & "&MID=" & MnuId & "&SCR=" & ScrId & "&MPT=" & MPT & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", "U")
@@ -253,26 +253,26 @@ EndFn:
             XDoc.LoadXml(StrRtnErrMsg)
             Dim XNdeERRMSG As System.Xml.XmlNode = XDoc.SelectSingleNode("ERRMSG")
 
-            Dim OnOkClick As String
-            Dim OnYesClick As String
+            Dim StrDefEvent As String
+            Dim StrDefFocus As String
             Dim OnNoClick As String
-            Dim OnCmpltClick As String
+            Dim StrBtnType As String
 
-            Dim Str As String
+            Dim StrChildMsg As String
             Dim ScrType As String
 
             If XNdeERRMSG.SelectNodes("MSGBOXSET").Count > 0 Then
-                ' The parameters line up by position: BTNTYPE goes to OnCmpltClick, DEFFOCUS to
-                ' OnYesClick and DEFEVENT to OnOkClick.
-                FnMsgBoxSettings(XDoc, OnCmpltClick, OnYesClick, OnOkClick)
+                ' The parameters line up by position: BTNTYPE goes to StrBtnType, DEFFOCUS to
+                ' StrDefFocus and DEFEVENT to StrDefEvent.
+                FnMsgBoxSettings(XDoc, StrBtnType, StrDefFocus, StrDefEvent)
             Else
                 ' For an action not listed here the click variables stay Nothing and go into the
                 ' script as empty text.
                 Select Case Action
                     Case "F", "V", "D", "N", "M", "R", "H", "G", "U", "PB", "Z", "AP", "P"
-                        OnCmpltClick = "ok"
-                        OnYesClick = "ok"
-                        OnOkClick = "ok"
+                        StrBtnType = "ok"
+                        StrDefFocus = "ok"
+                        StrDefEvent = "ok"
                     Case "C", "A", "E"
 
                         'Temparory fix
@@ -282,25 +282,25 @@ EndFn:
                             ' yes/no. Element names are compared upper-cased, so the check matches
                             ' them in any case.
                             StrRtnErrMsg = FnSetTagValue(StrRtnErrMsg, "MSGVALUE", objTdll.FNReadResource("P038", strlang, "MSG"))
-                            OnCmpltClick = "yesno"
-                            OnYesClick = "yes"
-                            OnOkClick = "no"
+                            StrBtnType = "yesno"
+                            StrDefFocus = "yes"
+                            StrDefEvent = "no"
                         Else
-                            OnCmpltClick = "ok"
-                            OnYesClick = "ok"
-                            OnOkClick = "ok"
+                            StrBtnType = "ok"
+                            StrDefFocus = "ok"
+                            StrDefEvent = "ok"
                         End If
 
                     Case "CN"
                         If blnHasChildPage Then
-                            Str = objTdll.FNReadResource("P039", strlang, "MSG")
-                            OnCmpltClick = "yesno"
-                            OnYesClick = "yes"
-                            OnOkClick = "yes"
+                            StrChildMsg = objTdll.FNReadResource("P039", strlang, "MSG")
+                            StrBtnType = "yesno"
+                            StrDefFocus = "yes"
+                            StrDefEvent = "yes"
                         Else
-                            OnCmpltClick = "ok"
-                            OnYesClick = "ok"
-                            OnOkClick = "ok"
+                            StrBtnType = "ok"
+                            StrDefFocus = "ok"
+                            StrDefEvent = "ok"
                         End If
                 End Select
             End If
@@ -310,7 +310,7 @@ EndFn:
             If Action = "E" And FnGetTagValue(StrRtnErrMsg, "MSGVALUE") = "" Then
                 FnRetriveFromDs()
             Else
-                Dim StrJSFn As String = "<SCRIPT language='javascript'>FnDispMsg('" + HttpUtility.JavaScriptStringEncode(StrRtnErrMsg) + "','','','" + OnCmpltClick + "', 'Alert',true,'" + OnYesClick + "','" + OnOkClick + "','" + HttpUtility.JavaScriptStringEncode(Str) + "');"
+                Dim StrJSFn As String = "<SCRIPT language='javascript'>FnDispMsg('" + HttpUtility.JavaScriptStringEncode(StrRtnErrMsg) + "','','','" + StrBtnType + "', 'Alert',true,'" + StrDefFocus + "','" + StrDefEvent + "','" + HttpUtility.JavaScriptStringEncode(StrChildMsg) + "');"
 
                 'Call js for asynchronise record deletion
                 If AfterTbAction And FnIsMsgTypeExist(StrRtnErrMsg, UCase("Process")) Then

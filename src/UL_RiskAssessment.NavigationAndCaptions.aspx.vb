@@ -122,8 +122,8 @@ Partial Public Class UL_RiskAssessment
 #Region "<Put the Legends Information retrieved from DB>"
     Private Sub ProcAsgnValToCaptn(ByRef xmlDoc As XmlDocument)
         Try
-            Dim StrMtgId As String
-            StrMtgId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            Dim strMenuId As String
+            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
 
         Catch
             Throw

@@ -137,14 +137,14 @@ Partial Public Class UL_RiskAssessment
 
     Private Function FnGetItAction()
         Try
-            Dim StrKeyvalue As String
+            Dim StrScrId As String
             ' The session keys are prefixed with the SCR field, which keeps each screen's entries
             ' apart. Both entries must exist before anything is restored.
-            StrKeyvalue = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            If Session(StrKeyvalue + "PrntTlBarAXN") IsNot Nothing Then
-                If Session(StrKeyvalue + "CALLED") IsNot Nothing Then
-                    FnChangeColValues("evOprtnTag", CStr(Session(StrKeyvalue + "PrntTlBarAXN")), False)
-                    ProcRetKeyFldValFrmSes(CStr(Session(StrKeyvalue + "CALLED")))
+            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            If Session(StrScrId + "PrntTlBarAXN") IsNot Nothing Then
+                If Session(StrScrId + "CALLED") IsNot Nothing Then
+                    FnChangeColValues("evOprtnTag", CStr(Session(StrScrId + "PrntTlBarAXN")), False)
+                    ProcRetKeyFldValFrmSes(CStr(Session(StrScrId + "CALLED")))
                 End If
             End If
         Catch
@@ -405,34 +405,34 @@ Partial Public Class UL_RiskAssessment
 
     Public Function ProcRetKeyFldValFrmSes(ByVal KeyWords As String)
         Try
-            Dim StrPurp() As String
-            Dim mdlrepeat As Integer
-            StrPurp = Split(KeyWords, StrSeperator)
+            Dim StrKeyWords() As String
+            Dim intCount As Integer
+            StrKeyWords = Split(KeyWords, StrSeperator)
             ' Fields 3, 4 and 5 fill branch, product and account. Absent fields leave those boxes
             ' unchanged, and fields beyond 5 are ignored.
-            For mdlrepeat = 3 To StrPurp.Length - 1
-                Select Case mdlrepeat
+            For intCount = 3 To StrKeyWords.Length - 1
+                Select Case intCount
                     Case 3
-                        CType(TXTBrID, TextBox).Text = StrPurp(3).ToString
+                        CType(TXTBrID, TextBox).Text = StrKeyWords(3).ToString
                     Case 4
-                        CType(TXTPrdID, TextBox).Text = StrPurp(4).ToString
+                        CType(TXTPrdID, TextBox).Text = StrKeyWords(4).ToString
                     Case 5
-                        CType(TXTAcctID, TextBox).Text = StrPurp(5).ToString
+                        CType(TXTAcctID, TextBox).Text = StrKeyWords(5).ToString
                 End Select
             Next
 
             ' Field 2 is the action; a string of fewer fields, such as "ACR|", sets "Z".
-            If StrPurp.Length > 2 Then
-                Select Case StrPurp(2)
+            If StrKeyWords.Length > 2 Then
+                Select Case StrKeyWords(2)
                     ' "C" stays shown in ToolTxt, but the toolbar is run as "M".
                     Case "C"
-                        ToolTxt.Value = StrPurp(2)
+                        ToolTxt.Value = StrKeyWords(2)
                         FnToolbarActions("M", True)
                     Case ""
                         ToolTxt.Value = "Z"
                         FnToolbarActions("Z", True)
                     Case Else
-                        ToolTxt.Value = StrPurp(2)
+                        ToolTxt.Value = StrKeyWords(2)
                         FnToolbarActions(ToolTxt.Value, True)
                 End Select
 

@@ -60,14 +60,14 @@ Partial Public Class UL_RiskAssessment
 
     Private Sub AsgnEntColintoStorage()
         Try
-            Dim State As String
-            State = FnRetPageHdnVal(HdnPageQryStrVal.Value, cSCRID)
+            Dim strScrId As String
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, cSCRID)
             ' The key is the screen ID followed by "EntColl", so each screen keeps its own entity
             ' collection in the shared session.
-            If Session(State & "EntColl") Is Nothing Then
-                Session.Add(State & "EntColl", ColnEntVar)
+            If Session(strScrId & "EntColl") Is Nothing Then
+                Session.Add(strScrId & "EntColl", ColnEntVar)
             Else
-                Session(State & "EntColl") = ColnEntVar
+                Session(strScrId & "EntColl") = ColnEntVar
             End If
         Catch
             Throw
@@ -76,11 +76,11 @@ Partial Public Class UL_RiskAssessment
 
     Private Sub GetEntColFrmStorage()
         Try
-            Dim State As String
-            State = FnRetPageHdnVal(HdnPageQryStrVal.Value, cSCRID)
+            Dim strScrId As String
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, cSCRID)
             ' When nothing is stored for this screen, a fresh entity collection is built instead.
-            If Session(State & "EntColl") IsNot Nothing Then
-                ColnEntVar = Session(State & "EntColl")
+            If Session(strScrId & "EntColl") IsNot Nothing Then
+                ColnEntVar = Session(strScrId & "EntColl")
             Else
                 procInitEntVar()
             End If
@@ -91,12 +91,12 @@ Partial Public Class UL_RiskAssessment
 
     Private Sub AsgnDsfldsintoSession()
         Try
-            Dim State As String
-            State = FnRetPageHdnVal(HdnPageQryStrVal.Value, cSCRID)
-            If Session(State & "Dsflds") Is Nothing Then
-                Session.Add(State & "Dsflds", dsFlds)
+            Dim strScrId As String
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, cSCRID)
+            If Session(strScrId & "Dsflds") Is Nothing Then
+                Session.Add(strScrId & "Dsflds", dsFlds)
             Else
-                Session(State & "Dsflds") = dsFlds
+                Session(strScrId & "Dsflds") = dsFlds
             End If
         Catch
             Throw
@@ -105,11 +105,11 @@ Partial Public Class UL_RiskAssessment
 
     Private Sub GetDsfldsFrmSession()
         Try
-            Dim State As String
-            State = FnRetPageHdnVal(HdnPageQryStrVal.Value, cSCRID)
+            Dim strScrId As String
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, cSCRID)
             ' When nothing is stored, dsFlds is left as it was.
-            If Session(State & "Dsflds") IsNot Nothing Then
-                dsFlds = Session(State & "Dsflds")
+            If Session(strScrId & "Dsflds") IsNot Nothing Then
+                dsFlds = Session(strScrId & "Dsflds")
             End If
         Catch
             Throw

@@ -28,10 +28,10 @@ Partial Public Class UL_RiskAssessment
     ''' </summary>
     Private Function FnToolbarActions(ByVal Action As String, Optional ByVal blnFrmShowMsg As Boolean = False)
 
-        Dim strTSR As String
-        Dim intCenID As String
-        Dim StrMainPgQryStr As String
-        Dim StrAccRefVal As String
+        Dim strScrId As String
+        Dim strMenuId As String
+        Dim strMenuPath As String
+        Dim strAccRts As String
 
         Try
             If Not blnFrmShowMsg And Right(FnRtnColValue("evOprtnTag"), 1) = Action Then
@@ -43,10 +43,10 @@ Partial Public Class UL_RiskAssessment
             ' Positions 1 to 4 of HdnPageQryStrVal become MID, SCR, MPT and ACR in the redirect
             ' URL. Reordering that hidden value changes every redirect and the screen id written
             ' to the audit trail.
-            intCenID = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            strTSR = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            StrMainPgQryStr = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
-            StrAccRefVal = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            strMenuPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+            strAccRts = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
             Select Case Action
                 Case "F"
                     If Not blnFrmShowMsg Then
@@ -61,14 +61,14 @@ Partial Public Class UL_RiskAssessment
                         ' holding the action letter. A redirect from view mode writes it before
                         ' the tag change and the storage calls, so all three are in place before
                         ' leaving.
-                        Session.Add(strTSR + "CALLED", "F")
+                        Session.Add(strScrId + "CALLED", "F")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName + "?ACR=" + StrAccRefVal + "&MID=" + CStr(intCenID) + "&SCR=" + strTSR + "&MPT=" + StrMainPgQryStr + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAccRts + "&MID=" + CStr(strMenuId) + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName + "?ACR=" + StrAccRefVal + "&MID=" + CStr(intCenID) + "&SCR=" + strTSR + "&MPT=" + StrMainPgQryStr + "&SCRTYP=" + StrScrType, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAccRts + "&MID=" + CStr(strMenuId) + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType, False)
                         End If
                     Else
                         ' F and C are the only actions that pass True as the third argument. Keep
@@ -90,14 +90,14 @@ Partial Public Class UL_RiskAssessment
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date(), Global_asax.DateFormat), "Delete")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(strTSR + "CALLED", "D")
+                        Session.Add(strScrId + "CALLED", "D")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName + "?ACR=" + StrAccRefVal + "&MID=" + CStr(intCenID) + "&SCR=" + strTSR + "&MPT=" + StrMainPgQryStr + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAccRts + "&MID=" + CStr(strMenuId) + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName + "?ACR=" + StrAccRefVal + "&MID=" + CStr(intCenID) + "&SCR=" + strTSR + "&MPT=" + StrMainPgQryStr + "&SCRTYP=" + StrScrType, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAccRts + "&MID=" + CStr(strMenuId) + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType, False)
                         End If
 
                     Else
@@ -109,14 +109,14 @@ Partial Public Class UL_RiskAssessment
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date(), Global_asax.DateFormat), "Add")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(strTSR + "CALLED", "N")
+                        Session.Add(strScrId + "CALLED", "N")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName + "?ACR=" + StrAccRefVal + "&MID=" + CStr(intCenID) + "&SCR=" + strTSR + "&MPT=" + StrMainPgQryStr + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAccRts + "&MID=" + CStr(strMenuId) + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName + "?ACR=" + StrAccRefVal + "&MID=" + CStr(intCenID) + "&SCR=" + strTSR + "&MPT=" + StrMainPgQryStr + "&SCRTYP=" + StrScrType, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAccRts + "&MID=" + CStr(strMenuId) + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType, False)
                         End If
 
                     Else
@@ -128,14 +128,14 @@ Partial Public Class UL_RiskAssessment
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date(), Global_asax.DateFormat), "Modify")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(strTSR + "CALLED", "M")
+                        Session.Add(strScrId + "CALLED", "M")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName + "?ACR=" + StrAccRefVal + "&MID=" + CStr(intCenID) + "&SCR=" + strTSR + "&MPT=" + StrMainPgQryStr + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAccRts + "&MID=" + CStr(strMenuId) + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName + "?ACR=" + StrAccRefVal + "&MID=" + CStr(intCenID) + "&SCR=" + strTSR + "&MPT=" + StrMainPgQryStr + "&SCRTYP=" + StrScrType, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAccRts + "&MID=" + CStr(strMenuId) + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType, False)
                         End If
 
                     Else
@@ -147,7 +147,7 @@ Partial Public Class UL_RiskAssessment
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date(), Global_asax.DateFormat), "Cancel")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(strTSR + "CALLED", "Z")
+                        Session.Add(strScrId + "CALLED", "Z")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
@@ -155,7 +155,7 @@ Partial Public Class UL_RiskAssessment
                         ' redirects, and Exit Function then skips the storage calls after End
                         ' Select.
                         If IsChildPage = False Then
-                            Response.Redirect(StrAddPageName + "?ACR=" + StrAccRefVal + "&MID=" + CStr(intCenID) + "&SCR=" + strTSR + "&MPT=" + StrMainPgQryStr + "&SCRTYP=" + StrScrType, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAccRts + "&MID=" + CStr(strMenuId) + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType, False)
                             Exit Function
                         End If
                     End If
@@ -175,14 +175,14 @@ Partial Public Class UL_RiskAssessment
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date(), Global_asax.DateFormat), "Confirm")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(strTSR + "CALLED", "C")
+                        Session.Add(strScrId + "CALLED", "C")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName + "?ACR=" + StrAccRefVal + "&MID=" + CStr(intCenID) + "&SCR=" + strTSR + "&MPT=" + StrMainPgQryStr + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAccRts + "&MID=" + CStr(strMenuId) + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName + "?ACR=" + StrAccRefVal + "&MID=" + CStr(intCenID) + "&SCR=" + strTSR + "&MPT=" + StrMainPgQryStr + "&SCRTYP=" + StrScrType, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAccRts + "&MID=" + CStr(strMenuId) + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType, False)
                         End If
 
                     Else
@@ -197,14 +197,14 @@ Partial Public Class UL_RiskAssessment
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date(), Global_asax.DateFormat), "Approval")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(strTSR + "CALLED", "A")
+                        Session.Add(strScrId + "CALLED", "A")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName + "?ACR=" + StrAccRefVal + "&MID=" + CStr(intCenID) + "&SCR=" + strTSR + "&MPT=" + StrMainPgQryStr + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAccRts + "&MID=" + CStr(strMenuId) + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName + "?ACR=" + StrAccRefVal + "&MID=" + CStr(intCenID) + "&SCR=" + strTSR + "&MPT=" + StrMainPgQryStr + "&SCRTYP=" + StrScrType, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAccRts + "&MID=" + CStr(strMenuId) + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -215,14 +215,14 @@ Partial Public Class UL_RiskAssessment
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date(), Global_asax.DateFormat), "Reject")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(strTSR + "CALLED", "R")
+                        Session.Add(strScrId + "CALLED", "R")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName + "?ACR=" + StrAccRefVal + "&MID=" + CStr(intCenID) + "&SCR=" + strTSR + "&MPT=" + StrMainPgQryStr + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAccRts + "&MID=" + CStr(strMenuId) + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName + "?ACR=" + StrAccRefVal + "&MID=" + CStr(intCenID) + "&SCR=" + strTSR + "&MPT=" + StrMainPgQryStr + "&SCRTYP=" + StrScrType, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAccRts + "&MID=" + CStr(strMenuId) + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType, False)
                         End If
 
                     Else
@@ -234,14 +234,14 @@ Partial Public Class UL_RiskAssessment
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date(), Global_asax.DateFormat), "Clear")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(strTSR + "CALLED", "L")
+                        Session.Add(strScrId + "CALLED", "L")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName + "?ACR=" + StrAccRefVal + "&MID=" + CStr(intCenID) + "&SCR=" + strTSR + "&MPT=" + StrMainPgQryStr + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAccRts + "&MID=" + CStr(strMenuId) + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName + "?ACR=" + StrAccRefVal + "&MID=" + CStr(intCenID) + "&SCR=" + strTSR + "&MPT=" + StrMainPgQryStr + "&SCRTYP=" + StrScrType, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAccRts + "&MID=" + CStr(strMenuId) + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType, False)
                         End If
 
                     Else
@@ -265,14 +265,14 @@ Partial Public Class UL_RiskAssessment
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date(), Global_asax.DateFormat), "History")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(strTSR + "CALLED", "H")
+                        Session.Add(strScrId + "CALLED", "H")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName + "?ACR=" + StrAccRefVal + "&MID=" + CStr(intCenID) + "&SCR=" + strTSR + "&MPT=" + StrMainPgQryStr + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAccRts + "&MID=" + CStr(strMenuId) + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName + "?ACR=" + StrAccRefVal + "&MID=" + CStr(intCenID) + "&SCR=" + strTSR + "&MPT=" + StrMainPgQryStr + "&SCRTYP=" + StrScrType, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAccRts + "&MID=" + CStr(strMenuId) + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType, False)
                         End If
 
                     Else
@@ -284,14 +284,14 @@ Partial Public Class UL_RiskAssessment
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date(), Global_asax.DateFormat), "GetDraft")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(strTSR + "CALLED", "G")
+                        Session.Add(strScrId + "CALLED", "G")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName + "?ACR=" + StrAccRefVal + "&MID=" + CStr(intCenID) + "&SCR=" + strTSR + "&MPT=" + StrMainPgQryStr + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAccRts + "&MID=" + CStr(strMenuId) + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName + "?ACR=" + StrAccRefVal + "&MID=" + CStr(intCenID) + "&SCR=" + strTSR + "&MPT=" + StrMainPgQryStr + "&SCRTYP=" + StrScrType, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAccRts + "&MID=" + CStr(strMenuId) + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType, False)
                         End If
 
                     Else
@@ -303,14 +303,14 @@ Partial Public Class UL_RiskAssessment
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date(), Global_asax.DateFormat), "GetUnauthorised")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(strTSR + "CALLED", "U")
+                        Session.Add(strScrId + "CALLED", "U")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName + "?ACR=" + StrAccRefVal + "&MID=" + CStr(intCenID) + "&SCR=" + strTSR + "&MPT=" + StrMainPgQryStr + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAccRts + "&MID=" + CStr(strMenuId) + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName + "?ACR=" + StrAccRefVal + "&MID=" + CStr(intCenID) + "&SCR=" + strTSR + "&MPT=" + StrMainPgQryStr + "&SCRTYP=" + StrScrType, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAccRts + "&MID=" + CStr(strMenuId) + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType, False)
                         End If
 
                     Else
@@ -323,14 +323,14 @@ Partial Public Class UL_RiskAssessment
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date(), Global_asax.DateFormat), "Execute")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(strTSR + "CALLED", "E")
+                        Session.Add(strScrId + "CALLED", "E")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName + "?ACR=" + StrAccRefVal + "&MID=" + CStr(intCenID) + "&SCR=" + strTSR + "&MPT=" + StrMainPgQryStr + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAccRts + "&MID=" + CStr(strMenuId) + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName + "?ACR=" + StrAccRefVal + "&MID=" + CStr(intCenID) + "&SCR=" + strTSR + "&MPT=" + StrMainPgQryStr + "&SCRTYP=" + StrScrType, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAccRts + "&MID=" + CStr(strMenuId) + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType, False)
                         End If
 
                     Else
