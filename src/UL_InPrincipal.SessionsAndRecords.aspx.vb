@@ -404,38 +404,38 @@ Partial Class UL_InPrincipal
 
     Public Function ProcRetKeyFldValFrmSes(ByVal KeyWords As String)
         Try
-            Dim strString() As String
-            Dim inti, intl As Integer
+            Dim StrKeyWords() As String
+            Dim intCount, intLastIdx As Integer
             Dim strAction As String
 
             ' The layout after splitting is: index 2 is the action, 3 the branch, 4 the product, 5
             ' the customer. Fields beyond 5 are ignored, and missing ones leave their text boxes
             ' unchanged.
-            strString = Split(KeyWords, StrSeperator)
-            intl = strString.Length - 1
-            For inti = 3 To intl
-                Select Case inti
+            StrKeyWords = Split(KeyWords, StrSeperator)
+            intLastIdx = StrKeyWords.Length - 1
+            For intCount = 3 To intLastIdx
+                Select Case intCount
                     Case 3 'BRANCH
-                        TXTBrID.Text = strString(3).ToString()
+                        TXTBrID.Text = StrKeyWords(3).ToString()
                     Case 4 'PRODUCT
-                        TXTPrdID.Text = strString(4).ToString()
+                        TXTPrdID.Text = StrKeyWords(4).ToString()
                     Case 5 'CUSTOMER
-                        TXTCusID.Text = strString(5).ToString()
+                        TXTCusID.Text = StrKeyWords(5).ToString()
                 End Select
             Next
-            If strString.Length > 2 Then 'Principally Assumes that the Parent Page will pass thisStringLen as value greaterThen 2
-                strAction = strString(2)
+            If StrKeyWords.Length > 2 Then 'Principally Assumes that the Parent Page will pass thisStringLen as value greaterThen 2
+                strAction = StrKeyWords(2)
                 Select Case strAction
                     ' "C" is shown in ToolTxt, but the toolbar runs as "M".
                     Case "C"
-                        ToolTxt.Value = strString(2)
+                        ToolTxt.Value = StrKeyWords(2)
                         Call FnToolbarActions("M", True)
                     ' An empty action means "Z".
                     Case ""
                         ToolTxt.Value = "Z"
                         Call FnToolbarActions("Z", True)
                     Case Else
-                        ToolTxt.Value = strString(2)
+                        ToolTxt.Value = StrKeyWords(2)
                         Call FnToolbarActions(ToolTxt.Value, True)
                 End Select
             Else
