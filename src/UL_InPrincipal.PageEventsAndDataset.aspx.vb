@@ -196,29 +196,29 @@ Partial Public Class UL_InPrincipal
                 dsFlds.Tables("BRS_tInstEnt").Rows.Add(RowTemp)
             End If
             With dsFlds.Tables("BRS_tInstEnt").Rows(0)
-                .Item("BrID") = TXTBrID.Text.ToString
-                .Item("PrdID") = TXTPrdID.Text.ToString
+                .Item("BrID") = TXTBrID.Text
+                .Item("PrdID") = TXTPrdID.Text
                 .Item("CFPOL") = CBOLoanPur.SelectedValue.ToString
-                .Item("CusID") = TXTCusID.Text.ToString
-                .Item("LTXTCoapp") = TXTCoapp.Text.ToString
-                .Item("LTXTTotMonInc") = TXTTotMonInc.Text.ToString
-                .Item("LTXTTotMonDed") = TXTTotMonDed.Text.ToString
-                .Item("LTXTProjCost") = TXTProjCost.Text.ToString
+                .Item("CusID") = TXTCusID.Text
+                .Item("LTXTCoapp") = TXTCoapp.Text
+                .Item("LTXTTotMonInc") = TXTTotMonInc.Text
+                .Item("LTXTTotMonDed") = TXTTotMonDed.Text
+                .Item("LTXTProjCost") = TXTProjCost.Text
                 .Item("LTXTbussenp") = TTDSSENP.SelectedValue.ToString
                 .Item("LTXTnbank") = TTDSNbank.SelectedValue.ToString
                 .Item("LTXTprimesec") = TTDSPrimesec.SelectedValue.ToString
                 .Item("LTXTperfs") = TTDSPerfSec.SelectedValue.ToString
                 .Item("LTXTmodofrepay") = TTDSModofrepay.SelectedValue.ToString
-                .Item("LTXTCibil") = TXTCibil.Text.ToString
+                .Item("LTXTCibil") = TXTCibil.Text
                 .Item("LTXTfinpapers") = TTDSFinPaper.SelectedValue.ToString
             End With
 
             With dsFlds.Tables("Lon_select").Rows(0)
-                .Item("OCCOLD") = TXTOCCOLD1.Text.ToString
-                .Item("IIROLD") = TXTOLDIIR1.Text.ToString
-                .Item("NETOLD") = TXTOLDNET1.Text.ToString
-                .Item("PRIMEOLD") = TXTOLDPRIME1.Text.ToString
-                .Item("LTVOLD") = TXTOLDLTV1.Text.ToString
+                .Item("OCCOLD") = TXTOCCOLD1.Text
+                .Item("IIROLD") = TXTOLDIIR1.Text
+                .Item("NETOLD") = TXTOLDNET1.Text
+                .Item("PRIMEOLD") = TXTOLDPRIME1.Text
+                .Item("LTVOLD") = TXTOLDLTV1.Text
             End With
 
             If dsFlds.Tables("TBLCONTROL").Rows.Count <= 0 Then
@@ -226,9 +226,9 @@ Partial Public Class UL_InPrincipal
                 dsFlds.Tables("TBLCONTROL").Rows.Add(RowTemp)
             End If
             With dsFlds.Tables("TBLCONTROL").Rows(0)
-                .Item("Address") = HDNHAddTr.Value.ToString
-                .Item("AddressRO") = HDNAddressRO.Value.ToString
-                .Item("HAddTr") = HDNHAddTr.Value.ToString
+                .Item("Address") = HDNHAddTr.Value
+                .Item("AddressRO") = HDNAddressRO.Value
+                .Item("HAddTr") = HDNHAddTr.Value
 
             End With
 
@@ -237,10 +237,10 @@ Partial Public Class UL_InPrincipal
                 dsFlds.Tables("TBLCONTROLDEF").Rows.Add(RowTemp)
             End If
             With dsFlds.Tables("TBLCONTROLDEF").Rows(0)
-                .Item("HDU_PK_ID") = HDN_HDU_PK_ID.Value.ToString
-                .Item("URL") = HDN_URL.Value.ToString
-                .Item("DynTlBrChange") = HDNDynTlBrChange.Value.ToString
-                .Item("DisableAll") = HDNDisableAll.Value.ToString
+                .Item("HDU_PK_ID") = HDN_HDU_PK_ID.Value
+                .Item("URL") = HDN_URL.Value
+                .Item("DynTlBrChange") = HDNDynTlBrChange.Value
+                .Item("DisableAll") = HDNDisableAll.Value
             End With
 
             If dsFlds.Tables("TBLOMTASK").Rows.Count <= 0 Then

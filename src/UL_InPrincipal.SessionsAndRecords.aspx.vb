@@ -416,11 +416,11 @@ Partial Class UL_InPrincipal
             For intCount = 3 To intLastIdx
                 Select Case intCount
                     Case 3 'BRANCH
-                        TXTBrID.Text = StrKeyWords(3).ToString()
+                        TXTBrID.Text = StrKeyWords(3)
                     Case 4 'PRODUCT
-                        TXTPrdID.Text = StrKeyWords(4).ToString()
+                        TXTPrdID.Text = StrKeyWords(4)
                     Case 5 'CUSTOMER
-                        TXTCusID.Text = StrKeyWords(5).ToString()
+                        TXTCusID.Text = StrKeyWords(5)
                 End Select
             Next
             If StrKeyWords.Length > 2 Then 'Principally Assumes that the Parent Page will pass thisStringLen as value greaterThen 2
