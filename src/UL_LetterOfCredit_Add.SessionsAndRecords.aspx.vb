@@ -325,11 +325,11 @@ Partial Public Class UL_LetterOfCredit_Add
             For i As Integer = 3 To StrKeyWords.Length - 1
                 Select Case i
                     Case 3
-                        TXTBrID.Text = StrKeyWords(3).ToString()
+                        TXTBrID.Text = StrKeyWords(3)
                     Case 4
-                        LBLPrdID.Text = StrKeyWords(4).ToString()
+                        LBLPrdID.Text = StrKeyWords(4)
                     Case 5
-                        TXTAcctID.Text = StrKeyWords(5).ToString()
+                        TXTAcctID.Text = StrKeyWords(5)
                 End Select
             Next
             If StrKeyWords.Length > 2 Then
