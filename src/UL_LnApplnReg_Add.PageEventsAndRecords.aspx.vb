@@ -794,11 +794,11 @@ Partial Public Class UL_LnApplnReg_Add
             For intCount = 3 To intLastIdx
                 Select Case intCount
                     Case 3
-                        TXTBrID.Text = StrKeyWords(3).ToString
+                        TXTBrID.Text = StrKeyWords(3)
                     Case 4
-                        TXTPrdID.Text = StrKeyWords(4).ToString
+                        TXTPrdID.Text = StrKeyWords(4)
                     Case 5
-                        TXTLANo.Text = StrKeyWords(5).ToString
+                        TXTLANo.Text = StrKeyWords(5)
                 End Select
             Next
             If StrKeyWords.Length > 2 Then
@@ -1044,47 +1044,47 @@ Partial Public Class UL_LnApplnReg_Add
                 dsFlds.Tables("LON_tLnApplnReg").Rows.Add(dr)
             End If
             With dsFlds.Tables("LON_tLnApplnReg").Rows(0)
-                .Item("DBrID") = DTXTBrID.Text.ToString
-                .Item("BrID") = TXTBrID.Text.ToString
-                .Item("DPrdID") = DTXTPrdID.Text.ToString
-                .Item("PrdID") = TXTPrdID.Text.ToString
-                .Item("DLANo") = DTXTLANo.Text.ToString
-                .Item("LANo") = TXTLANo.Text.ToString
-                .Item("ReceiptDate") = TTDReceiptDate.Text.ToString
-                .Item("PrdName") = TXTPrdName.Text.ToString
-                .Item("CusID") = TXTCusID.Text.ToString
-                .Item("MemNo") = TXTMemNo.Text.ToString
-                .Item("Title") = CBOTitle.SelectedItem.Value.ToString
-                .Item("Initial") = TXTInitial.Text.ToString
-                .Item("MemLName") = TXTMemLName.Text.ToString
-                .Item("Purpose") = TXTPurpose.Text.ToString
-                .Item("LoanNo") = TXTLoanNo.Text.ToString
-                .Item("AmtApplied") = TTNAmtApplied.Text.ToString
-                .Item("AmtRecommended") = TTNAmtRecommended.Text.ToString
-                .Item("SancAmt") = TTNSancAmt.Text.ToString
-                .Item("LoanAmt") = TTNLoanAmt.Text.ToString
-                .Item("ServCharge") = CBOServCharge.SelectedItem.Value.ToString
-                .Item("ServAmout") = TTNServAmout.Text.ToString
-                .Item("ServDate") = TTDServDate.Text.ToString
-                .Item("RecNo") = TTNRecNo.Text.ToString
-                .Item("ApplnStatus") = CBOApplnStatus.SelectedItem.Value.ToString
-                .Item("InspectionDate") = TTDInspectionDate.Text.ToString
-                .Item("LSONO") = TTNLSONO.Text.ToString
-                .Item("LSONODate") = TTDLSONODate.Text.ToString
-                .Item("DateoffirstDisb") = TTDDateoffirstDisb.Text.ToString
-                .Item("DateoffinalDisb") = TTDDateoffinalDisb.Text.ToString
-                .Item("BCS_Sent_HO") = TTDBCS_Sent_HO.Text.ToString
-                .Item("EVC_Sent_HO") = TTDEVC_Sent_HO.Text.ToString
-                .Item("DSanctionBy") = DTXTSanctionBy.Text.ToString
-                .Item("SanctionBy") = TXTSanctionBy.Text.ToString
-                .Item("SancDate") = TTDSancDate.Text.ToString
+                .Item("DBrID") = DTXTBrID.Text
+                .Item("BrID") = TXTBrID.Text
+                .Item("DPrdID") = DTXTPrdID.Text
+                .Item("PrdID") = TXTPrdID.Text
+                .Item("DLANo") = DTXTLANo.Text
+                .Item("LANo") = TXTLANo.Text
+                .Item("ReceiptDate") = TTDReceiptDate.Text
+                .Item("PrdName") = TXTPrdName.Text
+                .Item("CusID") = TXTCusID.Text
+                .Item("MemNo") = TXTMemNo.Text
+                .Item("Title") = CBOTitle.SelectedItem.Value
+                .Item("Initial") = TXTInitial.Text
+                .Item("MemLName") = TXTMemLName.Text
+                .Item("Purpose") = TXTPurpose.Text
+                .Item("LoanNo") = TXTLoanNo.Text
+                .Item("AmtApplied") = TTNAmtApplied.Text
+                .Item("AmtRecommended") = TTNAmtRecommended.Text
+                .Item("SancAmt") = TTNSancAmt.Text
+                .Item("LoanAmt") = TTNLoanAmt.Text
+                .Item("ServCharge") = CBOServCharge.SelectedItem.Value
+                .Item("ServAmout") = TTNServAmout.Text
+                .Item("ServDate") = TTDServDate.Text
+                .Item("RecNo") = TTNRecNo.Text
+                .Item("ApplnStatus") = CBOApplnStatus.SelectedItem.Value
+                .Item("InspectionDate") = TTDInspectionDate.Text
+                .Item("LSONO") = TTNLSONO.Text
+                .Item("LSONODate") = TTDLSONODate.Text
+                .Item("DateoffirstDisb") = TTDDateoffirstDisb.Text
+                .Item("DateoffinalDisb") = TTDDateoffinalDisb.Text
+                .Item("BCS_Sent_HO") = TTDBCS_Sent_HO.Text
+                .Item("EVC_Sent_HO") = TTDEVC_Sent_HO.Text
+                .Item("DSanctionBy") = DTXTSanctionBy.Text
+                .Item("SanctionBy") = TXTSanctionBy.Text
+                .Item("SancDate") = TTDSancDate.Text
             End With
             If dsFlds.Tables("SAM_tAddDetl").Rows.Count <= 0 Then
                 dr = dsFlds.Tables("SAM_tAddDetl").NewRow
                 dsFlds.Tables("SAM_tAddDetl").Rows.Add(dr)
             End If
             With dsFlds.Tables("SAM_tAddDetl").Rows(0)
-                .Item("ADDRESS") = HDNAddress.Value.ToString
+                .Item("ADDRESS") = HDNAddress.Value
             End With
             If dsFlds.Tables("TBLCONTROL").Rows.Count <= 0 Then
                 dr = dsFlds.Tables("TBLCONTROL").NewRow
@@ -1095,33 +1095,33 @@ Partial Public Class UL_LnApplnReg_Add
                 .Item("GRID_TotXml") = GRDGRID.GetTotXml
                 .Item("GRID_DelRows") = GRDGRID.GetDelRows
                 .Item("GRID_GridRecCnt") = GRDGRID.GetRecCnt
-                .Item("Address") = HDNAddress.Value.ToString
-                .Item("BusnsDate") = HDNBusnsDate.Value.ToString
-                .Item("AddRO") = HDNAddRO.Value.ToString
-                .Item("OprBrID") = HDNOprBrID.Value.ToString
-                .Item("AddCO") = HDNAddCO.Value.ToString
-                .Item("NominAddr") = HDNNominAddr.Value.ToString
+                .Item("Address") = HDNAddress.Value
+                .Item("BusnsDate") = HDNBusnsDate.Value
+                .Item("AddRO") = HDNAddRO.Value
+                .Item("OprBrID") = HDNOprBrID.Value
+                .Item("AddCO") = HDNAddCO.Value
+                .Item("NominAddr") = HDNNominAddr.Value
             End With
             If dsFlds.Tables("LON_tLnApplnRegDetl").Rows.Count <= 0 Then
                 dr = dsFlds.Tables("LON_tLnApplnRegDetl").NewRow
                 dsFlds.Tables("LON_tLnApplnRegDetl").Rows.Add(dr)
             End If
             With dsFlds.Tables("LON_tLnApplnRegDetl").Rows(0)
-                .Item("Type") = CBOType.SelectedItem.Value.ToString
-                .Item("JointID") = TXTJointID.Text.ToString
-                .Item("MemberNo") = TXTMemberNo.Text.ToString
-                .Item("AppFName") = TXTAppFName.Text.ToString
-                .Item("AppLName") = TXTAppLName.Text.ToString
+                .Item("Type") = CBOType.SelectedItem.Value
+                .Item("JointID") = TXTJointID.Text
+                .Item("MemberNo") = TXTMemberNo.Text
+                .Item("AppFName") = TXTAppFName.Text
+                .Item("AppLName") = TXTAppLName.Text
             End With
             If dsFlds.Tables("TBLCONTROLDEF").Rows.Count <= 0 Then
                 dr = dsFlds.Tables("TBLCONTROLDEF").NewRow
                 dsFlds.Tables("TBLCONTROLDEF").Rows.Add(dr)
             End If
             With dsFlds.Tables("TBLCONTROLDEF").Rows(0)
-                .Item("HDU_PK_ID") = HDN_HDU_PK_ID.Value.ToString
-                .Item("URL") = HDN_URL.Value.ToString
-                .Item("DynTlBrChange") = HdnDynTlBrChange.Value.ToString
-                .Item("DisableAll") = HDNDisableAll.Value.ToString
+                .Item("HDU_PK_ID") = HDN_HDU_PK_ID.Value
+                .Item("URL") = HDN_URL.Value
+                .Item("DynTlBrChange") = HdnDynTlBrChange.Value
+                .Item("DisableAll") = HDNDisableAll.Value
             End With
             If dsFlds.Tables("TBLOMTASK").Rows.Count <= 0 Then
                 dr = dsFlds.Tables("TBLOMTASK").NewRow
