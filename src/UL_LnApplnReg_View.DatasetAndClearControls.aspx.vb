@@ -156,42 +156,42 @@ Partial Public Class UL_LnApplnReg_View
                 dsFlds.Tables("LON_tLnApplnReg").Rows.Add(dr)
             End If
             With dsFlds.Tables("LON_tLnApplnReg").Rows(0)
-                .Item("DBrID") = DTXTBrID.Text.ToString
+                .Item("DBrID") = DTXTBrID.Text
                 ' This cast throws InvalidCastException if TXTBrID is not a TextBox at run time.
                 ' The same holds for every CType on a TXT control below.
-                .Item("BrID") = CType(TXTBrID, WebControls.TextBox).Text.ToString
-                .Item("DPrdID") = DTXTPrdID.Text.ToString
-                .Item("PrdID") = CType(TXTPrdID, WebControls.TextBox).Text.ToString
-                .Item("DLANo") = DTXTLANo.Text.ToString
-                .Item("LANo") = CType(TXTLANo, WebControls.TextBox).Text.ToString
-                .Item("ReceiptDate") = VLBReceiptDate.Text.ToString
-                .Item("PrdName") = VLBPrdName.Text.ToString
-                .Item("CusID") = VLBCusID.Text.ToString
-                .Item("MemNo") = VLBMemNo.Text.ToString
-                .Item("Title") = VLBTitle.Text.ToString
-                .Item("Initial") = VLBInitial.Text.ToString
-                .Item("MemLName") = VLBMemLName.Text.ToString
-                .Item("Purpose") = VLBPurpose.Text.ToString
-                .Item("LoanNo") = VLBLoanNo.Text.ToString
-                .Item("AmtApplied") = VLBAmtApplied.Text.ToString
-                .Item("AmtRecommended") = VLBAmtRecommended.Text.ToString
-                .Item("SancAmt") = VLBSancAmt.Text.ToString
-                .Item("LoanAmt") = VLBLoanAmt.Text.ToString
-                .Item("ServCharge") = VLBServCharge.Text.ToString
-                .Item("ServAmout") = VLBServAmout.Text.ToString
-                .Item("ServDate") = VLBServDate.Text.ToString
-                .Item("RecNo") = VLBRecNo.Text.ToString
-                .Item("ApplnStatus") = VLBApplnStatus.Text.ToString
-                .Item("InspectionDate") = VLBInspectionDate.Text.ToString
-                .Item("LSONO") = VLBLSONO.Text.ToString
-                .Item("LSONODate") = VLBLSONODate.Text.ToString
-                .Item("DateoffirstDisb") = VLBDateoffirstDisb.Text.ToString
-                .Item("DateoffinalDisb") = VLBDateoffinalDisb.Text.ToString
-                .Item("BCS_Sent_HO") = VLBBCS_Sent_HO.Text.ToString
-                .Item("EVC_Sent_HO") = VLBEVC_Sent_HO.Text.ToString
-                .Item("DSanctionBy") = DVLBSanctionBy.Text.ToString
-                .Item("SanctionBy") = VLBSanctionBy.Text.ToString
-                .Item("SancDate") = VLBSancDate.Text.ToString
+                .Item("BrID") = TXTBrID.Text
+                .Item("DPrdID") = DTXTPrdID.Text
+                .Item("PrdID") = TXTPrdID.Text
+                .Item("DLANo") = DTXTLANo.Text
+                .Item("LANo") = TXTLANo.Text
+                .Item("ReceiptDate") = VLBReceiptDate.Text
+                .Item("PrdName") = VLBPrdName.Text
+                .Item("CusID") = VLBCusID.Text
+                .Item("MemNo") = VLBMemNo.Text
+                .Item("Title") = VLBTitle.Text
+                .Item("Initial") = VLBInitial.Text
+                .Item("MemLName") = VLBMemLName.Text
+                .Item("Purpose") = VLBPurpose.Text
+                .Item("LoanNo") = VLBLoanNo.Text
+                .Item("AmtApplied") = VLBAmtApplied.Text
+                .Item("AmtRecommended") = VLBAmtRecommended.Text
+                .Item("SancAmt") = VLBSancAmt.Text
+                .Item("LoanAmt") = VLBLoanAmt.Text
+                .Item("ServCharge") = VLBServCharge.Text
+                .Item("ServAmout") = VLBServAmout.Text
+                .Item("ServDate") = VLBServDate.Text
+                .Item("RecNo") = VLBRecNo.Text
+                .Item("ApplnStatus") = VLBApplnStatus.Text
+                .Item("InspectionDate") = VLBInspectionDate.Text
+                .Item("LSONO") = VLBLSONO.Text
+                .Item("LSONODate") = VLBLSONODate.Text
+                .Item("DateoffirstDisb") = VLBDateoffirstDisb.Text
+                .Item("DateoffinalDisb") = VLBDateoffinalDisb.Text
+                .Item("BCS_Sent_HO") = VLBBCS_Sent_HO.Text
+                .Item("EVC_Sent_HO") = VLBEVC_Sent_HO.Text
+                .Item("DSanctionBy") = DVLBSanctionBy.Text
+                .Item("SanctionBy") = VLBSanctionBy.Text
+                .Item("SancDate") = VLBSancDate.Text
             End With
             If dsFlds.Tables("SAM_tAddDetl").Rows.Count <= 0 Then
                 dr = dsFlds.Tables("SAM_tAddDetl").NewRow
@@ -200,7 +200,7 @@ Partial Public Class UL_LnApplnReg_View
             With dsFlds.Tables("SAM_tAddDetl").Rows(0)
                 ' HDNAddress is also stored in TBLCONTROL.Address below, so both columns carry the
                 ' same value after this method.
-                .Item("ADDRESS") = HDNAddress.Value.ToString
+                .Item("ADDRESS") = HDNAddress.Value
             End With
             If dsFlds.Tables("TBLCONTROL").Rows.Count <= 0 Then
                 dr = dsFlds.Tables("TBLCONTROL").NewRow
@@ -213,12 +213,12 @@ Partial Public Class UL_LnApplnReg_View
                 ' This goes into the Int32 column. A value that cannot convert throws, and the
                 ' remaining tables are not written.
                 .Item("GRID_GridRecCnt") = GRDGRID.GetRecCnt
-                .Item("Address") = HDNAddress.Value.ToString
-                .Item("BusnsDate") = HDNBusnsDate.Value.ToString
-                .Item("AddRO") = HDNAddRO.Value.ToString
-                .Item("OprBrID") = HDNOprBrID.Value.ToString
-                .Item("AddCO") = HDNAddCO.Value.ToString
-                .Item("NominAddr") = HDNNominAddr.Value.ToString
+                .Item("Address") = HDNAddress.Value
+                .Item("BusnsDate") = HDNBusnsDate.Value
+                .Item("AddRO") = HDNAddRO.Value
+                .Item("OprBrID") = HDNOprBrID.Value
+                .Item("AddCO") = HDNAddCO.Value
+                .Item("NominAddr") = HDNNominAddr.Value
             End With
             If dsFlds.Tables("LON_tLnApplnRegDetl").Rows.Count <= 0 Then
                 dr = dsFlds.Tables("LON_tLnApplnRegDetl").NewRow
@@ -227,21 +227,21 @@ Partial Public Class UL_LnApplnReg_View
             ' Only the single set of detail controls is stored here. The grid content is kept
             ' separately as the XML strings in TBLCONTROL.
             With dsFlds.Tables("LON_tLnApplnRegDetl").Rows(0)
-                .Item("Type") = CType(TXTType, WebControls.TextBox).Text.ToString
-                .Item("JointID") = CType(TXTJointID, WebControls.TextBox).Text.ToString
-                .Item("MemberNo") = VLBMemberNo.Text.ToString
-                .Item("AppFName") = VLBAppFName.Text.ToString
-                .Item("AppLName") = VLBAppLName.Text.ToString
+                .Item("Type") = TXTType.Text
+                .Item("JointID") = TXTJointID.Text
+                .Item("MemberNo") = VLBMemberNo.Text
+                .Item("AppFName") = VLBAppFName.Text
+                .Item("AppLName") = VLBAppLName.Text
             End With
             If dsFlds.Tables("TBLCONTROLDEF").Rows.Count <= 0 Then
                 dr = dsFlds.Tables("TBLCONTROLDEF").NewRow
                 dsFlds.Tables("TBLCONTROLDEF").Rows.Add(dr)
             End If
             With dsFlds.Tables("TBLCONTROLDEF").Rows(0)
-                .Item("HDU_PK_ID") = HDN_HDU_PK_ID.Value.ToString
-                .Item("URL") = HDN_URL.Value.ToString
-                .Item("DynTlBrChange") = HdnDynTlBrChange.Value.ToString
-                .Item("DisableAll") = HDNDisableAll.Value.ToString
+                .Item("HDU_PK_ID") = HDN_HDU_PK_ID.Value
+                .Item("URL") = HDN_URL.Value
+                .Item("DynTlBrChange") = HdnDynTlBrChange.Value
+                .Item("DisableAll") = HDNDisableAll.Value
             End With
             If dsFlds.Tables("TBLOMTASK").Rows.Count <= 0 Then
                 dr = dsFlds.Tables("TBLOMTASK").NewRow
@@ -273,11 +273,11 @@ Partial Public Class UL_LnApplnReg_View
             End If
             With dsFlds.Tables("LON_tLnApplnReg").Rows(0)
                 DTXTBrID.Text = FnChkDBNull(.Item("DBrID"), "String")
-                CType(TXTBrID, WebControls.TextBox).Text = FnChkDBNull(.Item("BrID"), "String")
+                TXTBrID.Text = FnChkDBNull(.Item("BrID"), "String")
                 DTXTPrdID.Text = FnChkDBNull(.Item("DPrdID"), "String")
-                CType(TXTPrdID, WebControls.TextBox).Text = FnChkDBNull(.Item("PrdID"), "String")
+                TXTPrdID.Text = FnChkDBNull(.Item("PrdID"), "String")
                 DTXTLANo.Text = FnChkDBNull(.Item("DLANo"), "String")
-                CType(TXTLANo, WebControls.TextBox).Text = FnChkDBNull(.Item("LANo"), "String")
+                TXTLANo.Text = FnChkDBNull(.Item("LANo"), "String")
                 VLBReceiptDate.Text = FnChkDBNull(.Item("ReceiptDate"), "String")
                 VLBPrdName.Text = FnChkDBNull(.Item("PrdName"), "String")
                 VLBCusID.Text = FnChkDBNull(.Item("CusID"), "String")
@@ -339,8 +339,8 @@ Partial Public Class UL_LnApplnReg_View
                 dsFlds.Tables("LON_tLnApplnRegDetl").Rows.Add(dr)
             End If
             With dsFlds.Tables("LON_tLnApplnRegDetl").Rows(0)
-                CType(TXTType, WebControls.TextBox).Text = FnChkDBNull(.Item("Type"), "String")
-                CType(TXTJointID, WebControls.TextBox).Text = FnChkDBNull(.Item("JointID"), "String")
+                TXTType.Text = FnChkDBNull(.Item("Type"), "String")
+                TXTJointID.Text = FnChkDBNull(.Item("JointID"), "String")
                 VLBMemberNo.Text = FnChkDBNull(.Item("MemberNo"), "String")
                 VLBAppFName.Text = FnChkDBNull(.Item("AppFName"), "String")
                 VLBAppLName.Text = FnChkDBNull(.Item("AppLName"), "String")
@@ -388,8 +388,8 @@ Partial Public Class UL_LnApplnReg_View
             VLBInitial.Text = ""
             VLBMemLName.Text = ""
             GRDGRID.ClearGrid()
-            CType(TXTType, WebControls.TextBox).Text = ""
-            CType(TXTJointID, WebControls.TextBox).Text = ""
+            TXTType.Text = ""
+            TXTJointID.Text = ""
             VLBMemberNo.Text = ""
             VLBAppFName.Text = ""
             VLBAppLName.Text = ""

@@ -326,11 +326,11 @@ Partial Public Class UL_LnApplnReg_View
             For intCount = 3 To intLastIdx
                 Select Case intCount
                     Case 3
-                        TXTBrID.Text = StrKeyWords(3).ToString
+                        TXTBrID.Text = StrKeyWords(3)
                     Case 4
-                        TXTPrdID.Text = StrKeyWords(4).ToString
+                        TXTPrdID.Text = StrKeyWords(4)
                     Case 5
-                        TXTLANo.Text = StrKeyWords(5).ToString
+                        TXTLANo.Text = StrKeyWords(5)
                 End Select
             Next
             If StrKeyWords.Length > 2 Then
