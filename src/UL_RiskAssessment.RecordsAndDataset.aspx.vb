@@ -185,68 +185,68 @@ Partial Public Class UL_RiskAssessment
                 dsFlds.Tables("BRS_tInstEnt").Rows.Add(RowTemp)
             End If
             With dsFlds.Tables("BRS_tInstEnt").Rows(0)
-                .Item("DBrID") = DTXTBrID.Text.ToString
-                .Item("BrID") = TXTBrID.Text.ToString
-                .Item("DPrdID") = DTXTPrdID.Text.ToString
-                .Item("PrdID") = TXTPrdID.Text.ToString
-                .Item("AcctID") = TXTAcctID.Text.ToString
-                .Item("MAXScoreOcc") = TXTOCC1.Text.ToString
-                .Item("MAXScorePos") = TxtPos1.Text.ToString
-                .Item("MAXScoreAge") = Txtage1.Text.ToString
-                .Item("MAXScoreEdu") = TxtEdu1.Text.ToString
-                .Item("MAXScoreSer") = Txtser1.Text.ToString
-                .Item("MAXScoreIncase") = TxtIncase1.Text.ToString
-                .Item("MAXScoreBus") = TxtBus1.Text.ToString
+                .Item("DBrID") = DTXTBrID.Text
+                .Item("BrID") = TXTBrID.Text
+                .Item("DPrdID") = DTXTPrdID.Text
+                .Item("PrdID") = TXTPrdID.Text
+                .Item("AcctID") = TXTAcctID.Text
+                .Item("MAXScoreOcc") = TXTOCC1.Text
+                .Item("MAXScorePos") = TxtPos1.Text
+                .Item("MAXScoreAge") = Txtage1.Text
+                .Item("MAXScoreEdu") = TxtEdu1.Text
+                .Item("MAXScoreSer") = Txtser1.Text
+                .Item("MAXScoreIncase") = TxtIncase1.Text
+                .Item("MAXScoreBus") = TxtBus1.Text
                 ' Column and control names do not line up for every criterion. MAXScoreBank is
                 ' read from TxtGood1 here, and MAXScorePre from Txtper1 further down.
-                .Item("MAXScoreBank") = TxtGood1.Text.ToString
-                .Item("MAXScoreCibil") = TxtCib1.Text.ToString
-                .Item("MAXScoreIIR") = TxtIIr1.Text.ToString
-                .Item("MAXScoreOth") = TxtOth1.Text.ToString
-                .Item("MAXScorenet") = TxtNet1.Text.ToString
-                .Item("MAXScoreLTV") = TxtLtv1.Text.ToString
-                .Item("MAXScorePrime") = TxtPrime1.Text.ToString
-                .Item("MAXScoreAdd") = TxtAdd1.Text.ToString
-                .Item("MAXScoreMode") = TxtMode1.Text.ToString
-                .Item("MAXScoreBorr") = TxtBorr1.Text.ToString
-                .Item("MAXScorePre") = Txtper1.Text.ToString
-                .Item("MAXScoreRepayment") = TxtRepay1.Text.ToString
-                .Item("MAXScoreCheq") = Txtcheq1.Text.ToString
-                .Item("Total") = Txttotal.Text.ToString
-                .Item("Score") = TxtRisk.Text.ToString
+                .Item("MAXScoreBank") = TxtGood1.Text
+                .Item("MAXScoreCibil") = TxtCib1.Text
+                .Item("MAXScoreIIR") = TxtIIr1.Text
+                .Item("MAXScoreOth") = TxtOth1.Text
+                .Item("MAXScorenet") = TxtNet1.Text
+                .Item("MAXScoreLTV") = TxtLtv1.Text
+                .Item("MAXScorePrime") = TxtPrime1.Text
+                .Item("MAXScoreAdd") = TxtAdd1.Text
+                .Item("MAXScoreMode") = TxtMode1.Text
+                .Item("MAXScoreBorr") = TxtBorr1.Text
+                .Item("MAXScorePre") = Txtper1.Text
+                .Item("MAXScoreRepayment") = TxtRepay1.Text
+                .Item("MAXScoreCheq") = Txtcheq1.Text
+                .Item("Total") = Txttotal.Text
+                .Item("Score") = TxtRisk.Text
                 ' The visible text of the chosen item is stored, not its value. A list with no
                 ' items has no SelectedItem and makes this row of assignments throw.
-                .Item("Occ") = LCBOOCC1.SelectedItem.Text.ToString
-                .Item("Pos") = LCboPos1.SelectedItem.Text.ToString
-                .Item("Age") = LCboAGE1.SelectedItem.Text.ToString
-                .Item("Edu") = LCBoEdu1.SelectedItem.Text.ToString
-                .Item("Ser") = LCBoser1.SelectedItem.Text.ToString
-                .Item("Incase") = LCBoIncase1.SelectedItem.Text.ToString
-                .Item("Bus") = LcboBus1.SelectedItem.Text.ToString
-                .Item("Bank") = LcboGood1.SelectedItem.Text.ToString
-                .Item("Cibil") = LcboCib1.SelectedItem.Text.ToString
-                .Item("IIR") = LcboIIr1.SelectedItem.Text.ToString
-                .Item("Oth") = LcboOth1.SelectedItem.Text.ToString
-                .Item("net") = LcboNet1.SelectedItem.Text.ToString
-                .Item("LTV") = LcboLtv1.SelectedItem.Text.ToString
-                .Item("Prime") = LcboPrime1.SelectedItem.Text.ToString
-                .Item("Add") = LcboAdd1.SelectedItem.Text.ToString
-                .Item("Mode") = LcboMode1.SelectedItem.Text.ToString
-                .Item("Borr") = LcboBorr1.SelectedItem.Text.ToString
+                .Item("Occ") = LCBOOCC1.SelectedItem.Text
+                .Item("Pos") = LCboPos1.SelectedItem.Text
+                .Item("Age") = LCboAGE1.SelectedItem.Text
+                .Item("Edu") = LCBoEdu1.SelectedItem.Text
+                .Item("Ser") = LCBoser1.SelectedItem.Text
+                .Item("Incase") = LCBoIncase1.SelectedItem.Text
+                .Item("Bus") = LcboBus1.SelectedItem.Text
+                .Item("Bank") = LcboGood1.SelectedItem.Text
+                .Item("Cibil") = LcboCib1.SelectedItem.Text
+                .Item("IIR") = LcboIIr1.SelectedItem.Text
+                .Item("Oth") = LcboOth1.SelectedItem.Text
+                .Item("net") = LcboNet1.SelectedItem.Text
+                .Item("LTV") = LcboLtv1.SelectedItem.Text
+                .Item("Prime") = LcboPrime1.SelectedItem.Text
+                .Item("Add") = LcboAdd1.SelectedItem.Text
+                .Item("Mode") = LcboMode1.SelectedItem.Text
+                .Item("Borr") = LcboBorr1.SelectedItem.Text
                 ' Pre takes the list named Lcboper1, which pairs with Txtper1 above.
-                .Item("Pre") = Lcboper1.SelectedItem.Text.ToString
-                .Item("Repayment") = LcboRepay1.SelectedItem.Text.ToString
-                .Item("Cheq") = Lcbocheq1.SelectedItem.Text.ToString
+                .Item("Pre") = Lcboper1.SelectedItem.Text
+                .Item("Repayment") = LcboRepay1.SelectedItem.Text
+                .Item("Cheq") = Lcbocheq1.SelectedItem.Text
             End With
 
             ' Unlike the other tables, this one has no empty-row check, so it relies on the row
             ' FnInitDataset added.
             With dsFlds.Tables("Lon_select").Rows(0)
-                .Item("OCCOLD") = TXTOCCOLD1.Text.ToString
-                .Item("IIROLD") = TXTOLDIIR1.Text.ToString
-                .Item("NETOLD") = TXTOLDNET1.Text.ToString
-                .Item("PRIMEOLD") = TXTOLDPRIME1.Text.ToString
-                .Item("LTVOLD") = TXTOLDLTV1.Text.ToString
+                .Item("OCCOLD") = TXTOCCOLD1.Text
+                .Item("IIROLD") = TXTOLDIIR1.Text
+                .Item("NETOLD") = TXTOLDNET1.Text
+                .Item("PRIMEOLD") = TXTOLDPRIME1.Text
+                .Item("LTVOLD") = TXTOLDLTV1.Text
             End With
 
             If dsFlds.Tables("TBLCONTROL").Rows.Count <= 0 Then
@@ -256,9 +256,9 @@ Partial Public Class UL_RiskAssessment
             With dsFlds.Tables("TBLCONTROL").Rows(0)
                 ' Address and HAddTr are both filled from HDNHAddTr. OprBrid and BusnsDt are not
                 ' set here.
-                .Item("Address") = HDNHAddTr.Value.ToString
-                .Item("AddressRO") = HDNAddressRO.Value.ToString
-                .Item("HAddTr") = HDNHAddTr.Value.ToString
+                .Item("Address") = HDNHAddTr.Value
+                .Item("AddressRO") = HDNAddressRO.Value
+                .Item("HAddTr") = HDNHAddTr.Value
 
             End With
 
@@ -267,10 +267,10 @@ Partial Public Class UL_RiskAssessment
                 dsFlds.Tables("TBLCONTROLDEF").Rows.Add(RowTemp)
             End If
             With dsFlds.Tables("TBLCONTROLDEF").Rows(0)
-                .Item("HDU_PK_ID") = HDN_HDU_PK_ID.Value.ToString
-                .Item("URL") = HDN_URL.Value.ToString
-                .Item("DynTlBrChange") = HDNDynTlBrChange.Value.ToString
-                .Item("DisableAll") = HDNDisableAll.Value.ToString
+                .Item("HDU_PK_ID") = HDN_HDU_PK_ID.Value
+                .Item("URL") = HDN_URL.Value
+                .Item("DynTlBrChange") = HDNDynTlBrChange.Value
+                .Item("DisableAll") = HDNDisableAll.Value
             End With
 
             ' A row must exist before ProcClearOMTaskDS is called with the dataset.

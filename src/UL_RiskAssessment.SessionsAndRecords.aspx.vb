@@ -413,11 +413,11 @@ Partial Public Class UL_RiskAssessment
             For intCount = 3 To StrKeyWords.Length - 1
                 Select Case intCount
                     Case 3
-                        CType(TXTBrID, TextBox).Text = StrKeyWords(3).ToString
+                        TXTBrID.Text = StrKeyWords(3)
                     Case 4
-                        CType(TXTPrdID, TextBox).Text = StrKeyWords(4).ToString
+                        TXTPrdID.Text = StrKeyWords(4)
                     Case 5
-                        CType(TXTAcctID, TextBox).Text = StrKeyWords(5).ToString
+                        TXTAcctID.Text = StrKeyWords(5)
                 End Select
             Next
 

@@ -66,9 +66,9 @@ Partial Public Class UL_RiskAssessment
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName + "?ACR=" + strAccRts + "&MID=" + CStr(strMenuId) + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAccRts + "&MID=" + strMenuId + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName + "?ACR=" + strAccRts + "&MID=" + CStr(strMenuId) + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAccRts + "&MID=" + strMenuId + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType, False)
                         End If
                     Else
                         ' F and C are the only actions that pass True as the third argument. Keep
@@ -95,9 +95,9 @@ Partial Public Class UL_RiskAssessment
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName + "?ACR=" + strAccRts + "&MID=" + CStr(strMenuId) + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAccRts + "&MID=" + strMenuId + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName + "?ACR=" + strAccRts + "&MID=" + CStr(strMenuId) + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAccRts + "&MID=" + strMenuId + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType, False)
                         End If
 
                     Else
@@ -114,9 +114,9 @@ Partial Public Class UL_RiskAssessment
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName + "?ACR=" + strAccRts + "&MID=" + CStr(strMenuId) + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAccRts + "&MID=" + strMenuId + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName + "?ACR=" + strAccRts + "&MID=" + CStr(strMenuId) + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAccRts + "&MID=" + strMenuId + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType, False)
                         End If
 
                     Else
@@ -133,9 +133,9 @@ Partial Public Class UL_RiskAssessment
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName + "?ACR=" + strAccRts + "&MID=" + CStr(strMenuId) + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAccRts + "&MID=" + strMenuId + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName + "?ACR=" + strAccRts + "&MID=" + CStr(strMenuId) + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAccRts + "&MID=" + strMenuId + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType, False)
                         End If
 
                     Else
@@ -155,7 +155,7 @@ Partial Public Class UL_RiskAssessment
                         ' redirects, and Exit Function then skips the storage calls after End
                         ' Select.
                         If IsChildPage = False Then
-                            Response.Redirect(StrAddPageName + "?ACR=" + strAccRts + "&MID=" + CStr(strMenuId) + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAccRts + "&MID=" + strMenuId + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType, False)
                             Exit Function
                         End If
                     End If
@@ -180,9 +180,9 @@ Partial Public Class UL_RiskAssessment
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName + "?ACR=" + strAccRts + "&MID=" + CStr(strMenuId) + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAccRts + "&MID=" + strMenuId + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName + "?ACR=" + strAccRts + "&MID=" + CStr(strMenuId) + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAccRts + "&MID=" + strMenuId + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType, False)
                         End If
 
                     Else
@@ -202,9 +202,9 @@ Partial Public Class UL_RiskAssessment
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName + "?ACR=" + strAccRts + "&MID=" + CStr(strMenuId) + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAccRts + "&MID=" + strMenuId + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName + "?ACR=" + strAccRts + "&MID=" + CStr(strMenuId) + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAccRts + "&MID=" + strMenuId + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -220,9 +220,9 @@ Partial Public Class UL_RiskAssessment
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName + "?ACR=" + strAccRts + "&MID=" + CStr(strMenuId) + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAccRts + "&MID=" + strMenuId + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName + "?ACR=" + strAccRts + "&MID=" + CStr(strMenuId) + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAccRts + "&MID=" + strMenuId + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType, False)
                         End If
 
                     Else
@@ -239,9 +239,9 @@ Partial Public Class UL_RiskAssessment
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName + "?ACR=" + strAccRts + "&MID=" + CStr(strMenuId) + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAccRts + "&MID=" + strMenuId + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName + "?ACR=" + strAccRts + "&MID=" + CStr(strMenuId) + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAccRts + "&MID=" + strMenuId + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType, False)
                         End If
 
                     Else
@@ -270,9 +270,9 @@ Partial Public Class UL_RiskAssessment
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName + "?ACR=" + strAccRts + "&MID=" + CStr(strMenuId) + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAccRts + "&MID=" + strMenuId + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName + "?ACR=" + strAccRts + "&MID=" + CStr(strMenuId) + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAccRts + "&MID=" + strMenuId + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType, False)
                         End If
 
                     Else
@@ -289,9 +289,9 @@ Partial Public Class UL_RiskAssessment
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName + "?ACR=" + strAccRts + "&MID=" + CStr(strMenuId) + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAccRts + "&MID=" + strMenuId + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName + "?ACR=" + strAccRts + "&MID=" + CStr(strMenuId) + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAccRts + "&MID=" + strMenuId + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType, False)
                         End If
 
                     Else
@@ -308,9 +308,9 @@ Partial Public Class UL_RiskAssessment
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName + "?ACR=" + strAccRts + "&MID=" + CStr(strMenuId) + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAccRts + "&MID=" + strMenuId + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName + "?ACR=" + strAccRts + "&MID=" + CStr(strMenuId) + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAccRts + "&MID=" + strMenuId + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType, False)
                         End If
 
                     Else
@@ -328,9 +328,9 @@ Partial Public Class UL_RiskAssessment
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName + "?ACR=" + strAccRts + "&MID=" + CStr(strMenuId) + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAccRts + "&MID=" + strMenuId + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType + "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName + "?ACR=" + strAccRts + "&MID=" + CStr(strMenuId) + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType, False)
+                            Response.Redirect(StrAddPageName + "?ACR=" + strAccRts + "&MID=" + strMenuId + "&SCR=" + strScrId + "&MPT=" + strMenuPath + "&SCRTYP=" + StrScrType, False)
                         End If
 
                     Else
