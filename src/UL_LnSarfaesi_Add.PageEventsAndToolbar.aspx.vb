@@ -4,7 +4,8 @@ Imports WELNONOFRW.FRW
 Imports WELNONO.OM_Loans
 
 ' The page-cycle handlers, toolbar actions and session helpers of the loan-account template, as
-' UL_LnSuitfiles_Add holds them (.3, .4, .5, .6 and ULTLNINT003-Suit_files_Add), with this page's controls.
+' UL_LnSuitfiles_Add holds them (its PageEvents, ControlEventsAndNavigation, NavigationAndCaptions, Toolbar and
+' SessionsAndToolbarActions files), with this page's controls.
 Partial Public Class UL_LnSarfaesi_Add
     Inherits System.Web.UI.Page
 
