@@ -277,15 +277,15 @@ Partial Public Class UL_LnSarfaesi_Add
             ' PURPOSE: // If the message xml contains MsgBoxSettings node, get the exact message box behaviour using
             '          // FnMsgBoxSettings function call (Message box included info and default focus, event settings)
             If XElement.SelectNodes("MSGBOXSET").Count > 0 Then
-                FnMsgBoxSettings(XDoc, BtnType, DefEvent, DefFoc)
+                FnMsgBoxSettings(XDoc, BtnType, DefFoc, DefEvent)
             Else
                 Select Case Action
                     'Check if it is an entry point (Save/Modify/Delete/Authorise etc) then default condition, in which the three button type is 'ok'
                     Case "F", "V", "D", "N", "M", "R", "H", "G", "U", "PB", "Z", "AP", "P"
                         'Display a save/modifcation ok message through 'ok' button
                         BtnType = "ok"
-                        DefEvent = "ok"
                         DefFoc = "ok"
+                        DefEvent = "ok"
                     Case "C", "A", "E"
                         'Find if Error Code - WarnMsg12 (Exceeds column width) exists and modify customized message.
                         'If Error is "WarnMsg12", modify the customized message.
@@ -293,13 +293,13 @@ Partial Public Class UL_LnSarfaesi_Add
                             'Exceeds column width
                             StrRtnErrMsg = FnSetTagValue(StrRtnErrMsg, "MSGVALUE", objTdll.FNReadResource("P038", strlang, "MSG"))
                             BtnType = "yesno"
-                            DefEvent = "yes"
-                            DefFoc = "no"
+                            DefFoc = "yes"
+                            DefEvent = "no"
                         Else
                             'Display json customized messages through 'ok' button
                             BtnType = "ok"
-                            DefEvent = "ok"
                             DefFoc = "ok"
+                            DefEvent = "ok"
                         End If
                     Case "CN"
                         If blnHasChildPage Then
@@ -307,12 +307,12 @@ Partial Public Class UL_LnSarfaesi_Add
                             StrReturn = objTdll.FNReadResource("P039", strlang, "MSG")
                             'Display json customized messages through Yes or No button
                             BtnType = "yesno"
-                            DefEvent = "yes"
                             DefFoc = "yes"
+                            DefEvent = "yes"
                         Else
                             BtnType = "ok"
-                            DefEvent = "ok"
                             DefFoc = "ok"
+                            DefEvent = "ok"
                         End If
                 End Select
             End If
@@ -323,7 +323,7 @@ Partial Public Class UL_LnSarfaesi_Add
                 FnRetriveFromDs()
             Else
                 StrScript = "<SCRIPT language='javascript'>" ' Setting script start point
-                StrScript = StrScript & "FnDispMsg('" & StrRtnErrMsg & "','','','" & BtnType & "', 'Alert',true,'" & DefEvent & "','" & DefFoc & "','" & StrReturn & "');"
+                StrScript = StrScript & "FnDispMsg('" & StrRtnErrMsg & "','','','" & BtnType & "', 'Alert',true,'" & DefFoc & "','" & DefEvent & "','" & StrReturn & "');"
                 'When Error Msg Type - BRExceptions does not exists in xml, fire fnaftertbaction for Grid Key field Handling Part
                 'In the case of Non EV Screen with grid, if the exception thrown from business logic
                 'if grid process needs to continue then check AfterTbAction, if it is true then check Bizlogic Excpetion doesn't exists or not, if doesn't exist
