@@ -257,40 +257,40 @@ Partial Public Class UL_LnSuitfiles_Add
             Dim MsgType As XmlNode
             Dim StrOpenFlag As String
             Dim StrOkCallBack As String
-            Dim StrYesCallBack As String
-            Dim StrNoCallBack As String
-            Dim StrCancelCallBack As String
+            Dim StrDefEvent As String
+            Dim StrDefFocus As String
+            Dim StrBtnType As String
             Dim StrRtnVal As String
             Dim StrTBScrType As String
             If ERRMSGNode.SelectNodes("MSGBOXSET").Count > 0 Then
-                FnMsgBoxSettings(XDoc, StrCancelCallBack, StrNoCallBack, StrYesCallBack)
+                FnMsgBoxSettings(XDoc, StrBtnType, StrDefFocus, StrDefEvent)
             Else
                 Select Case Action
                     Case "F", "V", "D", "N", "M", "R", "H", "G", "U", "PB", "Z", "AP", "P"
-                        StrCancelCallBack = "ok"
-                        StrNoCallBack = "ok"
-                        StrYesCallBack = "ok"
+                        StrBtnType = "ok"
+                        StrDefFocus = "ok"
+                        StrDefEvent = "ok"
                     Case "C", "A", "E"
                         If FnIsMsgTypeExist(UCase(StrRtnErrMsg), UCase("BRExceptions")) = True Then
                             StrRtnErrMsg = FnSetTagValue(StrRtnErrMsg, "MSGVALUE", objTdll.FNReadResource("P038", strlang, "MSG"))
-                            StrCancelCallBack = "yesno"
-                            StrNoCallBack = "yes"
-                            StrYesCallBack = "no"
+                            StrBtnType = "yesno"
+                            StrDefFocus = "yes"
+                            StrDefEvent = "no"
                         Else
-                            StrCancelCallBack = "ok"
-                            StrNoCallBack = "ok"
-                            StrYesCallBack = "ok"
+                            StrBtnType = "ok"
+                            StrDefFocus = "ok"
+                            StrDefEvent = "ok"
                         End If
                     Case "CN"
                         If blnHasChildPage = True Then
                             StrRtnVal = objTdll.FNReadResource("P039", strlang, "MSG")
-                            StrCancelCallBack = "yesno"
-                            StrNoCallBack = "yes"
-                            StrYesCallBack = "yes"
+                            StrBtnType = "yesno"
+                            StrDefFocus = "yes"
+                            StrDefEvent = "yes"
                         Else
-                            StrCancelCallBack = "ok"
-                            StrNoCallBack = "ok"
-                            StrYesCallBack = "ok"
+                            StrBtnType = "ok"
+                            StrDefFocus = "ok"
+                            StrDefEvent = "ok"
                         End If
                 End Select
             End If
@@ -298,7 +298,7 @@ Partial Public Class UL_LnSuitfiles_Add
                 FnRetriveFromDs()
             Else
                 Dim StrScript As String = ""
-                StrScript = "<SCRIPT language='javascript'>" & "FnDispMsg('" & StrRtnErrMsg & "','','','" & StrCancelCallBack & "', " & "'Alert',true,'" & StrNoCallBack & "','" & StrYesCallBack & "','" & StrRtnVal & "');"
+                StrScript = "<SCRIPT language='javascript'>" & "FnDispMsg('" & StrRtnErrMsg & "','','','" & StrBtnType & "', " & "'Alert',true,'" & StrDefFocus & "','" & StrDefEvent & "','" & StrRtnVal & "');"
                 If AfterTbAction = True And FnIsMsgTypeExist(UCase(StrRtnErrMsg), UCase("Process")) Then
                     If Me.ViewState("ScrType") <> Nothing Then
                         StrTBScrType = Me.ViewState("ScrType")

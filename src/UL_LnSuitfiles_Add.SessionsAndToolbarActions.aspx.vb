@@ -67,13 +67,13 @@ Partial Class UL_LnSuitfiles_Add
     ''' </summary>
     Private Sub AsgnEntColintoStorage()
         Try
-            Dim strCompId As String
-            strCompId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            Dim strScreenId As String
+            strScreenId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
 
-            If Session(strCompId + "EntColl") Is Nothing Then
-                Session.Add(strCompId + "EntColl", ColnEntVar)
+            If Session(strScreenId + "EntColl") Is Nothing Then
+                Session.Add(strScreenId + "EntColl", ColnEntVar)
             Else
-                Session(strCompId + "EntColl") = ColnEntVar
+                Session(strScreenId + "EntColl") = ColnEntVar
             End If
         Catch
             Throw
@@ -85,11 +85,11 @@ Partial Class UL_LnSuitfiles_Add
     ''' </summary>
     Private Sub GetEntColFrmStorage()
         Try
-            Dim strCompId As String
-            strCompId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            Dim strScreenId As String
+            strScreenId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
 
-            If Session(strCompId + "EntColl") IsNot Nothing Then
-                ColnEntVar = Session(strCompId + "EntColl")
+            If Session(strScreenId + "EntColl") IsNot Nothing Then
+                ColnEntVar = Session(strScreenId + "EntColl")
             Else
                 procInitEntVar()
             End If
@@ -100,13 +100,13 @@ Partial Class UL_LnSuitfiles_Add
 
     Private Sub AsgnDsfldsintoSession()
         Try
-            Dim strCompId As String
-            strCompId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            Dim strScreenId As String
+            strScreenId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
 
-            If Session(strCompId + "Dsflds") Is Nothing Then
-                Session.Add(strCompId + "Dsflds", dsFlds)
+            If Session(strScreenId + "Dsflds") Is Nothing Then
+                Session.Add(strScreenId + "Dsflds", dsFlds)
             Else
-                Session(strCompId + "Dsflds") = dsFlds
+                Session(strScreenId + "Dsflds") = dsFlds
             End If
         Catch
             Throw
@@ -118,11 +118,11 @@ Partial Class UL_LnSuitfiles_Add
     ''' </summary>
     Private Sub GetDsfldsFrmSession()
         Try
-            Dim strCompId As String
-            strCompId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            Dim strScreenId As String
+            strScreenId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
 
-            If Not Session(strCompId + "Dsflds") Is Nothing Then
-                dsFlds = Session(strCompId + "Dsflds")
+            If Not Session(strScreenId + "Dsflds") Is Nothing Then
+                dsFlds = Session(strScreenId + "Dsflds")
             End If
         Catch
             Throw
@@ -659,19 +659,19 @@ Partial Class UL_LnSuitfiles_Add
     End Sub
 
     Private Sub ProcAsgnCaptn(ByRef xmlDoc As XmlDocument, ByVal DView As DataView)
-        Dim strCompId As String
+        Dim strScreenId As String
         Try
             Dim xmlNdLst As XmlNodeList
             Dim xmlNd As XmlNode
 
             Dim xpath As String
             Dim idx As Integer
-            strCompId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            strScreenId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
             For idx = 0 To DView.Count - 1
                 ' Name carries the screen id plus one separator character before the control name,
                 ' and Mid is 1-based, so starting at length + 2 drops both. For example, screen id
                 ' "S02" and name "S02_txtAmt" start at position 5 and give "txtAmt".
-                xpath = "DETAIL/Table[PageCtlName='" + Mid(DView(idx).Item("Name"), strCompId.Length + 2) + "']/PageCtlName"
+                xpath = "DETAIL/Table[PageCtlName='" + Mid(DView(idx).Item("Name"), strScreenId.Length + 2) + "']/PageCtlName"
                 xmlNd = xmlDoc.SelectSingleNode(xpath)
 
                 If Not IsNothing(xmlNd) Then
