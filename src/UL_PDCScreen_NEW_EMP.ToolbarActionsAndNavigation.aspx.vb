@@ -302,15 +302,15 @@ Partial Public Class UL_PDCScreen_NEW_EMP
 
     End Sub
     Private Sub ProcAsgnCaptn(ByRef xmlDoc As XmlDocument, ByVal DView As DataView)
-        Dim AppName As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+        Dim strMenuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
         Try
             Dim XmlNdLst As XmlNodeList
             Dim XmlNd As XmlNode
-            Dim FindSNo As String
+            Dim strXPath As String
 
             For i As Integer = 0 To DView.Count - 1
-                FindSNo = "DETAIL/Table[PageCtlName='" & Mid(DView.Item(i)("Name"), AppName.Length + 2) & "']/PageCtlName"
-                XmlNd = xmlDoc.SelectSingleNode(FindSNo)
+                strXPath = "DETAIL/Table[PageCtlName='" & Mid(DView.Item(i)("Name"), strMenuId.Length + 2) & "']/PageCtlName"
+                XmlNd = xmlDoc.SelectSingleNode(strXPath)
                 ' Names with no matching DETAIL/Table entry in the XML are skipped.
                 If Not IsNothing(XmlNd) Then
                     XmlNdLst = XmlNd.ParentNode.SelectNodes("PageCtlCaption")
