@@ -46,7 +46,6 @@ Partial Public Class UL_LnSuitfiles_Add
             Else
                 HdnPageQryStrVal.Value &= FnRetPageHdnVal(strTmp, 4)
             End If
-            '19-03-2010 Bug 22182
             '<End Of Parsing Pagequerystring>
             If Not FnRetPageHdnVal(HdnPageQryStrVal.Value, 4) = "" Then ' Changed for Logging Enhancement
                 HdnStrTag.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
@@ -225,7 +224,7 @@ Partial Public Class UL_LnSuitfiles_Add
         End Try
     End Function
 #End Region
-#Region "FnAsgnCaptn Added for LinksDetailsInProcedures BugID: 41221"
+#Region "FnAsgnCaptn"
     Private Function FnAsgnCaptn(ByRef xmlDoc As XmlDocument, ByVal strCaptn As String, ByVal StrName As String, ByVal ResValue As String) As String
         Try
             Dim blnFound As Boolean = False
@@ -409,9 +408,7 @@ Partial Public Class UL_LnSuitfiles_Add
                 objds = New DataSet()
                 ''' Added To remove the Serialization while Saving
 
-                ''ChangeBugId:40380''
                 objds = objTdll.FnXMLToDS(HdnCtlName, "")
-                ''End''
 
                 For Each col In objds.Tables(0).Columns
                     col.ColumnMapping = MappingType.Element

@@ -11,12 +11,10 @@ Partial Public Class UL_LnSuitfiles_Add
     'Purpose          :     LoanSuit
     'Created Date     :     02/05/2009
     'Modified date    :     
-    ' * Begin ----------------- 8316 Search Page Changes  
     'Page Designation :
     '  P       :      Process
     '  S       :      Search
     '  B       :      Blank
-    ' * End ----------------- 8316 Search Page Changes
     '------------------------------------------------------------
 
     Dim objUIFunctions As New clsUIFunctions
