@@ -202,7 +202,7 @@ Partial Public Class UL_PDCScreen_NEW_EMP
                 ' Navigation happens only when HasValues is -1; any other value leaves the page
                 ' unchanged.
                 If CollPageInfo("HasValues") = -1 Then
-                    '#9724 - Session Split 8.0 Script to Call page with page as child
+                    'Script to Call page with page as child
                     StrPagetoCallInfo = HdnPageQryStrVal.Value
                     HdnPageQryStrVal.Value = CollPageInfo("MnuId") + "|"
                     HdnPageQryStrVal.Value += CollPageInfo("ScreenId") + "|"
