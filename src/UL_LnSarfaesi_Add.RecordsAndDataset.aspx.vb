@@ -164,12 +164,12 @@ Partial Public Class UL_LnSarfaesi_Add
             Session(StrPNm & "CALLED") += "E" & StrSeperator
             ' The parent toolbar action is read from session as it stands.
             Session(StrPNm & "CALLED") += Session(StrPNm & "PrntTlBarAXN") + StrSeperator
-            Session(StrPNm & "CALLED") += CType(TXTBrID, System.Web.UI.WebControls.TextBox).Text.ToString & StrSeperator
+            Session(StrPNm & "CALLED") += TXTBrID.Text & StrSeperator
             Session(StrPNm & "CALLED") += TXTPrdID.Text.ToString & StrSeperator
             ' Result is six fields: page name, "E", toolbar action, branch, product, account.
             ' StrSeperator comes between them, with none after the account. Readers split by
             ' position, so keep this order.
-            Session(StrPNm & "CALLED") += CType(TXTAcctID, System.Web.UI.WebControls.TextBox).Text.ToString
+            Session(StrPNm & "CALLED") += TXTAcctID.Text
 
         Catch
             Throw
