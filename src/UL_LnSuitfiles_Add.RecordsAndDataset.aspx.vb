@@ -199,9 +199,9 @@ Partial Public Class UL_LnSuitfiles_Add
             Session(strCalled & "CALLED") = strCalled & StrSeperator
             Session(strCalled & "CALLED") += "E" & StrSeperator 'TEMPLATE FOR OTHER SCREENS -  THIS SCREEN ONLY E - ENQUIRY TEMPLATE IS POSSIBLE FOR OTHER TRACKING CALL UP SCREENS.
             Session(strCalled & "CALLED") += Session(strCalled & "PrntTlBarAXN") + StrSeperator
-            Session(strCalled & "CALLED") += CType(TXTBrID, TextBox).Text.ToString & StrSeperator
+            Session(strCalled & "CALLED") += TXTBrID.Text & StrSeperator
             Session(strCalled & "CALLED") += TXTPrdID.Text.ToString & StrSeperator
-            Session(strCalled & "CALLED") += CType(TXTAcctID, TextBox).Text.ToString
+            Session(strCalled & "CALLED") += TXTAcctID.Text
         Catch
             Throw
         End Try
@@ -424,18 +424,18 @@ Partial Public Class UL_LnSuitfiles_Add
             'Below Are System control Fields
             dtTblRow = dsFlds.Tables("LON_tInstEnt").Rows(0)
             ' CType throws InvalidCastException if the control is not a TextBox.
-            dtTblRow.Item("DBrID") = CType(DTXTBrID, TextBox).Text.ToString
-            dtTblRow.Item("BrID") = CType(TXTBrID, TextBox).Text.ToString
+            dtTblRow.Item("DBrID") = DTXTBrID.Text
+            dtTblRow.Item("BrID") = TXTBrID.Text
 
-            dtTblRow.Item("DPrdID") = CType(DTXTPrdID, TextBox).Text.ToString
-            dtTblRow.Item("PrdID") = CType(TXTPrdID, TextBox).Text.ToString
+            dtTblRow.Item("DPrdID") = DTXTPrdID.Text
+            dtTblRow.Item("PrdID") = TXTPrdID.Text
 
-            dtTblRow.Item("DAcctID") = CType(DTXTAcctID, TextBox).Text.ToString
-            dtTblRow.Item("AcctID") = CType(TXTAcctID, TextBox).Text.ToString
+            dtTblRow.Item("DAcctID") = DTXTAcctID.Text
+            dtTblRow.Item("AcctID") = TXTAcctID.Text
 
             dtTblRow.Item("BrID_FK") = HdnBrID_FK.Value.ToString
             dtTblRow.Item("PrdID_FK") = HdnPrdID_FK.Value.ToString
-            dtTblRow.Item("CusID_FK") = CType(TXTCusID, TextBox).Text.ToString
+            dtTblRow.Item("CusID_FK") = TXTCusID.Text
             dtTblRow.Item("AcctLevelAdd") = FnRtnBlnValue(CHKAcctLevelAdd)
 
             dtTblRow.Item("OprBrID") = HdnOprBrID.Value.ToString
@@ -456,7 +456,7 @@ Partial Public Class UL_LnSuitfiles_Add
             ' "TTDPublic", "TTNORTH" and "Mulremark1". The case-blind match only works while no
             ' two columns differ by case alone, so never add such a pair.
             dtTblRow = dsFlds.Tables("TBLCONTROL").Rows(0)
-            dtTblRow.Item("ttsfplintamt") = CType(ttsfplintamt, TextBox).Text.ToString
+            dtTblRow.Item("ttsfplintamt") = ttsfplintamt.Text
             ' If this list has no selected item, SelectedItem is Nothing and this line throws
             ' NullReferenceException. The same holds for CBOFMULFINANCE, CBOFRAUD and
             ' cbopossesion.
@@ -464,7 +464,7 @@ Partial Public Class UL_LnSuitfiles_Add
             dtTblRow.Item("TTDAOFNOTICEISSEDT") = TTDAOFNOTICEISSEDT.Text.ToString
             dtTblRow.Item("TTDAOFPOSSIONDT") = TTDAOFPOSSIONDT.Text.ToString
             dtTblRow.Item("TTDAOFSALEDT") = TTDAOFSALEDT.Text.ToString
-            dtTblRow.Item("ttsfVALOFPROPERTY") = CType(ttsfVALOFPROPERTY, TextBox).Text.ToString
+            dtTblRow.Item("ttsfVALOFPROPERTY") = ttsfVALOFPROPERTY.Text
             dtTblRow.Item("CBOFMULFINANCE") = CBOFMULFINANCE.SelectedItem.Value.ToString
             dtTblRow.Item("CBOFRAUD") = CBOFRAUD.SelectedItem.Value.ToString
 
@@ -548,27 +548,27 @@ Partial Public Class UL_LnSuitfiles_Add
             dtTblRow.Item("TTpublicationdt") = TTpublicationdt.Text.ToString
             dtTblRow.Item("cbopossesion") = cbopossesion.SelectedItem.Value.ToString
             dtTblRow.Item("TTDdateofsuit") = TTDdateofsuit.Text.ToString
-            dtTblRow.Item("TXTPlaintAmt") = CType(TXTPlaintAmt, TextBox).Text.ToString
-            dtTblRow.Item("TXTNtrSuit") = CType(TXTNtrSuit, TextBox).Text.ToString
-            dtTblRow.Item("TXTSuitno") = CType(TXTSuitno, TextBox).Text.ToString
-            dtTblRow.Item("TXTpnladvcate") = CType(TXTpnladvcate, TextBox).Text.ToString
+            dtTblRow.Item("TXTPlaintAmt") = TXTPlaintAmt.Text
+            dtTblRow.Item("TXTNtrSuit") = TXTNtrSuit.Text
+            dtTblRow.Item("TXTSuitno") = TXTSuitno.Text
+            dtTblRow.Item("TXTpnladvcate") = TXTpnladvcate.Text
 
-            dtTblRow.Item("TXTApealno") = CType(TXTApealno, TextBox).Text.ToString
-            dtTblRow.Item("TXTNmEnfragncy") = CType(TXTNmEnfragncy, TextBox).Text.ToString
-            dtTblRow.Item("TXTLitigtion") = CType(TXTLitigtion, TextBox).Text.ToString
-            dtTblRow.Item("TXTcaseno") = CType(TXTcaseno, TextBox).Text.ToString
-            dtTblRow.Item("TXTNamecourt") = CType(TXTNamecourt, TextBox).Text.ToString
-            dtTblRow.Item("TXTOutcmcase") = CType(TXTOutcmcase, TextBox).Text.ToString
-            dtTblRow.Item("TXTvalrname") = CType(TXTvalrname, TextBox).Text.ToString
+            dtTblRow.Item("TXTApealno") = TXTApealno.Text
+            dtTblRow.Item("TXTNmEnfragncy") = TXTNmEnfragncy.Text
+            dtTblRow.Item("TXTLitigtion") = TXTLitigtion.Text
+            dtTblRow.Item("TXTcaseno") = TXTcaseno.Text
+            dtTblRow.Item("TXTNamecourt") = TXTNamecourt.Text
+            dtTblRow.Item("TXTOutcmcase") = TXTOutcmcase.Text
+            dtTblRow.Item("TXTvalrname") = TXTvalrname.Text
             ''''''''''''tt changes
             dtTblRow.Item("TTDjdgmntord") = TTDjdgmntord.Text.ToString
             dtTblRow.Item("TTDDtpostkn") = TTDDtpostkn.Text.ToString
             dtTblRow.Item("TTDDtPhyDtpostkn") = TTDDtPhyDtpostkn.Text.ToString
             dtTblRow.Item("TTDjdgmntep") = TTDjdgmntep.Text.ToString
             '''''''''''''end
-            dtTblRow.Item("TXTappeal") = CType(TXTappeal, TextBox).Text.ToString
-            dtTblRow.Item("TXTfdpCaseno") = CType(TXTfdpCaseno, TextBox).Text.ToString
-            dtTblRow.Item("TXTepfail") = CType(TXTepfail, TextBox).Text.ToString
+            dtTblRow.Item("TXTappeal") = TXTappeal.Text
+            dtTblRow.Item("TXTfdpCaseno") = TXTfdpCaseno.Text
+            dtTblRow.Item("TXTepfail") = TXTepfail.Text
             dtTblRow.Item("AddressHdn") = HDNAddressHdn.Value.ToString
             dtTblRow.Item("AddressRdOnly") = HDNAddressRdOnly.Value.ToString
             dtTblRow = Nothing
