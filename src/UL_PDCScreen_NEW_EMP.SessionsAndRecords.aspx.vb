@@ -435,15 +435,15 @@ Partial Public Class UL_PDCScreen_NEW_EMP
             For Cnter = 3 To schemaAr.Length - 1
                 Select Case Cnter
                     Case 3
-                        CType(TXTBrID, TextBox).Text = schemaAr(3).ToString
+                        TXTBrID.Text = schemaAr(3).ToString
                     Case 4
                         TTDProcessDt.Text = schemaAr(4).ToString
                     Case 5
                     Case 6
                     Case 7
-                        CType(TXTBRSPrdId, TextBox).Text = schemaAr(7).ToString
+                        TXTBRSPrdId.Text = schemaAr(7).ToString
                     Case 8
-                        CType(TXTBRSAcctId, TextBox).Text = schemaAr(8).ToString
+                        TXTBRSAcctId.Text = schemaAr(8).ToString
                 End Select
             Next
             Dim StrVal As String
