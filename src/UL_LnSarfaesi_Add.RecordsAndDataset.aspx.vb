@@ -165,7 +165,7 @@ Partial Public Class UL_LnSarfaesi_Add
             ' The parent toolbar action is read from session as it stands.
             Session(StrPNm & "CALLED") += Session(StrPNm & "PrntTlBarAXN") + StrSeperator
             Session(StrPNm & "CALLED") += TXTBrID.Text & StrSeperator
-            Session(StrPNm & "CALLED") += TXTPrdID.Text.ToString & StrSeperator
+            Session(StrPNm & "CALLED") += TXTPrdID.Text & StrSeperator
             ' Result is six fields: page name, "E", toolbar action, branch, product, account.
             ' StrSeperator comes between them, with none after the account. Readers split by
             ' position, so keep this order.

@@ -577,9 +577,9 @@ Partial Public Class UL_LnSarfaesi_Add
     '------------ Procedure To Assign the value to the session variables-------------------
     Public Function FnAsgnSessionVar()
         Try
-            Session("BrID_LON") = TXTBrID.Text.ToString
-            Session("PrdID_LON") = TXTPrdID.Text.ToString
-            Session("AcctID_LON") = TXTAcctID.Text.ToString
+            Session("BrID_LON") = TXTBrID.Text
+            Session("PrdID_LON") = TXTPrdID.Text
+            Session("AcctID_LON") = TXTAcctID.Text
             ' An empty or missing temporary tag falls back to evOprtnTag. Only the first character
             ' is kept, and "G" is passed on as "N".
             If ViewState("OprtnTagTemp") <> Nothing Then
