@@ -200,7 +200,7 @@ Partial Public Class UL_LnSuitfiles_Add
             Session(strCalled & "CALLED") += "E" & StrSeperator 'TEMPLATE FOR OTHER SCREENS -  THIS SCREEN ONLY E - ENQUIRY TEMPLATE IS POSSIBLE FOR OTHER TRACKING CALL UP SCREENS.
             Session(strCalled & "CALLED") += Session(strCalled & "PrntTlBarAXN") + StrSeperator
             Session(strCalled & "CALLED") += TXTBrID.Text & StrSeperator
-            Session(strCalled & "CALLED") += TXTPrdID.Text.ToString & StrSeperator
+            Session(strCalled & "CALLED") += TXTPrdID.Text & StrSeperator
             Session(strCalled & "CALLED") += TXTAcctID.Text
         Catch
             Throw
@@ -433,13 +433,13 @@ Partial Public Class UL_LnSuitfiles_Add
             dtTblRow.Item("DAcctID") = DTXTAcctID.Text
             dtTblRow.Item("AcctID") = TXTAcctID.Text
 
-            dtTblRow.Item("BrID_FK") = HdnBrID_FK.Value.ToString
-            dtTblRow.Item("PrdID_FK") = HdnPrdID_FK.Value.ToString
+            dtTblRow.Item("BrID_FK") = HdnBrID_FK.Value
+            dtTblRow.Item("PrdID_FK") = HdnPrdID_FK.Value
             dtTblRow.Item("CusID_FK") = TXTCusID.Text
             dtTblRow.Item("AcctLevelAdd") = FnRtnBlnValue(CHKAcctLevelAdd)
 
-            dtTblRow.Item("OprBrID") = HdnOprBrID.Value.ToString
-            dtTblRow.Item("MnuId") = HdnMenuID.Value.ToString
+            dtTblRow.Item("OprBrID") = HdnOprBrID.Value
+            dtTblRow.Item("MnuId") = HdnMenuID.Value
 
             dtTblRow = Nothing
 
@@ -460,94 +460,94 @@ Partial Public Class UL_LnSuitfiles_Add
             ' If this list has no selected item, SelectedItem is Nothing and this line throws
             ' NullReferenceException. The same holds for CBOFMULFINANCE, CBOFRAUD and
             ' cbopossesion.
-            dtTblRow.Item("CBOFSARFAESIINITD") = CBOFSARFAESIINITD.SelectedItem.Value.ToString
-            dtTblRow.Item("TTDAOFNOTICEISSEDT") = TTDAOFNOTICEISSEDT.Text.ToString
-            dtTblRow.Item("TTDAOFPOSSIONDT") = TTDAOFPOSSIONDT.Text.ToString
-            dtTblRow.Item("TTDAOFSALEDT") = TTDAOFSALEDT.Text.ToString
+            dtTblRow.Item("CBOFSARFAESIINITD") = CBOFSARFAESIINITD.SelectedItem.Value
+            dtTblRow.Item("TTDAOFNOTICEISSEDT") = TTDAOFNOTICEISSEDT.Text
+            dtTblRow.Item("TTDAOFPOSSIONDT") = TTDAOFPOSSIONDT.Text
+            dtTblRow.Item("TTDAOFSALEDT") = TTDAOFSALEDT.Text
             dtTblRow.Item("ttsfVALOFPROPERTY") = ttsfVALOFPROPERTY.Text
-            dtTblRow.Item("CBOFMULFINANCE") = CBOFMULFINANCE.SelectedItem.Value.ToString
-            dtTblRow.Item("CBOFRAUD") = CBOFRAUD.SelectedItem.Value.ToString
+            dtTblRow.Item("CBOFMULFINANCE") = CBOFMULFINANCE.SelectedItem.Value
+            dtTblRow.Item("CBOFRAUD") = CBOFRAUD.SelectedItem.Value
 
-            dtTblRow.Item("PRELIMIN") = TTDPrelimin.Text.ToString
-            dtTblRow.Item("FINAL") = TTDFinal.Text.ToString
-            dtTblRow.Item("FDP") = TTFDP.Text.ToString
+            dtTblRow.Item("PRELIMIN") = TTDPrelimin.Text
+            dtTblRow.Item("FINAL") = TTDFinal.Text
+            dtTblRow.Item("FDP") = TTFDP.Text
 
-            dtTblRow.Item("EXEC") = TTDEXEC.Text.ToString
-            dtTblRow.Item("DN1") = TTDN1.Text.ToString
-            dtTblRow.Item("DN2") = TTDN2.Text.ToString
-            dtTblRow.Item("DN3") = TTDN3.Text.ToString
-            dtTblRow.Item("DN4") = TTDN4.Text.ToString
+            dtTblRow.Item("EXEC") = TTDEXEC.Text
+            dtTblRow.Item("DN1") = TTDN1.Text
+            dtTblRow.Item("DN2") = TTDN2.Text
+            dtTblRow.Item("DN3") = TTDN3.Text
+            dtTblRow.Item("DN4") = TTDN4.Text
 
-            dtTblRow.Item("TTVAL") = TTVAl.Text.ToString
-            dtTblRow.Item("TTDSYM") = TTDSYM.Text.ToString
-            dtTblRow.Item("TTDCJM") = TTDCJM.Text.ToString
-            dtTblRow.Item("TTDPUBLIC") = TTDPUBLIC.Text.ToString
-            dtTblRow.Item("Nature") = TXTNature.Text.ToString
-            dtTblRow.Item("Forced") = TxtForced.Text.ToString
+            dtTblRow.Item("TTVAL") = TTVAl.Text
+            dtTblRow.Item("TTDSYM") = TTDSYM.Text
+            dtTblRow.Item("TTDCJM") = TTDCJM.Text
+            dtTblRow.Item("TTDPUBLIC") = TTDPUBLIC.Text
+            dtTblRow.Item("Nature") = TXTNature.Text
+            dtTblRow.Item("Forced") = TxtForced.Text
 
-            dtTblRow.Item("TTDSN1") = TTDSN1.Text.ToString
-            dtTblRow.Item("TTDDA1") = TTDDA1.Text.ToString
-            dtTblRow.Item("TTDRP1") = TTDRP1.Text.ToString
-            dtTblRow.Item("TTNO1") = TTNO1.Text.ToString
-            dtTblRow.Item("TTName1") = TTName1.Text.ToString
-            dtTblRow.Item("TTBID1") = TTBID1.Text.ToString
+            dtTblRow.Item("TTDSN1") = TTDSN1.Text
+            dtTblRow.Item("TTDDA1") = TTDDA1.Text
+            dtTblRow.Item("TTDRP1") = TTDRP1.Text
+            dtTblRow.Item("TTNO1") = TTNO1.Text
+            dtTblRow.Item("TTName1") = TTName1.Text
+            dtTblRow.Item("TTBID1") = TTBID1.Text
 
-            dtTblRow.Item("TTDCERT1") = TTDCert1.Text.ToString
+            dtTblRow.Item("TTDCERT1") = TTDCert1.Text
 
-            dtTblRow.Item("TTDSN2") = TTDSN2.Text.ToString
-            dtTblRow.Item("TTDDA2") = TTDDA2.Text.ToString
-            dtTblRow.Item("TTDRP2") = TTDRP2.Text.ToString
-            dtTblRow.Item("TTNO2") = TTNO2.Text.ToString
-            dtTblRow.Item("TTName2") = TTName2.Text.ToString
-            dtTblRow.Item("TTBID2") = TTBID2.Text.ToString
+            dtTblRow.Item("TTDSN2") = TTDSN2.Text
+            dtTblRow.Item("TTDDA2") = TTDDA2.Text
+            dtTblRow.Item("TTDRP2") = TTDRP2.Text
+            dtTblRow.Item("TTNO2") = TTNO2.Text
+            dtTblRow.Item("TTName2") = TTName2.Text
+            dtTblRow.Item("TTBID2") = TTBID2.Text
 
-            dtTblRow.Item("TTDCERT2") = TTDCert2.Text.ToString
+            dtTblRow.Item("TTDCERT2") = TTDCert2.Text
 
-            dtTblRow.Item("TTDPUBLIC2") = TTDPUBLIC2.Text.ToString
+            dtTblRow.Item("TTDPUBLIC2") = TTDPUBLIC2.Text
 
-            dtTblRow.Item("TTDSN3") = TTDSN3.Text.ToString
+            dtTblRow.Item("TTDSN3") = TTDSN3.Text
 
-            dtTblRow.Item("TTDDA3") = TTDDA3.Text.ToString
+            dtTblRow.Item("TTDDA3") = TTDDA3.Text
 
-            dtTblRow.Item("TTDRP3") = TTDRP3.Text.ToString
-            dtTblRow.Item("TTNO3") = TTNO3.Text.ToString
+            dtTblRow.Item("TTDRP3") = TTDRP3.Text
+            dtTblRow.Item("TTNO3") = TTNO3.Text
 
-            dtTblRow.Item("TTName3") = TTName3.Text.ToString
+            dtTblRow.Item("TTName3") = TTName3.Text
 
-            dtTblRow.Item("TTBID3") = TTBID3.Text.ToString
+            dtTblRow.Item("TTBID3") = TTBID3.Text
 
-            dtTblRow.Item("TTDCERT3") = TTDCert3.Text.ToString
+            dtTblRow.Item("TTDCERT3") = TTDCert3.Text
 
-            dtTblRow.Item("TTDPUBLIC3") = TTDPUBLIC3.Text.ToString
+            dtTblRow.Item("TTDPUBLIC3") = TTDPUBLIC3.Text
 
 
-            dtTblRow.Item("TTDEM1") = TTDEM1.Text.ToString
-            dtTblRow.Item("TTDEM2") = TTDEM2.Text.ToString
-            dtTblRow.Item("TTDEM3") = TTDEM3.Text.ToString
-            dtTblRow.Item("TTDEM4") = TTDEM4.Text.ToString
+            dtTblRow.Item("TTDEM1") = TTDEM1.Text
+            dtTblRow.Item("TTDEM2") = TTDEM2.Text
+            dtTblRow.Item("TTDEM3") = TTDEM3.Text
+            dtTblRow.Item("TTDEM4") = TTDEM4.Text
 
-            dtTblRow.Item("TTRES1") = TTRES1.Text.ToString
+            dtTblRow.Item("TTRES1") = TTRES1.Text
 
-            dtTblRow.Item("TTRES2") = TTRES2.Text.ToString
+            dtTblRow.Item("TTRES2") = TTRES2.Text
 
-            dtTblRow.Item("TTRES3") = TTRES3.Text.ToString
-            dtTblRow.Item("TTMeasure") = TTMeasure.Text.ToString
-            dtTblRow.Item("TTBorder") = TTBorder.Text.ToString
-            dtTblRow.Item("TTEAST") = TTEAST.Text.ToString
-            dtTblRow.Item("TTWEST") = TTWEST.Text.ToString
-            dtTblRow.Item("TTNORTh") = TTNORTh.Text.ToString
+            dtTblRow.Item("TTRES3") = TTRES3.Text
+            dtTblRow.Item("TTMeasure") = TTMeasure.Text
+            dtTblRow.Item("TTBorder") = TTBorder.Text
+            dtTblRow.Item("TTEAST") = TTEAST.Text
+            dtTblRow.Item("TTWEST") = TTWEST.Text
+            dtTblRow.Item("TTNORTh") = TTNORTh.Text
 
-            dtTblRow.Item("TTSouth") = TTSouth.Text.ToString
+            dtTblRow.Item("TTSouth") = TTSouth.Text
 
-            dtTblRow.Item("TTSouth") = TTSouth.Text.ToString
-            dtTblRow.Item("MulRemark1") = MULRemark1.Text.ToString
-            dtTblRow.Item("MulRemark2") = MULRemark2.Text.ToString
-            dtTblRow.Item("MulRemark3") = MULRemark3.Text.ToString
-            dtTblRow.Item("MulRemark") = MULRemark.Text.ToString
-            dtTblRow.Item("TXTADD") = TXTADD.Text.ToString
-            dtTblRow.Item("TTpublicationdt") = TTpublicationdt.Text.ToString
-            dtTblRow.Item("cbopossesion") = cbopossesion.SelectedItem.Value.ToString
-            dtTblRow.Item("TTDdateofsuit") = TTDdateofsuit.Text.ToString
+            dtTblRow.Item("TTSouth") = TTSouth.Text
+            dtTblRow.Item("MulRemark1") = MULRemark1.Text
+            dtTblRow.Item("MulRemark2") = MULRemark2.Text
+            dtTblRow.Item("MulRemark3") = MULRemark3.Text
+            dtTblRow.Item("MulRemark") = MULRemark.Text
+            dtTblRow.Item("TXTADD") = TXTADD.Text
+            dtTblRow.Item("TTpublicationdt") = TTpublicationdt.Text
+            dtTblRow.Item("cbopossesion") = cbopossesion.SelectedItem.Value
+            dtTblRow.Item("TTDdateofsuit") = TTDdateofsuit.Text
             dtTblRow.Item("TXTPlaintAmt") = TXTPlaintAmt.Text
             dtTblRow.Item("TXTNtrSuit") = TXTNtrSuit.Text
             dtTblRow.Item("TXTSuitno") = TXTSuitno.Text
@@ -561,16 +561,16 @@ Partial Public Class UL_LnSuitfiles_Add
             dtTblRow.Item("TXTOutcmcase") = TXTOutcmcase.Text
             dtTblRow.Item("TXTvalrname") = TXTvalrname.Text
             ''''''''''''tt changes
-            dtTblRow.Item("TTDjdgmntord") = TTDjdgmntord.Text.ToString
-            dtTblRow.Item("TTDDtpostkn") = TTDDtpostkn.Text.ToString
-            dtTblRow.Item("TTDDtPhyDtpostkn") = TTDDtPhyDtpostkn.Text.ToString
-            dtTblRow.Item("TTDjdgmntep") = TTDjdgmntep.Text.ToString
+            dtTblRow.Item("TTDjdgmntord") = TTDjdgmntord.Text
+            dtTblRow.Item("TTDDtpostkn") = TTDDtpostkn.Text
+            dtTblRow.Item("TTDDtPhyDtpostkn") = TTDDtPhyDtpostkn.Text
+            dtTblRow.Item("TTDjdgmntep") = TTDjdgmntep.Text
             '''''''''''''end
             dtTblRow.Item("TXTappeal") = TXTappeal.Text
             dtTblRow.Item("TXTfdpCaseno") = TXTfdpCaseno.Text
             dtTblRow.Item("TXTepfail") = TXTepfail.Text
-            dtTblRow.Item("AddressHdn") = HDNAddressHdn.Value.ToString
-            dtTblRow.Item("AddressRdOnly") = HDNAddressRdOnly.Value.ToString
+            dtTblRow.Item("AddressHdn") = HDNAddressHdn.Value
+            dtTblRow.Item("AddressRdOnly") = HDNAddressRdOnly.Value
             dtTblRow = Nothing
 
             'Entity types-Dedicated Dataset Table for each entity
@@ -581,10 +581,10 @@ Partial Public Class UL_LnSuitfiles_Add
 
             'Below Are System control Fields
             dtTblRow = dsFlds.Tables("TBLCONTROLDEF").Rows(0)
-            dtTblRow.Item("HDU_PK_ID") = HDN_HDU_PK_ID.Value.ToString
-            dtTblRow.Item("URL") = HDN_URL.Value.ToString
-            dtTblRow.Item("DynTlBrChange") = HdnDynTlBrChange.Value.ToString
-            dtTblRow.Item("DisableAll") = HDNDisableAll.Value.ToString
+            dtTblRow.Item("HDU_PK_ID") = HDN_HDU_PK_ID.Value
+            dtTblRow.Item("URL") = HDN_URL.Value
+            dtTblRow.Item("DynTlBrChange") = HdnDynTlBrChange.Value
+            dtTblRow.Item("DisableAll") = HDNDisableAll.Value
 
             dtTblRow = Nothing
 

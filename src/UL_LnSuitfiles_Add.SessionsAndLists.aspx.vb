@@ -577,9 +577,9 @@ Partial Public Class UL_LnSuitfiles_Add
         Try
             ' Branch, product and account are shared with other screens through these _LON session
             ' keys.
-            Session("BrID_LON") = TXTBrID.Text.ToString
-            Session("PrdID_LON") = TXTPrdID.Text.ToString
-            Session("AcctID_LON") = TXTAcctID.Text.ToString
+            Session("BrID_LON") = TXTBrID.Text
+            Session("PrdID_LON") = TXTPrdID.Text
+            Session("AcctID_LON") = TXTAcctID.Text
 
             ' OprtnTagTemp, when set, takes precedence over evOprtnTag. Only the first letter is
             ' passed on, with "G" sent as "N".
