@@ -198,29 +198,29 @@ Partial Public Class UL_PDCScreen_NEW_EMP
             End If
 
             With dsFlds.Tables("TBLCONTROL").Rows(0)
-                .Item("DBrID") = DTXTBrID.Text.ToString
-                .Item("BrID") = TXTBrID.Text.ToString
-                .Item("CMPID") = TXTCMPID.Text.ToString
+                .Item("DBrID") = DTXTBrID.Text
+                .Item("BrID") = TXTBrID.Text
+                .Item("CMPID") = TXTCMPID.Text
                 ' Column lookup by name falls back to a case-insensitive match, so "Receipt"
                 ' writes the RECEIPT column. Likewise "datagrid1" and "DataGrid1" both write
                 ' the same column.
-                .Item("Receipt") = TXTRECEIPT.Text.ToString
-                .Item("DCMPID") = DTXTCMPID.Text.ToString
+                .Item("Receipt") = TXTRECEIPT.Text
+                .Item("DCMPID") = DTXTCMPID.Text
 
-                .Item("ProcessDt") = TTDProcessDt.Text.ToString
-                .Item("Instrno") = TXTInstrNo.Text.ToString
-                .Item("DraweeBank") = TXTBankName.Text.ToString
-                .Item("BranchName") = TXTDraweeBr.Text.ToString
-                .Item("datagrid1") = btnHidden.Value.ToString
-                .Item("DataGrid1") = btnHidden.Value.ToString
+                .Item("ProcessDt") = TTDProcessDt.Text
+                .Item("Instrno") = TXTInstrNo.Text
+                .Item("DraweeBank") = TXTBankName.Text
+                .Item("BranchName") = TXTDraweeBr.Text
+                .Item("datagrid1") = btnHidden.Value
+                .Item("DataGrid1") = btnHidden.Value
                 ' AcctNo and StaffNo are checkboxes, stored as flag strings rather than as
                 ' Text.
                 .Item("AcctNo") = FnRtnBlnValue(AcctNo)
                 .Item("StaffNo") = FnRtnBlnValue(StaffNo)
                 ' SelectedItem must not be Nothing here, so the list needs a selected item
                 ' before this runs.
-                .Item("ChequeType") = CBOChequeType.SelectedItem.Value.ToString
-                .Item("MICRNo") = TXTMICRNO.Text.ToString
+                .Item("ChequeType") = CBOChequeType.SelectedItem.Value
+                .Item("MICRNo") = TXTMICRNO.Text
 
             End With
 
@@ -230,13 +230,13 @@ Partial Public Class UL_PDCScreen_NEW_EMP
             End If
 
             With dsFlds.Tables("BRS_tBillsReceivDet").Rows(0)
-                .Item("DBRSPrdId") = DTXTBRSPrdId.Text.ToString
-                .Item("BRSPrdId") = TXTBRSPrdId.Text.ToString
-                .Item("DBRSAcctId") = DTXTBRSAcctId.Text.ToString
-                .Item("BRSAcctId") = TXTBRSAcctId.Text.ToString
-                .Item("BRDID") = TXTBRDID.Text.ToString
+                .Item("DBRSPrdId") = DTXTBRSPrdId.Text
+                .Item("BRSPrdId") = TXTBRSPrdId.Text
+                .Item("DBRSAcctId") = DTXTBRSAcctId.Text
+                .Item("BRSAcctId") = TXTBRSAcctId.Text
+                .Item("BRDID") = TXTBRDID.Text
                 .Item("TotalChequeAmount") = TTNTotalChequeAmount.NumericValue
-                .Item("ToChequeNo") = TTNToChequeNo.Text.ToString
+                .Item("ToChequeNo") = TTNToChequeNo.Text
 
             End With
 
@@ -247,12 +247,12 @@ Partial Public Class UL_PDCScreen_NEW_EMP
             End If
 
             With dsFlds.Tables("BRS_tInstrAcctLink").Rows(0)
-                .Item("BRID_BRS_tInstrAcctLink") = TXTBRID_BRS_tInstrAcctLink.Text.ToString
-                .Item("PRDID") = TXTPRDID.Text.ToString
-                .Item("AcctID") = TXTAcctID.Text.ToString
-                .Item("DCMPID1") = DTXTCMPID1.Text.ToString
-                .Item("DPRDID") = DTXTPRDID.Text.ToString
-                .Item("DAcctID") = DXTAcctID.Text.ToString
+                .Item("BRID_BRS_tInstrAcctLink") = TXTBRID_BRS_tInstrAcctLink.Text
+                .Item("PRDID") = TXTPRDID.Text
+                .Item("AcctID") = TXTAcctID.Text
+                .Item("DCMPID1") = DTXTCMPID1.Text
+                .Item("DPRDID") = DTXTPRDID.Text
+                .Item("DAcctID") = DXTAcctID.Text
             End With
 
             If dsFlds.Tables("SAM_tPDC").Rows.Count <= 0 Then
@@ -261,12 +261,12 @@ Partial Public Class UL_PDCScreen_NEW_EMP
             End If
 
             With dsFlds.Tables("SAM_tPDC").Rows(0)
-                .Item("ChequeNo") = TXTChequeNo.Text.ToString
-                .Item("ChequeDt") = TTDChequeDt.Text.ToString
-                .Item("Amount") = TXTAmount.Text.ToString
-                .Item("BankName_SAM_tPDC") = TXTBankName_SAM_tPDC.Text.ToString
-                .Item("DraweeBranch") = TXTDraweeBranch.Text.ToString
-                .Item("Chequesubmission") = CBOChequesubmission.SelectedItem.Value.ToString
+                .Item("ChequeNo") = TXTChequeNo.Text
+                .Item("ChequeDt") = TTDChequeDt.Text
+                .Item("Amount") = TXTAmount.Text
+                .Item("BankName_SAM_tPDC") = TXTBankName_SAM_tPDC.Text
+                .Item("DraweeBranch") = TXTDraweeBranch.Text
+                .Item("Chequesubmission") = CBOChequesubmission.SelectedItem.Value
 
             End With
 
@@ -276,10 +276,10 @@ Partial Public Class UL_PDCScreen_NEW_EMP
             End If
 
             With dsFlds.Tables("TBLCONTROLDEF").Rows(0)
-                .Item("HDU_PK_ID") = HDN_HDU_PK_ID.Value.ToString
-                .Item("URL") = HDN_URL.Value.ToString
-                .Item("DynTlBrChange") = HDNDynTlBrChange.Value.ToString
-                .Item("DisableAll") = HDNDisableAll.Value.ToString
+                .Item("HDU_PK_ID") = HDN_HDU_PK_ID.Value
+                .Item("URL") = HDN_URL.Value
+                .Item("DynTlBrChange") = HDNDynTlBrChange.Value
+                .Item("DisableAll") = HDNDisableAll.Value
             End With
 
             ' The TBLOMTASK row is only ensured, not filled from the screen. The dataset is
