@@ -487,7 +487,7 @@ Partial Public Class UL_LnSuitfiles_Add
             Dim arrstr() As String
             arrstr = objOMan.FnCallFrmUIEvent(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), CtlName, EventName, blnAllowOverride)
             objXmlMsg.FuncGetXMLString(arrstr(1), ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema)
-            FnUIEventRtnFuncs = CStr(arrstr(0))
+            FnUIEventRtnFuncs = arrstr(0)
             FnExecuteTask()
         Catch
             Throw
@@ -506,7 +506,7 @@ Partial Public Class UL_LnSuitfiles_Add
             Dim arrstr() As String
             arrstr = objOMan.FnInitPage(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
             objXmlMsg.FuncGetXMLString(arrstr(1), ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema)
-            FnPageInitFuncs = CStr(arrstr(0))
+            FnPageInitFuncs = arrstr(0)
             FnExecuteTask()
         Catch
             Throw

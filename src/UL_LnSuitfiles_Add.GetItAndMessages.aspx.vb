@@ -118,7 +118,7 @@ Partial Public Class UL_LnSuitfiles_Add
 
     Private Function FnGetIt()
         Try
-            Dim StrKeyValGetIt As String = CType(Request.Form("txtGetIt"), String).ToUpper()
+            Dim StrKeyValGetIt As String = Request.Form("txtGetIt").ToUpper()
             Dim HshGetItInfo As New Collection
             HshGetItInfo = objUIFunctions.FnGetItCommon(StrKeyValGetIt, FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 2), Session("evUsrId"), Session("evJobRole"))
             If IsNothing(HshGetItInfo) Then
