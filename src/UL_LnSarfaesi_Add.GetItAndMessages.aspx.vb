@@ -26,10 +26,10 @@ Partial Public Class UL_LnSarfaesi_Add
     Private Function FnGHUToolBarAction(ByVal Action As String, Optional ByVal blnFrmShowMsg As Boolean = False)
         Try
             'Declare Necessary Variables
-            Dim StrUQMsgId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            Dim Screen_Name As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            Dim mstrMnuNamePath As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
-            Dim mstrAcsRghts As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            Dim strMenuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            Dim strScreenId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            Dim strMenuPath As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+            Dim strAccessRights As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
 
             If ToolTxt.Value.Trim = "G" Then 'Get Draft
                 If blnFrmShowMsg = False Then
@@ -38,14 +38,14 @@ Partial Public Class UL_LnSarfaesi_Add
                                                          Format(Now().Date, Global_asax.DateFormat), "GetDraft")
                 End If
                 If FnRtnColValue("evOprtnTag") = "V" Then
-                    Session.Add(Screen_Name & "CALLED", "G")
+                    Session.Add(strScreenId & "CALLED", "G")
                     FnChangeColValues("evOprtnTag", "G")
                     AsgnEntColintoStorage()
                     AsgnDsfldsintoSession()
                     If IsChildPage = True Then
-                        Response.Redirect(StrAddPageName & "?ACR=" & mstrAcsRghts & "&MID=" & StrUQMsgId & "&SCR=" & Screen_Name & "&MPT=" & mstrMnuNamePath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                        Response.Redirect(StrAddPageName & "?ACR=" & strAccessRights & "&MID=" & strMenuId & "&SCR=" & strScreenId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                     Else
-                        Response.Redirect(StrAddPageName & "?ACR=" & mstrAcsRghts & "&MID=" & StrUQMsgId & "&SCR=" & Screen_Name & "&MPT=" & mstrMnuNamePath & "&SCRTYP=" & StrScrType, False)
+                        Response.Redirect(StrAddPageName & "?ACR=" & strAccessRights & "&MID=" & strMenuId & "&SCR=" & strScreenId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType, False)
                     End If
                 Else
                     FnChangeColValues("evOprtnTag", "G")
@@ -61,14 +61,14 @@ Partial Public Class UL_LnSarfaesi_Add
                                                          Format(Now().Date, Global_asax.DateFormat), "History")
                 End If
                 If FnRtnColValue("evOprtnTag") = "V" Then
-                    Session.Add(Screen_Name & "CALLED", "H")
+                    Session.Add(strScreenId & "CALLED", "H")
                     FnChangeColValues("evOprtnTag", "H")
                     AsgnEntColintoStorage()
                     AsgnDsfldsintoSession()
                     If IsChildPage = True Then
-                        Response.Redirect(StrAddPageName & "?ACR=" & mstrAcsRghts & "&MID=" & StrUQMsgId & "&SCR=" & Screen_Name & "&MPT=" & mstrMnuNamePath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                        Response.Redirect(StrAddPageName & "?ACR=" & strAccessRights & "&MID=" & strMenuId & "&SCR=" & strScreenId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                     Else
-                        Response.Redirect(StrAddPageName & "?ACR=" & mstrAcsRghts & "&MID=" & StrUQMsgId & "&SCR=" & Screen_Name & "&MPT=" & mstrMnuNamePath & "&SCRTYP=" & StrScrType, False)
+                        Response.Redirect(StrAddPageName & "?ACR=" & strAccessRights & "&MID=" & strMenuId & "&SCR=" & strScreenId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType, False)
                     End If
                 Else
                     FnChangeColValues("evOprtnTag", "H")
@@ -83,14 +83,14 @@ Partial Public Class UL_LnSarfaesi_Add
                                                          Format(Now().Date, Global_asax.DateFormat), "GetUnauthorised")
                 End If
                 If FnRtnColValue("evOprtnTag") = "V" Then
-                    Session.Add(Screen_Name & "CALLED", "U")
+                    Session.Add(strScreenId & "CALLED", "U")
                     FnChangeColValues("evOprtnTag", "U")
                     AsgnEntColintoStorage()
                     AsgnDsfldsintoSession()
                     If IsChildPage = True Then
-                        Response.Redirect(StrAddPageName & "?ACR=" & mstrAcsRghts & "&MID=" & StrUQMsgId & "&SCR=" & Screen_Name & "&MPT=" & mstrMnuNamePath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                        Response.Redirect(StrAddPageName & "?ACR=" & strAccessRights & "&MID=" & strMenuId & "&SCR=" & strScreenId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                     Else
-                        Response.Redirect(StrAddPageName & "?ACR=" & mstrAcsRghts & "&MID=" & StrUQMsgId & "&SCR=" & Screen_Name & "&MPT=" & mstrMnuNamePath & "&SCRTYP=" & StrScrType, False)
+                        Response.Redirect(StrAddPageName & "?ACR=" & strAccessRights & "&MID=" & strMenuId & "&SCR=" & strScreenId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType, False)
                     End If
                 Else
                     FnChangeColValues("evOprtnTag", "U")
@@ -219,7 +219,7 @@ Partial Public Class UL_LnSarfaesi_Add
     Private Function FnIsMsgTypeExist(ByVal StrXML As String, ByVal MsgType As String) As Boolean
         Dim XDoc As XmlDocument
         Dim XElement, XNode As XmlNode
-        Dim mbStopExecuting As Integer
+        Dim intMsgCount As Integer
         Try
             XDoc = New XmlDocument
             'Load XML from the string
@@ -227,8 +227,8 @@ Partial Public Class UL_LnSarfaesi_Add
             'Get the root node from the xml
             XElement = XDoc.SelectSingleNode("ERRMSG")
             'Searching for specific message type
-            mbStopExecuting = XElement.SelectNodes(MsgType).Count
-            If mbStopExecuting > 0 Then
+            intMsgCount = XElement.SelectNodes(MsgType).Count
+            If intMsgCount > 0 Then
                 FnIsMsgTypeExist = True
                 Exit Function
             End If

@@ -279,8 +279,8 @@ Partial Public Class UL_LnSarfaesi_Add
             ' evOMSplValue is registered as a startup script exactly as given, so it must hold
             ' complete script markup.
             If Not (FnRtnColValue("evOMSplValue") = "") Then
-                Dim Selector As String = FnRtnColValue("evOMSplValue")
-                Page.RegisterStartupScript("btnHidden", Selector)
+                Dim strOMSplValue As String = FnRtnColValue("evOMSplValue")
+                Page.RegisterStartupScript("btnHidden", strOMSplValue)
             End If
 
         Catch ex As Exception
@@ -360,11 +360,11 @@ Partial Public Class UL_LnSarfaesi_Add
                     Session("BtnTriggered") = "BtnUp"
                 End If
                 Me.ViewState("IsFromPostBack") = "False"
-                Dim StrOuterTbl As String = FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 2)
+                Dim strScreenId As String = FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 2)
                 ' The stored entity collection and dataset for this prefix are cleared so they are
                 ' not loaded again.
-                Session(StrOuterTbl & "EntColl") = Nothing
-                Session(StrOuterTbl & "Dsflds") = Nothing
+                Session(strScreenId & "EntColl") = Nothing
+                Session(strScreenId & "Dsflds") = Nothing
             Else
                 'Btn U Not From Post Back and Else Part of CheckFroPrompt: When Record is modified then GHU is triggered and then U is clicked on Msg Page
                 If Not IsNothing(Me.ViewState("IsFromEvent")) Then
@@ -776,20 +776,20 @@ Partial Public Class UL_LnSarfaesi_Add
             Dim strChildXML As String
             Dim xmlDoc As XmlDocument = New XmlDocument
             Dim rel As DataRelation
-            Dim iX As String
+            Dim strMenuId As String
             Dim TmStmp As String
             Dim BCnt, FCnt As Integer
 
             ' The MID query value takes priority over part 1 of the hidden field.
             If Request.QueryString("MID") <> "" Then
-                iX = Request.QueryString("MID")
+                strMenuId = Request.QueryString("MID")
             Else
-                iX = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+                strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
             End If
             Dim dtNow As DateTime = Now
             TmStmp = Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString
             'pass type,date properties to gets the corresponding child menu details
-            ODSGetChildren = ObjOmMgr.FnGetChildMnuDetl(TmStmp, StrToolTxt, Session("evUsrId"), iX, Session("evJobRole"))
+            ODSGetChildren = ObjOmMgr.FnGetChildMnuDetl(TmStmp, StrToolTxt, Session("evUsrId"), strMenuId, Session("evJobRole"))
             ODSGetChildren.DataSetName = "menubars"
             If ODSGetChildren.Tables.Count > 0 Then
                 ODSGetChildren.Tables(0).TableName = "menus"
@@ -870,19 +870,19 @@ Partial Public Class UL_LnSarfaesi_Add
 
     'Method for assigning the captions
     Private Sub ProcAsgnValToCaptn(ByRef xmlDoc As XmlDocument)
-        Dim PrtVal, strPrdCode As String
+        Dim strPGCaption, strMenuId As String
         Try
-            strPrdCode = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            PrtVal = FnAsgnCaptn(xmlDoc, "", "PGCaption", objTdll.FNReadResource(strPrdCode + "_PGCaption", strlang, "CAPTION"))
+            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            strPGCaption = FnAsgnCaptn(xmlDoc, "", "PGCaption", objTdll.FNReadResource(strMenuId + "_PGCaption", strlang, "CAPTION"))
             ' An empty resource caption falls back to the product name.
-            If PrtVal = "" Then
-                LTXTPGCaption.Text = (ObjDAL.FnGetPrdName(strPrdCode))
+            If strPGCaption = "" Then
+                LTXTPGCaption.Text = (ObjDAL.FnGetPrdName(strMenuId))
             Else
-                LTXTPGCaption.Text = PrtVal
+                LTXTPGCaption.Text = strPGCaption
             End If
-            LTXTBrID.Text = FnAsgnCaptn(xmlDoc, "Branch ID", "BrID", objTdll.FNReadResource(strPrdCode + "_BrID", strlang, "CAPTION"))
-            LTXTPrdID.Text = FnAsgnCaptn(xmlDoc, "Product ID", "PrdID", objTdll.FNReadResource(strPrdCode + "_PrdID", strlang, "CAPTION"))
-            LTXTAcctID.Text = FnAsgnCaptn(xmlDoc, "Account ID", "AcctID", objTdll.FNReadResource(strPrdCode + "_AcctID", strlang, "CAPTION"))
+            LTXTBrID.Text = FnAsgnCaptn(xmlDoc, "Branch ID", "BrID", objTdll.FNReadResource(strMenuId + "_BrID", strlang, "CAPTION"))
+            LTXTPrdID.Text = FnAsgnCaptn(xmlDoc, "Product ID", "PrdID", objTdll.FNReadResource(strMenuId + "_PrdID", strlang, "CAPTION"))
+            LTXTAcctID.Text = FnAsgnCaptn(xmlDoc, "Account ID", "AcctID", objTdll.FNReadResource(strMenuId + "_AcctID", strlang, "CAPTION"))
 
         Catch
             Throw
@@ -900,10 +900,10 @@ Partial Public Class UL_LnSarfaesi_Add
 
     Private Function FnToolbarActions(ByVal Action As String, Optional ByVal blnFrmShowMsg As Boolean = False) As Object
         '*If blnFrmShowMsg=True it is called for SM or Short Msg invocations from screen
-        Dim StrMPgCode As String
-        Dim StrPgMdCode As String
-        Dim StrAcr As String
-        Dim StrScr As String
+        Dim strMenuId As String
+        Dim strMenuPath As String
+        Dim strAccessRights As String
+        Dim strScreenId As String
         ' Each toolbar letter is handled one of two ways. In view mode (tag "V") the action is
         ' handed to the entry page through a redirect. Otherwise the matching Proc routine runs on
         ' this page. A letter with no Case only reaches the closing storage writes.
@@ -919,10 +919,10 @@ Partial Public Class UL_LnSarfaesi_Add
             Me.ViewState("PreTBAction") = Microsoft.VisualBasic.Right(FnRtnColValue("evOprtnTag"), 1)
             ' The hidden value's positions map to query keys in a different order: 1 is MID, 2 is
             ' SCR, 3 is MPT and 4 is ACR. The redirect URLs below depend on that mapping.
-            StrMPgCode = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            StrScr = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            StrPgMdCode = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
-            StrAcr = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            strScreenId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            strMenuPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+            strAccessRights = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
 
             Select Case Action
                 Case "F"
@@ -937,7 +937,7 @@ Partial Public Class UL_LnSarfaesi_Add
                     ' before storage is saved, so the entry page reads the new action. Session.Add
                     ' replaces any earlier flag under the same key.
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(StrScr & "CALLED", "F")
+                        Session.Add(strScreenId & "CALLED", "F")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
@@ -945,10 +945,10 @@ Partial Public Class UL_LnSarfaesi_Add
                             ' Redirect is called with endResponse False, so execution continues
                             ' after it. The closing storage writes after End Select then run a
                             ' second time on this path.
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMPgCode & "&SCR=" & StrScr & "&MPT=" & StrPgMdCode & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAccessRights & "&MID=" & strMenuId & "&SCR=" & strScreenId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                             '* Cannot use Page.Redirect() as redirects control to BtnDown() before finishing the following executions of this sub
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMPgCode & "&SCR=" & StrScr & "&MPT=" & StrPgMdCode & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAccessRights & "&MID=" & strMenuId & "&SCR=" & strScreenId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         ' Only Draft and Confirm pass True as the third argument when setting the
@@ -969,14 +969,14 @@ Partial Public Class UL_LnSarfaesi_Add
                         objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now().Date, Global_asax.DateFormat), "Delete")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(StrScr & "CALLED", "D")
+                        Session.Add(strScreenId & "CALLED", "D")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMPgCode & "&SCR=" & StrScr & "&MPT=" & StrPgMdCode & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAccessRights & "&MID=" & strMenuId & "&SCR=" & strScreenId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMPgCode & "&SCR=" & StrScr & "&MPT=" & StrPgMdCode & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAccessRights & "&MID=" & strMenuId & "&SCR=" & strScreenId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -987,14 +987,14 @@ Partial Public Class UL_LnSarfaesi_Add
                         objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now().Date, Global_asax.DateFormat), "Add")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(StrScr & "CALLED", "N")
+                        Session.Add(strScreenId & "CALLED", "N")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMPgCode & "&SCR=" & StrScr & "&MPT=" & StrPgMdCode & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAccessRights & "&MID=" & strMenuId & "&SCR=" & strScreenId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMPgCode & "&SCR=" & StrScr & "&MPT=" & StrPgMdCode & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAccessRights & "&MID=" & strMenuId & "&SCR=" & strScreenId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -1005,14 +1005,14 @@ Partial Public Class UL_LnSarfaesi_Add
                         objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now().Date, Global_asax.DateFormat), "Modify")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(StrScr & "CALLED", "M")
+                        Session.Add(strScreenId & "CALLED", "M")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMPgCode & "&SCR=" & StrScr & "&MPT=" & StrPgMdCode & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAccessRights & "&MID=" & strMenuId & "&SCR=" & strScreenId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMPgCode & "&SCR=" & StrScr & "&MPT=" & StrPgMdCode & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAccessRights & "&MID=" & strMenuId & "&SCR=" & strScreenId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -1023,7 +1023,7 @@ Partial Public Class UL_LnSarfaesi_Add
                         objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now().Date, Global_asax.DateFormat), "Cancel")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(StrScr & "CALLED", "Z")
+                        Session.Add(strScreenId & "CALLED", "Z")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
@@ -1031,7 +1031,7 @@ Partial Public Class UL_LnSarfaesi_Add
                         ' page falls through to the BtnUp step below, even after its tag and
                         ' storage have been set for Cancel.
                         If Not (IsChildPage = True) Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMPgCode & "&SCR=" & StrScr & "&MPT=" & StrPgMdCode & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAccessRights & "&MID=" & strMenuId & "&SCR=" & strScreenId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType, False)
                             ' Exit Function skips the closing AsgnEntColintoStorage and
                             ' AsgnDsfldsintoSession calls, which every other path reaches.
                             Exit Function
@@ -1054,14 +1054,14 @@ Partial Public Class UL_LnSarfaesi_Add
                         objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now().Date, Global_asax.DateFormat), "Confirm")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(StrScr & "CALLED", "C")
+                        Session.Add(strScreenId & "CALLED", "C")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMPgCode & "&SCR=" & StrScr & "&MPT=" & StrPgMdCode & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAccessRights & "&MID=" & strMenuId & "&SCR=" & strScreenId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMPgCode & "&SCR=" & StrScr & "&MPT=" & StrPgMdCode & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAccessRights & "&MID=" & strMenuId & "&SCR=" & strScreenId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         ' Confirm, like Draft, passes True here, while Approve, Reject and the
@@ -1074,14 +1074,14 @@ Partial Public Class UL_LnSarfaesi_Add
                         objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now().Date, Global_asax.DateFormat), "Approval")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(StrScr & "CALLED", "A")
+                        Session.Add(strScreenId & "CALLED", "A")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMPgCode & "&SCR=" & StrScr & "&MPT=" & StrPgMdCode & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAccessRights & "&MID=" & strMenuId & "&SCR=" & strScreenId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMPgCode & "&SCR=" & StrScr & "&MPT=" & StrPgMdCode & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAccessRights & "&MID=" & strMenuId & "&SCR=" & strScreenId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -1092,14 +1092,14 @@ Partial Public Class UL_LnSarfaesi_Add
                         objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now().Date, Global_asax.DateFormat), "Reject")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(StrScr & "CALLED", "R")
+                        Session.Add(strScreenId & "CALLED", "R")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMPgCode & "&SCR=" & StrScr & "&MPT=" & StrPgMdCode & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAccessRights & "&MID=" & strMenuId & "&SCR=" & strScreenId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMPgCode & "&SCR=" & StrScr & "&MPT=" & StrPgMdCode & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAccessRights & "&MID=" & strMenuId & "&SCR=" & strScreenId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -1110,14 +1110,14 @@ Partial Public Class UL_LnSarfaesi_Add
                         objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now().Date, Global_asax.DateFormat), "Clear")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(StrScr & "CALLED", "L")
+                        Session.Add(strScreenId & "CALLED", "L")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMPgCode & "&SCR=" & StrScr & "&MPT=" & StrPgMdCode & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAccessRights & "&MID=" & strMenuId & "&SCR=" & strScreenId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMPgCode & "&SCR=" & StrScr & "&MPT=" & StrPgMdCode & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAccessRights & "&MID=" & strMenuId & "&SCR=" & strScreenId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         ' Clear is the only in-page action that leaves the tag unchanged before
@@ -1138,14 +1138,14 @@ Partial Public Class UL_LnSarfaesi_Add
                         objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now().Date, Global_asax.DateFormat), "History")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(StrScr & "CALLED", "H")
+                        Session.Add(strScreenId & "CALLED", "H")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMPgCode & "&SCR=" & StrScr & "&MPT=" & StrPgMdCode & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAccessRights & "&MID=" & strMenuId & "&SCR=" & strScreenId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMPgCode & "&SCR=" & StrScr & "&MPT=" & StrPgMdCode & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAccessRights & "&MID=" & strMenuId & "&SCR=" & strScreenId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -1159,14 +1159,14 @@ Partial Public Class UL_LnSarfaesi_Add
                         objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now().Date, Global_asax.DateFormat), "GetDraft")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(StrScr & "CALLED", "G")
+                        Session.Add(strScreenId & "CALLED", "G")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMPgCode & "&SCR=" & StrScr & "&MPT=" & StrPgMdCode & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAccessRights & "&MID=" & strMenuId & "&SCR=" & strScreenId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMPgCode & "&SCR=" & StrScr & "&MPT=" & StrPgMdCode & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAccessRights & "&MID=" & strMenuId & "&SCR=" & strScreenId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -1177,14 +1177,14 @@ Partial Public Class UL_LnSarfaesi_Add
                         objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now().Date, Global_asax.DateFormat), "GetUnauthorised")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(StrScr & "CALLED", "U")
+                        Session.Add(strScreenId & "CALLED", "U")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMPgCode & "&SCR=" & StrScr & "&MPT=" & StrPgMdCode & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAccessRights & "&MID=" & strMenuId & "&SCR=" & strScreenId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMPgCode & "&SCR=" & StrScr & "&MPT=" & StrPgMdCode & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAccessRights & "&MID=" & strMenuId & "&SCR=" & strScreenId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -1195,14 +1195,14 @@ Partial Public Class UL_LnSarfaesi_Add
                         objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now().Date, Global_asax.DateFormat), "Execute")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(StrScr & "CALLED", "E")
+                        Session.Add(strScreenId & "CALLED", "E")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMPgCode & "&SCR=" & StrScr & "&MPT=" & StrPgMdCode & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAccessRights & "&MID=" & strMenuId & "&SCR=" & strScreenId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMPgCode & "&SCR=" & StrScr & "&MPT=" & StrPgMdCode & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAccessRights & "&MID=" & strMenuId & "&SCR=" & strScreenId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)

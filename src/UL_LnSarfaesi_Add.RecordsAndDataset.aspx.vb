@@ -154,22 +154,22 @@ Partial Public Class UL_LnSarfaesi_Add
     ''' </summary>
     Public Function ProcAsgnKeyFldValToSes()
         Try
-            Dim StrPNm As String = ""
+            Dim strScreenId As String = ""
             ' The page name is item 2 of the hidden query-string value. An empty result gives a
             ' bare "CALLED" key shared by every page with the same problem.
-            StrPNm = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            strScreenId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
             ' Plain assignment starts the value over, so an earlier key for this page is replaced,
             ' not appended to.
-            Session(StrPNm & "CALLED") = StrPNm & StrSeperator
-            Session(StrPNm & "CALLED") += "E" & StrSeperator
+            Session(strScreenId & "CALLED") = strScreenId & StrSeperator
+            Session(strScreenId & "CALLED") += "E" & StrSeperator
             ' The parent toolbar action is read from session as it stands.
-            Session(StrPNm & "CALLED") += Session(StrPNm & "PrntTlBarAXN") + StrSeperator
-            Session(StrPNm & "CALLED") += TXTBrID.Text & StrSeperator
-            Session(StrPNm & "CALLED") += TXTPrdID.Text & StrSeperator
+            Session(strScreenId & "CALLED") += Session(strScreenId & "PrntTlBarAXN") + StrSeperator
+            Session(strScreenId & "CALLED") += TXTBrID.Text & StrSeperator
+            Session(strScreenId & "CALLED") += TXTPrdID.Text & StrSeperator
             ' Result is six fields: page name, "E", toolbar action, branch, product, account.
             ' StrSeperator comes between them, with none after the account. Readers split by
             ' position, so keep this order.
-            Session(StrPNm & "CALLED") += TXTAcctID.Text
+            Session(strScreenId & "CALLED") += TXTAcctID.Text
 
         Catch
             Throw

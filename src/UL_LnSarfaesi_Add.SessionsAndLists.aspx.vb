@@ -136,16 +136,16 @@ Partial Public Class UL_LnSarfaesi_Add
     ''' <remarks></remarks>
     Private Function FnGetItAction()
         Try
-            Dim HDNID = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            Dim strScreenId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
             Dim strAction As String
             ' Both session entries, keyed by the SCR part of the hidden field, must exist, or
             ' nothing is restored. The operation tag is set before the key fields and toolbar are
             ' restored.
-            If Session(HDNID & "PrntTlBarAXN") Is Nothing = False Then
-                If Session(HDNID & "CALLED") Is Nothing = False Then
-                    strAction = Session(HDNID & "PrntTlBarAXN")
+            If Session(strScreenId & "PrntTlBarAXN") Is Nothing = False Then
+                If Session(strScreenId & "CALLED") Is Nothing = False Then
+                    strAction = Session(strScreenId & "PrntTlBarAXN")
                     FnChangeColValues("evOprtnTag", strAction, False)
-                    ProcRetKeyFldValFrmSes(Session(HDNID & "CALLED"))
+                    ProcRetKeyFldValFrmSes(Session(strScreenId & "CALLED"))
                 End If
             End If
         Catch
