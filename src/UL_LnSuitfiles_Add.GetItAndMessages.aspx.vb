@@ -34,25 +34,25 @@ Partial Public Class UL_LnSuitfiles_Add
 
     Private Function FnGHUToolBarAction(ByVal Action As String, Optional ByVal blnFrmShowMsg As Boolean = False)
         Try
-            Dim ScrId As String = FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 1)
-            Dim StrGhuKey As String = FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 2)
-            Dim StrMP As String = FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 3)
-            Dim StrACRights As String = FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 4)
+            Dim strMenuId As String = FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 1)
+            Dim strScreenId As String = FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 2)
+            Dim strMenuPath As String = FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 3)
+            Dim strAccessRights As String = FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 4)
             If Me.ToolTxt.Value.Trim() = "G" Then
                 If blnFrmShowMsg = False Then
                     Me.objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "GetDraft")
                 End If
 
                 If FnRtnColValue("evOprtnTag") = "V" Then
-                    Session.Add(StrGhuKey & "CALLED", "G")
+                    Session.Add(strScreenId & "CALLED", "G")
                     FnChangeColValues("evOprtnTag", "G")
                     AsgnEntColintoStorage()
                     AsgnDsfldsintoSession()
                     If IsChildPage = True Then
-                        Response.Redirect(StrAddPageName + "?ACR=" & StrACRights & "&MID=" & ScrId & "&SCR=" & StrGhuKey & "&MPT=" & StrMP & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                        Response.Redirect(StrAddPageName + "?ACR=" & strAccessRights & "&MID=" & strMenuId & "&SCR=" & strScreenId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
 
                     Else
-                        Response.Redirect(StrAddPageName + "?ACR=" & StrACRights & "&MID=" & ScrId & "&SCR=" & StrGhuKey & "&MPT=" & StrMP & "&SCRTYP=" & StrScrType, False)
+                        Response.Redirect(StrAddPageName + "?ACR=" & strAccessRights & "&MID=" & strMenuId & "&SCR=" & strScreenId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType, False)
                     End If
                 Else
                     FnChangeColValues("evOprtnTag", "G")
@@ -66,15 +66,15 @@ Partial Public Class UL_LnSuitfiles_Add
                 End If
 
                 If FnRtnColValue("evOprtnTag") = "V" Then
-                    Session.Add(StrGhuKey & "CALLED", "H")
+                    Session.Add(strScreenId & "CALLED", "H")
                     FnChangeColValues("evOprtnTag", "H")
                     AsgnEntColintoStorage()
                     AsgnDsfldsintoSession()
                     If IsChildPage = True Then
-                        Response.Redirect(StrAddPageName + "?ACR=" & StrACRights & "&MID=" & ScrId & "&SCR=" & StrGhuKey & "&MPT=" & StrMP & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                        Response.Redirect(StrAddPageName + "?ACR=" & strAccessRights & "&MID=" & strMenuId & "&SCR=" & strScreenId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
 
                     Else
-                        Response.Redirect(StrAddPageName + "?ACR=" & StrACRights & "&MID=" & ScrId & "&SCR=" & StrGhuKey & "&MPT=" & StrMP & "&SCRTYP=" & StrScrType, False)
+                        Response.Redirect(StrAddPageName + "?ACR=" & strAccessRights & "&MID=" & strMenuId & "&SCR=" & strScreenId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType, False)
                     End If
                 Else
                     FnChangeColValues("evOprtnTag", "H")
@@ -88,15 +88,15 @@ Partial Public Class UL_LnSuitfiles_Add
                 End If
 
                 If FnRtnColValue("evOprtnTag") = "V" Then
-                    Session.Add(StrGhuKey & "CALLED", "U")
+                    Session.Add(strScreenId & "CALLED", "U")
                     FnChangeColValues("evOprtnTag", "U")
                     AsgnEntColintoStorage()
                     AsgnDsfldsintoSession()
                     If IsChildPage = True Then
-                        Response.Redirect(StrAddPageName + "?ACR=" & StrACRights & "&MID=" & ScrId & "&SCR=" & StrGhuKey & "&MPT=" & StrMP & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                        Response.Redirect(StrAddPageName + "?ACR=" & strAccessRights & "&MID=" & strMenuId & "&SCR=" & strScreenId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
 
                     Else
-                        Response.Redirect(StrAddPageName + "?ACR=" & StrACRights & "&MID=" & ScrId & "&SCR=" & StrGhuKey & "&MPT=" & StrMP & "&SCRTYP=" & StrScrType, False)
+                        Response.Redirect(StrAddPageName + "?ACR=" & strAccessRights & "&MID=" & strMenuId & "&SCR=" & strScreenId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType, False)
 
                     End If
                 Else
@@ -119,36 +119,36 @@ Partial Public Class UL_LnSuitfiles_Add
     Private Function FnGetIt()
         Try
             Dim StrKeyValGetIt As String = Request.Form("txtGetIt").ToUpper()
-            Dim HshGetItInfo As New Collection
-            HshGetItInfo = objUIFunctions.FnGetItCommon(StrKeyValGetIt, FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 2), Session("evUsrId"), Session("evJobRole"))
-            If IsNothing(HshGetItInfo) Then
+            Dim colGetIt As New Collection
+            colGetIt = objUIFunctions.FnGetItCommon(StrKeyValGetIt, FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 2), Session("evUsrId"), Session("evJobRole"))
+            If IsNothing(colGetIt) Then
                 Me.SetFocus("txtGetIt")
             Else
                 Session("BtnTriggered") = "btnGetIt"
-                If (HshGetItInfo("HasValues") = -1) Then
+                If (colGetIt("HasValues") = -1) Then
                     Dim StrTemp As String
                     StrTemp = Me.HdnPageQryStrVal.Value
-                    Me.HdnPageQryStrVal.Value = HshGetItInfo("MnuId") + "|"
-                    Me.HdnPageQryStrVal.Value += HshGetItInfo("ScreenId") + "|"
-                    Me.HdnPageQryStrVal.Value += HshGetItInfo("MenuPath") + "|"
-                    Me.HdnPageQryStrVal.Value += HshGetItInfo("AccessRights")
-                    Session.Item(HshGetItInfo("ScreenId") & "CALLED") = HshGetItInfo("ScrAcronym") + StrSeperator
-                    Session.Item(HshGetItInfo("ScreenId") & "CALLED") += HshGetItInfo("ScrType") + StrSeperator
-                    Session.Item(HshGetItInfo("ScreenId") & "CALLED") += HshGetItInfo("Mode") + StrSeperator
-                    Session.Item(HshGetItInfo("ScreenId") & "CALLED") += HshGetItInfo("KeyFields")
-                    Session.Item(HshGetItInfo("ScreenId") & "PrntTlBarAXN") = HshGetItInfo("Mode")
-                    If HshGetItInfo("SplitLength") > 1 Then
-                        Select Case UCase(HshGetItInfo("ScrType"))
+                    Me.HdnPageQryStrVal.Value = colGetIt("MnuId") + "|"
+                    Me.HdnPageQryStrVal.Value += colGetIt("ScreenId") + "|"
+                    Me.HdnPageQryStrVal.Value += colGetIt("MenuPath") + "|"
+                    Me.HdnPageQryStrVal.Value += colGetIt("AccessRights")
+                    Session.Item(colGetIt("ScreenId") & "CALLED") = colGetIt("ScrAcronym") + StrSeperator
+                    Session.Item(colGetIt("ScreenId") & "CALLED") += colGetIt("ScrType") + StrSeperator
+                    Session.Item(colGetIt("ScreenId") & "CALLED") += colGetIt("Mode") + StrSeperator
+                    Session.Item(colGetIt("ScreenId") & "CALLED") += colGetIt("KeyFields")
+                    Session.Item(colGetIt("ScreenId") & "PrntTlBarAXN") = colGetIt("Mode")
+                    If colGetIt("SplitLength") > 1 Then
+                        Select Case UCase(colGetIt("ScrType"))
                             Case "EV"
                                 Session("evScrType") = "EV"
-                                RegisterStartupScript("OpenNewWindow", HshGetItInfo("PageType"))
+                                RegisterStartupScript("OpenNewWindow", colGetIt("PageType"))
                             Case "N"
-                                RegisterStartupScript("OpenNewWindow", HshGetItInfo("PageType"))
+                                RegisterStartupScript("OpenNewWindow", colGetIt("PageType"))
                             Case Else
-                                Response.Redirect(HshGetItInfo("PageType"), False)
+                                Response.Redirect(colGetIt("PageType"), False)
                         End Select
                     Else
-                        Response.Redirect(HshGetItInfo("PageType"), False)
+                        Response.Redirect(colGetIt("PageType"), False)
                     End If
                     Me.HdnPageQryStrVal.Value = StrTemp
                 End If

@@ -31,20 +31,20 @@ Partial Public Class UL_LnSuitfiles_Add
             Dim strChildXML As String
             Dim xmlDoc As XmlDocument = New XmlDocument
             Dim rel As DataRelation
-            Dim iX As String
+            Dim strMenuId As String
             Dim TmStmp As String
             Dim BCnt, FCnt As Integer
 
             ' The MID query value takes priority over part 1 of the hidden field.
             If Request.QueryString("MID") <> "" Then
-                iX = Request.QueryString("MID")
+                strMenuId = Request.QueryString("MID")
             Else
-                iX = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+                strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
             End If
             Dim dtNow As DateTime = Now
             TmStmp = Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString
             'pass type,date properties to gets the corresponding child menu details
-            ODSGetChildren = ObjOmMgr.FnGetChildMnuDetl(TmStmp, StrToolTxt, Session("evUsrId"), iX, Session("evJobRole"))
+            ODSGetChildren = ObjOmMgr.FnGetChildMnuDetl(TmStmp, StrToolTxt, Session("evUsrId"), strMenuId, Session("evJobRole"))
             ODSGetChildren.DataSetName = "menubars"
             If ODSGetChildren.Tables.Count > 0 Then
                 ODSGetChildren.Tables(0).TableName = "menus"
@@ -125,19 +125,19 @@ Partial Public Class UL_LnSuitfiles_Add
 
     'Method for assigning the captions
     Private Sub ProcAsgnValToCaptn(ByRef xmlDoc As XmlDocument)
-        Dim PrtVal, strPrdCode As String
+        Dim strPGCaption, strMenuId As String
         Try
-            strPrdCode = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            PrtVal = FnAsgnCaptn(xmlDoc, "", "PGCaption", objTdll.FNReadResource(strPrdCode + "_PGCaption", strlang, "CAPTION"))
+            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            strPGCaption = FnAsgnCaptn(xmlDoc, "", "PGCaption", objTdll.FNReadResource(strMenuId + "_PGCaption", strlang, "CAPTION"))
             ' An empty resource caption falls back to the product name.
-            If PrtVal = "" Then
-                LTXTPGCaption.Text = (ObjDAL.FnGetPrdName(strPrdCode))
+            If strPGCaption = "" Then
+                LTXTPGCaption.Text = (ObjDAL.FnGetPrdName(strMenuId))
             Else
-                LTXTPGCaption.Text = PrtVal
+                LTXTPGCaption.Text = strPGCaption
             End If
-            LTXTBrID.Text = FnAsgnCaptn(xmlDoc, "Branch ID", "BrID", objTdll.FNReadResource(strPrdCode + "_BrID", strlang, "CAPTION"))
-            LTXTPrdID.Text = FnAsgnCaptn(xmlDoc, "Product ID", "PrdID", objTdll.FNReadResource(strPrdCode + "_PrdID", strlang, "CAPTION"))
-            LTXTAcctID.Text = FnAsgnCaptn(xmlDoc, "Account ID", "AcctID", objTdll.FNReadResource(strPrdCode + "_AcctID", strlang, "CAPTION"))
+            LTXTBrID.Text = FnAsgnCaptn(xmlDoc, "Branch ID", "BrID", objTdll.FNReadResource(strMenuId + "_BrID", strlang, "CAPTION"))
+            LTXTPrdID.Text = FnAsgnCaptn(xmlDoc, "Product ID", "PrdID", objTdll.FNReadResource(strMenuId + "_PrdID", strlang, "CAPTION"))
+            LTXTAcctID.Text = FnAsgnCaptn(xmlDoc, "Account ID", "AcctID", objTdll.FNReadResource(strMenuId + "_AcctID", strlang, "CAPTION"))
 
         Catch
             Throw

@@ -300,8 +300,8 @@ Partial Public Class UL_LnSuitfiles_Add
             ' evOMSplValue is registered as a startup script exactly as given, so it must hold
             ' complete script markup.
             If Not (FnRtnColValue("evOMSplValue") = "") Then
-                Dim Selector As String = FnRtnColValue("evOMSplValue")
-                Page.RegisterStartupScript("btnHidden", Selector)
+                Dim strOMSplValue As String = FnRtnColValue("evOMSplValue")
+                Page.RegisterStartupScript("btnHidden", strOMSplValue)
             End If
 
         Catch ex As Exception
@@ -381,11 +381,11 @@ Partial Public Class UL_LnSuitfiles_Add
                     Session("BtnTriggered") = "BtnUp"
                 End If
                 Me.ViewState("IsFromPostBack") = "False"
-                Dim StrOuterTbl As String = FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 2)
+                Dim strScreenId As String = FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 2)
                 ' The stored entity collection and dataset for this prefix are cleared so they are
                 ' not loaded again.
-                Session(StrOuterTbl & "EntColl") = Nothing
-                Session(StrOuterTbl & "Dsflds") = Nothing
+                Session(strScreenId & "EntColl") = Nothing
+                Session(strScreenId & "Dsflds") = Nothing
             Else
                 'Btn U Not From Post Back and Else Part of CheckFroPrompt: When Record is modified then GHU is triggered and then U is clicked on Msg Page
                 If Not IsNothing(Me.ViewState("IsFromEvent")) Then

@@ -193,15 +193,15 @@ Partial Public Class UL_LnSuitfiles_Add
     ''' </summary>
     Public Function ProcAsgnKeyFldValToSes()
         Try
-            Dim strCalled As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            Dim strScreenId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
             ' The first step is a plain assignment, so a second call replaces the string instead
             ' of appending to the previous one.
-            Session(strCalled & "CALLED") = strCalled & StrSeperator
-            Session(strCalled & "CALLED") += "E" & StrSeperator 'TEMPLATE FOR OTHER SCREENS -  THIS SCREEN ONLY E - ENQUIRY TEMPLATE IS POSSIBLE FOR OTHER TRACKING CALL UP SCREENS.
-            Session(strCalled & "CALLED") += Session(strCalled & "PrntTlBarAXN") + StrSeperator
-            Session(strCalled & "CALLED") += TXTBrID.Text & StrSeperator
-            Session(strCalled & "CALLED") += TXTPrdID.Text & StrSeperator
-            Session(strCalled & "CALLED") += TXTAcctID.Text
+            Session(strScreenId & "CALLED") = strScreenId & StrSeperator
+            Session(strScreenId & "CALLED") += "E" & StrSeperator 'TEMPLATE FOR OTHER SCREENS -  THIS SCREEN ONLY E - ENQUIRY TEMPLATE IS POSSIBLE FOR OTHER TRACKING CALL UP SCREENS.
+            Session(strScreenId & "CALLED") += Session(strScreenId & "PrntTlBarAXN") + StrSeperator
+            Session(strScreenId & "CALLED") += TXTBrID.Text & StrSeperator
+            Session(strScreenId & "CALLED") += TXTPrdID.Text & StrSeperator
+            Session(strScreenId & "CALLED") += TXTAcctID.Text
         Catch
             Throw
         End Try

@@ -160,9 +160,9 @@ Partial Public Class UL_LnSuitfiles_Add
         Try
             Dim inti As Integer
             Dim dr As DataRow
-            Dim strCid, strFocusTocntrlid As String
+            Dim strCtlId, strFocusTocntrlid As String
             Dim sCmdString As String
-            Dim CntlProperty2 As String
+            Dim strRowHide As String
             Dim strReadonly As String
             Dim strVisible As String
             Dim strEnable As String
@@ -172,18 +172,18 @@ Partial Public Class UL_LnSuitfiles_Add
             ' stays Nothing, which compares equal to "".
             For inti = 0 To dsFlds.Tables("TBLOMTASK").Rows.Count - 1
                 dr = dsFlds.Tables("TBLOMTASK").Rows(inti)
-                strCid = ""
-                strCid = Trim(FnChkDBNull(dr("CTLID"), "String"))
+                strCtlId = ""
+                strCtlId = Trim(FnChkDBNull(dr("CTLID"), "String"))
                 strEnable = LCase(Trim(FnChkDBNull(dr("ENABLE"), "String")))
                 strVisible = LCase(Trim(FnChkDBNull(dr("VISIBLE"), "String")))
                 strReadonly = LCase(Trim(FnChkDBNull(dr("READONLY"), "String")))
-                CntlProperty2 = LCase(Trim(FnChkDBNull(dr("ROWHIDE"), "String")))
+                strRowHide = LCase(Trim(FnChkDBNull(dr("ROWHIDE"), "String")))
                 strClrContr = LCase(Trim(FnChkDBNull(dr("CLEARCTL"), "String")))
                 strFocusTocntrlid = Trim(FnChkDBNull(dr("FOCUSTOCTRL"), "String"))
-                If (Not strCid = "") Then
+                If (Not strCtlId = "") Then
                     ' For example, CTLID "TXTAcctID" with ENABLE "N" and VISIBLE "Y" gives
                     ' FnTaskGroupsProp('TXTAcctID','n','y','','','').
-                    sCmdString = sCmdString & "FnTaskGroupsProp('" & strCid & "','" & strEnable & "','" & strVisible & "','" & strReadonly & "','" & CntlProperty2 & "','" & strClrContr & "')" & vbCrLf 'strClrContr clears the content of the control before setting or clearing readonly, visible and disabled properties
+                    sCmdString = sCmdString & "FnTaskGroupsProp('" & strCtlId & "','" & strEnable & "','" & strVisible & "','" & strReadonly & "','" & strRowHide & "','" & strClrContr & "')" & vbCrLf 'strClrContr clears the content of the control before setting or clearing readonly, visible and disabled properties
                     If Not strFocusTocntrlid = "" Then
                         Me.ViewState("FocusToCtrl") = strFocusTocntrlid
                     End If

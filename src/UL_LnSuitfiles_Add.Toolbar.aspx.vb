@@ -23,10 +23,10 @@ Partial Public Class UL_LnSuitfiles_Add
 
     Private Function FnToolbarActions(ByVal Action As String, Optional ByVal blnFrmShowMsg As Boolean = False) As Object
         '*If blnFrmShowMsg=True it is called for SM or Short Msg invocations from screen
-        Dim StrMPgCode As String
-        Dim StrPgMdCode As String
-        Dim StrAcr As String
-        Dim StrScr As String
+        Dim strMenuId As String
+        Dim strMenuPath As String
+        Dim strAccessRights As String
+        Dim strScreenId As String
         ' Each toolbar letter is handled one of two ways. In view mode (tag "V") the action is
         ' handed to the entry page through a redirect. Otherwise the matching Proc routine runs on
         ' this page. A letter with no Case only reaches the closing storage writes.
@@ -42,10 +42,10 @@ Partial Public Class UL_LnSuitfiles_Add
             Me.ViewState("PreTBAction") = Microsoft.VisualBasic.Right(FnRtnColValue("evOprtnTag"), 1)
             ' The hidden value's positions map to query keys in a different order: 1 is MID, 2 is
             ' SCR, 3 is MPT and 4 is ACR. The redirect URLs below depend on that mapping.
-            StrMPgCode = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            StrScr = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            StrPgMdCode = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
-            StrAcr = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            strScreenId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            strMenuPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+            strAccessRights = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
 
             Select Case Action
                 Case "F"
@@ -60,7 +60,7 @@ Partial Public Class UL_LnSuitfiles_Add
                     ' before storage is saved, so the entry page reads the new action. Session.Add
                     ' replaces any earlier flag under the same key.
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(StrScr & "CALLED", "F")
+                        Session.Add(strScreenId & "CALLED", "F")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
@@ -68,10 +68,10 @@ Partial Public Class UL_LnSuitfiles_Add
                             ' Redirect is called with endResponse False, so execution continues
                             ' after it. The closing storage writes after End Select then run a
                             ' second time on this path.
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMPgCode & "&SCR=" & StrScr & "&MPT=" & StrPgMdCode & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAccessRights & "&MID=" & strMenuId & "&SCR=" & strScreenId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                             '* Cannot use Page.Redirect() as redirects control to BtnDown() before finishing the following executions of this sub
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMPgCode & "&SCR=" & StrScr & "&MPT=" & StrPgMdCode & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAccessRights & "&MID=" & strMenuId & "&SCR=" & strScreenId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         ' Only Draft and Confirm pass True as the third argument when setting the
@@ -92,14 +92,14 @@ Partial Public Class UL_LnSuitfiles_Add
                         objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now().Date, Global_asax.DateFormat), "Delete")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(StrScr & "CALLED", "D")
+                        Session.Add(strScreenId & "CALLED", "D")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMPgCode & "&SCR=" & StrScr & "&MPT=" & StrPgMdCode & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAccessRights & "&MID=" & strMenuId & "&SCR=" & strScreenId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMPgCode & "&SCR=" & StrScr & "&MPT=" & StrPgMdCode & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAccessRights & "&MID=" & strMenuId & "&SCR=" & strScreenId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -110,14 +110,14 @@ Partial Public Class UL_LnSuitfiles_Add
                         objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now().Date, Global_asax.DateFormat), "Add")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(StrScr & "CALLED", "N")
+                        Session.Add(strScreenId & "CALLED", "N")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMPgCode & "&SCR=" & StrScr & "&MPT=" & StrPgMdCode & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAccessRights & "&MID=" & strMenuId & "&SCR=" & strScreenId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMPgCode & "&SCR=" & StrScr & "&MPT=" & StrPgMdCode & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAccessRights & "&MID=" & strMenuId & "&SCR=" & strScreenId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -128,14 +128,14 @@ Partial Public Class UL_LnSuitfiles_Add
                         objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now().Date, Global_asax.DateFormat), "Modify")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(StrScr & "CALLED", "M")
+                        Session.Add(strScreenId & "CALLED", "M")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMPgCode & "&SCR=" & StrScr & "&MPT=" & StrPgMdCode & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAccessRights & "&MID=" & strMenuId & "&SCR=" & strScreenId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMPgCode & "&SCR=" & StrScr & "&MPT=" & StrPgMdCode & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAccessRights & "&MID=" & strMenuId & "&SCR=" & strScreenId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -146,7 +146,7 @@ Partial Public Class UL_LnSuitfiles_Add
                         objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now().Date, Global_asax.DateFormat), "Cancel")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(StrScr & "CALLED", "Z")
+                        Session.Add(strScreenId & "CALLED", "Z")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
@@ -154,7 +154,7 @@ Partial Public Class UL_LnSuitfiles_Add
                         ' page falls through to the BtnUp step below, even after its tag and
                         ' storage have been set for Cancel.
                         If Not (IsChildPage = True) Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMPgCode & "&SCR=" & StrScr & "&MPT=" & StrPgMdCode & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAccessRights & "&MID=" & strMenuId & "&SCR=" & strScreenId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType, False)
                             ' Exit Function skips the closing AsgnEntColintoStorage and
                             ' AsgnDsfldsintoSession calls, which every other path reaches.
                             Exit Function
@@ -177,14 +177,14 @@ Partial Public Class UL_LnSuitfiles_Add
                         objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now().Date, Global_asax.DateFormat), "Confirm")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(StrScr & "CALLED", "C")
+                        Session.Add(strScreenId & "CALLED", "C")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMPgCode & "&SCR=" & StrScr & "&MPT=" & StrPgMdCode & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAccessRights & "&MID=" & strMenuId & "&SCR=" & strScreenId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMPgCode & "&SCR=" & StrScr & "&MPT=" & StrPgMdCode & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAccessRights & "&MID=" & strMenuId & "&SCR=" & strScreenId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         ' Confirm, like Draft, passes True here, while Approve, Reject and the
@@ -197,14 +197,14 @@ Partial Public Class UL_LnSuitfiles_Add
                         objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now().Date, Global_asax.DateFormat), "Approval")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(StrScr & "CALLED", "A")
+                        Session.Add(strScreenId & "CALLED", "A")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMPgCode & "&SCR=" & StrScr & "&MPT=" & StrPgMdCode & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAccessRights & "&MID=" & strMenuId & "&SCR=" & strScreenId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMPgCode & "&SCR=" & StrScr & "&MPT=" & StrPgMdCode & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAccessRights & "&MID=" & strMenuId & "&SCR=" & strScreenId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -215,14 +215,14 @@ Partial Public Class UL_LnSuitfiles_Add
                         objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now().Date, Global_asax.DateFormat), "Reject")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(StrScr & "CALLED", "R")
+                        Session.Add(strScreenId & "CALLED", "R")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMPgCode & "&SCR=" & StrScr & "&MPT=" & StrPgMdCode & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAccessRights & "&MID=" & strMenuId & "&SCR=" & strScreenId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMPgCode & "&SCR=" & StrScr & "&MPT=" & StrPgMdCode & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAccessRights & "&MID=" & strMenuId & "&SCR=" & strScreenId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -233,14 +233,14 @@ Partial Public Class UL_LnSuitfiles_Add
                         objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now().Date, Global_asax.DateFormat), "Clear")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(StrScr & "CALLED", "L")
+                        Session.Add(strScreenId & "CALLED", "L")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMPgCode & "&SCR=" & StrScr & "&MPT=" & StrPgMdCode & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAccessRights & "&MID=" & strMenuId & "&SCR=" & strScreenId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMPgCode & "&SCR=" & StrScr & "&MPT=" & StrPgMdCode & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAccessRights & "&MID=" & strMenuId & "&SCR=" & strScreenId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         ' Clear is the only in-page action that leaves the tag unchanged before
@@ -261,14 +261,14 @@ Partial Public Class UL_LnSuitfiles_Add
                         objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now().Date, Global_asax.DateFormat), "History")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(StrScr & "CALLED", "H")
+                        Session.Add(strScreenId & "CALLED", "H")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMPgCode & "&SCR=" & StrScr & "&MPT=" & StrPgMdCode & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAccessRights & "&MID=" & strMenuId & "&SCR=" & strScreenId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMPgCode & "&SCR=" & StrScr & "&MPT=" & StrPgMdCode & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAccessRights & "&MID=" & strMenuId & "&SCR=" & strScreenId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -282,14 +282,14 @@ Partial Public Class UL_LnSuitfiles_Add
                         objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now().Date, Global_asax.DateFormat), "GetDraft")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(StrScr & "CALLED", "G")
+                        Session.Add(strScreenId & "CALLED", "G")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMPgCode & "&SCR=" & StrScr & "&MPT=" & StrPgMdCode & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAccessRights & "&MID=" & strMenuId & "&SCR=" & strScreenId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMPgCode & "&SCR=" & StrScr & "&MPT=" & StrPgMdCode & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAccessRights & "&MID=" & strMenuId & "&SCR=" & strScreenId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -300,14 +300,14 @@ Partial Public Class UL_LnSuitfiles_Add
                         objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now().Date, Global_asax.DateFormat), "GetUnauthorised")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(StrScr & "CALLED", "U")
+                        Session.Add(strScreenId & "CALLED", "U")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMPgCode & "&SCR=" & StrScr & "&MPT=" & StrPgMdCode & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAccessRights & "&MID=" & strMenuId & "&SCR=" & strScreenId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMPgCode & "&SCR=" & StrScr & "&MPT=" & StrPgMdCode & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAccessRights & "&MID=" & strMenuId & "&SCR=" & strScreenId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
@@ -318,14 +318,14 @@ Partial Public Class UL_LnSuitfiles_Add
                         objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now().Date, Global_asax.DateFormat), "Execute")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
-                        Session.Add(StrScr & "CALLED", "E")
+                        Session.Add(strScreenId & "CALLED", "E")
                         FnChangeColValues("evOprtnTag", Action)
                         AsgnEntColintoStorage()
                         AsgnDsfldsintoSession()
                         If IsChildPage = True Then
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMPgCode & "&SCR=" & StrScr & "&MPT=" & StrPgMdCode & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAccessRights & "&MID=" & strMenuId & "&SCR=" & strScreenId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType & "&CHILD=YES", False)
                         Else
-                            Response.Redirect(StrAddPageName & "?ACR=" & StrAcr & "&MID=" & StrMPgCode & "&SCR=" & StrScr & "&MPT=" & StrPgMdCode & "&SCRTYP=" & StrScrType, False)
+                            Response.Redirect(StrAddPageName & "?ACR=" & strAccessRights & "&MID=" & strMenuId & "&SCR=" & strScreenId & "&MPT=" & strMenuPath & "&SCRTYP=" & StrScrType, False)
                         End If
                     Else
                         FnChangeColValues("evOprtnTag", Action)
