@@ -517,15 +517,15 @@ Partial Public Class UL_PDCScreen_NEW_EMP
             ' Task names are separated by "|". With FnName "FnExecuteTasks", "A|B" gives
             ' "FnExecuteTasks('A');FnExecuteTasks('B');". With FnName empty, each name goes to
             ' FnExeCuteServerTasks and the return value stays Nothing.
-            Dim ArIR() As String = Split(Value, "|")
+            Dim arrTaskNames() As String = Split(Value, "|")
             Dim Itr1 As Integer
-            Dim Count As Integer = ArIR.Length - 1
+            Dim Count As Integer = arrTaskNames.Length - 1
 
             For Itr1 = 0 To Count
                 If FnName <> "" Then
-                    FnSplitTaskGrp = FnSplitTaskGrp & FnName & "('" & ArIR(Itr1) & "');"
+                    FnSplitTaskGrp = FnSplitTaskGrp & FnName & "('" & arrTaskNames(Itr1) & "');"
                 Else
-                    FnExeCuteServerTasks(ArIR(Itr1))
+                    FnExeCuteServerTasks(arrTaskNames(Itr1))
                 End If
             Next
 

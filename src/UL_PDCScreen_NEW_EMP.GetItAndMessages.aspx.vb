@@ -339,7 +339,7 @@ Partial Public Class UL_PDCScreen_NEW_EMP
         Dim StrBtnType As String
         Dim StrDefFocus As String
         Dim StrDefEvent As String
-        Dim StrPageName As String
+        Dim StrChildMsg As String
         Dim StrMesgFor As String
         Try
             Dim objXmlDoc As New XmlDocument()
@@ -371,11 +371,11 @@ Partial Public Class UL_PDCScreen_NEW_EMP
                             StrDefFocus = "ok"
                             StrDefEvent = "ok"
                         End If
-                    ' For CN with a child page, resource P039 is passed as the page name and both
+                    ' For CN with a child page, resource P039 is passed as the child message and both
                     ' defaults are yes.
                     Case "CN" 'Child Tab is Added
                         If blnHasChildPage Then
-                            StrPageName = objTdll.FNReadResource("P039", strlang, "MSG")
+                            StrChildMsg = objTdll.FNReadResource("P039", strlang, "MSG")
                             StrBtnType = "yesno"
                             StrDefFocus = "yes"
                             StrDefEvent = "yes"
@@ -393,7 +393,7 @@ Partial Public Class UL_PDCScreen_NEW_EMP
             Else
                 ' The message XML is placed inside a single-quoted script string, so it must not
                 ' contain an unescaped single quote.
-                StrScript = "<SCRIPT language='javascript'>FnDispMsg('" & StrRtnErrMsg & "','','','" & StrBtnType & "', 'Alert',true,'" & StrDefFocus & "','" & StrDefEvent & "','" & StrPageName & "');"
+                StrScript = "<SCRIPT language='javascript'>FnDispMsg('" & StrRtnErrMsg & "','','','" & StrBtnType & "', 'Alert',true,'" & StrDefFocus & "','" & StrDefEvent & "','" & StrChildMsg & "');"
                 ' Process messages after a toolbar action call FnAfterTBaction with the screen
                 ' type. ScrType from ViewState wins; otherwise it is "Y" when there is a child
                 ' page and "N" when there is not.

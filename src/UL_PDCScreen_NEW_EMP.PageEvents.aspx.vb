@@ -65,11 +65,11 @@ Partial Public Class UL_PDCScreen_NEW_EMP
 
         Try
 
-            Dim strbl As String
+            Dim strSessionExp As String
             ' The timer is 60 * 1000 * 60 = 3,600,000 ms, so FnSessionEnded runs one hour after
             ' the page renders.
-            strbl = "<script language=javascript> window.setTimeout('FnSessionEnded()'," & 60 * 1000 * 60 & ")</script>"
-            RegisterStartupScript("SessionExp", strbl)
+            strSessionExp = "<script language=javascript> window.setTimeout('FnSessionEnded()'," & 60 * 1000 * 60 & ")</script>"
+            RegisterStartupScript("SessionExp", strSessionExp)
 
             Dim strLogin As String
 
@@ -101,15 +101,15 @@ Partial Public Class UL_PDCScreen_NEW_EMP
 
             Session("UNQID") = Session.SessionID
 
-            Dim strarrOptCons() As String
+            Dim strarrMnuValidity() As String
             ' UNQID is set to the session id just above so the menu check and the audit entry
             ' share it. The time argument is the formatted date, two spaces, then the time of day.
-            strarrOptCons = objSecurity.FuncisMnuValid(Session("UNQID"), Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat) & "  " & Now().TimeOfDay.ToString, Session("evBrId"), Session("evJobRole"), StrErrMsg)
+            strarrMnuValidity = objSecurity.FuncisMnuValid(Session("UNQID"), Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat) & "  " & Now().TimeOfDay.ToString, Session("evBrId"), Session("evJobRole"), StrErrMsg)
 
             ' Any value other than "-1" fails the menu check. The first failure shows the message
             ' from element 1 and marks IsFromPostBack. A later request that arrives with that mark
             ' goes up a level instead of showing the message again.
-            If strarrOptCons(0) <> "-1" Then
+            If strarrMnuValidity(0) <> "-1" Then
                 blnStopPageActions = True
                 If ViewState("IsFromPostBack") = "True" Then
                     ProcBtnUp()
@@ -118,7 +118,7 @@ Partial Public Class UL_PDCScreen_NEW_EMP
 
                 ViewState.Item("IsFromPostBack") = "True"
 
-                StrRtnErrMsg = strarrOptCons(1)
+                StrRtnErrMsg = strarrMnuValidity(1)
                 FnShowMsgPage("PB", False)
                 Exit Sub
             End If
@@ -286,18 +286,18 @@ Partial Public Class UL_PDCScreen_NEW_EMP
     Private Sub Page_PreRender(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.PreRender
         Try
 
-            Dim StrPageName, Scrptstry As String
-            StrPageName = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            Dim strScreenId, StrScript As String
+            strScreenId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
 
             If Not IsPostBack Then
 
                 ' PreRender runs after Page_Load, so the parent action read there is dropped once
                 ' used. Both keys are cleared on first load only.
-                If Not Session.Item(StrPageName + "PrntTlBarAXN") Is Nothing Then
-                    Session.Remove(StrPageName + "PrntTlBarAXN")
+                If Not Session.Item(strScreenId + "PrntTlBarAXN") Is Nothing Then
+                    Session.Remove(strScreenId + "PrntTlBarAXN")
                 End If
-                If Not Session.Item(StrPageName + "CALLED") Is Nothing Then
-                    Session.Remove(StrPageName + "CALLED")
+                If Not Session.Item(strScreenId + "CALLED") Is Nothing Then
+                    Session.Remove(strScreenId + "CALLED")
                 End If
             End If
 
@@ -311,10 +311,10 @@ Partial Public Class UL_PDCScreen_NEW_EMP
                 ProcRegStartOMTask(ViewState.Item("OMTaskGroup"), False)
             End If
 
-            Scrptstry = "<script language=JavaScript>"
-            Scrptstry += "fnOnProcessEnd();<"
-            Scrptstry += "/script>"
-            RegisterStartupScript("OnProcessEnd", Scrptstry)
+            StrScript = "<script language=JavaScript>"
+            StrScript += "fnOnProcessEnd();<"
+            StrScript += "/script>"
+            RegisterStartupScript("OnProcessEnd", StrScript)
 
         Catch ex As Exception
             ExceptionManager.Publish(ex)
@@ -466,10 +466,10 @@ Partial Public Class UL_PDCScreen_NEW_EMP
                 End If
                 ViewState("IsFromPostBack") = "False"
 
-                Dim StrPageName As String
-                StrPageName = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-                Session(StrPageName + "EntColl") = Nothing
-                Session(StrPageName + "Dsflds") = Nothing
+                Dim strScreenId As String
+                strScreenId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+                Session(strScreenId + "EntColl") = Nothing
+                Session(strScreenId + "Dsflds") = Nothing
 
                 Exit Sub
             End If

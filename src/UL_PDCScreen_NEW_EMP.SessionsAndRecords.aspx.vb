@@ -170,15 +170,15 @@ Partial Public Class UL_PDCScreen_NEW_EMP
 
     Private Function FnGetItAction()
         Try
-            Dim PageUrl As String
-            PageUrl = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            Dim strScreenId As String
+            strScreenId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
             ' Session keys are prefixed with the screen part of the hidden value, so each screen
             ' keeps its own parent action and called key string. Both must be present before
             ' anything is applied.
-            If Not Session(PageUrl & "PrntTlBarAXN") Is Nothing Then
-                If Not Session(PageUrl & "CALLED") Is Nothing Then
-                    FnChangeColValues("evOprtnTag", Session(PageUrl & "PrntTlBarAXN"), False)
-                    ProcRetKeyFldValFrmSes(Session(PageUrl & "CALLED"))
+            If Not Session(strScreenId & "PrntTlBarAXN") Is Nothing Then
+                If Not Session(strScreenId & "CALLED") Is Nothing Then
+                    FnChangeColValues("evOprtnTag", Session(strScreenId & "PrntTlBarAXN"), False)
+                    ProcRetKeyFldValFrmSes(Session(strScreenId & "CALLED"))
                 End If
 
             End If
@@ -264,7 +264,7 @@ Partial Public Class UL_PDCScreen_NEW_EMP
 
     'This Function is for Captionisation...
     Private Function FnAsgnCaptn(ByRef xmlDoc As XmlDocument, ByVal strCaptn As String, ByVal StrName As String, ByVal ResValue As String) As String
-        Dim Flg As Boolean = False
+        Dim blnIsResSet As Boolean = False
         Dim xmlList As XmlNodeList
         Dim xmlNode As XmlNode
         Dim xPath As String
@@ -279,11 +279,11 @@ Partial Public Class UL_PDCScreen_NEW_EMP
                     xmlList = xmlNode.ParentNode.SelectNodes("PageCtlCaption")
                     If xmlList.Count > 0 Then
                         xmlList.Item(0).InnerText = ResValue
-                        Flg = True
+                        blnIsResSet = True
                     End If
                 End If
             End If
-            If Flg = True Then
+            If blnIsResSet = True Then
                 Return ResValue
             Else
                 Return strCaptn
@@ -297,19 +297,19 @@ Partial Public Class UL_PDCScreen_NEW_EMP
         Try
             Dim cnt, TotCnt As Integer
             Dim StrCol() As String
-            Dim salCol() As String
+            Dim KeyValue() As String
             If Not FnRtnColValue("evOMSessionValue") = "" Then
                 StrCol = FnSplit(FnRtnColValue("evOMSessionValue"), ",")
                 TotCnt = StrCol.Length - 1
                 For cnt = 0 To TotCnt
                     If Not StrCol(cnt) = "" Then
-                        ReDim salCol(2)
-                        ' Each non-empty entry must hold a "|", or salCol(1) is out of range.
+                        ReDim KeyValue(2)
+                        ' Each non-empty entry must hold a "|", or KeyValue(1) is out of range.
                         ' Example: "A|1,B|2" sets Session("A") to "1" and Session("B") to "2".
                         ' With "A|1|2" only "1" is stored.
-                        salCol = FnSplit(StrCol(cnt), "|")
-                        If Not salCol(0) = "" Then
-                            Session(salCol(0)) = salCol(1)
+                        KeyValue = FnSplit(StrCol(cnt), "|")
+                        If Not KeyValue(0) = "" Then
+                            Session(KeyValue(0)) = KeyValue(1)
                         End If
                     End If
                 Next
@@ -427,39 +427,39 @@ Partial Public Class UL_PDCScreen_NEW_EMP
     Public Function ProcRetKeyFldValFrmSes(ByVal KeyWords As String)
         Try
             Dim Cnter As Integer
-            Dim schemaAr() As String
-            schemaAr = Split(KeyWords, StrSeperator)
+            Dim arrKeyWords() As String
+            arrKeyWords = Split(KeyWords, StrSeperator)
             ' Positions in the separated key string: 2 is the action, 3 the branch, 4 the process
             ' date, 7 the product and 8 the account. Positions 5 and 6, and anything past 8, are
             ' ignored.
-            For Cnter = 3 To schemaAr.Length - 1
+            For Cnter = 3 To arrKeyWords.Length - 1
                 Select Case Cnter
                     Case 3
-                        TXTBrID.Text = schemaAr(3).ToString
+                        TXTBrID.Text = arrKeyWords(3).ToString
                     Case 4
-                        TTDProcessDt.Text = schemaAr(4).ToString
+                        TTDProcessDt.Text = arrKeyWords(4).ToString
                     Case 5
                     Case 6
                     Case 7
-                        TXTBRSPrdId.Text = schemaAr(7).ToString
+                        TXTBRSPrdId.Text = arrKeyWords(7).ToString
                     Case 8
-                        TXTBRSAcctId.Text = schemaAr(8).ToString
+                        TXTBRSAcctId.Text = arrKeyWords(8).ToString
                 End Select
             Next
             Dim StrVal As String
-            If schemaAr.Length > 2 Then
-                StrVal = schemaAr(2)
+            If arrKeyWords.Length > 2 Then
+                StrVal = arrKeyWords(2)
                 Select Case StrVal
                     ' Action "C" keeps "C" in ToolTxt but drives the toolbar as "M". An empty
                     ' action becomes "Z" for both.
                     Case "C"
-                        ToolTxt.Value = schemaAr(2)
+                        ToolTxt.Value = arrKeyWords(2)
                         FnToolbarActions("M", True)
                     Case ""
                         ToolTxt.Value = "Z"
                         FnToolbarActions("Z", True)
                     Case Else
-                        ToolTxt.Value = schemaAr(2)
+                        ToolTxt.Value = arrKeyWords(2)
                         FnToolbarActions(ToolTxt.Value, True)
                 End Select
             Else

@@ -171,15 +171,15 @@ Partial Public Class UL_PDCScreen_NEW_EMP
     End Sub
     Private Sub ProcMainPgOpenAction()
         Try
-            Dim QryStkeyForMainPg As String
-            Dim QryStkeyForPrntPg As String
-            Dim QryStkeyForThirdVal As String
-            Dim StrOMTask As String
+            Dim strMenuId As String
+            Dim strScreenId As String
+            Dim strMenuPath As String
+            Dim strAccessRights As String
             Dim ValReturned As Object
-            QryStkeyForMainPg = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            QryStkeyForPrntPg = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            QryStkeyForThirdVal = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
-            StrOMTask = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            strScreenId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            strMenuPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+            strAccessRights = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
             ValReturned = FnRetValues()
             If ValReturned <> "-1" Then
                 FnShowMsgPage(ToolTxt.Value.Trim, False)
@@ -330,19 +330,19 @@ Partial Public Class UL_PDCScreen_NEW_EMP
             Dim refDataRel As System.Data.DataRelation
             Dim objDs As New DataSet
             Dim strXml As String
-            Dim strGrpName As String
+            Dim strMenuId As String
             Dim ObjDOM As New XmlDocument
             Dim num1, num2 As Integer
 
             If Request.QueryString("MID") <> "" Then
-                strGrpName = Request.QueryString("MID")
+                strMenuId = Request.QueryString("MID")
             Else
-                strGrpName = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+                strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
             End If
             ' The first argument joins the user id, the page key, today's date, two spaces and the
             ' time of day. It differs on every call.
             Dim dtNow As DateTime = Now
-            objDs = ObjOmMgr.FnGetChildMnuDetl(Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString, StrToolTxt, Session("evUsrId"), strGrpName, Session("evJobRole"))
+            objDs = ObjOmMgr.FnGetChildMnuDetl(Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString, StrToolTxt, Session("evUsrId"), strMenuId, Session("evJobRole"))
             objDs.DataSetName = "menubars"
             If objDs.Tables.Count > 0 Then
                 objDs.Tables(0).TableName = "menus"
@@ -419,28 +419,28 @@ Partial Public Class UL_PDCScreen_NEW_EMP
 
     Private Sub ProcAsgnValToCaptn(ByRef xmlDoc As XmlDocument)
         Try
-            Dim QryStkeyForMainPg As String
-            QryStkeyForMainPg = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            Dim strMenuId As String
+            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
             ' Each caption receives a default text, the control key and a resource looked up by
             ' page key, "_" and the control key. Page key "P" reads "P_ChequeNo".
-            Me.LTXTPGCaption.Text = FnAsgnCaptn(xmlDoc, "PDC Batch Process", "PGCaption", objTdll.FNReadResource(QryStkeyForMainPg & "_PGCaption", strlang, "CAPTION"))
-            Me.LTXTChequeNo.Text = FnAsgnCaptn(xmlDoc, "Cheque No", "ChequeNo", objTdll.FNReadResource(QryStkeyForMainPg & "_ChequeNo", strlang, "CAPTION"))
-            Me.LTTDChequeDt_TEXT.Text = FnAsgnCaptn(xmlDoc, "Cheque Date", "ChequeDt", objTdll.FNReadResource(QryStkeyForMainPg & "_ChequeDt", strlang, "CAPTION"))
-            Me.LTXTAmount.Text = FnAsgnCaptn(xmlDoc, "Amount", "Amount", objTdll.FNReadResource(QryStkeyForMainPg & "_Amount", strlang, "CAPTION"))
-            Me.LTXTBankName_SAM_tPDC.Text = FnAsgnCaptn(xmlDoc, "BankName", "BankName_SAM_tPDC", objTdll.FNReadResource(QryStkeyForMainPg & "_BankName_SAM_tPDC", strlang, "CAPTION"))
+            Me.LTXTPGCaption.Text = FnAsgnCaptn(xmlDoc, "PDC Batch Process", "PGCaption", objTdll.FNReadResource(strMenuId & "_PGCaption", strlang, "CAPTION"))
+            Me.LTXTChequeNo.Text = FnAsgnCaptn(xmlDoc, "Cheque No", "ChequeNo", objTdll.FNReadResource(strMenuId & "_ChequeNo", strlang, "CAPTION"))
+            Me.LTTDChequeDt_TEXT.Text = FnAsgnCaptn(xmlDoc, "Cheque Date", "ChequeDt", objTdll.FNReadResource(strMenuId & "_ChequeDt", strlang, "CAPTION"))
+            Me.LTXTAmount.Text = FnAsgnCaptn(xmlDoc, "Amount", "Amount", objTdll.FNReadResource(strMenuId & "_Amount", strlang, "CAPTION"))
+            Me.LTXTBankName_SAM_tPDC.Text = FnAsgnCaptn(xmlDoc, "BankName", "BankName_SAM_tPDC", objTdll.FNReadResource(strMenuId & "_BankName_SAM_tPDC", strlang, "CAPTION"))
             ' The default caption here is the same as the one for BRSAcctId.
-            Me.LCBOChequesubmission.Text = FnAsgnCaptn(xmlDoc, "BRS Account ID", "Chequesubmission", objTdll.FNReadResource(QryStkeyForMainPg & "_Chequesubmission", strlang, "CAPTION"))
-            Me.LTXTBRDID.Text = FnAsgnCaptn(xmlDoc, "BRDID", "BRDID", objTdll.FNReadResource(QryStkeyForMainPg & "_BRDID", strlang, "CAPTION"))
-            Me.LTXTBRID_BRS_tInstrAcctLink.Text = FnAsgnCaptn(xmlDoc, "Company ID", "BRID_BRS_tInstrAcctLink", objTdll.FNReadResource(QryStkeyForMainPg & "_BRID_BRS_tInstrAcctLink", strlang, "CAPTION"))
-            Me.LTXTPRDID.Text = FnAsgnCaptn(xmlDoc, "Product ID", "PRDID", objTdll.FNReadResource(QryStkeyForMainPg & "_PRDID", strlang, "CAPTION"))
-            Me.LTXTAcctID.Text = FnAsgnCaptn(xmlDoc, "Account ID", "AcctID", objTdll.FNReadResource(QryStkeyForMainPg & "_AcctID", strlang, "CAPTION"))
-            Me.LTXTDraweeBranch.Text = FnAsgnCaptn(xmlDoc, "DraweeBranch", "DraweeBranch", objTdll.FNReadResource(QryStkeyForMainPg & "_DraweeBranch", strlang, "CAPTION"))
-            Me.LTTDProcessDt_TEXT.Text = FnAsgnCaptn(xmlDoc, "Process Date", "ProcessDt", objTdll.FNReadResource(QryStkeyForMainPg & "_ProcessDt", strlang, "CAPTION"))
-            Me.LTXTBrID.Text = FnAsgnCaptn(xmlDoc, "Branch ID", "BrID", objTdll.FNReadResource(QryStkeyForMainPg & "_BrID", strlang, "CAPTION"))
-            Me.LTXTBRSPrdId.Text = FnAsgnCaptn(xmlDoc, "BRS Product ID", "BRSPrdId", objTdll.FNReadResource(QryStkeyForMainPg & "_BRSPrdId", strlang, "CAPTION"))
-            Me.LTXTBRSAcctId.Text = FnAsgnCaptn(xmlDoc, "BRS Account ID", "BRSAcctId", objTdll.FNReadResource(QryStkeyForMainPg & "_BRSAcctId", strlang, "CAPTION"))
-            Me.LTTNTotalChequeAmount.Text = FnAsgnCaptn(xmlDoc, "Total Cheque Amount", "TotalChequeAmount", objTdll.FNReadResource(QryStkeyForMainPg & "_TotalChequeAmount", strlang, "CAPTION"))
-            Me.LTTNToChequeNo.Text = FnAsgnCaptn(xmlDoc, "No of Cheque's", "ToChequeNo", objTdll.FNReadResource(QryStkeyForMainPg & "_ToChequeNo", strlang, "CAPTION"))
+            Me.LCBOChequesubmission.Text = FnAsgnCaptn(xmlDoc, "BRS Account ID", "Chequesubmission", objTdll.FNReadResource(strMenuId & "_Chequesubmission", strlang, "CAPTION"))
+            Me.LTXTBRDID.Text = FnAsgnCaptn(xmlDoc, "BRDID", "BRDID", objTdll.FNReadResource(strMenuId & "_BRDID", strlang, "CAPTION"))
+            Me.LTXTBRID_BRS_tInstrAcctLink.Text = FnAsgnCaptn(xmlDoc, "Company ID", "BRID_BRS_tInstrAcctLink", objTdll.FNReadResource(strMenuId & "_BRID_BRS_tInstrAcctLink", strlang, "CAPTION"))
+            Me.LTXTPRDID.Text = FnAsgnCaptn(xmlDoc, "Product ID", "PRDID", objTdll.FNReadResource(strMenuId & "_PRDID", strlang, "CAPTION"))
+            Me.LTXTAcctID.Text = FnAsgnCaptn(xmlDoc, "Account ID", "AcctID", objTdll.FNReadResource(strMenuId & "_AcctID", strlang, "CAPTION"))
+            Me.LTXTDraweeBranch.Text = FnAsgnCaptn(xmlDoc, "DraweeBranch", "DraweeBranch", objTdll.FNReadResource(strMenuId & "_DraweeBranch", strlang, "CAPTION"))
+            Me.LTTDProcessDt_TEXT.Text = FnAsgnCaptn(xmlDoc, "Process Date", "ProcessDt", objTdll.FNReadResource(strMenuId & "_ProcessDt", strlang, "CAPTION"))
+            Me.LTXTBrID.Text = FnAsgnCaptn(xmlDoc, "Branch ID", "BrID", objTdll.FNReadResource(strMenuId & "_BrID", strlang, "CAPTION"))
+            Me.LTXTBRSPrdId.Text = FnAsgnCaptn(xmlDoc, "BRS Product ID", "BRSPrdId", objTdll.FNReadResource(strMenuId & "_BRSPrdId", strlang, "CAPTION"))
+            Me.LTXTBRSAcctId.Text = FnAsgnCaptn(xmlDoc, "BRS Account ID", "BRSAcctId", objTdll.FNReadResource(strMenuId & "_BRSAcctId", strlang, "CAPTION"))
+            Me.LTTNTotalChequeAmount.Text = FnAsgnCaptn(xmlDoc, "Total Cheque Amount", "TotalChequeAmount", objTdll.FNReadResource(strMenuId & "_TotalChequeAmount", strlang, "CAPTION"))
+            Me.LTTNToChequeNo.Text = FnAsgnCaptn(xmlDoc, "No of Cheque's", "ToChequeNo", objTdll.FNReadResource(strMenuId & "_ToChequeNo", strlang, "CAPTION"))
 
         Catch
             Throw
