@@ -185,10 +185,10 @@ Partial Public Class UL_LnSuitfiles_Add
 #Region "Key Field Value Assgning to Session - ProcAsgnKeyFldValToSes"
 
     ''' <summary>
-    ''' Writes one session string under the key strCalled &amp; "CALLED". In order, it holds
-    ''' strCalled, "E", the parent toolbar action, branch, product and account, joined by
+    ''' Writes one session string under the key strScreenId &amp; "CALLED". In order, it holds
+    ''' strScreenId, "E", the parent toolbar action, branch, product and account, joined by
     ''' StrSeperator with no separator after the account. With "~" as the separator it reads
-    ''' "&lt;called&gt;~E~&lt;action&gt;~&lt;branch&gt;~&lt;product&gt;~&lt;account&gt;". Anything
+    ''' "&lt;screen&gt;~E~&lt;action&gt;~&lt;branch&gt;~&lt;product&gt;~&lt;account&gt;". Anything
     ''' that splits this string depends on that order.
     ''' </summary>
     Public Function ProcAsgnKeyFldValToSes()
