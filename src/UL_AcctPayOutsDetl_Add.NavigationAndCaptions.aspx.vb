@@ -42,7 +42,7 @@ Partial Public Class UL_AcctPayOutsDetl_Add
             If Request.QueryString("MID") <> "" Then
                 StrMnuId = Request.QueryString("MID")
             Else
-                StrMnuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+                StrMnuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
             End If
             today = Now()
             CalDRt = Now()
@@ -50,7 +50,7 @@ Partial Public Class UL_AcctPayOutsDetl_Add
 
             ' The first argument joins the user ID, the second hidden-field value, the
             ' formatted date, two spaces and the time of day, e.g. "...  14:05:09.1234567".
-            ds = ObjOmMgr.FnGetChildMnuDetl(Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Format(today.Date, Global_asax.DateFormat) + "  " + CalTDy.ToString, StrToolTxt, Session("evUsrId"), StrMnuId, Session("evJobRole"))
+            ds = ObjOmMgr.FnGetChildMnuDetl(Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + Format(today.Date, Global_asax.DateFormat) + "  " + CalTDy.ToString, StrToolTxt, Session("evUsrId"), StrMnuId, Session("evJobRole"))
             ds.DataSetName = "menubars"
             If ds.Tables.Count > 0 Then
                 ds.Tables(0).TableName = "menus"
@@ -141,7 +141,7 @@ Partial Public Class UL_AcctPayOutsDetl_Add
     Private Sub ProcAsgnValToCaptn(ByRef xmlDoc As XmlDocument)
         Try
             Dim strMenuId As String
-            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
             ' Resource keys are the unit value followed by "_" and the field key, so every
             ' unit can carry its own captions.
             LTXTPGCaption.Text = FnAsgnCaptn(xmlDoc, "PayOut Account Details", "PGCaption", objTdll.FNReadResource(strMenuId & "_PGCaption", strlang, "CAPTION"))

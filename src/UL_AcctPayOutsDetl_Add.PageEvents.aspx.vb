@@ -54,7 +54,7 @@ Partial Class UL_AcctPayOutsDetl_Add
             Session("UNQID") = Session.SessionID
             '   The menu with which this page is linked is checked for validity using FuncisMnuValid function
             '   It returns an error string ,if any, otherwise succeeds with -1
-            Dim strErr() As String = objSecurity.FuncisMnuValid(Session("UNQID"), Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date(), Global_asax.DateFormat) & "  " & Now().TimeOfDay.ToString, Session("evBrId"), Session("evJobRole"), StrErrMsg)
+            Dim strErr() As String = objSecurity.FuncisMnuValid(Session("UNQID"), Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date(), Global_asax.DateFormat) & "  " & Now().TimeOfDay.ToString, Session("evBrId"), Session("evJobRole"), StrErrMsg)
             ' "-1" in the first element means the menu is valid. Otherwise the second element
             ' holds the message.
             If strErr(0) <> "-1" Then
@@ -107,7 +107,7 @@ Partial Class UL_AcctPayOutsDetl_Add
                 StrDetXmlSchema = dsFlds.GetXmlSchema                           '/* Get the Schema of the XML data for other validations later */
                 objOMan.ScrXmlSchema = StrDetXmlSchema
                 Me.ViewState("StrDetXmlSchema") = StrDetXmlSchema
-                objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date(), Global_asax.DateFormat), "PageLoad")
+                objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date(), Global_asax.DateFormat), "PageLoad")
                 TXTPayOutType.AutoPostBack = True                               '/*  Txt Box lost focus  event is automatically called */
                 '/* Do the required action to handle a view page open mode */
                 If Left(FnRtnColValue("evOprtnTag"), 1) = "V" Then ProcViewPgOpenAction()
@@ -122,7 +122,7 @@ Partial Class UL_AcctPayOutsDetl_Add
                         Session.Remove("BtnTriggered")
                         Session.Remove("PrntIDs")
 
-                        Dim strParentTask As String = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "PrntTlBarAXN")
+                        Dim strParentTask As String = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "PrntTlBarAXN")
                         ' If no parent toolbar action was saved, leave Page_Load here, which also
                         ' skips the rest of first-load setup and the storage writes at the end.
                         If strParentTask = "" Then Exit Sub
@@ -132,10 +132,10 @@ Partial Class UL_AcctPayOutsDetl_Add
                         ' Copy the parent's dataset into the shared "Dsflds" slot before running
                         ' tasks, then read it back into dsFlds and remove it, so the second
                         ' FnRetriveFromDs sees the dataset after the toolbar action.
-                        Session("Dsflds") = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "Dsflds")
+                        Session("Dsflds") = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "Dsflds")
                         FnExecuteTask(False)
                         FnRetriveFromDs()
-                        ToolTxt.Value = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "PrntTlBarAXN")
+                        ToolTxt.Value = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "PrntTlBarAXN")
                         FnToolbarActions(ToolTxt.Value, True)
                         dsFlds = CType(Session("Dsflds"), DataSet)
                         Session.Remove("Dsflds")
@@ -143,7 +143,7 @@ Partial Class UL_AcctPayOutsDetl_Add
                     End If
                 End If
                 '/* An action pressed in view mode is handed on here: show the record viewed and do the action on it */
-                Dim strCalled As String = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "CALLED")
+                Dim strCalled As String = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "CALLED")
                 If Len(strCalled) = 1 Then
                     GetDsfldsFrmSession()
                     FnRetriveFromDs()
@@ -200,7 +200,7 @@ Partial Class UL_AcctPayOutsDetl_Add
         Try
             ' These parent-keyed entries are read during Page_Load, so they are removed only here
             ' in PreRender, and only on first load.
-            Dim strParentID As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            Dim strParentID As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If Not IsPostBack Then
                 If Not Session(strParentID & "PrntTlBarAXN") Is Nothing Then Session.Remove(strParentID & "PrntTlBarAXN")
                 If Not Session(strParentID & "CALLED") Is Nothing Then Session.Remove(strParentID & "CALLED")

@@ -55,13 +55,13 @@ Partial Public Class UL_AcctPayOutsDetl_Add
             ' Builds HdnPageQryStrVal as four "|"-separated slots in the order MID, SCR, MPT, ACR;
             ' a slot missing from the query string keeps the same slot of the earlier value, which
             ' is why the old value is copied before being overwritten.
-            If Request.QueryString("MID") <> "" Then HdnPageQryStrVal.Value = Request.QueryString("MID") & "|" Else HdnPageQryStrVal.Value = FnRetPageHdnVal(StrTempPgQryStrVal, 1) & "|"
-            If Request.QueryString("SCR") <> "" Then HdnPageQryStrVal.Value &= Request.QueryString("SCR") & "|" Else HdnPageQryStrVal.Value &= FnRetPageHdnVal(StrTempPgQryStrVal, 2) & "|"
-            If Request.QueryString("MPT") <> "" Then HdnPageQryStrVal.Value &= Request.QueryString("MPT") & "|" Else HdnPageQryStrVal.Value &= FnRetPageHdnVal(StrTempPgQryStrVal, 3) & "|"
-            If Request.QueryString("ACR") <> "" Then HdnPageQryStrVal.Value &= Request.QueryString("ACR") Else HdnPageQryStrVal.Value &= FnRetPageHdnVal(StrTempPgQryStrVal, 4)
+            If Request.QueryString("MID") <> "" Then HdnPageQryStrVal.Value = Request.QueryString("MID") & "|" Else HdnPageQryStrVal.Value = FnRetPageHdnVal(StrTempPgQryStrVal, FnPageQryStrVal.MID) & "|"
+            If Request.QueryString("SCR") <> "" Then HdnPageQryStrVal.Value &= Request.QueryString("SCR") & "|" Else HdnPageQryStrVal.Value &= FnRetPageHdnVal(StrTempPgQryStrVal, FnPageQryStrVal.SCR) & "|"
+            If Request.QueryString("MPT") <> "" Then HdnPageQryStrVal.Value &= Request.QueryString("MPT") & "|" Else HdnPageQryStrVal.Value &= FnRetPageHdnVal(StrTempPgQryStrVal, FnPageQryStrVal.MPT) & "|"
+            If Request.QueryString("ACR") <> "" Then HdnPageQryStrVal.Value &= Request.QueryString("ACR") Else HdnPageQryStrVal.Value &= FnRetPageHdnVal(StrTempPgQryStrVal, FnPageQryStrVal.ACR)
             ' HdnStrTag changes only when the ACR slot is non-empty; otherwise it keeps its
             ' earlier value.
-            If FnRetPageHdnVal(HdnPageQryStrVal.Value, 4) <> "" Then HdnStrTag.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            If FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR) <> "" Then HdnStrTag.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
         Catch
             Throw
         End Try
@@ -139,7 +139,7 @@ Partial Public Class UL_AcctPayOutsDetl_Add
 
     Private Function FnGetItAction()
         Try
-            Dim StrScrId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            Dim StrScrId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             ' Both session keys are prefixed with the SCR slot, and nothing happens unless both
             ' are present.
             If Not (Session(StrScrId & "PrntTlBarAXN") Is Nothing) Then
@@ -439,7 +439,7 @@ Partial Public Class UL_AcctPayOutsDetl_Add
                 Case "U"
                     Dim StrMenuTag As String
                     Dim strArr(2) As String
-                    StrMenuTag = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+                    StrMenuTag = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
                     ' The lookup key is branch, product and account joined with "|".
                     strArr = FnGetUnAuthorizedId(StrMenuTag, TXTBrID.Text & "|" & TXTPrdID.Text & "|" & TXTAcctID.Text)
                     ' A first element of "-1" makes the second element the stored id; any other

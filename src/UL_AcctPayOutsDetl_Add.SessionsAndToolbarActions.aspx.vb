@@ -23,7 +23,7 @@ Partial Public Class UL_AcctPayOutsDetl_Add
         Try
             ' The first argument joins the screen id, the user id and the current time of day, so
             ' the key differs on each call. The second argument is this page's menu id.
-            DSBtnPageDet = ObjOmMgr.FnGetTopMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Session("evUsrId") + Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Session("evUsrId"), Session("evJobRole"))
+            DSBtnPageDet = ObjOmMgr.FnGetTopMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + Session("evUsrId") + Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Session("evUsrId"), Session("evJobRole"))
             If (DSBtnPageDet.Tables.Count > 0) Then
                 DRBtnPage = DSBtnPageDet.Tables(0).Rows(0)
                 ' HdnPageQryStrVal is borrowed to hold the target menu's fields, so
@@ -42,7 +42,7 @@ Partial Public Class UL_AcctPayOutsDetl_Add
                 If StrBtnPgType = "M" Then
                     strBtnPgNm = strBtnPgDet
                 Else
-                    strBtnPgNm = strBtnPgDet + "?ACR=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, 4) + "&MID=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, 1) + "&SCR=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + "&MPT=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+                    strBtnPgNm = strBtnPgDet + "?ACR=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR) + "&MID=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID) + "&SCR=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + "&MPT=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
                 End If
                 ' The restore comes after the URL is built, because the URL reads the borrowed
                 ' values.
@@ -61,7 +61,7 @@ Partial Public Class UL_AcctPayOutsDetl_Add
         Try
             ' Session keys are prefixed with the screen id so each screen keeps its own data.
             ' Screen "S9" stores under "S9EntColl".
-            Dim StrKey As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            Dim StrKey As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If Session(StrKey + "EntColl") Is Nothing Then
                 Session.Add(StrKey + "EntColl", ColnEntVar)
             Else
@@ -73,7 +73,7 @@ Partial Public Class UL_AcctPayOutsDetl_Add
     End Sub
     Private Sub GetEntColFrmStorage()
         Try
-            Dim StrKey As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            Dim StrKey As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If (Session(StrKey + "EntColl") IsNot Nothing) Then
                 ColnEntVar = Session(StrKey + "EntColl")
             Else
@@ -87,7 +87,7 @@ Partial Public Class UL_AcctPayOutsDetl_Add
     End Sub
     Private Sub AsgnDsfldsintoSession()
         Try
-            Dim StrKey As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            Dim StrKey As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If Session(StrKey + "Dsflds") Is Nothing Then
                 Session.Add(StrKey + "Dsflds", dsFlds)
             Else
@@ -99,7 +99,7 @@ Partial Public Class UL_AcctPayOutsDetl_Add
     End Sub
     Private Sub GetDsfldsFrmSession()
         Try
-            Dim StrKey As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            Dim StrKey As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             ' If nothing is stored, dsFlds keeps whatever value it already had.
             If Session(StrKey + "Dsflds") IsNot Nothing Then dsFlds = Session(StrKey + "Dsflds")
         Catch ex As Exception
@@ -126,11 +126,11 @@ Partial Public Class UL_AcctPayOutsDetl_Add
     Private Sub ProcAsgnEntValues()
         Try
             '============CODE FOR AUDIT LOG PURPOSE -STARTS====================
-            HdnMenuID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            HdnScreenID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            HdnMenuID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
+            HdnScreenID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             '============CODE FOR AUDIT LOG PURPOSE -ENDS====================
 
-            tdMenuPath.InnerText = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+            tdMenuPath.InnerText = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
             tdBankName.InnerText = Session("evBnkName") & "-" & Session("evBrName")
             LBLCmpName.Text = Session("evCmpName")
             tdPrdDesc.InnerText = Session("evPrdDesc")
@@ -357,7 +357,7 @@ Partial Public Class UL_AcctPayOutsDetl_Add
             ViewState("FocusToCtrl") = Nothing
             ' This drops the parent toolbar action stored for this screen, so a later load does
             ' not replay it.
-            Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + "PrntTlBarAXN") = Nothing
+            Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + "PrntTlBarAXN") = Nothing
             ViewState("OMTaskGroup") = Nothing
             FnChangeColValues("evTaskName", "", False)
             FnClearCtls()
@@ -468,10 +468,10 @@ Partial Public Class UL_AcctPayOutsDetl_Add
 
             ' The parent's menu id, screen id, path and access rights are read before anything
             ' else runs, and are passed on unchanged to the page being opened.
-            strParentFormMenuID = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            strParentFormScrID = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            strParentFormMPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
-            strParentFormACR = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            strParentFormMenuID = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
+            strParentFormScrID = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
+            strParentFormMPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
+            strParentFormACR = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
 
             StrAction = FnRetValues()
             If StrAction <> "-1" Then
@@ -602,7 +602,7 @@ Partial Public Class UL_AcctPayOutsDetl_Add
     End Sub
 
     Private Sub ProcAsgnCaptn(ByRef xmlDoc As XmlDocument, ByVal DView As DataView)
-        Dim strMenuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+        Dim strMenuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
         Try
             Dim intCount As Integer
             Dim strNodeName As String

@@ -43,10 +43,10 @@ Partial Class UL_AcctPayOutsDetl_Add
             ' Positions 1 to 4 of the hidden query-string value supply MID, SCR, MPT and ACR. The
             ' redirects below rebuild the entry page's query from them, so the positions must stay
             ' in step with whatever fills HdnPageQryStrVal.
-            strMID = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            strSCR = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            strMPT = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
-            strACR = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            strMID = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
+            strSCR = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
+            strMPT = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
+            strACR = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
 
             ' Most cases follow one rule. When the tag is "V", the action is not run here. Instead
             ' it is recorded under the session key SCR & "CALLED", the tag is switched, the state
@@ -60,7 +60,7 @@ Partial Class UL_AcctPayOutsDetl_Add
                         ' for the same action is not logged twice. The date is today's date only,
                         ' formatted with Global_asax.DateFormat. The module id passed is the same
                         ' value as strMID.
-                        objAudTrl.FnCallFrmUIInsertAudit(CStr(Session.Item("UNQID")), "Screen", CStr(Session.Item("evUsrId")), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Date.Now.Date, Global_asax.DateFormat), "Draft")
+                        objAudTrl.FnCallFrmUIInsertAudit(CStr(Session.Item("UNQID")), "Screen", CStr(Session.Item("evUsrId")), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Date.Now.Date, Global_asax.DateFormat), "Draft")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
 
@@ -100,13 +100,13 @@ Partial Class UL_AcctPayOutsDetl_Add
                 ' page data in place.
                 Case "V"
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(CStr(Session.Item("UNQID")), "Screen", CStr(Session.Item("evUsrId")), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Date.Now.Date, Global_asax.DateFormat), "View")
+                        objAudTrl.FnCallFrmUIInsertAudit(CStr(Session.Item("UNQID")), "Screen", CStr(Session.Item("evUsrId")), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Date.Now.Date, Global_asax.DateFormat), "View")
                     End If
                     FnChangeColValues("evOprtnTag", Action)
                     ProcMainPgOpenAction()
                 Case "D"
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(CStr(Session.Item("UNQID")), "Screen", CStr(Session.Item("evUsrId")), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Date.Now.Date, Global_asax.DateFormat), "Delete")
+                        objAudTrl.FnCallFrmUIInsertAudit(CStr(Session.Item("UNQID")), "Screen", CStr(Session.Item("evUsrId")), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Date.Now.Date, Global_asax.DateFormat), "Delete")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
 
@@ -135,7 +135,7 @@ Partial Class UL_AcctPayOutsDetl_Add
 
                 Case "N"
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(CStr(Session.Item("UNQID")), "Screen", CStr(Session.Item("evUsrId")), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Date.Now.Date, Global_asax.DateFormat), "Add")
+                        objAudTrl.FnCallFrmUIInsertAudit(CStr(Session.Item("UNQID")), "Screen", CStr(Session.Item("evUsrId")), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Date.Now.Date, Global_asax.DateFormat), "Add")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
 
@@ -163,7 +163,7 @@ Partial Class UL_AcctPayOutsDetl_Add
                     End If
                 Case "M"
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(CStr(Session.Item("UNQID")), "Screen", CStr(Session.Item("evUsrId")), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Date.Now.Date, Global_asax.DateFormat), "Modify")
+                        objAudTrl.FnCallFrmUIInsertAudit(CStr(Session.Item("UNQID")), "Screen", CStr(Session.Item("evUsrId")), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Date.Now.Date, Global_asax.DateFormat), "Modify")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
 
@@ -196,7 +196,7 @@ Partial Class UL_AcctPayOutsDetl_Add
                 ' saves after End Select.
                 Case "Z"
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(CStr(Session.Item("UNQID")), "Screen", CStr(Session.Item("evUsrId")), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Date.Now.Date, Global_asax.DateFormat), "Cancel")
+                        objAudTrl.FnCallFrmUIInsertAudit(CStr(Session.Item("UNQID")), "Screen", CStr(Session.Item("evUsrId")), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Date.Now.Date, Global_asax.DateFormat), "Cancel")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
 
@@ -237,7 +237,7 @@ Partial Class UL_AcctPayOutsDetl_Add
 
                 Case "C"
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(CStr(Session.Item("UNQID")), "Screen", CStr(Session.Item("evUsrId")), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Date.Now.Date, Global_asax.DateFormat), "Confirm")
+                        objAudTrl.FnCallFrmUIInsertAudit(CStr(Session.Item("UNQID")), "Screen", CStr(Session.Item("evUsrId")), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Date.Now.Date, Global_asax.DateFormat), "Confirm")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
 
@@ -265,7 +265,7 @@ Partial Class UL_AcctPayOutsDetl_Add
                     End If
                 Case "A"
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(CStr(Session.Item("UNQID")), "Screen", CStr(Session.Item("evUsrId")), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Date.Now.Date, Global_asax.DateFormat), "Approval")
+                        objAudTrl.FnCallFrmUIInsertAudit(CStr(Session.Item("UNQID")), "Screen", CStr(Session.Item("evUsrId")), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Date.Now.Date, Global_asax.DateFormat), "Approval")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
 
@@ -293,7 +293,7 @@ Partial Class UL_AcctPayOutsDetl_Add
                     End If
                 Case "R"
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(CStr(Session.Item("UNQID")), "Screen", CStr(Session.Item("evUsrId")), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Date.Now.Date, Global_asax.DateFormat), "Reject")
+                        objAudTrl.FnCallFrmUIInsertAudit(CStr(Session.Item("UNQID")), "Screen", CStr(Session.Item("evUsrId")), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Date.Now.Date, Global_asax.DateFormat), "Reject")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
 
@@ -322,7 +322,7 @@ Partial Class UL_AcctPayOutsDetl_Add
                 ' stays current after the fields are cleared.
                 Case "L"
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(CStr(Session.Item("UNQID")), "Screen", CStr(Session.Item("evUsrId")), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Date.Now.Date, Global_asax.DateFormat), "Clear")
+                        objAudTrl.FnCallFrmUIInsertAudit(CStr(Session.Item("UNQID")), "Screen", CStr(Session.Item("evUsrId")), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Date.Now.Date, Global_asax.DateFormat), "Clear")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
 
@@ -350,7 +350,7 @@ Partial Class UL_AcctPayOutsDetl_Add
                 ' example, a tag ending in "M" is "M" again after printing.
                 Case "P"
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(CStr(Session.Item("UNQID")), "Screen", CStr(Session.Item("evUsrId")), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Date.Now.Date, Global_asax.DateFormat), "Print")
+                        objAudTrl.FnCallFrmUIInsertAudit(CStr(Session.Item("UNQID")), "Screen", CStr(Session.Item("evUsrId")), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Date.Now.Date, Global_asax.DateFormat), "Print")
                     End If
                     FnChangeColValues("evOprtnTag", Action)
                     ProcPrintAction()
@@ -360,7 +360,7 @@ Partial Class UL_AcctPayOutsDetl_Add
                     FnChangeColValues("evOprtnTag", CStr(Me.ViewState("PreTBAction")))
                 Case "H"
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(CStr(Session.Item("UNQID")), "Screen", CStr(Session.Item("evUsrId")), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Date.Now.Date, Global_asax.DateFormat), "History")
+                        objAudTrl.FnCallFrmUIInsertAudit(CStr(Session.Item("UNQID")), "Screen", CStr(Session.Item("evUsrId")), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Date.Now.Date, Global_asax.DateFormat), "History")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
 
@@ -387,7 +387,7 @@ Partial Class UL_AcctPayOutsDetl_Add
                     End If
                 Case "G"
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(CStr(Session.Item("UNQID")), "Screen", CStr(Session.Item("evUsrId")), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Date.Now.Date, Global_asax.DateFormat), "GetDraft")
+                        objAudTrl.FnCallFrmUIInsertAudit(CStr(Session.Item("UNQID")), "Screen", CStr(Session.Item("evUsrId")), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Date.Now.Date, Global_asax.DateFormat), "GetDraft")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
 
@@ -417,7 +417,7 @@ Partial Class UL_AcctPayOutsDetl_Add
                 ' Outside view mode it runs ProcGetUnauthorised in place.
                 Case "U"
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(CStr(Session.Item("UNQID")), "Screen", CStr(Session.Item("evUsrId")), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Date.Now.Date, Global_asax.DateFormat), "GetUnauthorised")
+                        objAudTrl.FnCallFrmUIInsertAudit(CStr(Session.Item("UNQID")), "Screen", CStr(Session.Item("evUsrId")), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Date.Now.Date, Global_asax.DateFormat), "GetUnauthorised")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
 
@@ -444,7 +444,7 @@ Partial Class UL_AcctPayOutsDetl_Add
                     End If
                 Case "E"
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(CStr(Session.Item("UNQID")), "Screen", CStr(Session.Item("evUsrId")), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Date.Now.Date, Global_asax.DateFormat), "Execute")
+                        objAudTrl.FnCallFrmUIInsertAudit(CStr(Session.Item("UNQID")), "Screen", CStr(Session.Item("evUsrId")), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Date.Now.Date, Global_asax.DateFormat), "Execute")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
 

@@ -22,29 +22,29 @@ Partial Public Class UL_AcctPayOutsDetl_View : Inherits System.Web.UI.Page
             If (Request.QueryString("MID") <> "") = True Then
                 HdnPageQryStrVal.Value = Request.QueryString("MID") & "|"
             Else
-                HdnPageQryStrVal.Value = FnRetPageHdnVal(strPageQryVals, 1) & "|"
+                HdnPageQryStrVal.Value = FnRetPageHdnVal(strPageQryVals, FnPageQryStrVal.MID) & "|"
             End If
             If (Request.QueryString("SCR") <> "") = True Then
                 HdnPageQryStrVal.Value += Request.QueryString("SCR") & "|"
             Else
-                HdnPageQryStrVal.Value += FnRetPageHdnVal(strPageQryVals, 2) & "|"
+                HdnPageQryStrVal.Value += FnRetPageHdnVal(strPageQryVals, FnPageQryStrVal.SCR) & "|"
             End If
             If (Request.QueryString("MPT") <> "") = True Then
                 HdnPageQryStrVal.Value += Request.QueryString("MPT") & "|"
             Else
-                HdnPageQryStrVal.Value += FnRetPageHdnVal(strPageQryVals, 3) & "|"
+                HdnPageQryStrVal.Value += FnRetPageHdnVal(strPageQryVals, FnPageQryStrVal.MPT) & "|"
             End If
             If (Request.QueryString("ACR") <> "") = True Then
                 ' The fourth part has no trailing separator, so the value always has the form
                 ' MID|SCR|MPT|ACR.
                 HdnPageQryStrVal.Value += Request.QueryString("ACR")
             Else
-                HdnPageQryStrVal.Value += FnRetPageHdnVal(strPageQryVals, 4)
+                HdnPageQryStrVal.Value += FnRetPageHdnVal(strPageQryVals, FnPageQryStrVal.ACR)
             End If
             ' HdnStrTag is only overwritten by a non-empty fourth part, so an earlier tag survives
             ' an empty one.
-            If Not (FnRetPageHdnVal(HdnPageQryStrVal.Value, 4) = "") = True Then
-                HdnStrTag.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            If Not (FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR) = "") = True Then
+                HdnStrTag.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
             End If
         Catch
             Throw
@@ -120,7 +120,7 @@ Partial Public Class UL_AcctPayOutsDetl_View : Inherits System.Web.UI.Page
     Private Function FnGetItAction()
         Try
             Dim StrScrId As String
-            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If Not Session.Item(StrScrId & "PrntTlBarAXN") Is Nothing Then
 
                 ' Both session keys must exist. The parent toolbar action goes into evOprtnTag
@@ -431,7 +431,7 @@ Partial Public Class UL_AcctPayOutsDetl_View : Inherits System.Web.UI.Page
                 Case "U"
                     Dim strUnAuthId(2) As String, StrMnuId As String
                     Dim strTmp() As String, strResults As String
-                    StrMnuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+                    StrMnuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
                     ' The lookup key is branch, product and account joined by "|", for example
                     ' 001|L1|A100.
                     strTmp = New String() {TXTBrID.Text, "|", TXTPrdID.Text, "|", TXTAcctID.Text}

@@ -222,7 +222,7 @@ Partial Public Class UL_AcctPayOutsDetl_View
             Me.ViewState("ClrNonKeyFlds") = True
             Me.ViewState("FocusToCtrl") = Nothing
             ' The session key is screen segment 2 followed by "PrntTlBarAXN".
-            Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + "PrntTlBarAXN") = Nothing
+            Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + "PrntTlBarAXN") = Nothing
             Me.ViewState("OMTaskGroup") = Nothing
             FnChangeColValues("evTaskName", "", False)
             FnClearCtls()
@@ -320,10 +320,10 @@ Partial Public Class UL_AcctPayOutsDetl_View
             Dim Ind As Object
 
             ' Segments 1 to 4 of the hidden value are sent on as MID, SCR, MPT and ACR.
-            StrMId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            StrSId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            StrMpT = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
-            StrAcr = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            StrMId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
+            StrSId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
+            StrMpT = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
+            StrAcr = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
 
             Ind = FnRetValues()
             If Ind <> "-1" Then
@@ -453,7 +453,7 @@ Partial Public Class UL_AcctPayOutsDetl_View
     End Sub
 
     Private Sub ProcAsgnCaptn(ByRef xmlDoc As System.Xml.XmlDocument, ByVal DView As DataView)
-        Dim strMenuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+        Dim strMenuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
         Try
             Dim i As Integer
             Dim nlist As System.Xml.XmlNodeList
@@ -496,14 +496,14 @@ Partial Public Class UL_AcctPayOutsDetl_View
             If Request.QueryString("MID") <> "" Then
                 mid = Request.QueryString("MID")
             Else
-                mid = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+                mid = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
             End If
 
             ' The first argument joins the user id, screen segment 2 of HdnPageQryStrVal, today's
             ' date and the time of day, so the string differs on every call. The toolbar code,
             ' user, menu id and job role follow as separate arguments.
             Dim dtNow As DateTime = Now
-            dsChild = ObjOmMgr.FnGetChildMnuDetl(Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString, StrToolTxt, Session("evUsrId"), mid, Session("evJobRole"))
+            dsChild = ObjOmMgr.FnGetChildMnuDetl(Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString, StrToolTxt, Session("evUsrId"), mid, Session("evJobRole"))
             dsChild.DataSetName = "menubars"
             If dsChild.Tables.Count > 0 Then
                 dsChild.Tables(0).TableName = "menus"
@@ -583,7 +583,7 @@ Partial Public Class UL_AcctPayOutsDetl_View
     Private Sub ProcAsgnValToCaptn(ByRef xmlDoc As System.Xml.XmlDocument)
         Try
             Dim strMenuId As String
-            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
 
             ' Each caption call gets an English default, the control key, and a resource looked up
             ' under screen segment 1 + "_" + key in the current language. For example, segment

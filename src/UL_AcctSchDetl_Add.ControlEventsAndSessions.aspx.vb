@@ -148,11 +148,11 @@ Partial Public Class UL_AcctSchDetl_Add
             ColnEntVar(3).Add("evLogTime", "NAME", Nothing, Nothing)
 
             ColnEntVar(4) = New Collection()
-            ColnEntVar(4).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), "INNERTEXT", Nothing, Nothing)
+            ColnEntVar(4).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), "INNERTEXT", Nothing, Nothing)
             ColnEntVar(4).Add("evMnuId", "NAME", Nothing, Nothing)
 
             ColnEntVar(5) = New Collection()
-            ColnEntVar(5).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2), "INNERTEXT", Nothing, Nothing)
+            ColnEntVar(5).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR), "INNERTEXT", Nothing, Nothing)
             ColnEntVar(5).Add("evScrId", "NAME", Nothing, Nothing)
 
             ColnEntVar(6) = New Collection()
@@ -188,7 +188,7 @@ Partial Public Class UL_AcctSchDetl_Add
             ColnEntVar(13).Add("evBrDefLangId", "NAME", Nothing, Nothing)
 
             ColnEntVar(14) = New Collection()
-            ColnEntVar(14).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, 4), "INNERTEXT", Nothing, Nothing)
+            ColnEntVar(14).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR), "INNERTEXT", Nothing, Nothing)
             ColnEntVar(14).Add("evAccessRights", "NAME", Nothing, Nothing)
 
             ColnEntVar(15) = New Collection()
@@ -238,7 +238,7 @@ Partial Public Class UL_AcctSchDetl_Add
             Dim objDR As DataRow
             Dim DbUpLink As String
             Dim StrLink, strUpMenu, StrMnuPath, strTempMenu As String
-            DSUpMenu = ObjOmMgr.FnGetUpMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Session("evUsrId") + Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Session("evUsrId"), Session("evJobRole"))
+            DSUpMenu = ObjOmMgr.FnGetUpMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + Session("evUsrId") + Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Session("evUsrId"), Session("evJobRole"))
 
             If DSUpMenu.Tables.Count > 0 Then
                 objDR = DSUpMenu.Tables(0).Rows(0)
@@ -252,7 +252,7 @@ Partial Public Class UL_AcctSchDetl_Add
                 If StrMnuPath = "M" Then
                     strUpMenu = StrLink
                 Else
-                    strUpMenu = StrLink + "?ACR=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, 4) + "&MID=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, 1) + "&SCR=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + "&MPT=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+                    strUpMenu = StrLink + "?ACR=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR) + "&MID=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID) + "&SCR=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + "&MPT=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
                 End If
                 HdnPageQryStrVal.Value = strTempMenu
                 objDR = Nothing
@@ -270,7 +270,7 @@ Partial Public Class UL_AcctSchDetl_Add
             Dim ObjDR As DataRow
             Dim DbLink As String
             Dim StrLink, StrMnuPath, StrTopMenu, strTempMenu As String
-            DsTopLink = ObjOmMgr.FnGetTopMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Session("evUsrId") + Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Session("evUsrId"), Session("evJobRole"))
+            DsTopLink = ObjOmMgr.FnGetTopMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + Session("evUsrId") + Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Session("evUsrId"), Session("evJobRole"))
 
             If DsTopLink.Tables.Count > 0 Then
                 ObjDR = DsTopLink.Tables(0).Rows(0)
@@ -284,7 +284,7 @@ Partial Public Class UL_AcctSchDetl_Add
                 If StrMnuPath = "M" Then
                     StrTopMenu = StrLink
                 Else
-                    StrTopMenu = StrLink + "?ACR=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, 4) + "&MID=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, 1) + "&SCR=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + "&MPT=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+                    StrTopMenu = StrLink + "?ACR=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR) + "&MID=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID) + "&SCR=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + "&MPT=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
                 End If
                 HdnPageQryStrVal.Value = strTempMenu
                 ObjDR = Nothing
@@ -300,7 +300,7 @@ Partial Public Class UL_AcctSchDetl_Add
     Private Sub AsgnEntColintoStorage()
         Try
             Dim strMnuScrId As String
-            strMnuScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            strMnuScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If (Session(strMnuScrId & "EntColl") Is Nothing) Then
                 Session.Add(strMnuScrId & "EntColl", ColnEntVar)
             Else
@@ -313,7 +313,7 @@ Partial Public Class UL_AcctSchDetl_Add
     Private Sub GetEntColFrmStorage()
         Try
             Dim strMnuScrId As String
-            strMnuScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            strMnuScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If Not (Session(strMnuScrId & "EntColl") Is Nothing) Then
                 ColnEntVar = Session(strMnuScrId & "EntColl")
             Else
@@ -326,7 +326,7 @@ Partial Public Class UL_AcctSchDetl_Add
     Private Sub AsgnDsfldsintoSession()
         Try
             Dim strMnuScrId As String
-            strMnuScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            strMnuScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If (Session(strMnuScrId & "Dsflds") Is Nothing) Then
                 Session.Add(strMnuScrId & "Dsflds", dsFlds)
             Else
@@ -339,7 +339,7 @@ Partial Public Class UL_AcctSchDetl_Add
     Private Sub GetDsfldsFrmSession()
         Try
             Dim strMnuScrId As String
-            strMnuScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            strMnuScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If Not (Session(strMnuScrId & "Dsflds") Is Nothing) Then
                 dsFlds = Session(strMnuScrId & "Dsflds")
             End If
@@ -366,9 +366,9 @@ Partial Public Class UL_AcctSchDetl_Add
 
     Private Sub ProcAsgnEntValues()
         Try
-            HdnMenuID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            HdnScreenID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            tdMenuPath.InnerText = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+            HdnMenuID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
+            HdnScreenID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
+            tdMenuPath.InnerText = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
             tdBankName.InnerText = Session("evBnkName") & "-" & Session("evBrName")
             LBLCmpName.Text = Session("evCmpName")
             tdPrdDesc.InnerText = Session("evPrdDesc")

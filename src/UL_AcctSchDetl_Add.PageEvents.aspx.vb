@@ -42,7 +42,7 @@ Partial Public Class UL_AcctSchDetl_Add
             ' UNQID must be set before the menu check below, which reads it.
             Session("UNQID") = Session.SessionID
             'Check Whether the user has authority to View the Screen
-            SMSIds = objSecurity.FuncisMnuValid(Session("UNQID"), Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Date.Today, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, Session("evBrId"), Session("evJobRole"), StrErrMsg)
+            SMSIds = objSecurity.FuncisMnuValid(Session("UNQID"), Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Date.Today, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString, Session("evBrId"), Session("evJobRole"), StrErrMsg)
             ' "-1" in the first element means access is granted. Any other value is a denial, and
             ' its message is in the second element.
             If SMSIds(0) <> "-1" Then
@@ -115,7 +115,7 @@ Partial Public Class UL_AcctSchDetl_Add
                 Me.ViewState("StrDetXmlSchema") = StrDetXmlSchema
 
                 'Audit Trail
-                objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Date.Today, Global_asax.DateFormat), "PageLoad")
+                objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Date.Today, Global_asax.DateFormat), "PageLoad")
 
                 'Fill Combos
                 FnFillcombo(CBORevType, "RevType")
@@ -146,7 +146,7 @@ Partial Public Class UL_AcctSchDetl_Add
                         ' The parent's pending toolbar action is keyed by the parent id, which is
                         ' the second query value. When it is empty the method returns here, and
                         ' the storage and session saves at the end of Page_Load are skipped.
-                        PrntAXN = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "PrntTlBarAXN")
+                        PrntAXN = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "PrntTlBarAXN")
                         If PrntAXN = "" Then
                             Exit Sub
                         Else
@@ -154,10 +154,10 @@ Partial Public Class UL_AcctSchDetl_Add
                             FnChangeColValues("evOprtnTag", PrntAXN, False)
                             GetEntColFrmStorage()
                             GetDsfldsFrmSession()
-                            Session("Dsflds") = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "Dsflds")
+                            Session("Dsflds") = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "Dsflds")
                             FnExecuteTask(False)
                             FnRetriveFromDs()
-                            ToolTxt.Value = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "PrntTlBarAXN")
+                            ToolTxt.Value = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "PrntTlBarAXN")
                             FnToolbarActions(ToolTxt.Value, True)
                             dsFlds = Session("Dsflds")
                             Session.Remove("Dsflds")
@@ -167,11 +167,11 @@ Partial Public Class UL_AcctSchDetl_Add
                 End If
 
                 'An action pressed in view mode is handed on here: show the record viewed and do the action on it
-                Dim StrCalled As String = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "CALLED")
+                Dim StrCalled As String = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "CALLED")
                 If Len(StrCalled) = 1 Then
                     'The view page's dataset has fewer columns: its values are read into this page's own
                     dsFlds.Clear()
-                    dsFlds.ReadXml(New IO.StringReader(Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "Dsflds").GetXml), XmlReadMode.IgnoreSchema)
+                    dsFlds.ReadXml(New IO.StringReader(Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "Dsflds").GetXml), XmlReadMode.IgnoreSchema)
                     FnRetriveFromDs()
                     ToolTxt.Value = StrCalled
                     If InStr("GHU", StrCalled) > 0 Then FnGHUToolBarAction(StrCalled, True) Else FnToolbarActions(StrCalled, True)
@@ -261,7 +261,7 @@ Partial Public Class UL_AcctSchDetl_Add
         Try
             Dim StrParentId As String
             'Get ParentId from Query String
-            StrParentId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            StrParentId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
 
             ' PrntTlBarAXN and CALLED were already read in Page_Load. Removing them here on the
             ' first load means a later load of this page does not replay them.
@@ -411,7 +411,7 @@ Partial Public Class UL_AcctSchDetl_Add
                 End If
                 Me.ViewState("IsFromPostBack") = "False"
 
-                StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+                StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
                 Session(StrScrId & "EntColl") = Nothing
 
                 Session(StrScrId & "Dsflds") = Nothing

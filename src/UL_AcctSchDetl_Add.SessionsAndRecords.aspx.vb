@@ -33,19 +33,19 @@ Partial Public Class UL_AcctSchDetl_Add
             If Request.QueryString("MID") <> "" Then
                 HdnPageQryStrVal.Value = Request.QueryString("MID") + "|"
             Else
-                HdnPageQryStrVal.Value = FnRetPageHdnVal(StrScrSesnVal, 1) + "|"
+                HdnPageQryStrVal.Value = FnRetPageHdnVal(StrScrSesnVal, FnPageQryStrVal.MID) + "|"
             End If
 
             If Request.QueryString("SCR") <> "" Then
                 HdnPageQryStrVal.Value = HdnPageQryStrVal.Value + Request.QueryString("SCR") + "|"
             Else
-                HdnPageQryStrVal.Value = HdnPageQryStrVal.Value + FnRetPageHdnVal(StrScrSesnVal, 2) + "|"
+                HdnPageQryStrVal.Value = HdnPageQryStrVal.Value + FnRetPageHdnVal(StrScrSesnVal, FnPageQryStrVal.SCR) + "|"
             End If
 
             If Request.QueryString("MPT") <> "" Then
                 HdnPageQryStrVal.Value = HdnPageQryStrVal.Value + Request.QueryString("MPT") + "|"
             Else
-                HdnPageQryStrVal.Value = HdnPageQryStrVal.Value + FnRetPageHdnVal(StrScrSesnVal, 3) + "|"
+                HdnPageQryStrVal.Value = HdnPageQryStrVal.Value + FnRetPageHdnVal(StrScrSesnVal, FnPageQryStrVal.MPT) + "|"
             End If
 
             If Request.QueryString("ACR") <> "" Then
@@ -53,12 +53,12 @@ Partial Public Class UL_AcctSchDetl_Add
                 ' "LN01|SCH|M|ACC9".
                 HdnPageQryStrVal.Value = HdnPageQryStrVal.Value + Request.QueryString("ACR")
             Else
-                HdnPageQryStrVal.Value = HdnPageQryStrVal.Value + FnRetPageHdnVal(StrScrSesnVal, 4)
+                HdnPageQryStrVal.Value = HdnPageQryStrVal.Value + FnRetPageHdnVal(StrScrSesnVal, FnPageQryStrVal.ACR)
             End If
 
             ' HdnStrTag is set only when the ACR position is non-empty, so an earlier tag is kept.
-            If FnRetPageHdnVal(HdnPageQryStrVal.Value, 4) <> "" Then
-                HdnStrTag.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            If FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR) <> "" Then
+                HdnStrTag.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
             End If
         Catch
 
@@ -151,7 +151,7 @@ Partial Public Class UL_AcctSchDetl_Add
     ''Called from Child Grid Pages
     Private Function FnGetItAction()
         Try
-            Dim StrScrSessn As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            Dim StrScrSessn As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If Session(StrScrSessn + "PrntTlBarAXN") IsNot Nothing Then
                 If Session(StrScrSessn + "CALLED") IsNot Nothing Then
                     ' The operation tag is set before the key fields are loaded, because

@@ -239,7 +239,7 @@ Partial Public Class UL_AcctSchDetl_Add
             ViewState("FocusToCtrl") = Nothing
             ' The session key is built from the second field of HdnPageQryStrVal plus
             ' "PrntTlBarAXN". It must match the key used wherever that session value is set.
-            Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + "PrntTlBarAXN") = Nothing
+            Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + "PrntTlBarAXN") = Nothing
             ViewState("OMTaskGroup") = Nothing
             FnChangeColValues("evTaskName", "", False)
             FnClearCtls()
@@ -337,10 +337,10 @@ Partial Public Class UL_AcctSchDetl_Add
             Dim StrMnuPath As String
             Dim StrScrId As String
             Dim RtnVal As Object
-            StrMnuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            StrMnuPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
-            StrAccRights = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            StrMnuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
+            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
+            StrMnuPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
+            StrAccRights = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
 
             RtnVal = FnRetValues()
             ' When loading fails, DoLdCMenu is set to "N" so the child menu is not built for this
@@ -475,7 +475,7 @@ Partial Public Class UL_AcctSchDetl_Add
             Dim NdList As XmlNodeList
             Dim Cnt As Integer
             Dim strMenuId As String
-            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
 
             ' With an empty view, Cnt is -1 and the loop does not run.
             Cnt = DView.Count - 1
@@ -521,13 +521,13 @@ Partial Public Class UL_AcctSchDetl_Add
             If Request.QueryString("MID") <> "" Then
                 strMID = Request.QueryString("MID")
             Else
-                strMID = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+                strMID = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
             End If
 
             ' The first argument joins the user id, the second field of HdnPageQryStrVal, the
             ' current date, two spaces and the time of day.
             Dim dtNow As DateTime = Now
-            ds = ObjOmMgr.FnGetChildMnuDetl(Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString, StrToolTxt, Session("evUsrId"), strMID, Session("evJobRole"))
+            ds = ObjOmMgr.FnGetChildMnuDetl(Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString, StrToolTxt, Session("evUsrId"), strMID, Session("evJobRole"))
             ds.DataSetName = "menubars"
 
             If ds.Tables.Count > 0 Then
@@ -619,7 +619,7 @@ Partial Public Class UL_AcctSchDetl_Add
     Private Sub ProcAsgnValToCaptn(ByRef xmlDoc As XmlDocument)
         Try
             Dim strMenuId As String
-            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
             LTXTPGCaption.Text = FnAsgnCaptn(xmlDoc, "Loan Rephasement", "PGCaption", objTdll.FNReadResource(strMenuId & "_PGCaption", strlang, "CAPTION"))
             LTXTBrID.Text = FnAsgnCaptn(xmlDoc, "Branch ID", "BrID", objTdll.FNReadResource(strMenuId & "_BrID", strlang, "CAPTION"))
             LTXTPrdID.Text = FnAsgnCaptn(xmlDoc, "Product ID", "PrdID", objTdll.FNReadResource(strMenuId & "_PrdID", strlang, "CAPTION"))

@@ -76,10 +76,10 @@ Partial Public Class UL_AcctSchDetl_View
             ColnEntVar(3).Add(Session.Item("evLogTime"), "INNERTEXT")
             ColnEntVar(3).Add("evLogTime", "NAME")
             ColnEntVar(4) = New Collection
-            ColnEntVar(4).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), "INNERTEXT")
+            ColnEntVar(4).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), "INNERTEXT")
             ColnEntVar(4).Add("evMnuId", "NAME")
             ColnEntVar(5) = New Collection
-            ColnEntVar(5).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2), "INNERTEXT")
+            ColnEntVar(5).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR), "INNERTEXT")
             ColnEntVar(5).Add("evScrId", "NAME")
             ColnEntVar(6) = New Collection
             ColnEntVar(6).Add("Z", "INNERTEXT")
@@ -106,7 +106,7 @@ Partial Public Class UL_AcctSchDetl_View
             ColnEntVar(13).Add(Session.Item("evBrDefLangId"), "INNERTEXT")
             ColnEntVar(13).Add("evBrDefLangId", "NAME")
             ColnEntVar(14) = New Collection
-            ColnEntVar(14).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, 4), "INNERTEXT")
+            ColnEntVar(14).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR), "INNERTEXT")
             ColnEntVar(14).Add("evAccessRights", "NAME")
             ColnEntVar(15) = New Collection
             ColnEntVar(15).Add(Session.Item("evDateTime"), "INNERTEXT")
@@ -153,7 +153,7 @@ Partial Public Class UL_AcctSchDetl_View
 
         Try
 
-            dsPath = ObjOmMgr.FnGetUpMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Session.Item("evUsrId") + Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Session.Item("evUsrId"), Session.Item("evJobRole"))
+            dsPath = ObjOmMgr.FnGetUpMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + Session.Item("evUsrId") + Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Session.Item("evUsrId"), Session.Item("evJobRole"))
             If dsPath.Tables.Count > 0 AndAlso dsPath.Tables(0).Rows.Count > 0 Then
                 dr = dsPath.Tables(0).Rows(0)
                 HdnPageQryStrVal.Value = FnChkDBNull(dr("MId"), "String").ToString().Trim() + "|"
@@ -165,7 +165,7 @@ Partial Public Class UL_AcctSchDetl_View
                 If StrMnuType = "M" Then
                     StrPath = StrLnk
                 Else
-                    StrPath = StrLnk + "?ACR=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, 4) + "&MID=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, 1) + "&SCR=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + "&MPT=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+                    StrPath = StrLnk + "?ACR=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR) + "&MID=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID) + "&SCR=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + "&MPT=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
                 End If
                 dr = Nothing
                 clientScript = "<SCRIPT language='javascript'>FnLinkUp('" + StrPath + "')</SCRIPT>"
@@ -189,7 +189,7 @@ Partial Public Class UL_AcctSchDetl_View
 
         Try
 
-            dsPath = ObjOmMgr.FnGetTopMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Session.Item("evUsrId") + Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Session.Item("evUsrId"), Session.Item("evJobRole"))
+            dsPath = ObjOmMgr.FnGetTopMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + Session.Item("evUsrId") + Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Session.Item("evUsrId"), Session.Item("evJobRole"))
             If dsPath.Tables.Count > 0 AndAlso dsPath.Tables(0).Rows.Count > 0 Then
                 dr = dsPath.Tables(0).Rows(0)
                 HdnPageQryStrVal.Value = FnChkDBNull(dr("MId"), "String").ToString().Trim() + "|"
@@ -201,7 +201,7 @@ Partial Public Class UL_AcctSchDetl_View
                 If StrMnuType = "M" Then
                     StrPath = StrLnk
                 Else
-                    StrPath = StrLnk + "?ACR=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, 4) + "&MID=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, 1) + "&SCR=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + "&MPT=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+                    StrPath = StrLnk + "?ACR=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR) + "&MID=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID) + "&SCR=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + "&MPT=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
                 End If
                 dr = Nothing
                 clientScript = "<SCRIPT language='javascript'>FnLinkUp('" + StrPath + "')</SCRIPT>"
@@ -217,10 +217,10 @@ Partial Public Class UL_AcctSchDetl_View
 #Region "Procedure for Storing Entry Variable Collection in Session"
     Private Sub AsgnEntColintoStorage()
         Try
-            If Session.Item(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "EntColl") Is Nothing Then
-                Session.Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "EntColl", ColnEntVar)
+            If Session.Item(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "EntColl") Is Nothing Then
+                Session.Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "EntColl", ColnEntVar)
             Else
-                Session.Item(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "EntColl") = ColnEntVar
+                Session.Item(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "EntColl") = ColnEntVar
             End If
         Catch
             Throw
@@ -231,8 +231,8 @@ Partial Public Class UL_AcctSchDetl_View
 #Region "Procedure for Retreiving Entry Variable Collection from Session"
     Private Sub GetEntColFrmStorage()
         Try
-            If Session.Item(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "EntColl") IsNot Nothing Then
-                ColnEntVar = Session.Item(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "EntColl")
+            If Session.Item(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "EntColl") IsNot Nothing Then
+                ColnEntVar = Session.Item(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "EntColl")
             Else
                 'if no collection object is stored in enviroment storage
                 'hence new collection object is created
@@ -247,10 +247,10 @@ Partial Public Class UL_AcctSchDetl_View
 #Region "Procedure for  Asgning Dataset into Session variable"
     Private Sub AsgnDsfldsintoSession()
         Try
-            If Session.Item(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "Dsflds") Is Nothing Then
-                Session.Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "Dsflds", dsFlds)
+            If Session.Item(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "Dsflds") Is Nothing Then
+                Session.Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "Dsflds", dsFlds)
             Else
-                Session.Item(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "Dsflds") = dsFlds
+                Session.Item(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "Dsflds") = dsFlds
             End If
         Catch
             Throw
@@ -261,8 +261,8 @@ Partial Public Class UL_AcctSchDetl_View
 #Region "Procedure for Retreiving dsflds data or Cateproc data from System session"
     Private Sub GetDsfldsFrmSession()
         Try
-            If Session.Item(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "Dsflds") IsNot Nothing Then
-                dsFlds = Session.Item(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "Dsflds")
+            If Session.Item(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "Dsflds") IsNot Nothing Then
+                dsFlds = Session.Item(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "Dsflds")
             End If
         Catch
             Throw
@@ -293,9 +293,9 @@ Partial Public Class UL_AcctSchDetl_View
 #Region "Procedure to Assign values to Entery Varibale"
     Private Sub ProcAsgnEntValues()
         Try
-            HdnMenuID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            HdnScreenID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            tdMenuPath.InnerText = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+            HdnMenuID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
+            HdnScreenID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
+            tdMenuPath.InnerText = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
 
             tdBankName.InnerText = Session.Item("evBnkName") & "-" & Session.Item("evBrName")
             LBLCmpName.Text = Session.Item("evCmpName")

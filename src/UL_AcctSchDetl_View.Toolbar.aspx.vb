@@ -33,13 +33,13 @@ Partial Public Class UL_AcctSchDetl_View
 
             ' The hidden field's positions are 1 full key, 2 short key, 3 mpt and 4 acr. Note that
             ' positions 3 and 4 do not follow the order of the declaration above.
-            strMnuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1) : strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) : strMpt = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3) : strAcr = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            strMnuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID) : strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) : strMpt = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT) : strAcr = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
             Select Case Action
                 Case "F" 'Save As Draft
                     If blnFrmShowMsg = False Then
                         ' Only the date part is logged, formatted with Global_asax.DateFormat. The
                         ' record key is always position 1 of the hidden field.
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Draft")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Draft")
                     End If
                     ' The whole tag must equal "V" here. The line that saves the previous action
                     ' only looks at the last character.
@@ -70,14 +70,14 @@ Partial Public Class UL_AcctSchDetl_View
                 ' This branch has no view-mode check and always opens the main page.
                 Case "V" 'Back or close
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "View")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "View")
                     End If
                     FnChangeColValues("evOprtnTag", Action)
                     ProcMainPgOpenAction()
 
                 Case "D" 'Delete Action
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Delete")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Delete")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then 'This means Call of Delete Scr is from View Mode, Disp msg and force to Edit Mode
                         Session.Add(strScrId + "CALLED", "D")
@@ -96,7 +96,7 @@ Partial Public Class UL_AcctSchDetl_View
 
                 Case "N" 'Addnew
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Add")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Add")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then 'This means Call of AddNew Scr is from View Mode, Disp msg and force to Edit Mode
                         Session.Add(strScrId + "CALLED", "N")
@@ -115,7 +115,7 @@ Partial Public Class UL_AcctSchDetl_View
 
                 Case "M" 'Modify
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Modify")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Modify")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then 'This means Call of Modify Scr is from View Mode, Disp msg and force to Edit Mode
                         Session.Add(strScrId + "CALLED", "M")
@@ -137,7 +137,7 @@ Partial Public Class UL_AcctSchDetl_View
                 ' and then falls through to the child handling below.
                 Case "Z" 'Cancel
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Cancel")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Cancel")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then 'This means Call of Cancel Scr is from View Mode, Disp msg and force to Edit Mode
                         Session.Add(strScrId + "CALLED", "Z")
@@ -163,7 +163,7 @@ Partial Public Class UL_AcctSchDetl_View
 
                 Case "C" 'Confirm
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Confirm")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Confirm")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then 'This means Call of Confirm Scr is from View Mode, Disp msg and force to Edit Mode
                         Session.Add(strScrId + "CALLED", "C")
@@ -184,7 +184,7 @@ Partial Public Class UL_AcctSchDetl_View
                     If blnFrmShowMsg = False Then
                         ' The audit text is "Approval", not "Approve". Keep the existing wording
                         ' so audit queries still match.
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Approval")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Approval")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then 'This means Call of Approve Scr is from View Mode, Disp msg and force to Edit Mode
                         Session.Add(strScrId + "CALLED", "A")
@@ -203,7 +203,7 @@ Partial Public Class UL_AcctSchDetl_View
 
                 Case "R" 'Reject
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Reject")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Reject")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then 'This means Call of Reject Scr is from View Mode, Disp msg and force to Edit Mode
                         Session.Add(strScrId + "CALLED", "R")
@@ -224,7 +224,7 @@ Partial Public Class UL_AcctSchDetl_View
                 ' current mode.
                 Case "L" 'Clear Action, it will just clear the fields on the UI
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Clear")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Clear")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then 'This means Call of Clear Scr is from View Mode, Disp msg and force to Edit Mode
                         Session.Add(strScrId + "CALLED", "L")
@@ -244,13 +244,13 @@ Partial Public Class UL_AcctSchDetl_View
                 ' here.
                 Case "P" 'Print Action Get External Report Calls Action, Get It from Db, default it disables it
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Print")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Print")
                     End If
                     FnChangeColValues("evOprtnTag", Action)
 
                 Case "H" 'Get History
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "History")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "History")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then 'This means Call of History Scr is from View Mode, Disp msg and force to Edit Mode
                         Session.Add(strScrId + "CALLED", "H")
@@ -268,7 +268,7 @@ Partial Public Class UL_AcctSchDetl_View
                     End If
                 Case "G" 'Get Draft
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "GetDraft")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "GetDraft")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then 'This means Call of Draft Scr is from View Mode, Disp msg and force to Edit Mode
                         Session.Add(strScrId + "CALLED", "G")
@@ -288,7 +288,7 @@ Partial Public Class UL_AcctSchDetl_View
                     If blnFrmShowMsg = False Then
                         ' The audit text for this action is "GetUnauthorised", and for Get Draft
                         ' it is "GetDraft".
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "GetUnauthorised")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "GetUnauthorised")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then 'This means Call of Unauth Scr is from View Mode, Disp msg and force to Edit Mode
                         Session.Add(strScrId + "CALLED", "U")
@@ -306,7 +306,7 @@ Partial Public Class UL_AcctSchDetl_View
                     End If
                 Case "E" 'Execute Action
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Execute")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Execute")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then 'This means Call of Execute Scr is from View Mode, Disp msg and force to Edit Mode
                         Session.Add(strScrId + "CALLED", "E")

@@ -21,7 +21,7 @@ Partial Public Class UL_ColtRltDetls_Add
             ' All lookups share this one menu value, so every caption for this page lives under
             ' the same prefix. If the hidden field changes, all captions resolve against a
             ' different key set.
-            Dim strMenuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            Dim strMenuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
             ' The second and third arguments are independent. Changing the displayed English text
             ' does not change the resource key, and renaming a key does not change the English
             ' text.
@@ -143,17 +143,17 @@ Partial Public Class UL_ColtRltDetls_Add
         Try
             ' The four parts of the hidden page value are reused as query parameters on redirect:
             ' part 1 as MID, part 2 as SCR, part 3 as MPT and part 4 as ACR.
-            Dim strMenuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            Dim strScrId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            Dim strMenuPath As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
-            Dim strACR As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            Dim strMenuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
+            Dim strScrId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
+            Dim strMenuPath As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
+            Dim strACR As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
 
             ' The comparison trims ToolTxt first, so padding around the letter does not stop a
             ' match.
             If ToolTxt.Value.Trim = "G" Then
                 ' The audit entry records only the date part of Now, formatted with the
                 ' application's date format, along with the action name.
-                If Not blnFrmShowMsg Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "GetDraft")
+                If Not blnFrmShowMsg Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "GetDraft")
                 ' In view mode (tag V), the action is not run here. The requested mode is saved
                 ' and the add page is reloaded. In any other mode, the action runs in place.
                 If FnRtnColValue("evOprtnTag") = "V" Then
@@ -186,7 +186,7 @@ Partial Public Class UL_ColtRltDetls_Add
             ElseIf ToolTxt.Value.Trim = "H" Then
                 ' Same audit rule as Get Draft: nothing is logged when called from the
                 ' show-message path.
-                If Not blnFrmShowMsg Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "History")
+                If Not blnFrmShowMsg Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "History")
                 ' Same view-mode split as Get Draft, with H as the saved mode letter.
                 If FnRtnColValue("evOprtnTag") = "V" Then
                     Session.Add(strScrId & "CALLED", "H")
@@ -210,7 +210,7 @@ Partial Public Class UL_ColtRltDetls_Add
                 End If
             ElseIf ToolTxt.Value.Trim = "U" Then
                 ' Same audit rule as the other actions, logged under GetUnauthorised.
-                If Not blnFrmShowMsg Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "GetUnauthorised")
+                If Not blnFrmShowMsg Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "GetUnauthorised")
                 ' Same view-mode split, with U saved as the mode letter.
                 If FnRtnColValue("evOprtnTag") = "V" Then
                     Session.Add(strScrId & "CALLED", "U")

@@ -345,12 +345,12 @@ Partial Public Class UL_ColtRltDetls_Add
 
             'This is the Menu ID required for Posting and Passed to OM for Processing
             ColnEntVar(4) = New Collection
-            ColnEntVar(4).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), "INNERTEXT")
+            ColnEntVar(4).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), "INNERTEXT")
             ColnEntVar(4).Add("evMnuId", "NAME")
 
             'This is the Screen ID required for Posting and Passed to OM for Processing
             ColnEntVar(5) = New Collection
-            ColnEntVar(5).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2), "INNERTEXT")
+            ColnEntVar(5).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR), "INNERTEXT")
             ColnEntVar(5).Add("evScrId", "NAME")
 
             'This needs to be the operation tag users as set task as Posted by OM
@@ -401,7 +401,7 @@ Partial Public Class UL_ColtRltDetls_Add
 
             'This is the User Access Rights required for Posting and Passed to OM for Processing
             ColnEntVar(14) = New Collection
-            ColnEntVar(14).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, 4), "INNERTEXT")
+            ColnEntVar(14).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR), "INNERTEXT")
             ColnEntVar(14).Add("evAccessRights", "NAME")
 
             'This is the Server Date Time required for accessing Task Id from Database for updating the Record
@@ -467,7 +467,7 @@ Partial Public Class UL_ColtRltDetls_Add
         Dim strHdnPgeQsVal As String
         Try
             ds = New DataSet
-            ds = ObjOmMgr.FnGetUpMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Session("evUsrId") + Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Session("evUsrId"), Session("evJobRole"))
+            ds = ObjOmMgr.FnGetUpMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + Session("evUsrId") + Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Session("evUsrId"), Session("evJobRole"))
             If ds.Tables.Count > 0 AndAlso ds.Tables(0).Rows.Count > 0 Then
                 Dim dr As DataRow = ds.Tables(0).Rows(0)
                 strHdnPgeQsVal = HdnPageQryStrVal.Value
@@ -480,7 +480,7 @@ Partial Public Class UL_ColtRltDetls_Add
                 If strMnuType = "M" Then
                     strMenuPath = strLNK
                 Else
-                    strMenuPath = strLNK + "?ACR=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, 4) + "&MID=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, 1) + "&SCR=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + "&MPT=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+                    strMenuPath = strLNK + "?ACR=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR) + "&MID=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID) + "&SCR=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + "&MPT=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
                 End If
                 HdnPageQryStrVal.Value = strHdnPgeQsVal
                 dr = Nothing

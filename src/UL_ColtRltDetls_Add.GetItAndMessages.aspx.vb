@@ -13,7 +13,7 @@ Partial Public Class UL_ColtRltDetls_Add
             Dim StrGetItVal As String = Request.Form("txtGetIt").ToUpper
             Dim StrGetItPageProperty As New Collection
 
-            StrGetItPageProperty = objUIFunctions.FnGetItCommon(StrGetItVal, FnRetPageHdnVal(HdnPageQryStrVal.Value, 2), Session("evUsrId"), Session("evJobRole"))
+            StrGetItPageProperty = objUIFunctions.FnGetItCommon(StrGetItVal, FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR), Session("evUsrId"), Session("evJobRole"))
             If IsNothing(StrGetItPageProperty) Then
                 SetFocus("txtGetIt")
                 Exit Function
@@ -310,25 +310,25 @@ Partial Public Class UL_ColtRltDetls_Add
             If Request.QueryString("MID") <> "" Then
                 HdnPageQryStrVal.Value = Request.QueryString("MID") + "|"
             Else
-                HdnPageQryStrVal.Value = FnRetPageHdnVal(strMnuId, 1) + "|"
+                HdnPageQryStrVal.Value = FnRetPageHdnVal(strMnuId, FnPageQryStrVal.MID) + "|"
             End If
             If Request.QueryString("SCR") <> "" Then
                 HdnPageQryStrVal.Value += Request.QueryString("SCR") + "|"
             Else
-                HdnPageQryStrVal.Value += FnRetPageHdnVal(strMnuId, 2) + "|"
+                HdnPageQryStrVal.Value += FnRetPageHdnVal(strMnuId, FnPageQryStrVal.SCR) + "|"
             End If
             If Request.QueryString("MPT") <> "" Then
                 HdnPageQryStrVal.Value += Request.QueryString("MPT") + "|"
             Else
-                HdnPageQryStrVal.Value += FnRetPageHdnVal(strMnuId, 3) + "|"
+                HdnPageQryStrVal.Value += FnRetPageHdnVal(strMnuId, FnPageQryStrVal.MPT) + "|"
             End If
             If Request.QueryString("ACR") <> "" Then
                 HdnPageQryStrVal.Value += Request.QueryString("ACR")
             Else
-                HdnPageQryStrVal.Value += FnRetPageHdnVal(strMnuId, 4)
+                HdnPageQryStrVal.Value += FnRetPageHdnVal(strMnuId, FnPageQryStrVal.ACR)
             End If
-            If FnRetPageHdnVal(HdnPageQryStrVal.Value, 4) <> "" Then
-                HdnStrTag.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            If FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR) <> "" Then
+                HdnStrTag.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
             End If
         Catch
             Throw
@@ -407,7 +407,7 @@ Partial Public Class UL_ColtRltDetls_Add
 
     Private Function FnGetItAction()
         Try
-            Dim StrScrId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            Dim StrScrId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If Session(StrScrId + "PrntTlBarAXN") IsNot Nothing Then
                 If Session(StrScrId + "CALLED") IsNot Nothing Then
                     FnChangeColValues("evOprtnTag", Session(StrScrId + "PrntTlBarAXN"))

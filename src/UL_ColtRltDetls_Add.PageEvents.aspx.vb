@@ -84,7 +84,7 @@ Partial Public Class UL_ColtRltDetls_Add
                 IsChildPage = CBool(ViewState("IsChildPage"))
             End If
             Session("UNQID") = Session.SessionID
-            Dim arrValidateMnu() As String = objSecurity.FuncisMnuValid(CType(Session("UNQID"), String), CStr(Session("evUsrId")), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat) & "  " & Now().TimeOfDay.ToString, CStr(Session("evBrId")), CStr(Session("evJobRole")), StrErrMsg)
+            Dim arrValidateMnu() As String = objSecurity.FuncisMnuValid(CType(Session("UNQID"), String), CStr(Session("evUsrId")), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat) & "  " & Now().TimeOfDay.ToString, CStr(Session("evBrId")), CStr(Session("evJobRole")), StrErrMsg)
             ' Any first element other than "-1" means the menu check did not pass. The first time,
             ' its message is shown; on the next load, IsFromPostBack is already "True" and
             ' ProcBtnUp runs instead.
@@ -147,7 +147,7 @@ Partial Public Class UL_ColtRltDetls_Add
                 ViewState("StrDetXmlSchema") = StrDetXmlSchema
 
 
-                objAudTrl.FnCallFrmUIInsertAudit(CType(Session("UNQID"), String), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "PageLoad")
+                objAudTrl.FnCallFrmUIInsertAudit(CType(Session("UNQID"), String), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "PageLoad")
 
 
                 Dim DateStrColl_Date As String = Format(TTDCollDate.Text, Global_asax.DateFormat)
@@ -200,16 +200,16 @@ Partial Public Class UL_ColtRltDetls_Add
                         Session.Remove("PrntIDs")
                         ' The operation tag comes from the toolbar action saved under this page's
                         ' id by the parent screen.
-                        FnChangeColValues("evOprtnTag", CType(Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "PrntTlBarAXN"), String), False)
+                        FnChangeColValues("evOprtnTag", CType(Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "PrntTlBarAXN"), String), False)
                         GetEntColFrmStorage()
                         GetDsfldsFrmSession()
                         ' The dataset is parked under "Dsflds" while the task and toolbar action
                         ' run. It is then put back into dsFlds and the temporary key removed, so
                         ' the retrieved values come from the parked copy.
-                        Session("Dsflds") = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "Dsflds")
+                        Session("Dsflds") = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "Dsflds")
                         FnExecuteTask(False)
                         FnRetriveFromDs()
-                        ToolTxt.Value = CType(Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "PrntTlBarAXN"), String)
+                        ToolTxt.Value = CType(Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "PrntTlBarAXN"), String)
                         FnToolbarActions(ToolTxt.Value, True)
                         dsFlds = CType(Session("Dsflds"), DataSet)
                         Session.Remove("Dsflds")
@@ -220,10 +220,10 @@ Partial Public Class UL_ColtRltDetls_Add
                 ' An action pressed in view mode is handed on here: show the record viewed and do
                 ' the action on it. The view page's dataset has fewer columns: its values are read
                 ' into this page's own.
-                Dim StrCalled As String = CType(Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "CALLED"), String)
+                Dim StrCalled As String = CType(Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "CALLED"), String)
                 If Len(StrCalled) = 1 Then
                     dsFlds.Clear()
-                    dsFlds.ReadXml(New IO.StringReader(CType(Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "Dsflds"), DataSet).GetXml), XmlReadMode.IgnoreSchema)
+                    dsFlds.ReadXml(New IO.StringReader(CType(Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "Dsflds"), DataSet).GetXml), XmlReadMode.IgnoreSchema)
                     FnRetriveFromDs()
                     ToolTxt.Value = StrCalled
                     If InStr("GHU", StrCalled) > 0 Then FnGHUToolBarAction(StrCalled, True) Else FnToolbarActions(StrCalled, True)
@@ -286,7 +286,7 @@ Partial Public Class UL_ColtRltDetls_Add
             Dim strOnStart As String
             Dim StrScrId As String
 
-            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If Not IsPostBack Then
                 ' These parent keys are read during Load. Removing them here on first load keeps a
                 ' later screen from acting on them again.

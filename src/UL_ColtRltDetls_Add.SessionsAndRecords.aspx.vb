@@ -442,7 +442,7 @@ Partial Public Class UL_ColtRltDetls_Add
 
                     ReDim StrSplitAuthIDVal(2)
 
-                    StrMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+                    StrMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
 
                     ' Key string for the pending-approval lookup, e.g. branch 01, product LN and
                     ' account 100 give "01|LN|100".

@@ -18,7 +18,7 @@ Partial Public Class UL_ColtRltDetls_Add
         Try
             Dim DSGetLink As New DataSet
             Dim Link, RedirectQueryString, MnuType As String
-            DSGetLink = ObjOmMgr.FnGetTopMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Session("evUsrId") + Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Session("evUsrId"), Session("evJobRole"))
+            DSGetLink = ObjOmMgr.FnGetTopMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + Session("evUsrId") + Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Session("evUsrId"), Session("evJobRole"))
             If DSGetLink.Tables.Count > 0 AndAlso DSGetLink.Tables(0).Rows.Count > 0 Then
                 'Trim all values returned in the dataset
                 Dim Row As DataRow = DSGetLink.Tables(0).Rows(0)
@@ -39,7 +39,7 @@ Partial Public Class UL_ColtRltDetls_Add
                 If MnuType = "M" Then
                     RedirectQueryString = Link
                 Else
-                    RedirectQueryString = Link + "?ACR=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, 4) + "&MID=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, 1) + "&SCR=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + "&MPT=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+                    RedirectQueryString = Link + "?ACR=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR) + "&MID=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID) + "&SCR=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + "&MPT=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
                 End If
                 HdnPageQryStrVal.Value = tempquerystring
                 Row = Nothing
@@ -55,7 +55,7 @@ Partial Public Class UL_ColtRltDetls_Add
 
     Private Sub AsgnEntColintoStorage()
         Try
-            Dim strScrId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            Dim strScrId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             ' Session keys are prefixed with the screen id, so each screen keeps its own stored
             ' entity collection.
             If Session(strScrId & "EntColl") Is Nothing Then
@@ -69,7 +69,7 @@ Partial Public Class UL_ColtRltDetls_Add
     End Sub
     Private Sub GetEntColFrmStorage()
         Try
-            Dim strScrId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            Dim strScrId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If Session(strScrId & "EntColl") IsNot Nothing Then
                 ColnEntVar = Session(strScrId & "EntColl")
             Else
@@ -84,7 +84,7 @@ Partial Public Class UL_ColtRltDetls_Add
 
     Private Sub AsgnDsfldsintoSession()
         Try
-            Dim strScrId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            Dim strScrId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If Session(strScrId & "Dsflds") Is Nothing Then
                 Session.Add(strScrId & "Dsflds", dsFlds)
             Else
@@ -97,7 +97,7 @@ Partial Public Class UL_ColtRltDetls_Add
 
     Private Sub GetDsfldsFrmSession()
         Try
-            Dim strScrId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            Dim strScrId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             ' If nothing is stored, dsFlds keeps whatever value it already has.
             If Session(strScrId & "Dsflds") IsNot Nothing Then
                 dsFlds = Session(strScrId & "Dsflds")
@@ -129,9 +129,9 @@ Partial Public Class UL_ColtRltDetls_Add
     End Sub
     Private Sub ProcAsgnEntValues()
         Try
-            HdnMenuID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            HdnScreenID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            tdMenuPath.InnerText = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+            HdnMenuID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
+            HdnScreenID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
+            tdMenuPath.InnerText = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
             ' The bank and branch names are joined with "-". For example, "Bank" and "Main" give
             ' "Bank-Main".
             tdBankName.InnerText = CStr(Session("evBnkName") & "-" & Session("evBrName"))
@@ -337,7 +337,7 @@ Partial Public Class UL_ColtRltDetls_Add
             Me.ViewState("FocusToCtrl") = Nothing
             ' The parent toolbar action stored for this screen is dropped so it no longer applies
             ' after cancel.
-            Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "PrntTlBarAXN") = Nothing
+            Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "PrntTlBarAXN") = Nothing
             ' The task group returns to the page's default. It is registered under the
             ' "DefaultOMTask" key, and nothing is registered when no default is set.
             Me.ViewState("OMTaskGroup") = Me.ViewState("DefaultOMTask")
@@ -441,10 +441,10 @@ Partial Public Class UL_ColtRltDetls_Add
             Dim MenuPath As String
             Dim AccRights As String
             Dim RetVal As Object
-            MenuID = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            screenID = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            MenuPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
-            AccRights = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            MenuID = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
+            screenID = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
+            MenuPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
+            AccRights = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
 
             'To retrieve the values before going to the Child Menu
             RetVal = FnRetValues()
@@ -581,7 +581,7 @@ Partial Public Class UL_ColtRltDetls_Add
     Private Sub ProcAsgnCaptn(ByRef xmlDoc As XmlDocument, ByVal DView As DataView)
         Dim strMenuId As String
         Try
-            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
 
             Dim NoOfCtls As Integer = DView.Count - 1
             Dim CtlInd As Integer = 0

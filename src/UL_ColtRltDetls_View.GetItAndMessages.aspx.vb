@@ -38,10 +38,10 @@ Partial Public Class UL_ColtRltDetls_View
         Dim StrPgLvlScrId As String, StrPgLvlMnuPath As String, StrPgLvlAccrForMnu As String
 
         Try
-            StrPgLvlMnuId = FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 1)
-            StrPgLvlScrId = FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 2)
-            StrPgLvlMnuPath = FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 3)
-            StrPgLvlAccrForMnu = FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 4)
+            StrPgLvlMnuId = FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
+            StrPgLvlScrId = FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
+            StrPgLvlMnuPath = FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
+            StrPgLvlAccrForMnu = FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
 
             If ToolTxt.Value.Trim() = "G" Then
                 If Not blnFrmShowMsg Then
@@ -49,7 +49,7 @@ Partial Public Class UL_ColtRltDetls_View
                     objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), _
                                                             "Screen", _
                                                             Session("evUsrId"), _
-                                                            FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 1), _
+                                                            FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, FnPageQryStrVal.MID), _
                                                             Format(Now.Date, Global_asax.DateFormat), _
                                                             "GetDraft")
                 End If
@@ -82,7 +82,7 @@ Partial Public Class UL_ColtRltDetls_View
                     objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), _
                                                              "Screen", _
                                                              Session("evUsrId"), _
-                                                             FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 1), _
+                                                             FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, FnPageQryStrVal.MID), _
                                                              Format(Now.Date, Global_asax.DateFormat), _
                                                              "History")
                 End If
@@ -115,7 +115,7 @@ Partial Public Class UL_ColtRltDetls_View
                     objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), _
                                                              "Screen", _
                                                              Session("evUsrId"), _
-                                                             FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 1), _
+                                                             FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, FnPageQryStrVal.MID), _
                                                              Format(Now.Date, Global_asax.DateFormat), _
                                                              "GetUnauthorised")
                 End If
@@ -209,7 +209,7 @@ Partial Public Class UL_ColtRltDetls_View
 
             'FnGetItCommon Function returns a collection containing the Page to which it is referring to
             ColGetIt = New Collection
-            ColGetIt = objUIFunctions.FnGetItCommon(StrGetItVal, FnRetPageHdnVal(HdnPageQryStrVal.Value, 2), Session("evUsrId"), Session("evJobRole"))
+            ColGetIt = objUIFunctions.FnGetItCommon(StrGetItVal, FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR), Session("evUsrId"), Session("evJobRole"))
 
 
             If IsNothing(ColGetIt) Then
@@ -460,29 +460,29 @@ Partial Public Class UL_ColtRltDetls_View
             If Request.QueryString("MID") <> "" Then
                 HdnPageQryStrVal.Value = Request.QueryString("MID") + "|"
             Else
-                HdnPageQryStrVal.Value = FnRetPageHdnVal(StrPrPg, 1) + "|"
+                HdnPageQryStrVal.Value = FnRetPageHdnVal(StrPrPg, FnPageQryStrVal.MID) + "|"
             End If
 
             If Request.QueryString("SCR") <> "" Then
                 HdnPageQryStrVal.Value += Request.QueryString("SCR") + "|"
             Else
-                HdnPageQryStrVal.Value += FnRetPageHdnVal(StrPrPg, 2) + "|"
+                HdnPageQryStrVal.Value += FnRetPageHdnVal(StrPrPg, FnPageQryStrVal.SCR) + "|"
             End If
 
             If Request.QueryString("MPT") <> "" Then
                 HdnPageQryStrVal.Value += Request.QueryString("MPT") + "|"
             Else
-                HdnPageQryStrVal.Value += FnRetPageHdnVal(StrPrPg, 3) + "|"
+                HdnPageQryStrVal.Value += FnRetPageHdnVal(StrPrPg, FnPageQryStrVal.MPT) + "|"
             End If
 
             If Request.QueryString("ACR") <> "" Then
                 HdnPageQryStrVal.Value += Request.QueryString("ACR")
             Else
-                HdnPageQryStrVal.Value += FnRetPageHdnVal(StrPrPg, 4)
+                HdnPageQryStrVal.Value += FnRetPageHdnVal(StrPrPg, FnPageQryStrVal.ACR)
             End If
             'Storing pipe seperated values for Mu no,Sc Id,path,access
-            If FnRetPageHdnVal(HdnPageQryStrVal.Value, 4) <> "" Then
-                HdnStrTag.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            If FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR) <> "" Then
+                HdnStrTag.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
             End If
         Catch
             Throw

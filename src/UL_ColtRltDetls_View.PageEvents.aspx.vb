@@ -52,7 +52,7 @@ Partial Public Class UL_ColtRltDetls_View
             ' The date and time are joined with two spaces. A first element of "-1" means the menu
             ' right is valid.
             Dim dtNow As DateTime = Now
-            Dim strTempArr() As String = objSecurity.FuncisMnuValid(Session("UNQID"), Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format$(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, Session("evBrId"), Session("evJobRole"), StrErrMsg)
+            Dim strTempArr() As String = objSecurity.FuncisMnuValid(Session("UNQID"), Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format$(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, Session("evBrId"), Session("evJobRole"), StrErrMsg)
 
             If strTempArr(0) <> "-1" Then
                 blnStopPageActions = True
@@ -106,7 +106,7 @@ Partial Public Class UL_ColtRltDetls_View
                 objOMan.ScrXmlSchema = StrDetXmlSchema
                 ViewState("StrDetXmlSchema") = StrDetXmlSchema
 
-                objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format$(Now.Date, Global_asax.DateFormat), "PageLoad")
+                objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format$(Now.Date, Global_asax.DateFormat), "PageLoad")
 
                 '**The Below function is called to read the record for the Primary Key(s) 
                 If (Left(FnRtnColValue("evOprtnTag"), 1) = "V") Then
@@ -125,16 +125,16 @@ Partial Public Class UL_ColtRltDetls_View
                         Session.Remove("PrntIDs")
                         ' The parent's saved toolbar action is read here on this load only,
                         ' because Page_PreRender removes it on every first load.
-                        FnChangeColValues("evOprtnTag", Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "PrntTlBarAXN"), False)
+                        FnChangeColValues("evOprtnTag", Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "PrntTlBarAXN"), False)
                         GetEntColFrmStorage()
                         GetDsfldsFrmSession()
                         ' The parent's dataset is kept aside in Session("Dsflds") so that the
                         ' second FnRetriveFromDs shows it, whatever the toolbar action left in
                         ' dsFlds.
-                        Session("Dsflds") = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "Dsflds")
+                        Session("Dsflds") = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "Dsflds")
                         FnExecuteTask(False)
                         FnRetriveFromDs()
-                        ToolTxt.Value = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "PrntTlBarAXN")
+                        ToolTxt.Value = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "PrntTlBarAXN")
                         FnToolbarActions(ToolTxt.Value, True)
                         dsFlds = Session("Dsflds")
                         Session.Remove("Dsflds")
@@ -196,7 +196,7 @@ Partial Public Class UL_ColtRltDetls_View
         Try
             Dim strScrId As String
             Dim strScript As String
-            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If Not IsPostBack Then
                 If Not Session(strScrId & "PrntTlBarAXN") Is Nothing Then
                     Session.Remove(strScrId & "PrntTlBarAXN")

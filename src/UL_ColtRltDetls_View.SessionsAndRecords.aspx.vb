@@ -94,7 +94,7 @@ Partial Public Class UL_ColtRltDetls_View
     Private Function FnGetItAction()
         Try
             Dim strScrId As String
-            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             ' Both parent session entries must exist. The operation tag is set before the key
             ' fields are parsed, and that parsing also runs the toolbar actions.
             If Not Session(strScrId & "PrntTlBarAXN") Is Nothing Then
@@ -407,7 +407,7 @@ Partial Public Class UL_ColtRltDetls_View
                 Case "U"
                     Dim StrArr(2) As String
                     Dim strMenuId As String
-                    strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+                    strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
                     Dim UnAuthID As String
                     ' The unauthorised lookup key is "branch|product|account", for example
                     ' "001|L1|12345".

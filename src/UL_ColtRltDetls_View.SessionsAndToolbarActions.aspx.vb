@@ -67,10 +67,10 @@ Partial Public Class UL_ColtRltDetls_View
             ColnEntVar(3).Add(Session("evLogTime"), "INNERTEXT")
             ColnEntVar(3).Add("evLogTime", "NAME")    '----- This name must be same name of hidden field in which value of current time is stored
             ColnEntVar(4) = New Collection
-            ColnEntVar(4).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), "INNERTEXT")
+            ColnEntVar(4).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), "INNERTEXT")
             ColnEntVar(4).Add("evMnuId", "NAME")  '----- This name must be same name of hidden field in which value of Menu id is stored
             ColnEntVar(5) = New Collection
-            ColnEntVar(5).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2), "INNERTEXT")
+            ColnEntVar(5).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR), "INNERTEXT")
             ColnEntVar(5).Add("evScrId", "NAME")   '----- This name must be same name of hidden field in which value of screen id is stored
             ColnEntVar(6) = New Collection
             ColnEntVar(6).Add("Z", "INNERTEXT")
@@ -97,7 +97,7 @@ Partial Public Class UL_ColtRltDetls_View
             ColnEntVar(13).Add(Session("evBrDefLangId"), "INNERTEXT")
             ColnEntVar(13).Add("evBrDefLangId", "NAME")
             ColnEntVar(14) = New Collection
-            ColnEntVar(14).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, 4), "INNERTEXT")
+            ColnEntVar(14).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR), "INNERTEXT")
             ColnEntVar(14).Add("evAccessRights", "NAME")
             ColnEntVar(15) = New Collection
             ColnEntVar(15).Add(Session("evDateTime"), "INNERTEXT")
@@ -140,7 +140,7 @@ Partial Public Class UL_ColtRltDetls_View
             Dim strScript As String
             Dim dsMenu As New DataSet
             Dim DRow1 As DataRow
-            dsMenu = ObjOmMgr.FnGetUpMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Session("evUsrId") + Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Session("evUsrId"), Session("evJobRole"))
+            dsMenu = ObjOmMgr.FnGetUpMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + Session("evUsrId") + Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Session("evUsrId"), Session("evJobRole"))
             If dsMenu.Tables.Count > 0 Then
                 DRow1 = dsMenu.Tables(0).Rows(0)
                 Dim StrPartailQueryStrVal As String
@@ -154,7 +154,7 @@ Partial Public Class UL_ColtRltDetls_View
                 If strMnuType = "M" Then
                     stropenpage = strlink
                 Else
-                    stropenpage = strlink & "?ACR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 4) & "&MID=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 1) & "&SCR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "&MPT=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+                    stropenpage = strlink & "?ACR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR) & "&MID=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID) & "&SCR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "&MPT=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
                 End If
                 HdnPageQryStrVal.Value = StrPartailQueryStrVal
                 DRow1 = Nothing
@@ -174,7 +174,7 @@ Partial Public Class UL_ColtRltDetls_View
             Dim strScript As String
             Dim dsMenu As New DataSet
             Dim DRow1 As DataRow
-            dsMenu = ObjOmMgr.FnGetTopMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Session("evUsrId") + Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Session("evUsrId"), Session("evJobRole"))
+            dsMenu = ObjOmMgr.FnGetTopMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + Session("evUsrId") + Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Session("evUsrId"), Session("evJobRole"))
 
             If dsMenu.Tables.Count > 0 Then
                 DRow1 = dsMenu.Tables(0).Rows(0)
@@ -192,7 +192,7 @@ Partial Public Class UL_ColtRltDetls_View
                 If strMnuType = "M" Then
                     stropenpage = strlink
                 Else
-                    stropenpage = strlink & "?ACR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 4) & "&MID=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 1) & "&SCR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "&MPT=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+                    stropenpage = strlink & "?ACR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR) & "&MID=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID) & "&SCR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "&MPT=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
                 End If
                 HdnPageQryStrVal.Value = StrPartailQueryStrVal
                 DRow1 = Nothing
@@ -208,7 +208,7 @@ Partial Public Class UL_ColtRltDetls_View
         Try
             Dim StrScrId As String
 
-            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If Session(StrScrId + "EntColl") Is Nothing Then
                 Session.Add(StrScrId + "EntColl", ColnEntVar)
             Else
@@ -223,7 +223,7 @@ Partial Public Class UL_ColtRltDetls_View
         Try
             Dim StrScrId As String
 
-            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If Not Session(StrScrId + "EntColl") Is Nothing Then
                 ColnEntVar = CType(Session(StrScrId + "EntColl"), Collection())
             Else
@@ -237,7 +237,7 @@ Partial Public Class UL_ColtRltDetls_View
     Private Sub AsgnDsfldsintoSession()
         Try
             Dim StrScrId As String
-            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If Session(StrScrId + "Dsflds") Is Nothing Then
                 Session.Add(StrScrId + "Dsflds", dsFlds)
             Else
@@ -252,7 +252,7 @@ Partial Public Class UL_ColtRltDetls_View
         Try
             Dim StrScrId As String
 
-            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If Not Session(StrScrId + "Dsflds") Is Nothing Then
                 dsFlds = CType(Session(StrScrId + "Dsflds"), DataSet)
             End If
@@ -276,9 +276,9 @@ Partial Public Class UL_ColtRltDetls_View
     End Sub
     Private Sub ProcAsgnEntValues()
         Try
-            HdnMenuID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            HdnScreenID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            tdMenuPath.InnerText = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+            HdnMenuID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
+            HdnScreenID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
+            tdMenuPath.InnerText = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
             tdBankName.InnerText = Session("evBnkName") & "-" & Session("evBrName")
             LBLCmpName.Text = Session("evCmpName")
             tdPrdDesc.InnerText = Session("evPrdDesc")

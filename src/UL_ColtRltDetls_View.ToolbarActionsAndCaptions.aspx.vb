@@ -46,7 +46,7 @@ Partial Public Class UL_ColtRltDetls_View
             ViewState("FocusToCtrl") = Nothing
             ' The session key is the screen ID (part 2 of the page value) followed by
             ' "PrntTlBarAXN", so only this screen's saved parent toolbar action is dropped.
-            Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "PrntTlBarAXN") = Nothing
+            Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "PrntTlBarAXN") = Nothing
             ViewState("OMTaskGroup") = ViewState("DefaultOMTask")
             ' With Option Strict off, an empty string compares equal to Nothing, so an empty
             ' default task group is never registered.
@@ -190,10 +190,10 @@ Partial Public Class UL_ColtRltDetls_View
 
             ' The page value carries four parts: 1 menu ID, 2 screen ID, 3 the MPT value, 4
             ' access rights. All four are passed on in the redirect query string.
-            strMenuID = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            strScrID = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            strMenuPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
-            strAcr = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            strMenuID = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
+            strScrID = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
+            strMenuPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
+            strAcr = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
 
 
             strErrMsg = FnRetValues()
@@ -350,7 +350,7 @@ Partial Public Class UL_ColtRltDetls_View
     End Sub
 
     Private Sub ProcAsgnCaptn(ByRef xmlDoc As XmlDocument, ByVal DView As DataView)
-        Dim strMenuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+        Dim strMenuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
 
         Try
             Dim intI As Integer
@@ -389,7 +389,7 @@ Partial Public Class UL_ColtRltDetls_View
             ' The menu ID (part 1 of the page value) is the prefix of every resource key. For
             ' example, menu "M1" reads "M1_SecCode", so the same control can carry a different
             ' caption under each menu.
-            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
 
 
             ' Each call passes the page data, an English default, the control key and the resource

@@ -81,7 +81,7 @@ Partial Public Class UL_EMICalculator_MW_Add
             Dim strMenuId As String
             ' The first segment of the hidden value, the menu id, is used as the resource key
             ' prefix.
-            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
             LTXTPGCaption.Text = FnAsgnCaptn(xmlDoc, "Repayment List", "PGCaption", objTdll.FNReadResource(strMenuId & "_PGCaption", strlang, "CAPTION"))
             LLBLLoanAmount.Text = FnAsgnCaptn(xmlDoc, "Loan Amount", "LoanAmount", objTdll.FNReadResource(strMenuId & "_LoanAmount", strlang, "CAPTION"))
             LLBLRateofInterest.Text = FnAsgnCaptn(xmlDoc, "Rate of Interest", "RateofInterest", objTdll.FNReadResource(strMenuId & "_RateofInterest", strlang, "CAPTION"))
@@ -108,15 +108,15 @@ Partial Public Class UL_EMICalculator_MW_Add
             ' The hidden value is read as menu id, screen id, menu path and acronym. These are
             ' passed unchanged to the add page.
             Dim strMnuid, StrScrid, StrAcr, StrMPth As String
-            strMnuid = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            StrScrid = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            StrMPth = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
-            StrAcr = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            strMnuid = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
+            StrScrid = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
+            StrMPth = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
+            StrAcr = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
             Select Case ToolTxt.Value.Trim
                 Case "G"
                     ' When blnFrmShowMsg is True, no audit row is written for this action.
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(CStr(Session("UNQID")), "Screen", CStr(Session("evUsrId")), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "GetDraft")
+                        objAudTrl.FnCallFrmUIInsertAudit(CStr(Session("UNQID")), "Screen", CStr(Session("evUsrId")), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "GetDraft")
                     End If
 
                     ' In "V" mode the action is not run here. The tag and the CALLED session entry
@@ -142,7 +142,7 @@ Partial Public Class UL_EMICalculator_MW_Add
                     End If
                 Case "H"
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(CStr(Session("UNQID")), "Screen", CStr(Session("evUsrId")), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "History")
+                        objAudTrl.FnCallFrmUIInsertAudit(CStr(Session("UNQID")), "Screen", CStr(Session("evUsrId")), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "History")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(StrScrid & "CALLED", "H")
@@ -162,7 +162,7 @@ Partial Public Class UL_EMICalculator_MW_Add
                     End If
                 Case "U"
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(CStr(Session("UNQID")), "Screen", CStr(Session("evUsrId")), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "GetUnauthorised")
+                        objAudTrl.FnCallFrmUIInsertAudit(CStr(Session("UNQID")), "Screen", CStr(Session("evUsrId")), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "GetUnauthorised")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(StrScrid & "CALLED", "U")
@@ -198,7 +198,7 @@ Partial Public Class UL_EMICalculator_MW_Add
 
             Dim colCore As New Collection
             colCore = objUIFunctions.FnGetItCommon(strGetIt,
-                FnRetPageHdnVal(HdnPageQryStrVal.Value, 2),
+                FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR),
                 CStr(Session("evUsrId")),
                 CStr(Session("evJobRole")))
             ' -1 is the Visual Basic value of True.

@@ -114,7 +114,7 @@ Partial Public Class UL_EMICalculator_MW_Add
                 objAudTrl.FnCallFrmUIInsertAudit(CStr(Session("UNQID")),
                                                  "Screen",
                                                  CStr(Session("evUsrId")),
-                                                 FnRetPageHdnVal(HdnPageQryStrVal.value, 1),
+                                                 FnRetPageHdnVal(HdnPageQryStrVal.value, FnPageQryStrVal.MID),
                                                  Format(Now().Date, Global_asax.DateFormat),
                                                  "PageLoad")
 
@@ -124,7 +124,7 @@ Partial Public Class UL_EMICalculator_MW_Add
                 Dim AryResult() As String
                 AryResult = objSecurity.FuncisMnuValid(CStr(Session("UNQID")),
                                                        CStr(Session("evUsrId")),
-                                                       FnRetPageHdnVal(HdnPageQryStrVal.value, 1),
+                                                       FnRetPageHdnVal(HdnPageQryStrVal.value, FnPageQryStrVal.MID),
                                                        Format(Now().Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString,
                                                        CStr(Session("evBrId")),
                                                        CStr(Session("evJobRole")),
@@ -159,7 +159,7 @@ Partial Public Class UL_EMICalculator_MW_Add
                         ' Session keys for the parent are prefixed with the second value from
                         ' the page query-string field. The parent's toolbar action becomes
                         ' this page's operation tag.
-                        Call FnChangeColValues("evOprtnTag", Session(FnRetPageHdnVal(HdnPageQryStrVal.value, 2) & "PrntTlBarAXN"), False)
+                        Call FnChangeColValues("evOprtnTag", Session(FnRetPageHdnVal(HdnPageQryStrVal.value, FnPageQryStrVal.SCR) & "PrntTlBarAXN"), False)
                         Call GetEntColFrmStorage()
 
                         Call GetDsfldsFrmSession()
@@ -168,11 +168,11 @@ Partial Public Class UL_EMICalculator_MW_Add
                         ' task runs and the toolbar action is replayed. It is read back
                         ' afterwards and the key is removed. The call near the end of the
                         ' method stores it again.
-                        Session("Dsflds") = Session(FnRetPageHdnVal(HdnPageQryStrVal.value, 2) & "Dsflds")
+                        Session("Dsflds") = Session(FnRetPageHdnVal(HdnPageQryStrVal.value, FnPageQryStrVal.SCR) & "Dsflds")
 
                         Call FnExecuteTask(False)
                         Call FnRetriveFromDs()
-                        ToolTxt.Value = Session(FnRetPageHdnVal(HdnPageQryStrVal.value, 2) & "PrntTlBarAXN")
+                        ToolTxt.Value = Session(FnRetPageHdnVal(HdnPageQryStrVal.value, FnPageQryStrVal.SCR) & "PrntTlBarAXN")
                         Call FnToolbarActions(ToolTxt.Value, True)
 
                         dsFlds = Session("Dsflds")

@@ -38,27 +38,27 @@ Partial Public Class UL_EMICalculator_MW_Add
             If Not Request.QueryString("MID") = "" Then
                 HdnPageQryStrVal.Value = Request.QueryString("MID") & "|"
             Else
-                HdnPageQryStrVal.Value = FnRetPageHdnVal(strPgQryStrVal, 1) & "|"
+                HdnPageQryStrVal.Value = FnRetPageHdnVal(strPgQryStrVal, FnPageQryStrVal.MID) & "|"
             End If
             If Not Request.QueryString("SCR") = "" Then
                 HdnPageQryStrVal.Value &= Request.QueryString("SCR") & "|"
             Else
-                HdnPageQryStrVal.Value &= FnRetPageHdnVal(strPgQryStrVal, 2) & "|"
+                HdnPageQryStrVal.Value &= FnRetPageHdnVal(strPgQryStrVal, FnPageQryStrVal.SCR) & "|"
             End If
             If Not Request.QueryString("MPT") = "" Then
                 HdnPageQryStrVal.Value &= Request.QueryString("MPT") & "|"
             Else
-                HdnPageQryStrVal.Value &= FnRetPageHdnVal(strPgQryStrVal, 3) & "|"
+                HdnPageQryStrVal.Value &= FnRetPageHdnVal(strPgQryStrVal, FnPageQryStrVal.MPT) & "|"
             End If
             If Not Request.QueryString("ACR") = "" Then
                 ' ACR is the last field and so takes no trailing pipe.
                 HdnPageQryStrVal.Value &= Request.QueryString("ACR")
             Else
-                HdnPageQryStrVal.Value &= FnRetPageHdnVal(strPgQryStrVal, 4)
+                HdnPageQryStrVal.Value &= FnRetPageHdnVal(strPgQryStrVal, FnPageQryStrVal.ACR)
             End If
             ' HdnStrTag changes only when the ACR field is non-empty; otherwise it keeps its
             ' earlier value.
-            If Not FnRetPageHdnVal(HdnPageQryStrVal.Value, 4) = "" Then HdnStrTag.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            If Not FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR) = "" Then HdnStrTag.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
         Catch
             Throw
         End Try
@@ -138,7 +138,7 @@ Partial Public Class UL_EMICalculator_MW_Add
     Private Function FnGetItAction()
         Dim strScrSessionId As String
         Try
-            strScrSessionId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            strScrSessionId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             ' Both session entries must be present, and they are keyed by the SCR field (position
             ' 2) of the hidden value.
             If Not Session(strScrSessionId & "PrntTlBarAXN") Is Nothing Then
@@ -395,7 +395,7 @@ Partial Public Class UL_EMICalculator_MW_Add
                     Dim StrMnuId As String
                     Dim strCtlIds As String
                     
-                    StrMnuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+                    StrMnuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
                     strCtlIds = ""
                     '******************************************************************************
                     ' This function will be used for  updating the Control Definition Versioning

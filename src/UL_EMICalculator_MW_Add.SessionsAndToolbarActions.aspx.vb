@@ -59,10 +59,10 @@ Partial Public Class UL_EMICalculator_MW_Add
             ColnEntVar(3).Add(Session("evLogTime"), "INNERTEXT", , )
             ColnEntVar(3).Add("evLogTime", "NAME", , )
             ColnEntVar(4) = New Collection
-            ColnEntVar(4).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), "INNERTEXT", , )
+            ColnEntVar(4).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), "INNERTEXT", , )
             ColnEntVar(4).Add("evMnuId", "NAME", , )
             ColnEntVar(5) = New Collection
-            ColnEntVar(5).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2), "INNERTEXT", , )
+            ColnEntVar(5).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR), "INNERTEXT", , )
             ColnEntVar(5).Add("evScrId", "NAME", , )
             ColnEntVar(6) = New Collection
             ColnEntVar(6).Add("Z", "INNERTEXT", , )
@@ -89,7 +89,7 @@ Partial Public Class UL_EMICalculator_MW_Add
             ColnEntVar(13).Add(Session("evBrDefLangId"), "INNERTEXT", , )
             ColnEntVar(13).Add("evBrDefLangId", "NAME", , )
             ColnEntVar(14) = New Collection
-            ColnEntVar(14).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, 4), "INNERTEXT", , )
+            ColnEntVar(14).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR), "INNERTEXT", , )
             ColnEntVar(14).Add("evAccessRights", "NAME", , )
             ColnEntVar(15) = New Collection
             ColnEntVar(15).Add(Session("evDateTime"), "INNERTEXT", , )
@@ -122,9 +122,9 @@ Partial Public Class UL_EMICalculator_MW_Add
             Dim MenuPath As String
             dsMenuDetl = New DataSet
             If blnTopMenu Then
-                dsMenuDetl = ObjOmMgr.FnGetTopMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Session("evUsrId") + Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Session("evUsrId"), Session("evJobRole"))
+                dsMenuDetl = ObjOmMgr.FnGetTopMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + Session("evUsrId") + Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Session("evUsrId"), Session("evJobRole"))
             Else
-                dsMenuDetl = ObjOmMgr.FnGetUpMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Session("evUsrId") + Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Session("evUsrId"), Session("evJobRole"))
+                dsMenuDetl = ObjOmMgr.FnGetUpMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + Session("evUsrId") + Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Session("evUsrId"), Session("evJobRole"))
             End If
             If dsMenuDetl.Tables.Count > 0 Then
                 DrMenuDetl = dsMenuDetl.Tables(0).Rows(0)
@@ -137,7 +137,7 @@ Partial Public Class UL_EMICalculator_MW_Add
                 If strType = "M" Then
                     MenuPath = Path
                 Else
-                    MenuPath = Path & "?ACR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 4) & "&MID=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 1) & "&SCR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "&MPT=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+                    MenuPath = Path & "?ACR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR) & "&MID=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID) & "&SCR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "&MPT=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
                 End If
                 DrMenuDetl = Nothing
                 Dim strUpScript As String = "<SCRIPT language='javascript'>FnLinkUp('" & System.Web.HttpUtility.JavaScriptStringEncode(MenuPath) & "')</SCRIPT>"
@@ -150,7 +150,7 @@ Partial Public Class UL_EMICalculator_MW_Add
 
     Private Sub AsgnEntColintoStorage()
         Try
-            Dim ScrID As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            Dim ScrID As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If Session(ScrID & "EntColl") Is Nothing Then
                 Session.Add(ScrID & "EntColl", ColnEntVar)
             Else
@@ -163,7 +163,7 @@ Partial Public Class UL_EMICalculator_MW_Add
 
     Private Sub GetEntColFrmStorage()
         Try
-            Dim ScrID As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            Dim ScrID As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If Not Session(ScrID & "EntColl") Is Nothing Then
                 ColnEntVar = Session(ScrID & "EntColl")
             Else
@@ -176,7 +176,7 @@ Partial Public Class UL_EMICalculator_MW_Add
 
     Private Sub AsgnDsfldsintoSession()
         Try
-            Dim ScrID As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            Dim ScrID As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If Session(ScrID & "Dsflds") Is Nothing Then
                 Session.Add(ScrID & "Dsflds", dsFlds)
             Else
@@ -189,7 +189,7 @@ Partial Public Class UL_EMICalculator_MW_Add
 
     Private Sub GetDsfldsFrmSession()
         Try
-            Dim ScrID As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            Dim ScrID As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If Not Session(ScrID & "Dsflds") Is Nothing Then
                 dsFlds = Session(ScrID & "Dsflds")
             End If
@@ -212,8 +212,8 @@ Partial Public Class UL_EMICalculator_MW_Add
 
     Private Sub ProcAsgnEntValues()
         Try
-            HdnMenuID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            HdnScreenID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            HdnMenuID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
+            HdnScreenID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
         Catch ex As Exception
             Throw
         End Try
@@ -390,7 +390,7 @@ Partial Public Class UL_EMICalculator_MW_Add
             ViewState("ClrKeyFlds") = True
             ViewState("ClrNonKeyFlds") = True
             ViewState("FocusToCtrl") = Nothing
-            Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + "PrntTlBarAXN") = Nothing
+            Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + "PrntTlBarAXN") = Nothing
             ViewState("OMTaskGroup") = ViewState("DefaultOMTask")
             If ViewState("OMTaskGroup") <> Nothing Then
                 ProcRegStartOMTask(ViewState("OMTaskGroup"), True)
@@ -473,10 +473,10 @@ Partial Public Class UL_EMICalculator_MW_Add
 
     Private Sub ProcMainPgOpenAction()
         Try
-            Dim SMenuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            Dim SScreenId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            Dim SMenuPt As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
-            Dim SAcRight As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            Dim SMenuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
+            Dim SScreenId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
+            Dim SMenuPt As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
+            Dim SAcRight As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
             Dim Ret As Object = FnRetValues()
             If Ret <> "-1" Then
                 FnShowMsgPage(ToolTxt.Value.Trim, False)

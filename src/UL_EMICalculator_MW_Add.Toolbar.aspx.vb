@@ -35,10 +35,10 @@ Partial Class UL_EMICalculator_MW_Add
             ' Slots 1 to 4 of the hidden query-string value feed the redirect URLs below. Slot 1
             ' is also the menu ID written to every audit row, so the slot order must match how
             ' HdnPageQryStrVal is built.
-            strMenuID = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            strFormID = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            StrMnuPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
-            StrAccRights = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            strMenuID = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
+            strFormID = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
+            StrMnuPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
+            StrAccRights = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
 
             ' In most branches, when the page is in view mode ("V"), the action is not run here.
             ' The letter is parked in Session under the form ID plus "CALLED", and the user is
@@ -48,7 +48,7 @@ Partial Class UL_EMICalculator_MW_Add
                 Case "F"
                     ' The audit row is written before the mode check and before the action runs,
                     ' so it is recorded even when the request only redirects.
-                    If blnFrmShowMsg = False Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Draft")
+                    If blnFrmShowMsg = False Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Draft")
                     ' Draft and Confirm are the only actions that call FnChangeColValues with
                     ' True; the others pass False.
                     If FnRtnColValue("evOprtnTag") = "V" Then
@@ -75,11 +75,11 @@ Partial Class UL_EMICalculator_MW_Add
                     End If
                 ' View has no view-mode check; it always sets the tag and reopens the main page.
                 Case "V"
-                    If blnFrmShowMsg = False Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "View")
+                    If blnFrmShowMsg = False Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "View")
                     FnChangeColValues("evOprtnTag", Action, False)
                     Call ProcMainPgOpenAction()
                 Case "D"
-                    If blnFrmShowMsg = False Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Delete")
+                    If blnFrmShowMsg = False Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Delete")
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(strFormID & "CALLED", "D")
                         FnChangeColValues("evOprtnTag", Action, False)
@@ -96,7 +96,7 @@ Partial Class UL_EMICalculator_MW_Add
                     End If
 
                 Case "N"
-                    If blnFrmShowMsg = False Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Add")
+                    If blnFrmShowMsg = False Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Add")
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(strFormID & "CALLED", "N")
                         FnChangeColValues("evOprtnTag", Action, False)
@@ -113,7 +113,7 @@ Partial Class UL_EMICalculator_MW_Add
                     End If
 
                 Case "M"
-                    If blnFrmShowMsg = False Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Modify")
+                    If blnFrmShowMsg = False Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Modify")
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(strFormID & "CALLED", "M")
                         FnChangeColValues("evOprtnTag", Action, False)
@@ -131,7 +131,7 @@ Partial Class UL_EMICalculator_MW_Add
                 ' Cancel differs from the other actions. On a child page it always ends in
                 ' ProcBtnUp, whether or not the page was in view mode.
                 Case "Z"
-                    If blnFrmShowMsg = False Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Cancel")
+                    If blnFrmShowMsg = False Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Cancel")
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(strFormID & "CALLED", "Z")
                         FnChangeColValues("evOprtnTag", Action, False)
@@ -161,7 +161,7 @@ Partial Class UL_EMICalculator_MW_Add
                         Call ProcCancelAction()
                     End If
                 Case "C"
-                    If blnFrmShowMsg = False Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Confirm")
+                    If blnFrmShowMsg = False Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Confirm")
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(strFormID & "CALLED", "C")
                         FnChangeColValues("evOprtnTag", Action, False)
@@ -179,7 +179,7 @@ Partial Class UL_EMICalculator_MW_Add
                     End If
 
                 Case "A"
-                    If blnFrmShowMsg = False Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Approval")
+                    If blnFrmShowMsg = False Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Approval")
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(strFormID & "CALLED", "A")
                         FnChangeColValues("evOprtnTag", Action, False)
@@ -196,7 +196,7 @@ Partial Class UL_EMICalculator_MW_Add
                     End If
 
                 Case "R"
-                    If blnFrmShowMsg = False Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Reject")
+                    If blnFrmShowMsg = False Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Reject")
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(strFormID & "CALLED", "R")
                         FnChangeColValues("evOprtnTag", Action, False)
@@ -212,7 +212,7 @@ Partial Class UL_EMICalculator_MW_Add
                         Call ProcRejectAction()
                     End If
                 Case "L"
-                    If blnFrmShowMsg = False Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Clear")
+                    If blnFrmShowMsg = False Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Clear")
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(strFormID & "CALLED", "L")
                         FnChangeColValues("evOprtnTag", Action, False)
@@ -234,11 +234,11 @@ Partial Class UL_EMICalculator_MW_Add
                 ' Print only records the audit row and the tag; no print routine is called from
                 ' this method.
                 Case "P"
-                    If blnFrmShowMsg = False Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Print")
+                    If blnFrmShowMsg = False Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Print")
                     FnChangeColValues("evOprtnTag", Action, False)
 
                 Case "H"
-                    If blnFrmShowMsg = False Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "History")
+                    If blnFrmShowMsg = False Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "History")
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(strFormID & "CALLED", "H")
                         FnChangeColValues("evOprtnTag", Action, False)
@@ -255,7 +255,7 @@ Partial Class UL_EMICalculator_MW_Add
                     End If
 
                 Case "G"
-                    If blnFrmShowMsg = False Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "GetDraft")
+                    If blnFrmShowMsg = False Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "GetDraft")
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(strFormID & "CALLED", "G")
                         FnChangeColValues("evOprtnTag", Action, False)
@@ -272,7 +272,7 @@ Partial Class UL_EMICalculator_MW_Add
                     End If
 
                 Case "U"
-                    If blnFrmShowMsg = False Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "GetUnauthorised")
+                    If blnFrmShowMsg = False Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "GetUnauthorised")
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(strFormID & "CALLED", "U")
                         FnChangeColValues("evOprtnTag", Action, False)
@@ -289,7 +289,7 @@ Partial Class UL_EMICalculator_MW_Add
                     End If
 
                 Case "E"
-                    If blnFrmShowMsg = False Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Execute")
+                    If blnFrmShowMsg = False Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Execute")
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(strFormID & "CALLED", "E")
                         FnChangeColValues("evOprtnTag", Action, False)

@@ -31,17 +31,17 @@ Partial Public Class UL_InPrincipal
         Try
 
             'Page Querry String Value in MnuId^ScrId^ScrType^MenuPath^Acr
-            strMnuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            strMnuPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
-            StrAccRts = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            strMnuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
+            strMnuPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
+            StrAccRts = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
 
             If ToolTxt.Value.Trim = "G" Then
 
                 If blnFrmShowMsg = False Then
 
                     'Adding Audit Trail Information
-                    objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "GetDraft")
+                    objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "GetDraft")
 
                 End If
 
@@ -74,7 +74,7 @@ Partial Public Class UL_InPrincipal
 
                 If blnFrmShowMsg = False Then
                     'Adding Audit Trail Information
-                    objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "History")
+                    objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "History")
 
                 End If
 
@@ -108,7 +108,7 @@ Partial Public Class UL_InPrincipal
 
                 If blnFrmShowMsg = False Then
                     'Adding Audit Trail Information
-                    objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "GetUnauthorised")
+                    objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "GetUnauthorised")
 
                 End If
 
@@ -161,7 +161,7 @@ Partial Public Class UL_InPrincipal
             strKeyVal = Request.Form("txtGetIt").ToUpper
             objCollVar = New Collection
 
-            objCollVar = objUIFunctions.FnGetItCommon(strKeyVal, FnRetPageHdnVal(HdnPageQryStrVal.Value, 2), Session("evUsrId"), Session("evJobRole"))
+            objCollVar = objUIFunctions.FnGetItCommon(strKeyVal, FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR), Session("evUsrId"), Session("evJobRole"))
 
             If IsNothing(objCollVar) Then
 

@@ -98,7 +98,7 @@ Partial Public Class UL_InPrincipal
                 Me.HdnErrMsgvalue.Value = ""
             ElseIf Me.ViewState("IsFromPostBack") = "True" Then
                 ProcBtnUp() : If IsChildPage Then Session("BtnTriggered") = "BtnUp"
-                Me.ViewState("IsFromPostBack") = "False" : Dim strScrId As String : strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+                Me.ViewState("IsFromPostBack") = "False" : Dim strScrId As String : strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
                 Session(strScrId & "EntColl") = Nothing : Session(strScrId & "Dsflds") = Nothing
             Else
                 If Not IsNothing(Me.ViewState("IsFromEvent")) Then
@@ -697,7 +697,7 @@ Partial Public Class UL_InPrincipal
             Session("UNQID") = Session.SessionID
 
             Dim dtNow As DateTime = Now
-            objMnuEvt = objSecurity.FuncisMnuValid(Session("UNQID"), Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString(), Session("evBrId"), Session("evJobRole"), StrErrMsg)
+            objMnuEvt = objSecurity.FuncisMnuValid(Session("UNQID"), Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString(), Session("evBrId"), Session("evJobRole"), StrErrMsg)
 
             If Not objMnuEvt(0) = "-1" Then
                 blnStopPageActions = True
@@ -750,7 +750,7 @@ Partial Public Class UL_InPrincipal
                 objOMan.ScrXmlSchema = StrDetXmlSchema
                 ViewState("StrDetXmlSchema") = StrDetXmlSchema
 
-                objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "PageLoad")
+                objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "PageLoad")
                 FnCtlSpecTasks("CBOLoanPur")
 
                 If Left(FnRtnColValue("evOprtnTag"), 1) = "V" Then
@@ -765,27 +765,27 @@ Partial Public Class UL_InPrincipal
                         Dim StrParentToolTxt As String
                         Session.Remove("BtnTriggered")
                         Session.Remove("PrntIDs")
-                        StrParentToolTxt = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "PrntTlBarAXN")
+                        StrParentToolTxt = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "PrntTlBarAXN")
                         If StrParentToolTxt = "" Then Exit Sub
                         FnChangeColValues("evOprtnTag", StrParentToolTxt, False)
                         GetEntColFrmStorage()
                         GetDsfldsFrmSession()
 
-                        Session("Dsflds") = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "Dsflds")
+                        Session("Dsflds") = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "Dsflds")
 
                         FnExecuteTask(False)
                         FnRetriveFromDs()
 
-                        ToolTxt.Value = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "PrntTlBarAXN")
+                        ToolTxt.Value = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "PrntTlBarAXN")
                         FnToolbarActions(ToolTxt.Value, True)
                         dsFlds = Session("Dsflds")
                         Session.Remove("Dsflds")
                         FnRetriveFromDs()
                     End If
-                ElseIf Len(Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "CALLED")) = 1 Then
+                ElseIf Len(Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "CALLED")) = 1 Then
                     GetDsfldsFrmSession()
                     FnRetriveFromDs()
-                    ToolTxt.Value = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "CALLED")
+                    ToolTxt.Value = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "CALLED")
                     If InStr("GHU", ToolTxt.Value) > 0 Then FnGHUToolBarAction(ToolTxt.Value, True) Else FnToolbarActions(ToolTxt.Value, True)
                 End If
 
@@ -832,7 +832,7 @@ Partial Public Class UL_InPrincipal
     Private Sub Page_PreRender(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.PreRender
         Try
             Dim StrScript As String, StrPageName As String
-            StrPageName = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            StrPageName = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If Not IsPostBack Then
                 If Not (Session(StrPageName & "PrntTlBarAXN") Is Nothing) Then
                     Session.Remove(StrPageName & "PrntTlBarAXN")
@@ -948,7 +948,7 @@ Partial Public Class UL_InPrincipal
     Private Sub ProcBtnUp()
         Try
             Dim objDs As New DataSet, strParentlink As String, StrScript As String, StrType As String, strLinkPath As String, StrMnuId As String
-            objDs = ObjOmMgr.FnGetUpMenuDetl((FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Session("evUsrId") + Now.TimeOfDay.ToString), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Session("evUsrId"), Session("evJobRole"))
+            objDs = ObjOmMgr.FnGetUpMenuDetl((FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + Session("evUsrId") + Now.TimeOfDay.ToString), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Session("evUsrId"), Session("evJobRole"))
             If objDs.Tables.Count > 0 AndAlso objDs.Tables(0).Rows.Count > 0 Then
                 With objDs.Tables(0).Rows(0)
                     StrMnuId = HdnPageQryStrVal.Value
@@ -962,7 +962,7 @@ Partial Public Class UL_InPrincipal
                     If StrType = "M" Then
                         StrParentLink = strLinkPath
                     Else
-                        StrParentLink = strLinkPath & "?ACR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 4) & "&MID=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 1) & "&SCR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "&MPT=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+                        StrParentLink = strLinkPath & "?ACR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR) & "&MID=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID) & "&SCR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "&MPT=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
                     End If
                     HdnPageQryStrVal.Value = StrMnuId
                 End With
@@ -1040,8 +1040,8 @@ Partial Public Class UL_InPrincipal
             ColnEntVar(1) = New Collection : ColnEntVar(1).Add(Session("evJobRole"), "INNERTEXT") : ColnEntVar(1).Add("evJobRole", "NAME")
             ColnEntVar(2) = New Collection : ColnEntVar(2).Add(Session("evLogDt"), "INNERTEXT") : ColnEntVar(2).Add("evLogDt", "NAME")
             ColnEntVar(3) = New Collection : ColnEntVar(3).Add(Session("evLogTime"), "INNERTEXT") : ColnEntVar(3).Add("evLogTime", "NAME")
-            ColnEntVar(4) = New Collection : ColnEntVar(4).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), "INNERTEXT") : ColnEntVar(4).Add("evMnuId", "NAME")
-            ColnEntVar(5) = New Collection : ColnEntVar(5).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2), "INNERTEXT") : ColnEntVar(5).Add("evScrId", "NAME")
+            ColnEntVar(4) = New Collection : ColnEntVar(4).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), "INNERTEXT") : ColnEntVar(4).Add("evMnuId", "NAME")
+            ColnEntVar(5) = New Collection : ColnEntVar(5).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR), "INNERTEXT") : ColnEntVar(5).Add("evScrId", "NAME")
             ColnEntVar(6) = New Collection : ColnEntVar(6).Add(CType("Z", String), "INNERTEXT") : ColnEntVar(6).Add("evOprtnTag", "NAME")
             ColnEntVar(7) = New Collection : ColnEntVar(7).Add(CType("", String), "INNERTEXT") : ColnEntVar(7).Add("evRecStatus", "NAME")
             ColnEntVar(8) = New Collection : ColnEntVar(8).Add(CType("", String), "INNERTEXT") : ColnEntVar(8).Add("evTaskName", "NAME")
@@ -1050,7 +1050,7 @@ Partial Public Class UL_InPrincipal
             ColnEntVar(11) = New Collection : ColnEntVar(11).Add(Session("evBusnsDt"), "INNERTEXT") : ColnEntVar(11).Add("evBusnsDt", "NAME")
             ColnEntVar(12) = New Collection : ColnEntVar(12).Add(Session("evBrCyId"), "INNERTEXT") : ColnEntVar(12).Add("evBrCyId", "NAME")
             ColnEntVar(13) = New Collection : ColnEntVar(13).Add(Session("evBrDefLangId"), "INNERTEXT") : ColnEntVar(13).Add("evBrDefLangId", "NAME")
-            ColnEntVar(14) = New Collection : ColnEntVar(14).Add(CType(FnRetPageHdnVal(HdnPageQryStrVal.Value, 4), String), "INNERTEXT") : ColnEntVar(14).Add("evAccessRights", "NAME")
+            ColnEntVar(14) = New Collection : ColnEntVar(14).Add(CType(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR), String), "INNERTEXT") : ColnEntVar(14).Add("evAccessRights", "NAME")
             ColnEntVar(15) = New Collection : ColnEntVar(15).Add(Session("evDateTime"), "INNERTEXT") : ColnEntVar(15).Add("evDateTime", "NAME")
             ColnEntVar(16) = New Collection : ColnEntVar(16).Add(Session("evUsrBrwLang"), "INNERTEXT") : ColnEntVar(16).Add("evUsrBrwLang", "NAME")
             ColnEntVar(17) = New Collection : ColnEntVar(17).Add(CType(Session.SessionID, String), "INNERTEXT") : ColnEntVar(17).Add("evGenUniqueID", "NAME")

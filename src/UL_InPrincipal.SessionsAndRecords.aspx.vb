@@ -23,28 +23,28 @@ Partial Class UL_InPrincipal
             If Not Request.QueryString("MID") = "" Then
                 HdnPageQryStrVal.Value = Request.QueryString("MID") & "|"
             Else
-                HdnPageQryStrVal.Value = FnRetPageHdnVal(strOldQryStr, 1) & "|"
+                HdnPageQryStrVal.Value = FnRetPageHdnVal(strOldQryStr, FnPageQryStrVal.MID) & "|"
             End If
             If Not Request.QueryString("SCR") = "" Then
                 HdnPageQryStrVal.Value = HdnPageQryStrVal.Value & Request.QueryString("SCR") & "|"
             Else
-                HdnPageQryStrVal.Value = HdnPageQryStrVal.Value & FnRetPageHdnVal(strOldQryStr, 2) & "|"
+                HdnPageQryStrVal.Value = HdnPageQryStrVal.Value & FnRetPageHdnVal(strOldQryStr, FnPageQryStrVal.SCR) & "|"
             End If
             If Not Request.QueryString("MPT") = "" Then
                 HdnPageQryStrVal.Value = HdnPageQryStrVal.Value & Request.QueryString("MPT") & "|"
             Else
-                HdnPageQryStrVal.Value = HdnPageQryStrVal.Value & FnRetPageHdnVal(strOldQryStr, 3) & "|"
+                HdnPageQryStrVal.Value = HdnPageQryStrVal.Value & FnRetPageHdnVal(strOldQryStr, FnPageQryStrVal.MPT) & "|"
             End If
             If Not Request.QueryString("ACR") = "" Then
                 ' ACR is last and gets no trailing pipe.
                 HdnPageQryStrVal.Value = HdnPageQryStrVal.Value & Request.QueryString("ACR")
             Else
-                HdnPageQryStrVal.Value = HdnPageQryStrVal.Value & FnRetPageHdnVal(strOldQryStr, 4)
+                HdnPageQryStrVal.Value = HdnPageQryStrVal.Value & FnRetPageHdnVal(strOldQryStr, FnPageQryStrVal.ACR)
             End If
             ' A non-empty ACR is also copied to HdnStrTag. An empty one leaves the earlier tag in
             ' place.
-            If Not FnRetPageHdnVal(HdnPageQryStrVal.Value, 4) = "" Then
-                HdnStrTag.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            If Not FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR) = "" Then
+                HdnStrTag.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
             End If
         Catch
             Throw
@@ -134,7 +134,7 @@ Partial Class UL_InPrincipal
 
             ' Both session keys are prefixed with the screen ID, which is position 2 of the hidden
             ' value. Nothing happens unless both keys are set.
-            strScrID = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            strScrID = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If Not Session(strScrID & "PrntTlBarAXN") Is Nothing Then
                 If Not Session(strScrID & "CALLED") Is Nothing Then
                     strKeywords = Session(strScrID & "PrntTlBarAXN")

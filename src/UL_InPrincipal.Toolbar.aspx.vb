@@ -27,17 +27,17 @@ Partial Public Class UL_InPrincipal
             Dim strMnuId, strScrId, strMnuPath, StrAccRts As String
             ' Positions 1 to 4 of the hidden field are forwarded as MID, SCR, MPT and ACR in the
             ' redirect URLs below.
-            strMnuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            strMnuPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
-            StrAccRts = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            strMnuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
+            strMnuPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
+            StrAccRts = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
             Select Case Action
 
                 Case "F"
                     If (blnFrmShowMsg = False) Then
                         ' The audit row takes the toolbar value from position 1 and today's date
                         ' formatted with the application's date format.
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format((Now.Date), Global_asax.DateFormat), "Draft")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format((Now.Date), Global_asax.DateFormat), "Draft")
                     End If
 
 
@@ -71,7 +71,7 @@ Partial Public Class UL_InPrincipal
 
                 Case "V"
                     If (blnFrmShowMsg = False) Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format((Now.Date), Global_asax.DateFormat), "View")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format((Now.Date), Global_asax.DateFormat), "View")
                     End If
                     FnChangeColValues("evOprtnTag", Action)
                     ProcMainPgOpenAction()
@@ -79,7 +79,7 @@ Partial Public Class UL_InPrincipal
                 Case "D"
 
                     If (blnFrmShowMsg = False) Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format((Now.Date), Global_asax.DateFormat), "Delete")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format((Now.Date), Global_asax.DateFormat), "Delete")
                     End If
 
                     If (FnRtnColValue("evOprtnTag") = "V") Then
@@ -100,7 +100,7 @@ Partial Public Class UL_InPrincipal
 
                 Case "N"
                     If (blnFrmShowMsg = False) Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format((Now.Date), Global_asax.DateFormat), "Add")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format((Now.Date), Global_asax.DateFormat), "Add")
                         ' These entry fields are enabled only when blnFrmShowMsg is False. They
                         ' are enabled before the view-mode check, so this also happens when the
                         ' page then redirects.
@@ -136,7 +136,7 @@ Partial Public Class UL_InPrincipal
 
                 Case "M"
                     If (blnFrmShowMsg = False) Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format((Now.Date), Global_asax.DateFormat), "Modify")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format((Now.Date), Global_asax.DateFormat), "Modify")
                     End If
                     If (FnRtnColValue("evOprtnTag") = "V") Then
                         Session.Add(strScrId & "CALLED", "M")
@@ -157,7 +157,7 @@ Partial Public Class UL_InPrincipal
                 Case "Z"
 
                     If (blnFrmShowMsg = False) Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format((Now.Date), Global_asax.DateFormat), "Cancel")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format((Now.Date), Global_asax.DateFormat), "Cancel")
                     End If
 
                     ' Cancel redirects from view mode only on a non-child page.
@@ -189,7 +189,7 @@ Partial Public Class UL_InPrincipal
                 Case "C"
 
                     If (blnFrmShowMsg = False) Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format((Now.Date), Global_asax.DateFormat), "Confirm")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format((Now.Date), Global_asax.DateFormat), "Confirm")
                     End If
 
                     If (FnRtnColValue("evOprtnTag") = "V") Then
@@ -210,7 +210,7 @@ Partial Public Class UL_InPrincipal
                 Case "A"
 
                     If (blnFrmShowMsg = False) Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format((Now.Date), Global_asax.DateFormat), "Approval")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format((Now.Date), Global_asax.DateFormat), "Approval")
                     End If
 
                     If (FnRtnColValue("evOprtnTag") = "V") Then
@@ -230,7 +230,7 @@ Partial Public Class UL_InPrincipal
 
                 Case "R"
                     If (blnFrmShowMsg = False) Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format((Now.Date), Global_asax.DateFormat), "Reject")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format((Now.Date), Global_asax.DateFormat), "Reject")
                     End If
 
 
@@ -251,7 +251,7 @@ Partial Public Class UL_InPrincipal
 
                 Case "L"
                     If (blnFrmShowMsg = False) Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format((Now.Date), Global_asax.DateFormat), "Clear")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format((Now.Date), Global_asax.DateFormat), "Clear")
                     End If
 
 
@@ -273,7 +273,7 @@ Partial Public Class UL_InPrincipal
 
                 Case "P"
                     If (blnFrmShowMsg = False) Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format((Now.Date), Global_asax.DateFormat), "Print")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format((Now.Date), Global_asax.DateFormat), "Print")
                     End If
 
                     ' Print always runs in place and never redirects, even from view mode.
@@ -286,7 +286,7 @@ Partial Public Class UL_InPrincipal
 
                 Case "H"
                     If (blnFrmShowMsg = False) Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format((Now.Date), Global_asax.DateFormat), "History")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format((Now.Date), Global_asax.DateFormat), "History")
                     End If
 
 
@@ -308,7 +308,7 @@ Partial Public Class UL_InPrincipal
 
                 Case "G"
                     If (blnFrmShowMsg = False) Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format((Now.Date), Global_asax.DateFormat), "GetDraft")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format((Now.Date), Global_asax.DateFormat), "GetDraft")
                     End If
 
 
@@ -329,7 +329,7 @@ Partial Public Class UL_InPrincipal
 
                 Case "U"
                     If (blnFrmShowMsg = False) Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format((Now.Date), Global_asax.DateFormat), "GetUnauthorised")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format((Now.Date), Global_asax.DateFormat), "GetUnauthorised")
                     End If
 
 
@@ -350,7 +350,7 @@ Partial Public Class UL_InPrincipal
 
                 Case "E"
                     If (blnFrmShowMsg = False) Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format((Now.Date), Global_asax.DateFormat), "Execute")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format((Now.Date), Global_asax.DateFormat), "Execute")
                     End If
 
 

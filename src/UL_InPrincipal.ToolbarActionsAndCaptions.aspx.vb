@@ -175,7 +175,7 @@ Partial Public Class UL_InPrincipal
             Me.ViewState("ClrNonKeyFlds") = True
             Me.ViewState("FocusToCtrl") = Nothing
             ' The session key is the screen name from the hidden field followed by "PrntTlBarAXN".
-            Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "PrntTlBarAXN") = Nothing
+            Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "PrntTlBarAXN") = Nothing
             Me.ViewState("OMTaskGroup") = Nothing
             FnChangeColValues("evTaskName", "", False)
             FnClearCtls()                                       ' calling function for clearing  controls
@@ -276,10 +276,10 @@ Partial Public Class UL_InPrincipal
             Dim retSt
             ' Fields 1 to 4 of the hidden value are menu ID, screen name, menu path and access
             ' code.
-            Dim MenuID As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1) ' Retriving MenuID from hidden field 
-            Dim strScreenName As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) ' Retriving ScreenName from hidden field 
-            Dim strMenuPath As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3) 'Retriving MenuPath from hidden field 
-            Dim strAccessCode As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4) 'Retriving AccessCode from hidden field 
+            Dim MenuID As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID) ' Retriving MenuID from hidden field 
+            Dim strScreenName As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) ' Retriving ScreenName from hidden field 
+            Dim strMenuPath As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT) 'Retriving MenuPath from hidden field 
+            Dim strAccessCode As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR) 'Retriving AccessCode from hidden field 
 
             retSt = FnRetValues()                           ' Get the values of screen in dataset
             If retSt <> "-1" Then
@@ -410,7 +410,7 @@ Partial Public Class UL_InPrincipal
         Dim strMenuId As String
         Try
             Dim StrTableNa As String
-            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
             For Cnt As Integer = 0 To DView.Count - 1
                 Dim XmlNde As XmlNode
                 Dim XmlList As XmlNodeList
@@ -440,12 +440,12 @@ Partial Public Class UL_InPrincipal
             If Request.QueryString("MID") <> "" Then
                 StrMId = Request.QueryString("MID")
             Else
-                StrMId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+                StrMId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
             End If
             ' The first argument joins user ID, screen name, the current date in
             ' Global_asax.DateFormat, two spaces and the time of day.
             Dim dtNow As DateTime = Now
-            XmDs = ObjOmMgr.FnGetChildMnuDetl(Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString, StrToolTxt, Session("evUsrId"), StrMId, Session("evJobRole"))
+            XmDs = ObjOmMgr.FnGetChildMnuDetl(Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString, StrToolTxt, Session("evUsrId"), StrMId, Session("evJobRole"))
             XmDs.DataSetName = "menubars"
             If XmDs.Tables.Count > 0 Then
                 XmDs.Tables(0).TableName = "menus"
@@ -522,7 +522,7 @@ Partial Public Class UL_InPrincipal
     Private Sub ProcAsgnValToCaptn(ByRef xmlDoc As XmlDocument)
         Dim strMenuId As String
         Try
-            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
             ' Each caption gets a default text, the control name, and a resource read with the key
             ' made of the first hidden-field value plus a control suffix.
             LTXTPGCaption.Text = FnAsgnCaptn(xmlDoc, "Credit Score Details", "PGCaption", objTdll.FNReadResource(strMenuId & "_PGCaption", strlang, "CAPTION"))

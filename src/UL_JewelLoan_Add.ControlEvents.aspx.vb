@@ -38,7 +38,7 @@ Partial Public Class UL_JewelLoan_Add
                         Session("BtnTriggered") = "BtnUp"
                     End If
                     Me.ViewState("IsFromPostBack") = "False"
-                    StrChild = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+                    StrChild = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
                     Session(StrChild + "EntColl") = Nothing
                     Session(StrChild + "Dsflds") = Nothing
 
@@ -141,8 +141,8 @@ Partial Public Class UL_JewelLoan_Add
         Dim CmnMsgArray() As String
 
         Try
-            Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + "PrntTlBarAXN") = ToolTxt.Value.Trim
-            Session("PrntIDs") = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1) + "|" + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + "PrntTlBarAXN") = ToolTxt.Value.Trim
+            Session("PrntIDs") = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID) + "|" + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             Me.ProcAsgnKeyFldValToSes()
             Me.FnAssignToDataset()
             Me.FnAsgnSessionVar()
@@ -407,13 +407,13 @@ Partial Public Class UL_JewelLoan_Add
             '4
 
             ColnEntVar(4) = New Collection
-            ColnEntVar(4).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), "INNERTEXT", , )
+            ColnEntVar(4).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), "INNERTEXT", , )
             ColnEntVar(4).Add("evMnuId", "NAME", , )
 
             '5
 
             ColnEntVar(5) = New Collection
-            ColnEntVar(5).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2), "INNERTEXT", , )
+            ColnEntVar(5).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR), "INNERTEXT", , )
             ColnEntVar(5).Add("evScrId", "NAME", , )
 
             '6
@@ -467,7 +467,7 @@ Partial Public Class UL_JewelLoan_Add
             '14
 
             ColnEntVar(14) = New Collection
-            ColnEntVar(14).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, 4), "INNERTEXT", , )
+            ColnEntVar(14).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR), "INNERTEXT", , )
             ColnEntVar(14).Add("evAccessRights", "NAME", , )
 
             '15

@@ -22,17 +22,17 @@ Partial Public Class UL_JewelLoan_Add
         Try
             ' HdnPageQryStrVal holds "menu|screen|path|rights". Positions 1 to 4 are read here,
             ' and position 1 goes out as MID.
-            StrMnuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            StrMnuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
             Dim StrScrId As String
-            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             Dim StrMptId As String
-            StrMptId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+            StrMptId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
             Dim StrAcr As String
-            StrAcr = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            StrAcr = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
             Select Case ToolTxt.Value.Trim
                 Case "G"
                     ' The audit row is written only when blnFrmShowMsg is False.
-                    If blnFrmShowMsg = False Then objAudTrl.FnCallFrmUIInsertAudit(CType(Session("UNQID"), String), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "GetDraft")
+                    If blnFrmShowMsg = False Then objAudTrl.FnCallFrmUIInsertAudit(CType(Session("UNQID"), String), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "GetDraft")
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         ' The add page reads this StrScrId & "CALLED" entry to learn which toolbar
                         ' action sent it there.
@@ -57,7 +57,7 @@ Partial Public Class UL_JewelLoan_Add
                         AsgnDsfldsintoSession()
                     End If
                 Case "H"
-                    If blnFrmShowMsg = False Then objAudTrl.FnCallFrmUIInsertAudit(CType(Session("UNQID"), String), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "History")
+                    If blnFrmShowMsg = False Then objAudTrl.FnCallFrmUIInsertAudit(CType(Session("UNQID"), String), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "History")
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(StrScrId & "CALLED", "H")
                         FnChangeColValues("evOprtnTag", "H")
@@ -75,7 +75,7 @@ Partial Public Class UL_JewelLoan_Add
                         AsgnDsfldsintoSession()
                     End If
                 Case "U"
-                    If blnFrmShowMsg = False Then objAudTrl.FnCallFrmUIInsertAudit(CType(Session("UNQID"), String), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "GetUnauthorised")
+                    If blnFrmShowMsg = False Then objAudTrl.FnCallFrmUIInsertAudit(CType(Session("UNQID"), String), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "GetUnauthorised")
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(StrScrId & "CALLED", "U")
                         FnChangeColValues("evOprtnTag", "U")
@@ -109,7 +109,7 @@ Partial Public Class UL_JewelLoan_Add
             strGetIt = Request.Form("txtGetIt").ToUpper
             ColScreenDetails = New Collection
 
-            ColScreenDetails = objUIFunctions.FnGetItCommon(strGetIt, FnRetPageHdnVal(HdnPageQryStrVal.Value, 2), CType(Session("evUsrId"), String), CType(Session("evJobRole"), String))
+            ColScreenDetails = objUIFunctions.FnGetItCommon(strGetIt, FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR), CType(Session("evUsrId"), String), CType(Session("evJobRole"), String))
             ' Nothing means the code was not resolved. Focus goes back to the input and no session
             ' or hidden value is changed.
             If IsNothing(ColScreenDetails) = True Then
@@ -339,7 +339,7 @@ Partial Public Class UL_JewelLoan_Add
                             StrDefEvent = "ok"
                         End If
                     Case "CN"
-                        StrCurScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+                        StrCurScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
                         ' These screens always get a plain ok box for CN, even when they have a
                         ' child page.
                         If StrCurScrId <> "LS11" And StrCurScrId <> "LS14" And StrCurScrId <> "LS15" And StrCurScrId <> "LSJL" And StrCurScrId <> "LSJLS" And StrCurScrId <> "LSJLB" Then

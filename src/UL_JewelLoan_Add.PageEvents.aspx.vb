@@ -55,7 +55,7 @@ Partial Public Class UL_JewelLoan_Add
             Session("UNQID") = Session.SessionID
 
             Dim dtNow As DateTime = Now
-            MnuChk = objSecurity.FuncisMnuValid(Session("UNQID"), Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString(), Session("evBrId"), Session("evJobRole"), StrErrMsg)
+            MnuChk = objSecurity.FuncisMnuValid(Session("UNQID"), Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString(), Session("evBrId"), Session("evJobRole"), StrErrMsg)
 
             ' Any first element other than "-1" means the menu right was refused. The first
             ' refusal shows the message in MnuChk(1). A later request on the same page calls
@@ -119,7 +119,7 @@ Partial Public Class UL_JewelLoan_Add
                 objOMan.ScrXmlSchema = StrDetXmlSchema
                 Me.ViewState("StrDetXmlSchema") = StrDetXmlSchema
 
-                objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "PageLoad")
+                objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "PageLoad")
 
 
                 'Code starts (manually written)
@@ -159,19 +159,19 @@ Partial Public Class UL_JewelLoan_Add
                         ' The parent's toolbar action is stored under the parent page key. If it
                         ' is empty, Page_Load ends here and the storage writes at its end do not
                         ' run.
-                        StrTA = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + "PrntTlBarAXN")
+                        StrTA = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + "PrntTlBarAXN")
                         If StrTA = "" Then Exit Sub
                         FnChangeColValues("evOprtnTag", StrTA, False)
                         GetEntColFrmStorage()
                         GetDsfldsFrmSession()
                         ' The parent's dataset is parked under "Dsflds" while the task and toolbar
                         ' action run. It is copied into dsFlds and removed afterwards.
-                        Session("Dsflds") = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + "Dsflds")
+                        Session("Dsflds") = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + "Dsflds")
 
                         FnExecuteTask(False)
                         FnRetriveFromDs()
 
-                        ToolTxt.Value = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + "PrntTlBarAXN")
+                        ToolTxt.Value = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + "PrntTlBarAXN")
                         ' A "U" action coming back from the parent is replaced by "Z", both in the
                         ' operation tag and in the toolbar value.
                         If ToolTxt.Value = "U" Then
@@ -184,12 +184,12 @@ Partial Public Class UL_JewelLoan_Add
                         Session.Remove("Dsflds")
                         FnRetriveFromDs()
                     End If
-                ElseIf Len(Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "CALLED")) = 1 Then
+                ElseIf Len(Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "CALLED")) = 1 Then
                     ' The action pressed after V on the view page: the record is shown and the
                     ' action runs here.
-                    ToolTxt.Value = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "CALLED")
+                    ToolTxt.Value = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "CALLED")
                     dsFlds.Clear()
-                    dsFlds.ReadXml(New IO.StringReader(Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "Dsflds").GetXml()), XmlReadMode.IgnoreSchema)
+                    dsFlds.ReadXml(New IO.StringReader(Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "Dsflds").GetXml()), XmlReadMode.IgnoreSchema)
                     FnRetriveFromDs()
                     If InStr("GHU", ToolTxt.Value) > 0 Then FnGHUToolBarAction(ToolTxt.Value, True) Else FnToolbarActions(ToolTxt.Value, True)
                 End If
@@ -247,7 +247,7 @@ Partial Public Class UL_JewelLoan_Add
         Try
             Dim strScript As String
             Dim PrntPg As String
-            PrntPg = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            PrntPg = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If Not IsPostBack Then
                 ' These parent-keyed entries are read during Load and removed here after the first
                 ' render. A later load of this page will not replay them.

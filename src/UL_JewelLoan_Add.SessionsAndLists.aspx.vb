@@ -26,31 +26,31 @@ Partial Public Class UL_JewelLoan_Add
                 ' string over the earlier hidden value; ACR is last and has no trailing separator.
                 HdnPageQryStrVal.Value = Request.QueryString("MID") & "|"
             Else
-                HdnPageQryStrVal.Value = FnRetPageHdnVal(StrPageQryStr, 1) & "|"
+                HdnPageQryStrVal.Value = FnRetPageHdnVal(StrPageQryStr, FnPageQryStrVal.MID) & "|"
             End If
 
             If Request.QueryString("SCR") <> "" Then
                 HdnPageQryStrVal.Value += Request.QueryString("SCR") & "|"
             Else
-                HdnPageQryStrVal.Value += FnRetPageHdnVal(StrPageQryStr, 2) & "|"
+                HdnPageQryStrVal.Value += FnRetPageHdnVal(StrPageQryStr, FnPageQryStrVal.SCR) & "|"
             End If
 
             If Request.QueryString("MPT") <> "" Then
                 HdnPageQryStrVal.Value += Request.QueryString("MPT") & "|"
             Else
-                HdnPageQryStrVal.Value += FnRetPageHdnVal(StrPageQryStr, 3) & "|"
+                HdnPageQryStrVal.Value += FnRetPageHdnVal(StrPageQryStr, FnPageQryStrVal.MPT) & "|"
             End If
 
             If Request.QueryString("ACR") <> "" Then
                 HdnPageQryStrVal.Value += Request.QueryString("ACR")
             Else
-                HdnPageQryStrVal.Value += FnRetPageHdnVal(StrPageQryStr, 4)
+                HdnPageQryStrVal.Value += FnRetPageHdnVal(StrPageQryStr, FnPageQryStrVal.ACR)
             End If
 
             ' HdnStrTag is only overwritten when ACR is non-empty, so an empty ACR keeps the tag
             ' from before.
-            If FnRetPageHdnVal(HdnPageQryStrVal.Value, 4) <> "" Then
-                HdnStrTag.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            If FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR) <> "" Then
+                HdnStrTag.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
             End If
 
         Catch
@@ -143,7 +143,7 @@ Partial Public Class UL_JewelLoan_Add
 
     Private Function FnGetItAction()
         Try
-            Dim StrScrID As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            Dim StrScrID As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             ' Restoring needs both the parent toolbar action and the called key string, each keyed
             ' by the screen ID from part 2. The operation tag is set before the key fields are
             ' restored, because restoring runs toolbar actions.

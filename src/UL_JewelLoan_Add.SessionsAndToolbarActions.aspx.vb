@@ -18,7 +18,7 @@ Partial Public Class UL_JewelLoan_Add
             Dim ds As New DataSet
             ' The first argument joins the screen id, the user id and the current time of day, so
             ' it differs on every call.
-            ds = ObjOmMgr.FnGetUpMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Session("evUsrId") + Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Session("evUsrId"), Session("evJobRole"))
+            ds = ObjOmMgr.FnGetUpMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + Session("evUsrId") + Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Session("evUsrId"), Session("evJobRole"))
             If ds.Tables.Count > 0 AndAlso ds.Tables(0).Rows.Count > 0 Then
                 Dim dr As DataRow
                 Dim strLinkVal, strMnuType, strTmp, strPopupQryStr As String
@@ -39,7 +39,7 @@ Partial Public Class UL_JewelLoan_Add
                 If strMnuType = "M" Then
                     strPopupQryStr = strLinkVal
                 Else
-                    strPopupQryStr = strLinkVal & "?ACR=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, 4) & "&MID=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, 1) & "&SCR=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "&MPT=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+                    strPopupQryStr = strLinkVal & "?ACR=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR) & "&MID=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID) & "&SCR=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "&MPT=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
                 End If
                 HdnPageQryStrVal.Value = strTmp
                 dr = Nothing
@@ -61,7 +61,7 @@ Partial Public Class UL_JewelLoan_Add
             Dim ds As New DataSet
             ' This is the same flow as ProcBtnUp, but the menu row comes from the top-menu lookup
             ' instead of the up-menu lookup.
-            ds = ObjOmMgr.FnGetTopMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Session("evUsrId") + Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Session("evUsrId"), Session("evJobRole"))
+            ds = ObjOmMgr.FnGetTopMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + Session("evUsrId") + Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Session("evUsrId"), Session("evJobRole"))
             If ds.Tables.Count > 0 AndAlso ds.Tables(0).Rows.Count > 0 Then
                 Dim dr As DataRow
                 Dim strLinkVal, strMnuType, strTmp, strPopupQryStr As String
@@ -76,7 +76,7 @@ Partial Public Class UL_JewelLoan_Add
                 If strMnuType = "M" Then
                     strPopupQryStr = strLinkVal
                 Else
-                    strPopupQryStr = strLinkVal & "?ACR=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, 4) & "&MID=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, 1) & "&SCR=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "&MPT=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+                    strPopupQryStr = strLinkVal & "?ACR=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR) & "&MID=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID) & "&SCR=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "&MPT=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
                 End If
                 HdnPageQryStrVal.Value = strTmp
                 dr = Nothing
@@ -94,7 +94,7 @@ Partial Public Class UL_JewelLoan_Add
             Dim strScrId As String
             ' Session entries are keyed by screen id, so two screens open in one session keep
             ' separate state.
-            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If Session.Item(strScrId + "EntColl") Is Nothing Then
                 Session.Add(strScrId + "EntColl", ColnEntVar)
             Else
@@ -107,7 +107,7 @@ Partial Public Class UL_JewelLoan_Add
     Private Sub GetEntColFrmStorage()
         Try
             Dim strScrId As String
-            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             ' With no stored collection, the entity variables are rebuilt from scratch rather than
             ' left as they were.
             If Session.Item(strScrId + "EntColl") Is Nothing Then
@@ -122,7 +122,7 @@ Partial Public Class UL_JewelLoan_Add
     Private Sub AsgnDsfldsintoSession()
         Try
             Dim strScrId As String
-            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If Session.Item(strScrId + "Dsflds") Is Nothing Then
                 Session.Add(strScrId + "Dsflds", dsFlds)
             Else
@@ -135,7 +135,7 @@ Partial Public Class UL_JewelLoan_Add
     Private Sub GetDsfldsFrmSession()
         Try
             Dim strScrId As String
-            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             ' With no stored dataset, dsFlds keeps whatever value it already had in this request.
             If Not Session.Item(strScrId + "Dsflds") Is Nothing Then
                 dsFlds = Session.Item(strScrId + "Dsflds")
@@ -164,9 +164,9 @@ Partial Public Class UL_JewelLoan_Add
     End Sub
     Private Sub ProcAsgnEntValues()
         Try
-            HdnMenuID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            HdnScreenID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            tdMenuPath.InnerText = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+            HdnMenuID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
+            HdnScreenID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
+            tdMenuPath.InnerText = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
             tdBankName.InnerText = Session("evBnkName") & "-" & Session("evBrName")
             LBLCmpName.Text = Session("evCmpName")
             tdPrdDesc.InnerText = Session("evPrdDesc")
@@ -399,7 +399,7 @@ Partial Public Class UL_JewelLoan_Add
             ViewState("ClrNonKeyFlds") = True
             ViewState("FocusToCtrl") = Nothing
             ' The stored parent toolbar action for this screen is dropped.
-            Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + "PrntTlBarAXN") = Nothing
+            Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + "PrntTlBarAXN") = Nothing
             ViewState("OMTaskGroup") = Nothing
             FnChangeColValues("evTaskName", "", False)
             FnClearCtls()
@@ -499,10 +499,10 @@ Partial Public Class UL_JewelLoan_Add
             Dim strACR, strMID, strMPT, strSCR As String
             ' The four positions are read before FnRetValues runs and are reused in the redirect
             ' URL.
-            strMID = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            strSCR = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            strMPT = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
-            strACR = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            strMID = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
+            strSCR = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
+            strMPT = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
+            strACR = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
             strFlg = FnRetValues()
             If strFlg <> "-1" Then
                 FnShowMsgPage(ToolTxt.Value.Trim(), False)

@@ -109,7 +109,7 @@ Partial Public Class UL_JewelLoan_Add
 
 
     Private Sub ProcAsgnCaptn(ByRef xmlDoc As XmlDocument, ByVal DView As DataView)
-        Dim strMenuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+        Dim strMenuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
         Try
             Const CONTROL_CAPTION As String = "PageCtlCaption"
             Const CONTROL_PAGECTLNAME As String = "PageCtlName"
@@ -165,13 +165,13 @@ Partial Public Class UL_JewelLoan_Add
             If Request.QueryString("MID") <> "" Then
                 strMnuId = Request.QueryString("MID")
             Else
-                strMnuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+                strMnuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
             End If
             ' The first argument joins the session user, the second hidden page value, today's
             ' date, two spaces and the current time of day. Changing its format changes the string
             ' the manager receives.
             Dim dtNow As DateTime = Now
-            ds_ChildMenu = ObjOmMgr.FnGetChildMnuDetl(Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString, StrToolTxt, Session("evUsrId"), strMnuId, Session("evJobRole"))
+            ds_ChildMenu = ObjOmMgr.FnGetChildMnuDetl(Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString, StrToolTxt, Session("evUsrId"), strMnuId, Session("evJobRole"))
             ds_ChildMenu.DataSetName = "menubars"
 
             '''For Checking Exit ModeIn "MENU" Table
@@ -267,7 +267,7 @@ Partial Public Class UL_JewelLoan_Add
         Try
             ' Every resource key below is built from this first hidden page value, so it must be
             ' set before captions are assigned.
-            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
 
 
             ' The page caption has no default text. When the call returns empty, the product name

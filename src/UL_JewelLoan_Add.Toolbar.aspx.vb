@@ -38,10 +38,10 @@ Partial Public Class UL_JewelLoan_Add
             ' Positions 1 to 4 of the hidden query-string value go to MID, SCR, MPT and ACR. The
             ' member Me.StrScrType feeds SCRTYP.
             Dim StrMId, StrScrId, StrAcr, StrMptId As String
-            StrMId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            StrMptId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
-            StrAcr = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            StrMId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
+            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
+            StrMptId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
+            StrAcr = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
             Select Case Action
 
                 ' Each case writes its audit row before checking the mode, so the audit is
@@ -50,7 +50,7 @@ Partial Public Class UL_JewelLoan_Add
                     If (blnFrmShowMsg = False) Then
                         ' Only the date from Now.Date is logged, in Global_asax.DateFormat, so two
                         ' actions on the same day carry the same date.
-                        Me.objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Draft")
+                        Me.objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Draft")
                     End If
                     ' From view mode the action does not run on this page. The requested code is
                     ' kept in session under the screen id plus "CALLED", where Session.Add
@@ -78,13 +78,13 @@ Partial Public Class UL_JewelLoan_Add
                 ' is already in view mode.
                 Case "V" 'View
                     If (blnFrmShowMsg = False) Then
-                        Me.objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "View")
+                        Me.objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "View")
                     End If
                     FnChangeColValues("evOprtnTag", Action, False)
                     ProcMainPgOpenAction()
                 Case "D"  'Delete
                     If (blnFrmShowMsg = False) Then
-                        Me.objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Delete")
+                        Me.objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Delete")
                     End If
                     If (FnRtnColValue("evOprtnTag") = "V") Then
                         Session.Add(StrScrId & "CALLED", "D")
@@ -102,7 +102,7 @@ Partial Public Class UL_JewelLoan_Add
                     End If
                 Case "N"  'Add
                     If (blnFrmShowMsg = False) Then
-                        Me.objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Add")
+                        Me.objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Add")
                     End If
                     If (FnRtnColValue("evOprtnTag") = "V") Then
                         Session.Add(StrScrId & "CALLED", "N")
@@ -120,7 +120,7 @@ Partial Public Class UL_JewelLoan_Add
                     End If
                 Case "M"  'Modify
                     If (blnFrmShowMsg = False) Then
-                        Me.objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Modify")
+                        Me.objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Modify")
                     End If
                     If (FnRtnColValue("evOprtnTag") = "V") Then
                         Session.Add(StrScrId & "CALLED", "M")
@@ -140,7 +140,7 @@ Partial Public Class UL_JewelLoan_Add
                 ' storage steps after End Select.
                 Case "Z"
                     If (blnFrmShowMsg = False) Then
-                        Me.objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Cancel")
+                        Me.objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Cancel")
                     End If
                     ' From view mode, only a non-child page is reopened. A child page sets the tag
                     ' to Z and then continues to the child branch below.
@@ -168,7 +168,7 @@ Partial Public Class UL_JewelLoan_Add
 
                 Case "C"  'Confirm
                     If (blnFrmShowMsg = False) Then
-                        Me.objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Confirm")
+                        Me.objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Confirm")
                     End If
                     If (FnRtnColValue("evOprtnTag") = "V") Then
                         Session.Add(StrScrId & "CALLED", "C")
@@ -189,7 +189,7 @@ Partial Public Class UL_JewelLoan_Add
                     If (blnFrmShowMsg = False) Then
                         ' The audit label for this case is "Approval", not "Approve", so audit
                         ' queries must match that string.
-                        Me.objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Approval")
+                        Me.objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Approval")
                     End If
                     If (FnRtnColValue("evOprtnTag") = "V") Then
                         Session.Add(StrScrId & "CALLED", "A")
@@ -207,7 +207,7 @@ Partial Public Class UL_JewelLoan_Add
                     End If
                 Case "R"  'Reject
                     If (blnFrmShowMsg = False) Then
-                        Me.objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Reject")
+                        Me.objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Reject")
                     End If
                     If (FnRtnColValue("evOprtnTag") = "V") Then
                         Session.Add(StrScrId & "CALLED", "R")
@@ -227,7 +227,7 @@ Partial Public Class UL_JewelLoan_Add
                 ' stays in its current mode after clearing.
                 Case "L"  'Clear
                     If (blnFrmShowMsg = False) Then
-                        Me.objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Clear")
+                        Me.objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Clear")
                     End If
                     If (FnRtnColValue("evOprtnTag") = "V") Then
                         Session.Add(StrScrId & "CALLED", "L")
@@ -247,7 +247,7 @@ Partial Public Class UL_JewelLoan_Add
                 ' entry.
                 Case "P" 'Print
                     If (blnFrmShowMsg = False) Then
-                        Me.objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Print")
+                        Me.objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Print")
                     End If
                     FnChangeColValues("evOprtnTag", Action, False)
                     ProcPrintAction()
@@ -255,7 +255,7 @@ Partial Public Class UL_JewelLoan_Add
 
                 Case "H" 'History
                     If (blnFrmShowMsg = False) Then
-                        Me.objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "History")
+                        Me.objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "History")
                     End If
                     If (FnRtnColValue("evOprtnTag") = "V") Then
                         Session.Add(StrScrId & "CALLED", "H")
@@ -274,7 +274,7 @@ Partial Public Class UL_JewelLoan_Add
 
                 Case "G" 'GetDraft
                     If (blnFrmShowMsg = False) Then
-                        Me.objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "GetDraft")
+                        Me.objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "GetDraft")
                     End If
                     If (FnRtnColValue("evOprtnTag") = "V") Then
                         Session.Add(StrScrId & "CALLED", "G")
@@ -293,7 +293,7 @@ Partial Public Class UL_JewelLoan_Add
 
                 Case "U" 'GetUnauthorised
                     If (blnFrmShowMsg = False) Then
-                        Me.objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "GetUnauthorised")
+                        Me.objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "GetUnauthorised")
                     End If
                     If (FnRtnColValue("evOprtnTag") = "V") Then
                         Session.Add(StrScrId & "CALLED", "U")
@@ -314,7 +314,7 @@ Partial Public Class UL_JewelLoan_Add
                 ' redirect the tag stays E.
                 Case "E" 'Execute
                     If (blnFrmShowMsg = False) Then
-                        Me.objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Execute")
+                        Me.objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Execute")
                     End If
                     If (FnRtnColValue("evOprtnTag") = "V") Then
                         Session.Add(StrScrId & "CALLED", "E")

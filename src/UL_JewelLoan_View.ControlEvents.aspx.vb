@@ -138,7 +138,7 @@ Partial Public Class UL_JewelLoan_View
                 End If
                 ViewState("IsFromPostBack") = "False"
 
-                Dim StrScrPtr As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+                Dim StrScrPtr As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
                 Session(StrScrPtr & "EntColl") = Nothing
                 Session(StrScrPtr & "Dsflds") = Nothing
             Else
@@ -338,10 +338,10 @@ Partial Public Class UL_JewelLoan_View
             ColnEntVar(3).Add(Session("evLogTime"), "INNERTEXT")
             ColnEntVar(3).Add("evLogTime", "NAME")
             ColnEntVar(4) = New Collection
-            ColnEntVar(4).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), "INNERTEXT")
+            ColnEntVar(4).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), "INNERTEXT")
             ColnEntVar(4).Add("evMnuId", "NAME")
             ColnEntVar(5) = New Collection
-            ColnEntVar(5).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2), "INNERTEXT")
+            ColnEntVar(5).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR), "INNERTEXT")
             ColnEntVar(5).Add("evScrId", "NAME")
             ColnEntVar(6) = New Collection
             ColnEntVar(6).Add("Z", "INNERTEXT")
@@ -372,7 +372,7 @@ Partial Public Class UL_JewelLoan_View
             ColnEntVar(13).Add("evBrDefLangId", "NAME")
             'StrAccessRight
             ColnEntVar(14) = New Collection
-            ColnEntVar(14).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, 4), "INNERTEXT")
+            ColnEntVar(14).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR), "INNERTEXT")
             ColnEntVar(14).Add("evAccessRights", "NAME")
             ColnEntVar(15) = New Collection
             ColnEntVar(15).Add(Session("evDateTime"), "INNERTEXT")

@@ -67,7 +67,7 @@ Partial Public Class UL_JewelLoan_View
             Session("UNQID") = Session.SessionID
 
             Dim dtNow As DateTime = Now
-            Dim arrSession() As String = objSecurity.FuncisMnuValid(Session("UNQID"), Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), (Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString), Session("evBrId"), Session("evJobRole"), StrErrMsg)
+            Dim arrSession() As String = objSecurity.FuncisMnuValid(Session("UNQID"), Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), (Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString), Session("evBrId"), Session("evJobRole"), StrErrMsg)
 
             ' Any result other than "-1" means the menu check failed, and arrSession(1) carries
             ' the message to show.
@@ -128,7 +128,7 @@ Partial Public Class UL_JewelLoan_View
                 objOMan.ScrXmlSchema = StrDetXmlSchema
                 ViewState("StrDetXmlSchema") = StrDetXmlSchema
 
-                objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "PageLoad")
+                objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "PageLoad")
                 FnFillcombo(CBOJLOptionChg, "JLOpt")
                 FnFillcombo(CBOSplRateID, "SplRt")
                 FnFillChkList(CKLChargeId, "AChrg", HDNAcctCharge)
@@ -148,7 +148,7 @@ Partial Public Class UL_JewelLoan_View
                         Session.Remove("PrntIDs")
                         Dim strSesSionName As String
 
-                        strSesSionName = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + "PrntTlBarAXN")
+                        strSesSionName = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + "PrntTlBarAXN")
                         ' If no parent toolbar action was saved, this exits before the storage
                         ' write-back at the end of the method.
                         If strSesSionName = "" Then
@@ -160,11 +160,11 @@ Partial Public Class UL_JewelLoan_View
                         ' Session("Dsflds") must be filled from the page-prefixed key before
                         ' FnExecuteTask and the toolbar action. Afterwards the dataset is read
                         ' back from it and the key is dropped, so this order must not change.
-                        Session("Dsflds") = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + "Dsflds")
+                        Session("Dsflds") = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + "Dsflds")
                         FnExecuteTask(False)
                         FnRetriveFromDs()
 
-                        ToolTxt.Value = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + "PrntTlBarAXN")
+                        ToolTxt.Value = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + "PrntTlBarAXN")
 
                         FnToolbarActions(ToolTxt.Value, True)
 
@@ -227,7 +227,7 @@ Partial Public Class UL_JewelLoan_View
 
             ' The second part of the query-string hidden value is the prefix for this screen's
             ' session keys.
-            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
 
             ' The parent toolbar action and CALLED keys are consumed during Load. Removing them
             ' here stops a later first load of this screen from replaying them.

@@ -38,29 +38,29 @@ Partial Public Class UL_JewelLoan_View
             If Request.QueryString("MID") <> "" Then
                 HdnPageQryStrVal.Value = Request.QueryString("MID") & "|"
             Else
-                HdnPageQryStrVal.Value = FnRetPageHdnVal(StrHdnPageQryStrVal, 1) & "|"
+                HdnPageQryStrVal.Value = FnRetPageHdnVal(StrHdnPageQryStrVal, FnPageQryStrVal.MID) & "|"
             End If
             ''-- Retriving Screen Name
             If Request.QueryString("SCR") <> "" Then
                 HdnPageQryStrVal.Value = HdnPageQryStrVal.Value & Request.QueryString("SCR") & "|"
             Else
-                HdnPageQryStrVal.Value = HdnPageQryStrVal.Value & FnRetPageHdnVal(StrHdnPageQryStrVal, 2) & "|"
+                HdnPageQryStrVal.Value = HdnPageQryStrVal.Value & FnRetPageHdnVal(StrHdnPageQryStrVal, FnPageQryStrVal.SCR) & "|"
             End If
             ''-- Retriving template path
             If Request.QueryString("MPT") <> "" Then
                 HdnPageQryStrVal.Value = HdnPageQryStrVal.Value & Request.QueryString("MPT") & "|"
             Else
-                HdnPageQryStrVal.Value = HdnPageQryStrVal.Value & FnRetPageHdnVal(StrHdnPageQryStrVal, 3) & "|"
+                HdnPageQryStrVal.Value = HdnPageQryStrVal.Value & FnRetPageHdnVal(StrHdnPageQryStrVal, FnPageQryStrVal.MPT) & "|"
             End If
 
             ''-- Retriving access controls 
             If Request.QueryString("ACR") <> "" Then
                 HdnPageQryStrVal.Value = HdnPageQryStrVal.Value & Request.QueryString("ACR")
             Else
-                HdnPageQryStrVal.Value = HdnPageQryStrVal.Value & FnRetPageHdnVal(StrHdnPageQryStrVal, 4)
+                HdnPageQryStrVal.Value = HdnPageQryStrVal.Value & FnRetPageHdnVal(StrHdnPageQryStrVal, FnPageQryStrVal.ACR)
             End If
 
-            If FnRetPageHdnVal(HdnPageQryStrVal.Value, 4) <> "" Then HdnStrTag.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            If FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR) <> "" Then HdnStrTag.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
         Catch                                   ''-- if exception
             Throw
         End Try
@@ -132,7 +132,7 @@ Partial Public Class UL_JewelLoan_View
     Private Function FnGetItAction()
         Try
             Dim StrSesName As String
-            StrSesName = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            StrSesName = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
 
             If Not (Session(StrSesName & "PrntTlBarAXN") Is Nothing) Then
                 If Not (Session(StrSesName & "CALLED") Is Nothing) Then

@@ -27,7 +27,7 @@ Partial Public Class UL_JewelLoan_View
             Dim CurPgQryString As String
             Dim RetMnuType As String
 
-            DsMenu = ObjOmMgr.FnGetUpMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Session("evUsrId") + Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Session("evUsrId"), Session("evJobRole"))
+            DsMenu = ObjOmMgr.FnGetUpMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + Session("evUsrId") + Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Session("evUsrId"), Session("evJobRole"))
             If DsMenu.Tables.Count > 0 AndAlso DsMenu.Tables(0).Rows.Count > 0 Then
                 DrCurRow = DsMenu.Tables(0).Rows(0)
                 CurPgQryString = HdnPageQryStrVal.Value
@@ -41,7 +41,7 @@ Partial Public Class UL_JewelLoan_View
                 If RetMnuType = "M" Then
                     RetUrlString = retLinkString
                 Else
-                    RetUrlString = retLinkString & "?ACR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 4) & "&MID=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 1) & "&SCR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "&MPT=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+                    RetUrlString = retLinkString & "?ACR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR) & "&MID=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID) & "&SCR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "&MPT=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
                 End If
 
                 HdnPageQryStrVal.Value = CurPgQryString
@@ -61,7 +61,7 @@ Partial Public Class UL_JewelLoan_View
             Dim retLinkString As String
             Dim CurPgQryString As String
             Dim RetMnuType As String
-            DsMenu = ObjOmMgr.FnGetTopMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Session("evUsrId") + Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Session("evUsrId"), Session("evJobRole"))
+            DsMenu = ObjOmMgr.FnGetTopMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + Session("evUsrId") + Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Session("evUsrId"), Session("evJobRole"))
             If DsMenu.Tables.Count > 0 AndAlso DsMenu.Tables(0).Rows.Count > 0 Then
                 DrCurRow = DsMenu.Tables(0).Rows(0)
                 CurPgQryString = HdnPageQryStrVal.Value
@@ -75,7 +75,7 @@ Partial Public Class UL_JewelLoan_View
                 If RetMnuType = "M" Then
                     RetUrlString = retLinkString
                 Else
-                    RetUrlString = retLinkString & "?ACR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 4) & "&MID=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 1) & "&SCR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "&MPT=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+                    RetUrlString = retLinkString & "?ACR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR) & "&MID=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID) & "&SCR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "&MPT=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
                 End If
 
                 HdnPageQryStrVal.Value = CurPgQryString
@@ -92,7 +92,7 @@ Partial Public Class UL_JewelLoan_View
 #Region "EntityVariables"
     Private Sub AsgnEntColintoStorage()
         Try
-            Dim StrEntVarKey As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            Dim StrEntVarKey As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If Session(StrEntVarKey & "EntColl") Is Nothing Then
                 Session.Add(StrEntVarKey & "EntColl", ColnEntVar)
             Else
@@ -104,7 +104,7 @@ Partial Public Class UL_JewelLoan_View
     End Sub
     Private Sub GetEntColFrmStorage()
         Try
-            Dim StrEntVarKey As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            Dim StrEntVarKey As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If Session(StrEntVarKey & "EntColl") IsNot Nothing Then
                 ColnEntVar = Session(StrEntVarKey & "EntColl")
             Else
@@ -119,7 +119,7 @@ Partial Public Class UL_JewelLoan_View
 #Region "DataSet Values in Session"
     Private Sub AsgnDsfldsintoSession()
         Try
-            Dim StrEntVarKey As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            Dim StrEntVarKey As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If Session(StrEntVarKey & "Dsflds") Is Nothing Then
                 Session.Add(StrEntVarKey & "Dsflds", dsFlds)
             Else
@@ -131,7 +131,7 @@ Partial Public Class UL_JewelLoan_View
     End Sub
     Private Sub GetDsfldsFrmSession()
         Try
-            Dim StrEntVarKey As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            Dim StrEntVarKey As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If Session(StrEntVarKey & "Dsflds") IsNot Nothing Then
                 dsFlds = Session(StrEntVarKey & "Dsflds")
             End If
@@ -166,9 +166,9 @@ Partial Public Class UL_JewelLoan_View
 
     Private Sub ProcAsgnEntValues()
         Try
-            HdnMenuID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            HdnScreenID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            tdMenuPath.InnerText = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+            HdnMenuID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
+            HdnScreenID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
+            tdMenuPath.InnerText = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
             tdBankName.InnerText = Session("evBnkName") & "-" & Session("evBrName")
             LBLCmpName.Text = Session("evCmpName")
             tdPrdDesc.InnerText = Session("evPrdDesc")
@@ -380,7 +380,7 @@ Partial Public Class UL_JewelLoan_View
             ViewState("ClrKeyFlds") = True
             ViewState("ClrNonKeyFlds") = True
             ViewState("FocusToCtrl") = Nothing
-            Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "PrntTlBarAXN") = Nothing
+            Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "PrntTlBarAXN") = Nothing
             ViewState("OMTaskGroup") = Nothing
             FnChangeColValues("evTaskName", "", False)
 
@@ -475,10 +475,10 @@ Partial Public Class UL_JewelLoan_View
             Dim OpenPgMapPath As String
             Dim OpenPgAxsRgt As String
             Dim RetVal As Object
-            OpenPgMapId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            OpenPgScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            OpenPgMapPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
-            OpenPgAxsRgt = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            OpenPgMapId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
+            OpenPgScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
+            OpenPgMapPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
+            OpenPgAxsRgt = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
             RetVal = FnRetValues()
             If RetVal <> "-1" Then
                 FnShowMsgPage(ToolTxt.Value.Trim, False)

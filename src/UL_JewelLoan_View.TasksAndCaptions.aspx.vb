@@ -120,7 +120,7 @@ Partial Public Class UL_JewelLoan_View
     Private Sub ProcAsgnCaptn(ByRef xmlDoc As XmlDocument, ByVal DView As DataView)
         Dim i As Integer
         Dim StrPrntPth As String
-        Dim strMenuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+        Dim strMenuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
         Dim ActNode As XmlNode
         Try
 
@@ -158,13 +158,13 @@ Partial Public Class UL_JewelLoan_View
             If Request.QueryString("MID") <> "" Then
                 StrMnuId = Request.QueryString("MID")
             Else
-                StrMnuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+                StrMnuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
             End If
 
             ' The first argument joins the user id, hidden slot 2, the current date and the time
             ' of day, so it differs on each call.
             Dim dtNow As DateTime = Now
-            MainDataset = ObjOmMgr.FnGetChildMnuDetl(Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString, StrToolTxt, Session("evUsrId"), StrMnuId, Session("evJobRole"))
+            MainDataset = ObjOmMgr.FnGetChildMnuDetl(Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString, StrToolTxt, Session("evUsrId"), StrMnuId, Session("evJobRole"))
 
             ' The dataset and table names become the element names in GetXml, giving the
             ' menubars/menus/items structure that Xml2 renders.
@@ -256,7 +256,7 @@ Partial Public Class UL_JewelLoan_View
         Try
             ' Slot 1 of the hidden query-string value is the prefix of every resource key read
             ' below.
-            Dim strMenuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            Dim strMenuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
 
             ' Each call passes the default English caption, the key used in the caption XML, and
             ' the resource "<menu id>_<key>". The key argument and the resource suffix must stay

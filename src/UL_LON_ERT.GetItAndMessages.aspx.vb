@@ -14,14 +14,14 @@ Partial Public Class UL_LON_ERT
     Private Function FnGHUToolBarAction(ByVal Action As String, Optional ByVal blnFrmShowMsg As Boolean = False)
         Try
             Dim StrScrId, StrMnuId, StrMnuPath, StrAccRights As String
-            StrMnuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            StrMnuPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
-            StrAccRights = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            StrMnuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
+            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
+            StrMnuPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
+            StrAccRights = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
 
             If ToolTxt.Value.Trim = ("G") Then 'Do get draft
                 If blnFrmShowMsg = False Then
-                    objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "GetDraft")
+                    objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "GetDraft")
                 End If
                 If FnRtnColValue("evOprtnTag") = "V" Then
                     Session.Add(StrScrId + "CALLED", "G")
@@ -41,7 +41,7 @@ Partial Public Class UL_LON_ERT
                 End If
             ElseIf ToolTxt.Value.Trim = ("H") Then 'do get history
                 If blnFrmShowMsg = False Then
-                    objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "History")
+                    objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "History")
                 End If
                 If FnRtnColValue("evOprtnTag") = "V" Then
                     Session.Add(StrScrId + "CALLED", "H")
@@ -61,7 +61,7 @@ Partial Public Class UL_LON_ERT
                 End If
             ElseIf ToolTxt.Value.Trim = ("U") Then 'get unauthorized
                 If blnFrmShowMsg = False Then
-                    objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "GetUnauthorised")
+                    objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "GetUnauthorised")
                 End If
                 If FnRtnColValue("evOprtnTag") = "V" Then
                     Session.Add(StrScrId + "CALLED", "U")
@@ -96,7 +96,7 @@ Partial Public Class UL_LON_ERT
 
             StrVal = Request.Form.Item("txtGetIt").ToUpper()
             Dim htQueryString As New Collection
-            htQueryString = objUIFunctions.FnGetItCommon(StrVal, FnRetPageHdnVal(HdnPageQryStrVal.Value, 2), Session("evUsrId"), Session("evJobRole"))
+            htQueryString = objUIFunctions.FnGetItCommon(StrVal, FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR), Session("evUsrId"), Session("evJobRole"))
             If IsNothing(htQueryString) Then
                 SetFocus("txtGetIt")
                 Exit Function
@@ -355,25 +355,25 @@ Partial Public Class UL_LON_ERT
             If Not Request.QueryString.Item("MID") = "" Then
                 HdnPageQryStrVal.Value = Request.QueryString.Item("MID") & "|"
             Else
-                HdnPageQryStrVal.Value = FnRetPageHdnVal(StrOldHdnVal, 1) & "|"
+                HdnPageQryStrVal.Value = FnRetPageHdnVal(StrOldHdnVal, FnPageQryStrVal.MID) & "|"
             End If
             If Not Request.QueryString.Item("SCR") = "" Then
                 HdnPageQryStrVal.Value += Request.QueryString.Item("SCR") & "|"
             Else
-                HdnPageQryStrVal.Value += FnRetPageHdnVal(StrOldHdnVal, 2) & "|"
+                HdnPageQryStrVal.Value += FnRetPageHdnVal(StrOldHdnVal, FnPageQryStrVal.SCR) & "|"
             End If
             If Not Request.QueryString.Item("MPT") = "" Then
                 HdnPageQryStrVal.Value += Request.QueryString.Item("MPT") & "|"
             Else
-                HdnPageQryStrVal.Value += FnRetPageHdnVal(StrOldHdnVal, 3) & "|"
+                HdnPageQryStrVal.Value += FnRetPageHdnVal(StrOldHdnVal, FnPageQryStrVal.MPT) & "|"
             End If
             If Not Request.QueryString.Item("ACR") = "" Then
                 HdnPageQryStrVal.Value += Request.QueryString.Item("ACR")
             Else
-                HdnPageQryStrVal.Value += FnRetPageHdnVal(StrOldHdnVal, 4)
+                HdnPageQryStrVal.Value += FnRetPageHdnVal(StrOldHdnVal, FnPageQryStrVal.ACR)
             End If
 
-            If Not FnRetPageHdnVal(HdnPageQryStrVal.Value, 4) = "" Then HdnStrTag.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            If Not FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR) = "" Then HdnStrTag.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
 
         Catch
             Throw

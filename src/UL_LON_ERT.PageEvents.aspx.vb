@@ -69,7 +69,7 @@ Partial Public Class UL_LON_ERT
             Session("UNQID") = Session.SessionID
 
             Dim dtNow As DateTime = Now
-            Dim StrRtnVal() As String = objSecurity.FuncisMnuValid(Session("UNQID"), Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString(), Session("evBrId"), Session("evJobRole"), StrErrMsg)
+            Dim StrRtnVal() As String = objSecurity.FuncisMnuValid(Session("UNQID"), Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString(), Session("evBrId"), Session("evJobRole"), StrErrMsg)
 
             ' FuncisMnuValid returns "-1" in its first element when the menu is allowed. On the
             ' first refusal the message page is shown and IsFromPostBack is set. When that page
@@ -130,7 +130,7 @@ Partial Public Class UL_LON_ERT
                 ViewState("StrDetXmlSchema") = StrDetXmlSchema
 
                 ' The audit entry is written only on the first load, not on postbacks.
-                objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), _
+                objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), _
                                                    Format(Now.Date, Global_asax.DateFormat), "PageLoad")
 
                 FnFillcombo(CBOPurpose, "LONERT")
@@ -150,7 +150,7 @@ Partial Public Class UL_LON_ERT
                         ' The prefix in slot 2 of HdnPageQryStrVal names the session keys left by
                         ' the calling screen. With no stored toolbar action, Exit Sub also skips
                         ' the storage calls at the end of Page_Load.
-                        Dim StrCalledPrgng As String = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "PrntTlBarAXN")
+                        Dim StrCalledPrgng As String = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "PrntTlBarAXN")
                         If StrCalledPrgng = "" Then
                             Exit Sub
                         End If
@@ -161,10 +161,10 @@ Partial Public Class UL_LON_ERT
                         ' Session("Dsflds") carries the caller's dataset only for the task and
                         ' toolbar calls that follow. It is copied into dsFlds and removed again
                         ' below.
-                        Session("Dsflds") = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "Dsflds")
+                        Session("Dsflds") = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "Dsflds")
                         FnExecuteTask(False)
                         FnRetriveFromDs()
-                        ToolTxt.Value = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "PrntTlBarAXN")
+                        ToolTxt.Value = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "PrntTlBarAXN")
                         FnToolbarActions(ToolTxt.Value, True)
                         dsFlds = Session("Dsflds")
                         Session.Remove("Dsflds")
@@ -172,7 +172,7 @@ Partial Public Class UL_LON_ERT
                     End If
                 End If
                 'An action pressed in view mode is handed on here: show the record viewed and do the action on it
-                Dim StrCalled As String = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "CALLED")
+                Dim StrCalled As String = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "CALLED")
                 If Len(StrCalled) = 1 Then
                     GetDsfldsFrmSession()
                     FnRetriveFromDs()
@@ -232,7 +232,7 @@ Partial Public Class UL_LON_ERT
     Private Sub Page_PreRender(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.PreRender
         Try
 
-            Dim CalledIDsPrefix As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            Dim CalledIDsPrefix As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
 
             If Not IsPostBack Then
                 ' The caller's toolbar-action and CALLED keys are read during Page_Load, which

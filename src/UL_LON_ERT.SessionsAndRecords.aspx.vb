@@ -97,7 +97,7 @@ Partial Public Class UL_LON_ERT
     ''' </summary>
     Private Function FnGetItAction()
         Try
-            Dim StrScrId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            Dim StrScrId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If Not Session(StrScrId & "PrntTlBarAXN") Is Nothing Then
                 If Not Session(StrScrId & "CALLED") Is Nothing Then
                     FnChangeColValues("evOprtnTag", Session(StrScrId & "PrntTlBarAXN"), False)

@@ -151,10 +151,10 @@ Partial Public Class UL_LON_ERT
 			ColnEntVar(3).Add(Session("evLogTime"), "INNERTEXT") 'Value 
 			ColnEntVar(3).Add("evLogTime", "NAME")        'Name
 			ColnEntVar(4) = New Collection   'Menu ID
-			ColnEntVar(4).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), "INNERTEXT") 'Value 
+			ColnEntVar(4).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), "INNERTEXT") 'Value 
 			ColnEntVar(4).Add("evMnuId", "NAME")        'Name
 			ColnEntVar(5) = New Collection   'Screen ID
-			ColnEntVar(5).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2), "INNERTEXT") 'Value 
+			ColnEntVar(5).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR), "INNERTEXT") 'Value 
 			ColnEntVar(5).Add("evScrId", "NAME")        'Name
 			ColnEntVar(6) = New Collection   'Operation Tag
 			ColnEntVar(6).Add("Z", "INNERTEXT") 'Value 
@@ -181,7 +181,7 @@ Partial Public Class UL_LON_ERT
 			ColnEntVar(13).Add(Session("evBrDefLangId"), "INNERTEXT") 'Value 
 			ColnEntVar(13).Add("evBrDefLangId", "NAME")        'Name
 			ColnEntVar(14) = New Collection   'Access Rights for user
-			ColnEntVar(14).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, 4), "INNERTEXT") 'Value 
+			ColnEntVar(14).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR), "INNERTEXT") 'Value 
 			ColnEntVar(14).Add("evAccessRights", "NAME")        'Name
 			ColnEntVar(15) = New Collection   'Current System Date With Time
 			ColnEntVar(15).Add(Session("evDateTime"), "INNERTEXT") 'Value 
@@ -228,7 +228,7 @@ Partial Public Class UL_LON_ERT
 
 		Try
 			dsUpMenuDetl = New DataSet
-			dsUpMenuDetl = ObjOmMgr.FnGetUpMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Session("evUsrId") + Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Session("evUsrId"), Session("evJobRole"))
+			dsUpMenuDetl = ObjOmMgr.FnGetUpMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + Session("evUsrId") + Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Session("evUsrId"), Session("evJobRole"))
 			If dsUpMenuDetl.Tables.Count > 0 AndAlso dsUpMenuDetl.Tables(0).Rows.Count > 0 Then
 				With dsUpMenuDetl.Tables(0).Rows(0)
                     
@@ -249,7 +249,7 @@ Partial Public Class UL_LON_ERT
 					If strMncType = "M" Then
 						strActualLink = strLink
 					Else
-						strActualLink = strLink + "?ACR=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, 4) + "&MID=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, 1) + "&SCR=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + "&MPT=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+						strActualLink = strLink + "?ACR=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR) + "&MID=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID) + "&SCR=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + "&MPT=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
 					End If
 
                        HdnPageQryStrVal.Value = strHdn
@@ -273,7 +273,7 @@ Partial Public Class UL_LON_ERT
            Dim strHdn As String
            Try
                dsUpMenuDetl = New DataSet
-               dsUpMenuDetl = ObjOmMgr.FnGetTopMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Session("evUsrId") + Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Session("evUsrId"), Session("evJobRole"))
+               dsUpMenuDetl = ObjOmMgr.FnGetTopMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + Session("evUsrId") + Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Session("evUsrId"), Session("evJobRole"))
                If dsUpMenuDetl.Tables.Count > 0 Then
                    With dsUpMenuDetl.Tables(0).Rows(0)
                        strHdn = HdnPageQryStrVal.Value
@@ -291,7 +291,7 @@ Partial Public Class UL_LON_ERT
                        If strMncType = "M" Then
                            strActualLink = strLink
                        Else
-                           strActualLink = strLink + "?ACR=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, 4) + "&MID=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, 1) + "&SCR=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + "&MPT=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+                           strActualLink = strLink + "?ACR=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR) + "&MID=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID) + "&SCR=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + "&MPT=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
                        End If
 
                        HdnPageQryStrVal.Value = strHdn
@@ -309,7 +309,7 @@ Partial Public Class UL_LON_ERT
 	Private Sub AsgnEntColintoStorage()
 		Try
 			Dim strKey As String
-			strKey = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+			strKey = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
 			If Session(strKey + "EntColl") Is Nothing Then
 				Session.Add(strKey + "EntColl", ColnEntVar) 'Store env Collection into Session Object
 			Else
@@ -329,7 +329,7 @@ Partial Public Class UL_LON_ERT
 	Private Sub GetEntColFrmStorage()
 		Try
 			Dim strkey As String
-			strkey = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+			strkey = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
 			If Not Session(strkey + "EntColl") Is Nothing Then
 				ColnEntVar = Session(strkey + "EntColl") 'Get Session Values INTO ColnEntVars collection object
 			Else
@@ -343,7 +343,7 @@ Partial Public Class UL_LON_ERT
 	Private Sub AsgnDsfldsintoSession()
 		Try
 			Dim strKey As String
-			strKey = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+			strKey = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
 			If Session(strKey + "Dsflds") Is Nothing Then
 				Session.Add(strKey + "Dsflds", dsFlds) 'Store fields DataSet into Session Object
 			Else
@@ -356,7 +356,7 @@ Partial Public Class UL_LON_ERT
 	Private Sub GetDsfldsFrmSession()
 		Try
 			Dim strKey As String
-			strKey = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+			strKey = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
 			If Not Session(strKey + "Dsflds") Is Nothing Then
 				dsFlds = Session(strKey + "Dsflds") 'Get fields DataSet from Session Object
 			End If
@@ -384,9 +384,9 @@ Partial Public Class UL_LON_ERT
 	End Sub
 	Private Sub ProcAsgnEntValues()
 		Try
-			HdnMenuID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-			HdnScreenID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-			tdMenuPath.InnerText = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+			HdnMenuID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
+			HdnScreenID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
+			tdMenuPath.InnerText = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
 			tdBankName.InnerText = Session("evBnkName") & "-" & Session("evBrName")
                LBLCmpName.Text = Session("evCmpName")
 			tdPrdDesc.InnerText = Session("evPrdDesc") 'Product Description

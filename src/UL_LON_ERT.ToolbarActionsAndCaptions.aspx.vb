@@ -242,7 +242,7 @@ Partial Public Class UL_LON_ERT
             Me.ViewState("FocusToCtrl") = Nothing
             ' The session key is prefixed with the screen number, segment 2 of HdnPageQryStrVal.
             ' Only this screen's stored parent toolbar action is dropped.
-            Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "PrntTlBarAXN") = Nothing
+            Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "PrntTlBarAXN") = Nothing
 
             ' The default OM task group is restored. IsFromPB is True, so it registers under
             ' "DefaultOMTask" and cannot be blocked by an "OMTask" script from the same request.
@@ -375,12 +375,12 @@ Partial Public Class UL_LON_ERT
             '//Retriving the Page number from queryString.		
             '//Screen mode is either Add/Edit/View
 
-            Dim strMenuID As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            Dim strMenuID As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
             ' Segments 1 to 4 of HdnPageQryStrVal become MID, SCR, MPT and ACR in the redirect
             ' below. Segment 1 is also the prefix for caption resource keys.
-            Dim StrScreenNo As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            Dim strMPTCode As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
-            Dim strAccRights As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            Dim StrScreenNo As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
+            Dim strMPTCode As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
+            Dim strAccRights As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
             Dim strReturnValue As Object
             strReturnValue = FnRetValues()
 
@@ -543,7 +543,7 @@ Partial Public Class UL_LON_ERT
         Dim xmlnodeList As XmlNode
         Dim TempNodeString As String
         Dim NodeCount As Integer
-        Dim strMenuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+        Dim strMenuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
         Try
             For NodeCount = 0 To DView.Count - 1
                 TempNodeString = "DETAIL/Table[PageCtlName='" & Mid(DView(NodeCount).Item("Name"), strMenuId.Length + 2) & "']/PageCtlName"
@@ -596,7 +596,7 @@ Partial Public Class UL_LON_ERT
     Private Sub ProcAsgnValToCaptn(ByRef xmlDoc As XmlDocument)
         Dim strMenuId As String
         Try
-            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
             ' Each caption call passes an English default, the control key and a resource read in
             ' strlang. The resource key is the menu ID, an underscore and the key; menu ID M12
             ' gives M12_PGCaption.

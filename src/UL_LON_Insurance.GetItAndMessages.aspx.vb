@@ -27,13 +27,13 @@ Partial Public Class UL_LON_Insurance
     Private Function FnGHUToolBarAction(ByVal Action As String, Optional ByVal blnFrmShowMsg As Boolean = False)
         Try
             Dim strScrId As String
-            Dim strMenuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            Dim strMenuPath As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
-            Dim strAcr As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            Dim strMenuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
+            Dim strMenuPath As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
+            Dim strAcr As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
             If ToolTxt.Value.Trim() = "G" Then
                 If Not blnFrmShowMsg Then
-                    objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(DateTime.Now.Date, Global_asax.DateFormat), "GetDraft")
+                    objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(DateTime.Now.Date, Global_asax.DateFormat), "GetDraft")
                 End If
                 'If the tool bar text is jst viewm pass the scrid to next page and redirect
                 If FnRtnColValue("evOprtnTag") = "V" Then
@@ -54,7 +54,7 @@ Partial Public Class UL_LON_Insurance
                 End If
             ElseIf ToolTxt.Value.Trim() = "H" Then
                 If Not blnFrmShowMsg Then
-                    objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(DateTime.Now.Date, Global_asax.DateFormat), "History")
+                    objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(DateTime.Now.Date, Global_asax.DateFormat), "History")
                 End If
                 If FnRtnColValue("evOprtnTag") = "V" Then
 
@@ -76,7 +76,7 @@ Partial Public Class UL_LON_Insurance
 
             ElseIf ToolTxt.Value.Trim() = "U" Then
                 If Not blnFrmShowMsg Then
-                    objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(DateTime.Now.Date, Global_asax.DateFormat), "GetUnauthorised")
+                    objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(DateTime.Now.Date, Global_asax.DateFormat), "GetUnauthorised")
                 End If
                 If FnRtnColValue("evOprtnTag") = "V" Then
 
@@ -111,7 +111,7 @@ Partial Public Class UL_LON_Insurance
             Dim ColnGetIt As New Collection
             Dim strval As String
             strval = Request.Form("txtGetIt").ToUpper
-            ColnGetIt = objUIFunctions.FnGetItCommon(strval, FnRetPageHdnVal(HdnPageQryStrVal.Value, 2), Session("evUsrId"), Session("evJobRole"))
+            ColnGetIt = objUIFunctions.FnGetItCommon(strval, FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR), Session("evUsrId"), Session("evJobRole"))
 
             If IsNothing(ColnGetIt) Then
                 SetFocus("txtGetIt")
@@ -428,32 +428,32 @@ Partial Public Class UL_LON_Insurance
 
             If Request.QueryString("MID") <> "" Then
                 HdnPageQryStrVal.Value = Request.QueryString("MID") + "|"
-            Else : HdnPageQryStrVal.Value = FnRetPageHdnVal(StrScreenDetailsVal, 1) + "|"
+            Else : HdnPageQryStrVal.Value = FnRetPageHdnVal(StrScreenDetailsVal, FnPageQryStrVal.MID) + "|"
             End If
 
             'Check whether the screen id passed in the querystring values
 
             If Request.QueryString("SCR") <> "" Then
                 HdnPageQryStrVal.Value += Request.QueryString("SCR") + "|"
-            Else : HdnPageQryStrVal.Value += FnRetPageHdnVal(StrScreenDetailsVal, 2) + "|"
+            Else : HdnPageQryStrVal.Value += FnRetPageHdnVal(StrScreenDetailsVal, FnPageQryStrVal.SCR) + "|"
             End If
 
             'Check whether the sys path passed in the querystring values
 
             If Request.QueryString("MPT") <> "" Then
                 HdnPageQryStrVal.Value += Request.QueryString("MPT") + "|"
-            Else : HdnPageQryStrVal.Value += FnRetPageHdnVal(StrScreenDetailsVal, 3) + "|"
+            Else : HdnPageQryStrVal.Value += FnRetPageHdnVal(StrScreenDetailsVal, FnPageQryStrVal.MPT) + "|"
             End If
             'Check whether the rights access passed in the querystring values
 
             If Request.QueryString("ACR") <> "" Then
                 HdnPageQryStrVal.Value += Request.QueryString("ACR")
-            Else : HdnPageQryStrVal.Value += FnRetPageHdnVal(StrScreenDetailsVal, 4)
+            Else : HdnPageQryStrVal.Value += FnRetPageHdnVal(StrScreenDetailsVal, FnPageQryStrVal.ACR)
             End If
 
             'Copy the ScrTag to Hidden field for adding it to Audit trail 
-            If FnRetPageHdnVal(HdnPageQryStrVal.Value, 4) <> "" Then
-                HdnStrTag.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            If FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR) <> "" Then
+                HdnStrTag.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
             End If
         Catch
             Throw

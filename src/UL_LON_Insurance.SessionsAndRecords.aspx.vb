@@ -71,7 +71,7 @@ Partial Public Class UL_LON_Insurance
     Private Function FnGetItAction()
         Dim strScrId As String
         Try
-            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             ' Both session entries must exist under this page's prefix, or no automatic inquiry
             ' runs.
             If Session(strScrId & "PrntTlBarAXN") IsNot Nothing Then

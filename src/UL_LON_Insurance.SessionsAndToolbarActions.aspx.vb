@@ -54,10 +54,10 @@ Partial Public Class UL_LON_Insurance
             ColnEntVar(3).Add(Session("evLogTime"), "INNERTEXT")
             ColnEntVar(3).Add("evLogTime", "NAME")
             ColnEntVar(4) = New Collection
-            ColnEntVar(4).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), "INNERTEXT")
+            ColnEntVar(4).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), "INNERTEXT")
             ColnEntVar(4).Add("evMnuId", "NAME")
             ColnEntVar(5) = New Collection
-            ColnEntVar(5).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2), "INNERTEXT")
+            ColnEntVar(5).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR), "INNERTEXT")
             ColnEntVar(5).Add("evScrId", "NAME")
             ColnEntVar(6) = New Collection
             ColnEntVar(6).Add("Z", "INNERTEXT")
@@ -84,7 +84,7 @@ Partial Public Class UL_LON_Insurance
             ColnEntVar(13).Add(Session("evBrDefLangId"), "INNERTEXT")
             ColnEntVar(13).Add("evBrDefLangId", "NAME")
             ColnEntVar(14) = New Collection
-            ColnEntVar(14).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, 4), "INNERTEXT")
+            ColnEntVar(14).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR), "INNERTEXT")
             ColnEntVar(14).Add("evAccessRights", "NAME")
             ColnEntVar(15) = New Collection
             ColnEntVar(15).Add(Session("evDateTime"), "INNERTEXT")
@@ -133,7 +133,7 @@ Partial Public Class UL_LON_Insurance
             Dim strScrName As String
             Dim strUpScript As String
             dsMenu = New DataSet
-            dsMenu = ObjOmMgr.FnGetUpMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Session("evUsrId") + Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Session("evUsrId"), Session("evJobRole"))
+            dsMenu = ObjOmMgr.FnGetUpMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + Session("evUsrId") + Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Session("evUsrId"), Session("evJobRole"))
             If dsMenu.Tables.Count > 0 Then
                 drow = dsMenu.Tables(0).Rows(0)
                 strScrName = HdnPageQryStrVal.Value
@@ -146,7 +146,7 @@ Partial Public Class UL_LON_Insurance
                 If strMnuType = "M" Then
                     strDispLink = strLink
                 Else
-                    strDispLink = strLink + "?ACR=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, 4) + "&MID=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, 1) + "&SCR=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + "&MPT=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+                    strDispLink = strLink + "?ACR=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR) + "&MID=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID) + "&SCR=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + "&MPT=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
                 End If
                 HdnPageQryStrVal.Value = strScrName
                 drow = Nothing
@@ -170,7 +170,7 @@ Partial Public Class UL_LON_Insurance
             Dim strScrName As String
             Dim strCloseScript As String
             dsMenu = New DataSet
-            dsMenu = ObjOmMgr.FnGetTopMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Session("evUsrId") + Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Session("evUsrId"), Session("evJobRole"))
+            dsMenu = ObjOmMgr.FnGetTopMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + Session("evUsrId") + Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Session("evUsrId"), Session("evJobRole"))
             If dsMenu.Tables.Count > 0 Then
                 drow = dsMenu.Tables(0).Rows(0)
                 strScrName = HdnPageQryStrVal.Value
@@ -183,7 +183,7 @@ Partial Public Class UL_LON_Insurance
                 If strMnuType = "M" Then
                     strDispLink = strLink
                 Else
-                    strDispLink = strLink + "?ACR=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, 4) + "&MID=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, 1) + "&SCR=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + "&MPT=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+                    strDispLink = strLink + "?ACR=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR) + "&MID=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID) + "&SCR=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + "&MPT=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
                 End If
                 HdnPageQryStrVal.Value = strScrName
                 drow = Nothing
@@ -203,7 +203,7 @@ Partial Public Class UL_LON_Insurance
     Private Sub AsgnEntColintoStorage()
         Try
             Dim strScrId As String
-            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If Session(strScrId + "EntColl") Is Nothing Then
                 Session.Add(strScrId + "EntColl", ColnEntVar)
             Else
@@ -217,7 +217,7 @@ Partial Public Class UL_LON_Insurance
     Private Sub GetEntColFrmStorage()
         Try
             Dim strScrId As String
-            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If Not Session(strScrId + "EntColl") Is Nothing Then
                 ColnEntVar = Session(strScrId + "EntColl")
             Else
@@ -231,7 +231,7 @@ Partial Public Class UL_LON_Insurance
     Private Sub AsgnDsfldsintoSession()
         Try
             Dim strScrId As String
-            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If Session(strScrId + "Dsflds") Is Nothing Then
                 Session.Add(strScrId + "Dsflds", dsFlds)
             Else
@@ -245,7 +245,7 @@ Partial Public Class UL_LON_Insurance
     Private Sub GetDsfldsFrmSession()
         Try
             Dim strScrId As String
-            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If Not Session(strScrId + "Dsflds") Is Nothing Then
                 dsFlds = Session(strScrId + "Dsflds")
             End If
@@ -279,9 +279,9 @@ Partial Public Class UL_LON_Insurance
 #Region "Assign Entry Values"
     Private Sub ProcAsgnEntValues()
         Try
-            HdnMenuID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            HdnScreenID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            tdMenuPath.InnerText = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+            HdnMenuID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
+            HdnScreenID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
+            tdMenuPath.InnerText = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
 
             tdBankName.InnerText = Session("evBnkName") & "-" & Session("evBrName")
             LBLCmpName.Text = Session("evCmpName")

@@ -41,10 +41,10 @@ Partial Public Class UL_LON_Insurance
             Me.ViewState("PreTBAction") = Right(FnRtnColValue("evOprtnTag"), 1)
             ' The hidden field holds the menu id, screen id, menu path and access rights at positions
             ' 1 to 4. The query string sends them as MID, SCR, MPT and ACR.
-            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            strMenuPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
-            strAcr = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
+            strMenuPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
+            strAcr = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
 
             strAction = Action
 
@@ -57,7 +57,7 @@ Partial Public Class UL_LON_Insurance
                         ' When blnFrmShowMsg is True no audit entry is written, but the action
                         ' still runs. Only the date part of Now is logged, formatted by
                         ' Global_asax.DateFormat.
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Draft")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Draft")
                     End If
 
                     ' The whole tag is compared with V here, while PreTBAction keeps only its last
@@ -89,7 +89,7 @@ Partial Public Class UL_LON_Insurance
 
                 Case "V"                ' Mainpage
                     If Not blnFrmShowMsg Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "View")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "View")
                     End If
 
                     FnChangeColValues("evOprtnTag", Action, False)
@@ -99,7 +99,7 @@ Partial Public Class UL_LON_Insurance
 
                 Case "D"                 'Delete Data
                     If Not blnFrmShowMsg Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Delete")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Delete")
                     End If
 
                     If FnRtnColValue("evOprtnTag") = "V" Then
@@ -120,7 +120,7 @@ Partial Public Class UL_LON_Insurance
 
                 Case "N"        'Add New Record
                     If Not blnFrmShowMsg Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Add")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Add")
                     End If
 
                     If FnRtnColValue("evOprtnTag") = "V" Then
@@ -141,7 +141,7 @@ Partial Public Class UL_LON_Insurance
 
                 Case "M"                             'Edit Data
                     If Not blnFrmShowMsg Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Modify")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Modify")
                     End If
 
                     If FnRtnColValue("evOprtnTag") = "V" Then
@@ -162,7 +162,7 @@ Partial Public Class UL_LON_Insurance
 
                 Case "Z"                             'Cancel out of Edit
                     If Not blnFrmShowMsg Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Cancel")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Cancel")
                     End If
 
                     If FnRtnColValue("evOprtnTag") = "V" Then
@@ -192,7 +192,7 @@ Partial Public Class UL_LON_Insurance
 
                 Case "C"                'Confirm
                     If Not blnFrmShowMsg Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Confirm")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Confirm")
                     End If
 
                     If FnRtnColValue("evOprtnTag") = "V" Then
@@ -213,7 +213,7 @@ Partial Public Class UL_LON_Insurance
 
                 Case "A"                'Approval
                     If Not blnFrmShowMsg Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Approval")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Approval")
                     End If
 
                     If FnRtnColValue("evOprtnTag") = "V" Then
@@ -234,7 +234,7 @@ Partial Public Class UL_LON_Insurance
 
                 Case "R"                'Reject
                     If Not blnFrmShowMsg Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Reject")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Reject")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(strScrId & "CALLED", "R")
@@ -254,7 +254,7 @@ Partial Public Class UL_LON_Insurance
 
                 Case "L"                'Clear Screen
                     If Not blnFrmShowMsg Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Clear")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Clear")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(strScrId & "CALLED", "L")
@@ -275,7 +275,7 @@ Partial Public Class UL_LON_Insurance
 
                 Case "P"                'Print 
                     If Not blnFrmShowMsg Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Print")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Print")
                     End If
 
                     FnChangeColValues("evOprtnTag", Action, False)
@@ -288,7 +288,7 @@ Partial Public Class UL_LON_Insurance
 
                 Case "H"                'History        
                     If Not blnFrmShowMsg Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "History")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "History")
                     End If
 
                     If FnRtnColValue("evOprtnTag") = "V" Then
@@ -309,7 +309,7 @@ Partial Public Class UL_LON_Insurance
 
                 Case "G"                 'Get Draft Record Data
                     If Not blnFrmShowMsg Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "GetDraft")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "GetDraft")
                     End If
 
 
@@ -330,7 +330,7 @@ Partial Public Class UL_LON_Insurance
                     End If
                 Case "U"            ' Get Unauthorised Record Data
                     If Not blnFrmShowMsg Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "GetUnauthorised")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "GetUnauthorised")
                     End If
 
                     If FnRtnColValue("evOprtnTag") = "V" Then
@@ -350,7 +350,7 @@ Partial Public Class UL_LON_Insurance
                 Case "E" 'Execute
 
                     If Not blnFrmShowMsg Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Execute")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Execute")
                     End If
 
                     If FnRtnColValue("evOprtnTag") = "V" Then

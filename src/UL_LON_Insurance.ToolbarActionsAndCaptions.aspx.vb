@@ -31,7 +31,7 @@ Partial Public Class UL_LON_Insurance
             ViewState("FocusToCtrl") = Nothing
             ' The session key is prefixed with the second part of the page's hidden value, so
             ' pages with different screen types keep separate toolbar actions.
-            Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + "PrntTlBarAXN") = Nothing
+            Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + "PrntTlBarAXN") = Nothing
             ' Passing True registers the script under "DefaultOMTask", separate from the "OMTask"
             ' key, so both can be emitted in one response.
             ViewState("OMTaskGroup") = ViewState("DefaultOMTask")
@@ -132,10 +132,10 @@ Partial Public Class UL_LON_Insurance
             Dim strVal As Object
             ' The hidden value holds menu ID, screen ID, menu path and access rights at positions
             ' 1 to 4. They are passed on unchanged in the query string.
-            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            strMenuPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
-            strAcr = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
+            strMenuPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
+            strAcr = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
             strVal = FnRetValues()
             If strVal <> "-1" Then
                 FnShowMsgPage(ToolTxt.Value.Trim, False)
@@ -269,7 +269,7 @@ Partial Public Class UL_LON_Insurance
             Dim xmlNod As XmlNode
             Dim strMenuId, XmlString As String
             Dim ind As Integer
-            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
             For ind = 0 To DView.Count - 1
                 XmlString = "DETAIL/Table[PageCtlName='" & Mid(DView.Item(ind).Item("Name"), strMenuId.Length + 2) & "']/PageCtlName"
                 xmlNod = xmlDoc.SelectSingleNode(XmlString)
@@ -305,7 +305,7 @@ Partial Public Class UL_LON_Insurance
 
         Try
             Dim strMenuId As String
-            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
             ' The resource key is the menu ID plus "_" and the control key, for example "LN"
             ' gives "LN_PGCaption". The English text is passed alongside the resource value.
             LTXTPGCaption.Text = FnAsgnCaptn(xmlDoc, "Insurance Details", "PGCaption", objTdll.FNReadResource(strMenuId & "_PGCaption", strlang, "CAPTION"))

@@ -36,7 +36,7 @@ Partial Public Class UL_LON_SecTDS
             ' The page name is read from the hidden field, not the query string, so the field must
             ' be filled before captions are assigned. It is the first part of every resource key
             ' and the argument for the product name lookup.
-            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
 
             'Captions for Tag Names
             strTempVal = FnAsgnCaptn(xmlDoc, "", "PGCaption", objTdll.FNReadResource(strMenuId & "_" & "PGCaption", strlang, "CAPTION"))

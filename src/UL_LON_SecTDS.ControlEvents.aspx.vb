@@ -92,7 +92,7 @@ Partial Public Class UL_LON_SecTDS
                 ' The second field of the hidden query-string value keys this page's session
                 ' entries. Clearing them stops a stale entity collection or field dataset from
                 ' being reused on the next open.
-                StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+                StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
                 Session(StrScrId & "EntColl") = Nothing
                 Session(StrScrId & "Dsflds") = Nothing
                 Exit Sub
@@ -207,8 +207,8 @@ Partial Public Class UL_LON_SecTDS
             Dim ArrPageNames() As String
             Dim StrChildFunStr As String
             'Adding the Child Page Toolbar action in Session
-            Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "PrntTlBarAXN") = ToolTxt.Value.Trim()
-            Session("PrntIDs") = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1) & "|" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "PrntTlBarAXN") = ToolTxt.Value.Trim()
+            Session("PrntIDs") = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID) & "|" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             ' Key values, dataset, session variables, entity collection and field dataset are all
             ' stored before the open script is registered. The child page reads them from the
             ' session as soon as it loads.

@@ -118,7 +118,7 @@ Partial Public Class UL_LON_SecTDS
             Session("UNQID") = Session.SessionID
             ' Menu rights are checked again on every request, postbacks included.
             Dim dtNow As DateTime = Now
-            ArrUserAuth = objSecurity.FuncisMnuValid(CStr(Session("UNQID")), CStr(Session("evUsrId")), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), (Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString), CStr(Session("evBrId")), CStr(Session("evJobRole")), StrErrMsg)
+            ArrUserAuth = objSecurity.FuncisMnuValid(CStr(Session("UNQID")), CStr(Session("evUsrId")), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), (Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString), CStr(Session("evBrId")), CStr(Session("evJobRole")), StrErrMsg)
 
             ' Any value other than "-1" means access was refused. The first refusal shows the
             ' message page and sets the flag, so a later refused request goes up a level
@@ -185,7 +185,7 @@ Partial Public Class UL_LON_SecTDS
                 objOMan.ScrXmlSchema = StrDetXmlSchema
                 Me.ViewState("StrDetXmlSchema") = StrDetXmlSchema
 
-                objAudTrl.FnCallFrmUIInsertAudit(CStr(Session("UNQID")), "Screen", CStr(Session("evUsrId")), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "PageLoad")
+                objAudTrl.FnCallFrmUIInsertAudit(CStr(Session("UNQID")), "Screen", CStr(Session("evUsrId")), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "PageLoad")
                 Format(TTDSanctionDt.Text, Global_asax.DateFormat)
                 Format(TTDOpeningDt.Text, Global_asax.DateFormat)
                 Format(TTDValueDt.Text, Global_asax.DateFormat)
@@ -222,7 +222,7 @@ Partial Public Class UL_LON_SecTDS
                         Session.Remove("PrntIDs")
                         ' The parent's toolbar action is stored under this page's key. When it
                         ' is empty the load stops here and skips the storage calls at the end.
-                        Dim previousaction As String = CStr(Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + "PrntTlBarAXN"))
+                        Dim previousaction As String = CStr(Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + "PrntTlBarAXN"))
                         If previousaction = "" Then
                             Exit Sub
                         End If
@@ -231,10 +231,10 @@ Partial Public Class UL_LON_SecTDS
                         GetDsfldsFrmSession()
                         ' Keep a copy of the stored dataset in Session so it can be put back
                         ' after the toolbar action has run on it.
-                        Session("Dsflds") = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "Dsflds")
+                        Session("Dsflds") = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "Dsflds")
                         FnExecuteTask(False)
                         FnRetriveFromDs()
-                        ToolTxt.Value = CStr(Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + "PrntTlBarAXN"))
+                        ToolTxt.Value = CStr(Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + "PrntTlBarAXN"))
                         FnToolbarActions(ToolTxt.Value, True)
                         ' The saved dataset replaces whatever the toolbar action left, then
                         ' the screen is filled again from it.
@@ -243,11 +243,11 @@ Partial Public Class UL_LON_SecTDS
                         FnRetriveFromDs()
                     End If
 
-                ElseIf Len(Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "CALLED")) = 1 Then
+                ElseIf Len(Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "CALLED")) = 1 Then
                     ' The action pressed after V: the record is shown and the action runs here.
-                    ToolTxt.Value = CStr(Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "CALLED"))
+                    ToolTxt.Value = CStr(Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "CALLED"))
                     dsFlds.Clear()
-                    dsFlds.ReadXml(New IO.StringReader(CType(Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "Dsflds"), DataSet).GetXml()), XmlReadMode.IgnoreSchema)
+                    dsFlds.ReadXml(New IO.StringReader(CType(Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "Dsflds"), DataSet).GetXml()), XmlReadMode.IgnoreSchema)
                     FnRetriveFromDs()
                     If InStr("GHU", ToolTxt.Value) > 0 Then FnGHUToolBarAction(ToolTxt.Value, True) Else FnToolbarActions(ToolTxt.Value, True)
                 End If
@@ -318,7 +318,7 @@ Partial Public Class UL_LON_SecTDS
             Dim StrEventScript As String
             Dim StrScrId As String
 
-            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
 
             If Not IsPostBack Then
 

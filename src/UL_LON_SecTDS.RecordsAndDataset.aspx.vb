@@ -150,7 +150,7 @@ Partial Class UL_LON_SecTDS
         Try
             ' The caller name returned here prefixes both the key written below and the
             ' PrntTlBarAXN key read from the session.
-            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             ' This is plain assignment, not +=, so an earlier value under this key is replaced
             ' rather than extended.
             Session(StrScrId & "CALLED") = StrScrId & strSeperator

@@ -20,31 +20,31 @@ Partial Public Class UL_LON_SecTDS
                 ' not change.
                 HdnPageQryStrVal.Value = Request.QueryString("MID") + "|"
             Else
-                HdnPageQryStrVal.Value = FnRetPageHdnVal(strPrevPgQryStr, 1) + "|"
+                HdnPageQryStrVal.Value = FnRetPageHdnVal(strPrevPgQryStr, FnPageQryStrVal.MID) + "|"
             End If
 
             If Request.QueryString("SCR") <> "" Then
                 HdnPageQryStrVal.Value += Request.QueryString("SCR") + "|"
             Else
-                HdnPageQryStrVal.Value += FnRetPageHdnVal(strPrevPgQryStr, 2) + "|"
+                HdnPageQryStrVal.Value += FnRetPageHdnVal(strPrevPgQryStr, FnPageQryStrVal.SCR) + "|"
             End If
 
             If Request.QueryString("MPT") <> "" Then
                 HdnPageQryStrVal.Value += Request.QueryString("MPT") + "|"
             Else
-                HdnPageQryStrVal.Value += FnRetPageHdnVal(strPrevPgQryStr, 3) + "|"
+                HdnPageQryStrVal.Value += FnRetPageHdnVal(strPrevPgQryStr, FnPageQryStrVal.MPT) + "|"
             End If
 
             If Request.QueryString("ACR") <> "" Then
                 HdnPageQryStrVal.Value += Request.QueryString("ACR")
             Else
-                HdnPageQryStrVal.Value += FnRetPageHdnVal(strPrevPgQryStr, 4)
+                HdnPageQryStrVal.Value += FnRetPageHdnVal(strPrevPgQryStr, FnPageQryStrVal.ACR)
             End If
 
             ' HdnStrTag changes only when the ACR position holds something, so an empty ACR keeps
             ' the tag from the earlier request.
-            If FnRetPageHdnVal(HdnPageQryStrVal.Value, 4) <> "" Then
-                HdnStrTag.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            If FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR) <> "" Then
+                HdnStrTag.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
             End If
 
         Catch
@@ -141,7 +141,7 @@ Partial Public Class UL_LON_SecTDS
         Dim strCompID As String
 
         Try
-            strCompID = FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 2)
+            strCompID = FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
 
             ' The session keys are prefixed with the SCR field, so each screen reads only its own
             ' parent-toolbar data. Both keys must be present.

@@ -55,11 +55,11 @@ Partial Public Class UL_LON_SecTDS
             ColnEntVar(3).Add("evLogTime", "NAME", Nothing, Nothing)
 
             ColnEntVar(4) = New Collection
-            ColnEntVar(4).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), "INNERTEXT", Nothing, Nothing)
+            ColnEntVar(4).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), "INNERTEXT", Nothing, Nothing)
             ColnEntVar(4).Add("evMnuId", "NAME", Nothing, Nothing)
 
             ColnEntVar(5) = New Collection
-            ColnEntVar(5).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2), "INNERTEXT", Nothing, Nothing)
+            ColnEntVar(5).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR), "INNERTEXT", Nothing, Nothing)
             ColnEntVar(5).Add("evScrId", "NAME", Nothing, Nothing)
 
             ColnEntVar(6) = New Collection
@@ -95,7 +95,7 @@ Partial Public Class UL_LON_SecTDS
             ColnEntVar(13).Add("evBrDefLangId", "NAME", Nothing, Nothing)
 
             ColnEntVar(14) = New Collection
-            ColnEntVar(14).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, 4), "INNERTEXT", Nothing, Nothing)
+            ColnEntVar(14).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR), "INNERTEXT", Nothing, Nothing)
             ColnEntVar(14).Add("evAccessRights", "NAME", Nothing, Nothing)
 
             ColnEntVar(15) = New Collection
@@ -153,7 +153,7 @@ Partial Public Class UL_LON_SecTDS
         Dim UpUrl, dr, MenuType, UpUrlLink, MsgKey As String
         Try
             dsTmp = New DataSet
-            dsTmp = ObjOmMgr.FnGetUpMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Session("evUsrId") + Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Session("evUsrId"), Session("evJobRole"))
+            dsTmp = ObjOmMgr.FnGetUpMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + Session("evUsrId") + Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Session("evUsrId"), Session("evJobRole"))
             If dsTmp.Tables.Count > 0 Then
                 Dim drTmp As DataRow
                 drTmp = dsTmp.Tables(0).Rows(0)
@@ -168,7 +168,7 @@ Partial Public Class UL_LON_SecTDS
                 If MenuType = "M" Then
                     UpUrl = UpUrlLink
                 Else
-                    UpUrl = UpUrlLink & "?ACR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 4) & "&MID=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 1) & "&SCR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "&MPT=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+                    UpUrl = UpUrlLink & "?ACR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR) & "&MID=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID) & "&SCR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "&MPT=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
                 End If
 
                 HdnPageQryStrVal.Value = dr
@@ -186,7 +186,7 @@ Partial Public Class UL_LON_SecTDS
         Dim TopUrl, dr, MenuType, TopUrlLink, MsgKey As String
         Try
             dsTmp = New DataSet
-            dsTmp = ObjOmMgr.FnGetTopMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Session("evUsrId") + Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Session("evUsrId"), Session("evJobRole"))
+            dsTmp = ObjOmMgr.FnGetTopMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + Session("evUsrId") + Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Session("evUsrId"), Session("evJobRole"))
             If dsTmp.Tables.Count > 0 Then
                 Dim drTmp As DataRow
                 drTmp = dsTmp.Tables(0).Rows(0)
@@ -201,7 +201,7 @@ Partial Public Class UL_LON_SecTDS
                 If MenuType = "M" Then
                     TopUrl = TopUrlLink
                 Else
-                    TopUrl = TopUrlLink & "?ACR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 4) & "&MID=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 1) & "&SCR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "&MPT=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+                    TopUrl = TopUrlLink & "?ACR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR) & "&MID=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID) & "&SCR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "&MPT=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
                 End If
 
                 HdnPageQryStrVal.Value = dr
@@ -221,7 +221,7 @@ Partial Public Class UL_LON_SecTDS
     Private Sub AsgnEntColintoStorage()
         Try
 
-            Dim screenid As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            Dim screenid As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If Session(screenid + "EntColl") Is Nothing Then
                 Me.Session.Add(screenid & "EntColl", ColnEntVar)
             Else
@@ -234,7 +234,7 @@ Partial Public Class UL_LON_SecTDS
 
     Private Sub GetEntColFrmStorage()
         Try
-            Dim screenid As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            Dim screenid As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If Not Session(screenid + "EntColl") Is Nothing Then
                 ColnEntVar = Me.Session(screenid & "EntColl")
             Else
@@ -252,7 +252,7 @@ Partial Public Class UL_LON_SecTDS
     Private Sub AsgnDsfldsintoSession()
         Try
 
-            Dim screenid As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            Dim screenid As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If Session(screenid + "Dsflds") Is Nothing Then
                 Me.Session.Add(screenid & "Dsflds", dsFlds)
             Else
@@ -265,7 +265,7 @@ Partial Public Class UL_LON_SecTDS
 
     Private Sub GetDsfldsFrmSession()
         Try
-            Dim screenid As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            Dim screenid As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If Not Session(screenid + "Dsflds") Is Nothing Then
                 dsFlds = Me.Session(screenid & "Dsflds")
             End If
@@ -302,9 +302,9 @@ Partial Public Class UL_LON_SecTDS
 
     Private Sub ProcAsgnEntValues()
         Try
-            HdnMenuID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            HdnScreenID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            tdMenuPath.InnerText = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+            HdnMenuID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
+            HdnScreenID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
+            tdMenuPath.InnerText = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
 
             tdBankName.InnerText = Session("evBnkName") & "-" & Session("evBrName")
             LBLCmpName.Text = Session("evCmpName")

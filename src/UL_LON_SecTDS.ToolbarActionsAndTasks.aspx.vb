@@ -34,7 +34,7 @@ Partial Public Class UL_LON_SecTDS
             ViewState("FocusToCtrl") = Nothing
             ' The session key is the screen code from hidden value part 2 plus "PrntTlBarAXN", so
             ' each screen keeps its own toolbar action.
-            Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "PrntTlBarAXN") = Nothing
+            Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "PrntTlBarAXN") = Nothing
             ViewState("OMTaskGroup") = Nothing
             FnChangeColValues("evTaskName", "", False)
             FnClearCtls()
@@ -142,11 +142,11 @@ Partial Public Class UL_LON_SecTDS
             Dim RtnValue As Object
             ' Hidden value parts 1 to 4 feed the MID, SCR, MPT and ACR query values of the
             ' redirect.
-            Dim StrMnuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            Dim StrMnuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
             Dim StrMpt As String
-            Dim StrScr As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            StrMpt = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
-            StrAcr = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            Dim StrScr As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
+            StrMpt = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
+            StrAcr = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
             RtnValue = FnRetValues()
             If RtnValue <> "-1" Then
                 FnShowMsgPage(ToolTxt.Value.Trim, False)
@@ -272,7 +272,7 @@ Partial Public Class UL_LON_SecTDS
             Dim ctr As Integer
             Dim XmlNodeLst As XmlNodeList
             Dim XmlEntryNode As XmlNode
-            Dim strMenuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            Dim strMenuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
             Dim StrXPath As String
             For ctr = 0 To DView.Count - 1
                 StrXPath = "DETAIL/Table[PageCtlName='" & Mid(CStr(DView(ctr).Item("Name")), strMenuId.Length + 2) & "']/PageCtlName"
@@ -305,11 +305,11 @@ Partial Public Class UL_LON_SecTDS
             If Request.QueryString("MID") <> "" Then
                 StrMnuId = Request.QueryString("MID")
             Else
-                StrMnuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+                StrMnuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
             End If
             ' The first argument joins the user id, screen code, formatted date, two spaces and
             ' time of day.
-            Dset = ObjOmMgr.FnGetChildMnuDetl(Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Format(Now().Date(), Global_asax.DateFormat) + "  " + Now().TimeOfDay.ToString, _
+            Dset = ObjOmMgr.FnGetChildMnuDetl(Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + Format(Now().Date(), Global_asax.DateFormat) + "  " + Now().TimeOfDay.ToString, _
                                         StrToolTxt, Session("evUsrId"), StrMnuId, Session("evJobRole"))
             Dset.DataSetName = "menubars"
             If Dset.Tables.Count > 0 Then

@@ -19,14 +19,14 @@ Partial Public Class UL_LON_SecValue
     Private Function FnGHUToolBarAction(ByVal Action As String, Optional ByVal blnFrmShowMsg As Boolean = False)
         Try
 
-            Dim QrystrMenuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            Dim QrystrScrId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            Dim QrystrMPN As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
-            Dim QrystrACR As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            Dim QrystrMenuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
+            Dim QrystrScrId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
+            Dim QrystrMPN As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
+            Dim QrystrACR As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
 
             If (ToolTxt.Value.Trim = "G") Then
                 If (blnFrmShowMsg = False) Then
-                    objAudTrl.FnCallFrmUIInsertAudit(CType(Session("UNQID"), String), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "GetDraft")
+                    objAudTrl.FnCallFrmUIInsertAudit(CType(Session("UNQID"), String), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "GetDraft")
                 End If
 
                 If (FnRtnColValue("evOprtnTag") = "V") Then
@@ -50,7 +50,7 @@ Partial Public Class UL_LON_SecValue
             ElseIf (ToolTxt.Value.Trim = "H") Then
 
                 If (blnFrmShowMsg = False) Then
-                    objAudTrl.FnCallFrmUIInsertAudit(CType(Session("UNQID"), String), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "History")
+                    objAudTrl.FnCallFrmUIInsertAudit(CType(Session("UNQID"), String), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "History")
                 End If
 
                 If (FnRtnColValue("evOprtnTag") = "V") Then
@@ -75,7 +75,7 @@ Partial Public Class UL_LON_SecValue
 
             ElseIf (ToolTxt.Value.Trim = "U") Then
                 If (blnFrmShowMsg = False) Then
-                    objAudTrl.FnCallFrmUIInsertAudit(CType(Session("UNQID"), String), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "GetUnauthorised")
+                    objAudTrl.FnCallFrmUIInsertAudit(CType(Session("UNQID"), String), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "GetUnauthorised")
                 End If
 
                 If (FnRtnColValue("evOprtnTag") = "V") Then
@@ -114,7 +114,7 @@ Partial Public Class UL_LON_SecValue
 
             Dim Colnobj As New Collection
 
-            Colnobj = objUIFunctions.FnGetItCommon(StrAccnt, FnRetPageHdnVal(HdnPageQryStrVal.Value, 2), CType(Session("evUsrId"), String), CType(Session("evJobRole"), String))
+            Colnobj = objUIFunctions.FnGetItCommon(StrAccnt, FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR), CType(Session("evUsrId"), String), CType(Session("evJobRole"), String))
 
 
             If IsNothing(Colnobj) Then
@@ -379,27 +379,27 @@ Partial Public Class UL_LON_SecValue
             If Not (Request.QueryString("MID") = "") Then
                 HdnPageQryStrVal.Value = Request.QueryString("MID") + "|"
             Else
-                HdnPageQryStrVal.Value = FnRetPageHdnVal(StrHdnPageQryStrValue, 1) + "|"
+                HdnPageQryStrVal.Value = FnRetPageHdnVal(StrHdnPageQryStrValue, FnPageQryStrVal.MID) + "|"
             End If
 
             If Not (Request.QueryString("SCR") = "") Then
                 HdnPageQryStrVal.Value += Request.QueryString("SCR") + "|"
             Else
-                HdnPageQryStrVal.Value += FnRetPageHdnVal(StrHdnPageQryStrValue, 2) + "|"
+                HdnPageQryStrVal.Value += FnRetPageHdnVal(StrHdnPageQryStrValue, FnPageQryStrVal.SCR) + "|"
             End If
 
             If Not (Request.QueryString("MPT") = "") Then
                 HdnPageQryStrVal.Value += Request.QueryString("MPT") + "|"
             Else
-                HdnPageQryStrVal.Value += FnRetPageHdnVal(StrHdnPageQryStrValue, 3) + "|"
+                HdnPageQryStrVal.Value += FnRetPageHdnVal(StrHdnPageQryStrValue, FnPageQryStrVal.MPT) + "|"
             End If
             If Not (Request.QueryString("ACR") = "") Then
                 HdnPageQryStrVal.Value += Request.QueryString("ACR")
             Else
-                HdnPageQryStrVal.Value += FnRetPageHdnVal(StrHdnPageQryStrValue, 4)
+                HdnPageQryStrVal.Value += FnRetPageHdnVal(StrHdnPageQryStrValue, FnPageQryStrVal.ACR)
             End If
-            If Not (FnRetPageHdnVal(HdnPageQryStrVal.Value, 4) = "") Then
-                HdnStrTag.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            If Not (FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR) = "") Then
+                HdnStrTag.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
             End If
         Catch
             Throw

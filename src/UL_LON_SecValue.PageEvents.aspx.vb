@@ -75,7 +75,7 @@ Partial Public Class UL_LON_SecValue
             Session("UNQID") = Session.SessionID()
             Dim StrMnuValidty() As String
             Dim dtNow As DateTime = Now
-            StrMnuValidty = objSecurity.FuncisMnuValid(Session("UNQID"), Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, Session("evBrId"), Session("evJobRole"), StrErrMsg)
+            StrMnuValidty = objSecurity.FuncisMnuValid(Session("UNQID"), Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, Session("evBrId"), Session("evJobRole"), StrErrMsg)
 
             ' Any first element other than "-1" means the menu check failed. The first time, the
             ' message in the second element is shown and the flag is set; after the message is
@@ -136,7 +136,7 @@ Partial Public Class UL_LON_SecValue
 
                 ViewState("StrDetXmlSchema") = StrDetXmlSchema
                 ' Screen access is logged only on the first load, not on postbacks.
-                objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "PageLoad")
+                objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "PageLoad")
                 'Fill the combo boxes
                 FnFillcombo(CBOSATIS, "option")
 
@@ -170,7 +170,7 @@ Partial Public Class UL_LON_SecValue
                         Dim StrReturnBtnName As String
                         ' The parent's toolbar action is keyed by the called page name. PreRender
                         ' removes it after this first load.
-                        StrReturnBtnName = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "PrntTlBarAXN")
+                        StrReturnBtnName = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "PrntTlBarAXN")
                         ' With no stored action this returns early, so the storage writes at the
                         ' end of Page_Load are skipped.
                         If StrReturnBtnName = "" Then
@@ -181,10 +181,10 @@ Partial Public Class UL_LON_SecValue
                         GetDsfldsFrmSession()
                         ' The parent's field dataset is copied under the shared "Dsflds" key for
                         ' the task and toolbar calls, then read back and removed.
-                        Session("Dsflds") = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "Dsflds")
+                        Session("Dsflds") = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "Dsflds")
                         FnExecuteTask(False)
                         FnRetriveFromDs()
-                        ToolTxt.Value = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "PrntTlBarAXN")
+                        ToolTxt.Value = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "PrntTlBarAXN")
                         FnToolbarActions(ToolTxt.Value, True)
                         dsFlds = Session("Dsflds")
                         Session.Remove("Dsflds")
@@ -193,7 +193,7 @@ Partial Public Class UL_LON_SecValue
                 End If
 
                 'An action pressed in view mode is handed on here: show the record viewed and do the action on it
-                Dim StrCalled As String = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "CALLED")
+                Dim StrCalled As String = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "CALLED")
                 If Len(StrCalled) = 1 Then
                     GetDsfldsFrmSession()
                     FnRetriveFromDs()
@@ -261,7 +261,7 @@ Partial Public Class UL_LON_SecValue
         Try
             Dim StrdynJs As String            'A string that contain js fro dynamically
             Dim StrScrId As String
-            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If IsPostBack = False Then   'checking weather the page is loaded for the first time or being postbacked, if postbacked than IsPostBack is true
                 ' These keys are removed here only after Page_Load has already read them on the
                 ' first load.

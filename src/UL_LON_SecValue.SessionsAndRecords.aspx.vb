@@ -85,7 +85,7 @@ Partial Public Class UL_LON_SecValue
     Private Function FnGetItAction()
         Try
             Dim StrScrId As String
-            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             ' Both session keys, prefixed with field 2 of the page's hidden query value, must
             ' exist. The parent's toolbar action goes into evOprtnTag before the key fields and
             ' toolbar are applied.

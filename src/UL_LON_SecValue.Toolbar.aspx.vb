@@ -23,15 +23,15 @@ Partial Public Class UL_LON_SecValue
             ViewState.Add("PreTBAction", Right(FnRtnColValue("evOprtnTag"), 1))
             ' Positions 1 to 4 of the hidden page value are the menu id, screen id, menu path
             ' and access right. All four are passed on in the entry page query string.
-            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            strMenuPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
-            strAccRight = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
+            strMenuPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
+            strAccRight = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
             Select Case Action
                 Case "F"
                     ' No audit row is written when blnFrmShowMsg is True. Every case follows this
                     ' rule, so a repeat call with True adds no second entry for the same action.
-                    If Not blnFrmShowMsg Then objAudTrl.FnCallFrmUIInsertAudit(CType(Session("UNQID"), String), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date(), Global_asax.DateFormat), "Draft")
+                    If Not blnFrmShowMsg Then objAudTrl.FnCallFrmUIInsertAudit(CType(Session("UNQID"), String), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date(), Global_asax.DateFormat), "Draft")
                     ' From view mode the action is handed to the entry page instead of run here.
                     ' The tag is changed before the storage calls so the stored state already
                     ' carries the new action. The CALLED session key, prefixed by screen id,
@@ -60,12 +60,12 @@ Partial Public Class UL_LON_SecValue
                     Exit Select
                 ' View never redirects. It always sets the tag and reopens the main page in place.
                 Case "V"
-                    If Not blnFrmShowMsg Then objAudTrl.FnCallFrmUIInsertAudit(CType(Session("UNQID"), String), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date(), Global_asax.DateFormat), "View")
+                    If Not blnFrmShowMsg Then objAudTrl.FnCallFrmUIInsertAudit(CType(Session("UNQID"), String), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date(), Global_asax.DateFormat), "View")
                     FnChangeColValues("evOprtnTag", Action)
                     ProcMainPgOpenAction()
                     Exit Select
                 Case "D"
-                    If Not blnFrmShowMsg Then objAudTrl.FnCallFrmUIInsertAudit(CType(Session("UNQID"), String), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date(), Global_asax.DateFormat), "Delete")
+                    If Not blnFrmShowMsg Then objAudTrl.FnCallFrmUIInsertAudit(CType(Session("UNQID"), String), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date(), Global_asax.DateFormat), "Delete")
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(strScrId & "CALLED", "D")
                         FnChangeColValues("evOprtnTag", Action)
@@ -82,7 +82,7 @@ Partial Public Class UL_LON_SecValue
                     End If
                     Exit Select
                 Case "N"
-                    If Not blnFrmShowMsg Then objAudTrl.FnCallFrmUIInsertAudit(CType(Session("UNQID"), String), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date(), Global_asax.DateFormat), "Add")
+                    If Not blnFrmShowMsg Then objAudTrl.FnCallFrmUIInsertAudit(CType(Session("UNQID"), String), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date(), Global_asax.DateFormat), "Add")
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(strScrId & "CALLED", "N")
                         FnChangeColValues("evOprtnTag", Action)
@@ -99,7 +99,7 @@ Partial Public Class UL_LON_SecValue
                     End If
                     Exit Select
                 Case "M"
-                    If Not blnFrmShowMsg Then objAudTrl.FnCallFrmUIInsertAudit(CType(Session("UNQID"), String), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date(), Global_asax.DateFormat), "Modify")
+                    If Not blnFrmShowMsg Then objAudTrl.FnCallFrmUIInsertAudit(CType(Session("UNQID"), String), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date(), Global_asax.DateFormat), "Modify")
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(strScrId & "CALLED", "M")
                         FnChangeColValues("evOprtnTag", Action)
@@ -118,7 +118,7 @@ Partial Public Class UL_LON_SecValue
                 ' Cancel differs from the other actions. Only a non-child page is redirected from
                 ' view mode. A child page goes on to the button-up step even from view mode.
                 Case "Z"
-                    If Not blnFrmShowMsg Then objAudTrl.FnCallFrmUIInsertAudit(CType(Session("UNQID"), String), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date(), Global_asax.DateFormat), "Cancel")
+                    If Not blnFrmShowMsg Then objAudTrl.FnCallFrmUIInsertAudit(CType(Session("UNQID"), String), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date(), Global_asax.DateFormat), "Cancel")
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(strScrId & "CALLED", "Z")
                         FnChangeColValues("evOprtnTag", Action)
@@ -147,7 +147,7 @@ Partial Public Class UL_LON_SecValue
                     Exit Select
                 ' Confirm follows the same view-mode handoff as Add and Modify.
                 Case "C"
-                    If Not blnFrmShowMsg Then objAudTrl.FnCallFrmUIInsertAudit(CType(Session("UNQID"), String), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date(), Global_asax.DateFormat), "Confirm")
+                    If Not blnFrmShowMsg Then objAudTrl.FnCallFrmUIInsertAudit(CType(Session("UNQID"), String), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date(), Global_asax.DateFormat), "Confirm")
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(strScrId & "CALLED", "C")
                         FnChangeColValues("evOprtnTag", Action)
@@ -164,7 +164,7 @@ Partial Public Class UL_LON_SecValue
                     End If
                     Exit Select
                 Case "A"
-                    If Not blnFrmShowMsg Then objAudTrl.FnCallFrmUIInsertAudit(CType(Session("UNQID"), String), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date(), Global_asax.DateFormat), "Approval")
+                    If Not blnFrmShowMsg Then objAudTrl.FnCallFrmUIInsertAudit(CType(Session("UNQID"), String), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date(), Global_asax.DateFormat), "Approval")
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(strScrId & "CALLED", "A")
                         FnChangeColValues("evOprtnTag", Action)
@@ -181,7 +181,7 @@ Partial Public Class UL_LON_SecValue
                     End If
                     Exit Select
                 Case "R"
-                    If Not blnFrmShowMsg Then objAudTrl.FnCallFrmUIInsertAudit(CType(Session("UNQID"), String), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date(), Global_asax.DateFormat), "Reject")
+                    If Not blnFrmShowMsg Then objAudTrl.FnCallFrmUIInsertAudit(CType(Session("UNQID"), String), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date(), Global_asax.DateFormat), "Reject")
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(strScrId & "CALLED", "R")
                         FnChangeColValues("evOprtnTag", Action)
@@ -199,7 +199,7 @@ Partial Public Class UL_LON_SecValue
                     Exit Select
                 ' Clear is audited and handed off from view mode like the others.
                 Case "L"
-                    If Not blnFrmShowMsg Then objAudTrl.FnCallFrmUIInsertAudit(CType(Session("UNQID"), String), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date(), Global_asax.DateFormat), "Clear")
+                    If Not blnFrmShowMsg Then objAudTrl.FnCallFrmUIInsertAudit(CType(Session("UNQID"), String), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date(), Global_asax.DateFormat), "Clear")
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(strScrId & "CALLED", "L")
                         FnChangeColValues("evOprtnTag", Action)
@@ -218,7 +218,7 @@ Partial Public Class UL_LON_SecValue
                     Exit Select
                 ' Print runs in place from any mode, view included, and never redirects.
                 Case "P"
-                    If Not blnFrmShowMsg Then objAudTrl.FnCallFrmUIInsertAudit(CType(Session("UNQID"), String), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date(), Global_asax.DateFormat), "Print")
+                    If Not blnFrmShowMsg Then objAudTrl.FnCallFrmUIInsertAudit(CType(Session("UNQID"), String), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date(), Global_asax.DateFormat), "Print")
                     ' The tag is P only while the print step runs.
                     FnChangeColValues("evOprtnTag", Action)
                     ProcPrintAction()
@@ -227,7 +227,7 @@ Partial Public Class UL_LON_SecValue
                     FnChangeColValues("evOprtnTag", CStr(ViewState("PreTBAction")))
                     Exit Select
                 Case "H"
-                    If Not blnFrmShowMsg Then objAudTrl.FnCallFrmUIInsertAudit(CType(Session("UNQID"), String), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date(), Global_asax.DateFormat), "History")
+                    If Not blnFrmShowMsg Then objAudTrl.FnCallFrmUIInsertAudit(CType(Session("UNQID"), String), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date(), Global_asax.DateFormat), "History")
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(strScrId & "CALLED", "H")
                         FnChangeColValues("evOprtnTag", Action)
@@ -245,7 +245,7 @@ Partial Public Class UL_LON_SecValue
                     Exit Select
                 ' GetDraft and GetUnauthorised use the same handoff as the other listing actions.
                 Case "G"
-                    If Not blnFrmShowMsg Then objAudTrl.FnCallFrmUIInsertAudit(CType(Session("UNQID"), String), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date(), Global_asax.DateFormat), "GetDraft")
+                    If Not blnFrmShowMsg Then objAudTrl.FnCallFrmUIInsertAudit(CType(Session("UNQID"), String), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date(), Global_asax.DateFormat), "GetDraft")
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(strScrId & "CALLED", "G")
                         FnChangeColValues("evOprtnTag", Action)
@@ -262,7 +262,7 @@ Partial Public Class UL_LON_SecValue
                     End If
                     Exit Select
                 Case "U"
-                    If Not blnFrmShowMsg Then objAudTrl.FnCallFrmUIInsertAudit(CType(Session("UNQID"), String), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date(), Global_asax.DateFormat), "GetUnauthorised")
+                    If Not blnFrmShowMsg Then objAudTrl.FnCallFrmUIInsertAudit(CType(Session("UNQID"), String), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date(), Global_asax.DateFormat), "GetUnauthorised")
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(strScrId & "CALLED", "U")
                         FnChangeColValues("evOprtnTag", Action)
@@ -280,7 +280,7 @@ Partial Public Class UL_LON_SecValue
                     Exit Select
                 ' Execute in view mode is handed off like the others and is not run here.
                 Case "E"
-                    If Not blnFrmShowMsg Then objAudTrl.FnCallFrmUIInsertAudit(CType(Session("UNQID"), String), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date(), Global_asax.DateFormat), "Execute")
+                    If Not blnFrmShowMsg Then objAudTrl.FnCallFrmUIInsertAudit(CType(Session("UNQID"), String), "Screen", CType(Session("evUsrId"), String), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date(), Global_asax.DateFormat), "Execute")
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(strScrId & "CALLED", "E")
                         FnChangeColValues("evOprtnTag", Action)

@@ -39,7 +39,7 @@ Partial Public Class UL_LON_SecValue
             ' The session key joins position 2 of the hidden query value (screen type) with
             ' "PrntTlBarAXN". Clearing it drops the saved parent toolbar action for this screen
             ' only.
-            Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "PrntTlBarAXN") = Nothing
+            Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "PrntTlBarAXN") = Nothing
             ' Cancel brings back the default task group. Passing True registers it under the
             ' "DefaultOMTask" key rather than "OMTask".
             ViewState("OMTaskGroup") = ViewState("DefaultOMTask")
@@ -153,10 +153,10 @@ Partial Public Class UL_LON_SecValue
 
             ' The hidden value holds positional segments: 1 menu id, 2 screen id, 3 menu path, 4
             ' access rights. They are passed on as MID, SCR, MPT and ACR.
-            strMId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            strMenuPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
-            strAcr = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            strMId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
+            strMenuPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
+            strAcr = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
 
             objAction = FnRetValues()
             If objAction <> "-1" Then
@@ -285,7 +285,7 @@ Partial Public Class UL_LON_SecValue
         Dim strMenuId As String
         Try
             Dim intctr As Integer
-            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
 
             For intctr = 0 To DView.Count - 1
                 Dim strlev As String = "DETAIL/Table[PageCtlName=" & "'" & Mid(DView.Item(intctr)("Name"), strMenuId.Length + 2) & "'" & "]/PageCtlName"
@@ -328,7 +328,7 @@ Partial Public Class UL_LON_SecValue
             Dim strMenuId As String
             ' Resource keys combine the menu id with a control suffix, as "<MID>_BrID". Each call
             ' also passes the English caption used as the default text.
-            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
             LTXTPGCaption.Text = FnAsgnCaptn(xmlDoc, "Loan Security Value", "PGCaption", objTdll.FNReadResource(strMenuId & "_PGCaption", strlang, "CAPTION"))
             LTXTBrID.Text = FnAsgnCaptn(xmlDoc, "Branch ID", "BrID", objTdll.FNReadResource(strMenuId & "_BrID", strlang, "CAPTION"))
             LTXTPrdID.Text = FnAsgnCaptn(xmlDoc, "Product ID", "PrdID", objTdll.FNReadResource(strMenuId & "_PrdID", strlang, "CAPTION"))

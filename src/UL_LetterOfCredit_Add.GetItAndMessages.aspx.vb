@@ -16,10 +16,10 @@ Partial Public Class UL_LetterOfCredit_Add
             Dim StrMenuId As String
             Dim StrScreenId As String
             Dim StrMenuPath As String
-            StrMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            StrScreenId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            StrMenuPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
-            StrAccRts = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            StrMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
+            StrScreenId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
+            StrMenuPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
+            StrAccRts = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
             Select Case ToolTxt.Value.Trim
                 Case "G"
                     'Remember ToolTxt triggers only for Tool Bar Actions i.e. F10, Ctrl 8, Ctrl 9 and Ctrl 0. 
@@ -28,7 +28,7 @@ Partial Public Class UL_LetterOfCredit_Add
                     '2.If Called from ToolBar Action assign based on Action parameter type
                     '3.If Called from Routing check for the Set Session Variable 
                     If Not blnFrmShowMsg Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "GetDraft")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "GetDraft")
                     End If
                     ' A page still in view mode ("V") hands the action on. It stores the action
                     ' letter under the screen id, saves state, and reloads the add page with the
@@ -56,7 +56,7 @@ Partial Public Class UL_LetterOfCredit_Add
                     End If
                 Case "H"
                     If Not blnFrmShowMsg Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "History")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "History")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(StrScreenId & "CALLED", "H")
@@ -76,7 +76,7 @@ Partial Public Class UL_LetterOfCredit_Add
                     End If
                 Case "U"
                     If Not blnFrmShowMsg Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "GetUnauthorised")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "GetUnauthorised")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(StrScreenId & "CALLED", "U")
@@ -107,7 +107,7 @@ Partial Public Class UL_LetterOfCredit_Add
             Dim dcollScreenParam As Collection
             StrAcr = Request.Form("txtGetIt").ToUpper
             dcollScreenParam = New Collection
-            dcollScreenParam = objUIFunctions.FnGetItCommon(StrAcr, FnRetPageHdnVal(HdnPageQryStrVal.Value, 2), Session("evUsrId"), Session("evJobRole"))
+            dcollScreenParam = objUIFunctions.FnGetItCommon(StrAcr, FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR), Session("evUsrId"), Session("evJobRole"))
             ' An unknown acronym puts the focus back in the entry box and does nothing else.
             If IsNothing(dcollScreenParam) Then SetFocus("txtGetIt") : Exit Function
             Session("BtnTriggered") = "btnGetIt"

@@ -39,7 +39,7 @@ Partial Public Class UL_LetterOfCredit_Add
             End If
 
             Session("UNQID") = Session.SessionID
-            strArrRetGrpAXN = objSecurity.FuncisMnuValid(Session("UNQID"), Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now().Date, Global_asax.DateFormat) & "  " & Now().TimeOfDay.ToString, Session("evBrId"), Session("evJobRole"), StrErrMsg)
+            strArrRetGrpAXN = objSecurity.FuncisMnuValid(Session("UNQID"), Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now().Date, Global_asax.DateFormat) & "  " & Now().TimeOfDay.ToString, Session("evBrId"), Session("evJobRole"), StrErrMsg)
             If strArrRetGrpAXN(0) <> "-1" Then
                 blnStopPageActions = True
                 If Me.ViewState("IsFromPostBack") = "True" Then	'To avoid loop since the checking for ruleset fncall is in POSTBACK
@@ -84,7 +84,7 @@ Partial Public Class UL_LetterOfCredit_Add
                 objOMan.ScrXmlSchema = StrDetXmlSchema
                 Me.ViewState("StrDetXmlSchema") = StrDetXmlSchema
 
-                objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now().Date, Global_asax.DateFormat), "PageLoad")
+                objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now().Date, Global_asax.DateFormat), "PageLoad")
 
                 If Left(FnRtnColValue("evOprtnTag"), 1) = "V" Then
                     ProcViewPgOpenAction()
@@ -100,7 +100,7 @@ Partial Public Class UL_LetterOfCredit_Add
 
                         Session.Remove("PrntIDs")
 
-                        strRetTGAction = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "PrntTlBarAXN")
+                        strRetTGAction = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "PrntTlBarAXN")
 
                         If strRetTGAction = "" Then
                             Return
@@ -109,10 +109,10 @@ Partial Public Class UL_LetterOfCredit_Add
 
                             GetEntColFrmStorage()
                             GetDsfldsFrmSession()
-                            Session("Dsflds") = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "Dsflds")
+                            Session("Dsflds") = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "Dsflds")
                             FnExecuteTask(False)
                             FnRetriveFromDs()
-                            ToolTxt.Value = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "PrntTlBarAXN")
+                            ToolTxt.Value = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "PrntTlBarAXN")
                             FnToolbarActions(ToolTxt.Value, True)
 
                             dsFlds = Session("Dsflds")
@@ -120,10 +120,10 @@ Partial Public Class UL_LetterOfCredit_Add
                             FnRetriveFromDs()
                         End If
                     End If
-                ElseIf Len(Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "CALLED")) = 1 Then
+                ElseIf Len(Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "CALLED")) = 1 Then
                     GetDsfldsFrmSession()
                     FnRetriveFromDs()
-                    ToolTxt.Value = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "CALLED")
+                    ToolTxt.Value = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "CALLED")
                     If InStr("GHU", ToolTxt.Value) > 0 Then FnGHUToolBarAction(ToolTxt.Value, True) Else FnToolbarActions(ToolTxt.Value, True)
                 End If
 
@@ -172,7 +172,7 @@ Partial Public Class UL_LetterOfCredit_Add
         Dim strStartScprt As String
         Dim strPrntWndName As String
         Try
-            strPrntWndName = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            strPrntWndName = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
 
             If Not IsPostBack Then				'To del values in session, when the page loads for the first time
                 If Session.Item(strPrntWndName & "PrntTlBarAXN") IsNot Nothing Then Session.Remove(strPrntWndName & "PrntTlBarAXN")
@@ -299,7 +299,7 @@ Partial Public Class UL_LetterOfCredit_Add
                     Session("BtnTriggered") = "BtnUp"
                 End If
                 Me.ViewState("IsFromPostBack") = "False"
-                strSessionPageName = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+                strSessionPageName = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
                 Session(strSessionPageName & "EntColl") = Nothing
                 Session(strSessionPageName & "Dsflds") = Nothing
                 Exit Sub
@@ -405,10 +405,10 @@ Partial Public Class UL_LetterOfCredit_Add
         ColnEntVar(3).Add(CType(Session("evLogTime"), Object), CType("INNERTEXT", String))
         ColnEntVar(3).Add(CType("evLogTime", String), CType("NAME", String))
         ColnEntVar(4) = New Collection()
-        ColnEntVar(4).Add(CType(FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Object), CType("INNERTEXT", String))
+        ColnEntVar(4).Add(CType(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Object), CType("INNERTEXT", String))
         ColnEntVar(4).Add(CType("evMnuId", String), CType("NAME", String))
         ColnEntVar(5) = New Collection()
-        ColnEntVar(5).Add(CType(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2), Object), CType("INNERTEXT", String))
+        ColnEntVar(5).Add(CType(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR), Object), CType("INNERTEXT", String))
         ColnEntVar(5).Add(CType("evScrId", String), CType("NAME", String))
         ColnEntVar(6) = New Collection()
         ColnEntVar(6).Add(CType("Z", Object), CType("INNERTEXT", String))
@@ -435,7 +435,7 @@ Partial Public Class UL_LetterOfCredit_Add
         ColnEntVar(13).Add(CType(Session("evBrDefLangId"), Object), CType("INNERTEXT", String))
         ColnEntVar(13).Add(CType("evBrDefLangId", String), CType("NAME", String))
         ColnEntVar(14) = New Collection()
-        ColnEntVar(14).Add(CType(FnRetPageHdnVal(HdnPageQryStrVal.Value, 4), Object), CType("INNERTEXT", String))
+        ColnEntVar(14).Add(CType(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR), Object), CType("INNERTEXT", String))
         ColnEntVar(14).Add(CType("evAccessRights", String), CType("NAME", String))
         ColnEntVar(15) = New Collection()
         ColnEntVar(15).Add(CType(Session("evDateTime"), Object), CType("INNERTEXT", String))
@@ -478,7 +478,7 @@ Partial Public Class UL_LetterOfCredit_Add
 
         Try
             dsMt = New DataSet
-            dsMt = ObjOmMgr.FnGetUpMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Session("evUsrId") + System.DateTime.Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Session("evUsrId"), Session("evJobRole"))
+            dsMt = ObjOmMgr.FnGetUpMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + Session("evUsrId") + System.DateTime.Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Session("evUsrId"), Session("evJobRole"))
             If dsMt.Tables.Count > 0 AndAlso dsMt.Tables(0).Rows.Count > 0 Then
                 dsMtRow = dsMt.Tables(0).Rows(0)
                 strTemp = HdnPageQryStrVal.Value
@@ -491,8 +491,8 @@ Partial Public Class UL_LetterOfCredit_Add
                 If LinkType = "M" Then
                     strArgsNew = strArgs
                 Else
-                    strArgsNew = strArgs + "?ACR=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, 4) & "&MID=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, 1) & _
-                                 "&SCR=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "&MPT=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+                    strArgsNew = strArgs + "?ACR=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR) & "&MID=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID) & _
+                                 "&SCR=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "&MPT=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
                 End If
                 HdnPageQryStrVal.Value = strTemp
                 dsMtRow = Nothing
@@ -516,7 +516,7 @@ Partial Public Class UL_LetterOfCredit_Add
 
         Try
             dsMt = New DataSet
-            dsMt = ObjOmMgr.FnGetTopMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Session("evUsrId") + System.DateTime.Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Session("evUsrId"), Session("evJobRole"))
+            dsMt = ObjOmMgr.FnGetTopMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + Session("evUsrId") + System.DateTime.Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Session("evUsrId"), Session("evJobRole"))
             If dsMt.Tables.Count > 0 Then
                 dsMtRow = dsMt.Tables(0).Rows(0)
                 strTemp = HdnPageQryStrVal.Value
@@ -530,8 +530,8 @@ Partial Public Class UL_LetterOfCredit_Add
                     strArgsNew = strArgs
 
                 Else
-                    strArgsNew = strArgs + "?ACR=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, 4) & "&MID=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, 1) & _
-                                 "&SCR=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "&MPT=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+                    strArgsNew = strArgs + "?ACR=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR) & "&MID=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID) & _
+                                 "&SCR=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "&MPT=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
                 End If
                 HdnPageQryStrVal.Value = strTemp
                 dsMtRow = Nothing
@@ -546,7 +546,7 @@ Partial Public Class UL_LetterOfCredit_Add
     Private Sub AsgnEntColintoStorage()
         Try
             Dim strScrId As String
-            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If Session(strScrId + "EntColl") Is Nothing Then
                 Session.Add(strScrId + "EntColl", ColnEntVar)
             Else
@@ -560,7 +560,7 @@ Partial Public Class UL_LetterOfCredit_Add
     Private Sub GetEntColFrmStorage()
         Try
             Dim strScrId As String
-            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If Session(strScrId + "EntColl") IsNot Nothing Then
                 ColnEntVar = CType(Session(strScrId + "EntColl"), Collection())
             Else
@@ -574,7 +574,7 @@ Partial Public Class UL_LetterOfCredit_Add
     Private Sub AsgnDsfldsintoSession()
         Try
             Dim strScrId As String
-            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If Session(strScrId + "Dsflds") Is Nothing Then
                 Session.Add(strScrId + "Dsflds", dsFlds)
             Else
@@ -588,7 +588,7 @@ Partial Public Class UL_LetterOfCredit_Add
     Private Sub GetDsfldsFrmSession()
         Try
             Dim strScrId As String
-            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If Session(strScrId + "Dsflds") IsNot Nothing Then
                 dsFlds = CType(Session(strScrId + "Dsflds"), DataSet)
             End If
@@ -615,9 +615,9 @@ Partial Public Class UL_LetterOfCredit_Add
 
     Private Sub ProcAsgnEntValues()
         Try
-            HdnMenuID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            HdnScreenID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            tdMenuPath.InnerText = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+            HdnMenuID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
+            HdnScreenID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
+            tdMenuPath.InnerText = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
             tdBankName.InnerText = Session("evBnkName") & "-" & Session("evBrName")
             LBLCmpName.Text = CType(Session("evCmpName"), String)
             tdPrdDesc.InnerText = Session("evPrdDesc")

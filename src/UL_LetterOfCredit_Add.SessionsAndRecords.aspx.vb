@@ -19,29 +19,29 @@ Partial Public Class UL_LetterOfCredit_Add
             If Request.QueryString("MID") <> "" Then
                 HdnPageQryStrVal.Value = Request.QueryString("MID") & "|"
             Else
-                HdnPageQryStrVal.Value = FnRetPageHdnVal(strPageHidValue, 1) & "|"
+                HdnPageQryStrVal.Value = FnRetPageHdnVal(strPageHidValue, FnPageQryStrVal.MID) & "|"
             End If
 
             If Request.QueryString("SCR") <> "" Then
                 HdnPageQryStrVal.Value &= Request.QueryString("SCR") & "|"
             Else
-                HdnPageQryStrVal.Value &= FnRetPageHdnVal(strPageHidValue, 2) & "|"
+                HdnPageQryStrVal.Value &= FnRetPageHdnVal(strPageHidValue, FnPageQryStrVal.SCR) & "|"
             End If
 
             If Request.QueryString("MPT") <> "" Then
                 HdnPageQryStrVal.Value &= Request.QueryString("MPT") & "|"
             Else
-                HdnPageQryStrVal.Value &= FnRetPageHdnVal(strPageHidValue, 3) & "|"
+                HdnPageQryStrVal.Value &= FnRetPageHdnVal(strPageHidValue, FnPageQryStrVal.MPT) & "|"
             End If
 
             If Request.QueryString("ACR") <> "" Then
                 HdnPageQryStrVal.Value &= Request.QueryString("ACR")
             Else
-                HdnPageQryStrVal.Value &= FnRetPageHdnVal(strPageHidValue, 4)
+                HdnPageQryStrVal.Value &= FnRetPageHdnVal(strPageHidValue, FnPageQryStrVal.ACR)
             End If
 
-            If FnRetPageHdnVal(HdnPageQryStrVal.Value, 4) <> "" Then
-                HdnStrTag.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            If FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR) <> "" Then
+                HdnStrTag.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
             End If
         Catch
             Throw
@@ -118,7 +118,7 @@ Partial Public Class UL_LetterOfCredit_Add
 #Region "Navigation Actions"
     Private Function FnGetItAction()
         Try
-            Dim strPrnWinId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            Dim strPrnWinId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If Not Session(strPrnWinId & "PrntTlBarAXN") Is Nothing Then
                 If Not Session(strPrnWinId & "CALLED") Is Nothing Then
                     FnChangeColValues("evOprtnTag", Session(strPrnWinId & "PrntTlBarAXN"), False)

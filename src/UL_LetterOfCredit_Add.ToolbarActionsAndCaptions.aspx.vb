@@ -328,7 +328,7 @@ Partial Public Class UL_LetterOfCredit_Add
     Private Sub ProcAsgnCaptn(ByRef xmlDoc As XmlDocument, ByVal DView As DataView)
         Try
             Dim intCnt As Integer
-            Dim strMenuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            Dim strMenuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
             Dim XPath As String
             Dim objNode As XmlNode
             Dim xnLst As XmlNodeList

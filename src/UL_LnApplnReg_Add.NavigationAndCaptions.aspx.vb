@@ -32,10 +32,10 @@ Partial Public Class UL_LnApplnReg_Add
             If Request.QueryString("MID") <> "" Then
                 StrMnuId = Request.QueryString("MID")
             Else
-                StrMnuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+                StrMnuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
             End If
             Dim dtNow As DateTime = Now
-            XmlDocMnuDet = ObjOmMgr.FnGetChildMnuDetl(Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString, StrToolTxt, CStr(Session("evUsrId")), StrMnuId, CStr(Session("evJobRole")))
+            XmlDocMnuDet = ObjOmMgr.FnGetChildMnuDetl(Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString, StrToolTxt, CStr(Session("evUsrId")), StrMnuId, CStr(Session("evJobRole")))
             XmlDocMnuDet.DataSetName = "menubars"
             If XmlDocMnuDet.Tables.Count > 0 Then
                 XmlDocMnuDet.Tables(0).TableName = "menus"
@@ -138,7 +138,7 @@ Partial Public Class UL_LnApplnReg_Add
         Try
             ' The same locator prefixes every resource key. For example, a locator of X gives the
             ' keys X_BrID, X_PrdID and so on.
-            Dim strMenuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            Dim strMenuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
             ' Each call passes a default English caption, a field key and the localized resource
             ' text for strlang. objTdll and strlang must be set before this runs.
             LTXTPGCaption.Text = FnAsgnCaptn(xmlDoc, "LOAN APPLICATION REGISTER", "PGCaption", objTdll.FNReadResource(strMenuId + "_" + "PGCaption", strlang, "CAPTION"))

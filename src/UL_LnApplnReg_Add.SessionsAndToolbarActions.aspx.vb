@@ -21,7 +21,7 @@ Partial Public Class UL_LnApplnReg_Add
             dsTmp = New DataSet
             ' The first argument joins screen ID, user ID and the current time of day, so it
             ' differs on every call.
-            dsTmp = ObjOmMgr.FnGetTopMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Session("evUsrId") + Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Session("evUsrId"), Session("evJobRole"))
+            dsTmp = ObjOmMgr.FnGetTopMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + Session("evUsrId") + Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Session("evUsrId"), Session("evJobRole"))
             If dsTmp.Tables.Count > 0 Then
                 drTmp = dsTmp.Tables(0).Rows(0)
                 Dim strTmp As String
@@ -49,7 +49,7 @@ Partial Public Class UL_LnApplnReg_Add
                 If StrMnuType = "M" Then
                     strOpenPageHref = strLink
                 Else
-                    strOpenPageHref = strLink & "?ACR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 4) & "&MID=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 1) & "&SCR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "&MPT=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+                    strOpenPageHref = strLink & "?ACR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR) & "&MID=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID) & "&SCR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "&MPT=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
                 End If
 
 
@@ -72,7 +72,7 @@ Partial Public Class UL_LnApplnReg_Add
     Private Sub AsgnEntColintoStorage()
         Try
             Dim strScrId As String
-            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If Session(strScrId & "EntColl") Is Nothing Then
                 Session.Add(strScrId & "EntColl", ColnEntVar)
             Else
@@ -90,7 +90,7 @@ Partial Public Class UL_LnApplnReg_Add
     Private Sub GetEntColFrmStorage()
         Try
             Dim strScrId As String
-            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If Not (Session(strScrId & "EntColl") Is Nothing) Then
                 ColnEntVar = CType(Session(strScrId & "EntColl"), Collection())
             Else
@@ -104,7 +104,7 @@ Partial Public Class UL_LnApplnReg_Add
     Private Sub AsgnDsfldsintoSession()
         Try
             Dim strScrId As String
-            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If (Session(strScrId & "Dsflds") Is Nothing) Then
                 Session.Add(strScrId & "Dsflds", dsFlds)
             Else
@@ -122,7 +122,7 @@ Partial Public Class UL_LnApplnReg_Add
     Private Sub GetDsfldsFrmSession()
         Try
             Dim strScrId As String
-            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If (Not Session(strScrId & "Dsflds") Is Nothing) Then
                 dsFlds = CType(Session(strScrId & "Dsflds"), DataSet)
             End If
@@ -153,9 +153,9 @@ Partial Public Class UL_LnApplnReg_Add
 
     Private Sub ProcAsgnEntValues()
         Try
-            HdnMenuID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            HdnScreenID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            tdMenuPath.InnerText = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+            HdnMenuID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
+            HdnScreenID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
+            tdMenuPath.InnerText = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
             tdBankName.InnerText = Session("evBnkName") & "-" & Session("evBrName")
             LBLCmpName.Text = CType(Session("evCmpName"), String)
             tdPrdDesc.InnerText = CType(Session("evPrdDesc"), String)
@@ -419,7 +419,7 @@ Partial Public Class UL_LnApplnReg_Add
             Me.ViewState("FocusToCtrl") = Nothing
             ' The stored parent toolbar action is keyed by screen ID, like the other session
             ' entries of this page.
-            Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "PrntTlBarAXN") = Nothing
+            Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "PrntTlBarAXN") = Nothing
             Me.ViewState("OMTaskGroup") = Nothing
             Call FnChangeColValues("evTaskName", "", False)
             Call FnClearCtls()
@@ -538,10 +538,10 @@ Partial Public Class UL_LnApplnReg_Add
             Dim strAccessCat As String
             Dim res As Object
 
-            strMenuID = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            strScrID = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            strScrPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
-            strAccessCat = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            strMenuID = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
+            strScrID = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
+            strScrPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
+            strAccessCat = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
             res = FnRetValues()
             If (res <> "-1") Then
                 FnShowMsgPage(ToolTxt.Value.Trim, False)
@@ -674,7 +674,7 @@ Partial Public Class UL_LnApplnReg_Add
     End Sub
 
     Private Sub ProcAsgnCaptn(ByRef xmlDoc As XmlDocument, ByVal DView As DataView)
-        Dim strMenuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+        Dim strMenuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
         Try
 
             Dim ctrl As String

@@ -53,7 +53,7 @@ Partial Public Class UL_LnApplnReg_View
             Session("UNQID") = Session.SessionID
             ' Element 0 equal to "-1" means the menu is allowed. Any other value means element 1
             ' holds the message to show.
-            strArrRetGrpAXN = objSecurity.FuncisMnuValid(Session("UNQID"), Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now().Date, Global_asax.DateFormat) & "  " & Now().TimeOfDay.ToString, Session("evBrId"), Session("evJobRole"), StrErrMsg)
+            strArrRetGrpAXN = objSecurity.FuncisMnuValid(Session("UNQID"), Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now().Date, Global_asax.DateFormat) & "  " & Now().TimeOfDay.ToString, Session("evBrId"), Session("evJobRole"), StrErrMsg)
             If strArrRetGrpAXN(0) <> "-1" Then
                 blnStopPageActions = True
                 If Me.ViewState("IsFromPostBack") = "True" Then	'To avoid loop since the checking for ruleset fncall is in POSTBACK
@@ -116,7 +116,7 @@ Partial Public Class UL_LnApplnReg_View
                 Me.ViewState("StrDetXmlSchema") = StrDetXmlSchema
 
                 ' The page-open audit is written only on the first load, not on postbacks.
-                objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now().Date, Global_asax.DateFormat), "PageLoad")
+                objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now().Date, Global_asax.DateFormat), "PageLoad")
 
                 If Left(FnRtnColValue("evOprtnTag"), 1) = "V" Then
                     ProcViewPgOpenAction()
@@ -139,7 +139,7 @@ Partial Public Class UL_LnApplnReg_View
                         ' Session keys for the calling window are prefixed with the second part of
                         ' the hidden query value. The same prefix is used in Page_PreRender and
                         ' btnHdnErrMsg_ServerClick.
-                        strRetTGAction = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "PrntTlBarAXN")
+                        strRetTGAction = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "PrntTlBarAXN")
 
                         If strRetTGAction = "" Then
                             ' This Return leaves the load before the entity collection and dataset
@@ -152,10 +152,10 @@ Partial Public Class UL_LnApplnReg_View
                             GetDsfldsFrmSession()
                             ' The calling window's dataset is parked under "Dsflds". After the
                             ' toolbar action, dsFlds is restored from it and the key is removed.
-                            Session("Dsflds") = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "Dsflds")
+                            Session("Dsflds") = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "Dsflds")
                             FnExecuteTask(False)
                             FnRetriveFromDs()
-                            ToolTxt.Value = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "PrntTlBarAXN")
+                            ToolTxt.Value = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "PrntTlBarAXN")
                             FnToolbarActions(ToolTxt.Value, True)
 
                             dsFlds = Session("Dsflds")
@@ -214,7 +214,7 @@ Partial Public Class UL_LnApplnReg_View
         Dim strStartScprt As String
         Dim strPrntWndName As String
         Try
-            strPrntWndName = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            strPrntWndName = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
 
             If Not IsPostBack Then				'To del values in session, when the page loads for the first time
                 ' Page_Load reads these keys earlier in the same request, so they are cleared only
@@ -355,7 +355,7 @@ Partial Public Class UL_LnApplnReg_View
                     Session("BtnTriggered") = "BtnUp"
                 End If
                 Me.ViewState("IsFromPostBack") = "False"
-                strSessionPageName = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+                strSessionPageName = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
                 ' Clearing these keys stops this page's entity collection and dataset from being
                 ' restored on the next load.
                 Session(strSessionPageName & "EntColl") = Nothing

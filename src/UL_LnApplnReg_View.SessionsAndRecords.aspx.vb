@@ -32,24 +32,24 @@ Partial Public Class UL_LnApplnReg_View
             If Request.QueryString("MID") <> "" Then
                 HdnPageQryStrVal.Value = Request.QueryString("MID") & "|"
             Else
-                HdnPageQryStrVal.Value = FnRetPageHdnVal(LocHidVal, 1) & "|"
+                HdnPageQryStrVal.Value = FnRetPageHdnVal(LocHidVal, FnPageQryStrVal.MID) & "|"
             End If
             If Request.QueryString("SCR") <> "" Then
                 HdnPageQryStrVal.Value += Request.QueryString("SCR") & "|"
             Else
-                HdnPageQryStrVal.Value += FnRetPageHdnVal(LocHidVal, 2) & "|"
+                HdnPageQryStrVal.Value += FnRetPageHdnVal(LocHidVal, FnPageQryStrVal.SCR) & "|"
             End If
             If Request.QueryString("MPT") <> "" Then
                 HdnPageQryStrVal.Value += Request.QueryString("MPT") & "|"
             Else
-                HdnPageQryStrVal.Value += FnRetPageHdnVal(LocHidVal, 3) & "|"
+                HdnPageQryStrVal.Value += FnRetPageHdnVal(LocHidVal, FnPageQryStrVal.MPT) & "|"
             End If
             If Request.QueryString("ACR") <> "" Then
                 HdnPageQryStrVal.Value += Request.QueryString("ACR")
             Else
-                HdnPageQryStrVal.Value += FnRetPageHdnVal(LocHidVal, 4)
+                HdnPageQryStrVal.Value += FnRetPageHdnVal(LocHidVal, FnPageQryStrVal.ACR)
             End If
-            If FnRetPageHdnVal(HdnPageQryStrVal.Value, 4) <> "" Then HdnStrTag.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            If FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR) <> "" Then HdnStrTag.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
         Catch
             Throw
         End Try
@@ -122,7 +122,7 @@ Partial Public Class UL_LnApplnReg_View
         Try
             Dim StrScrId As String
             Dim ActTag As String
-            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If Session(StrScrId & "PrntTlBarAXN") IsNot Nothing Then
                 If Session(StrScrId & "CALLED") IsNot Nothing Then
                     ActTag = Session(StrScrId & "PrntTlBarAXN")

@@ -61,10 +61,10 @@ Partial Class UL_LnApplnReg_View
         ColnEntVar(3).Add(CType(Session("evLogTime"), Object), CType("INNERTEXT", String))
         ColnEntVar(3).Add(CType("evLogTime", String), CType("NAME", String))
         ColnEntVar(4) = New Collection()
-        ColnEntVar(4).Add(CType(FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Object), CType("INNERTEXT", String))
+        ColnEntVar(4).Add(CType(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Object), CType("INNERTEXT", String))
         ColnEntVar(4).Add(CType("evMnuId", String), CType("NAME", String))
         ColnEntVar(5) = New Collection()
-        ColnEntVar(5).Add(CType(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2), Object), CType("INNERTEXT", String))
+        ColnEntVar(5).Add(CType(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR), Object), CType("INNERTEXT", String))
         ColnEntVar(5).Add(CType("evScrId", String), CType("NAME", String))
         ColnEntVar(6) = New Collection()
         ColnEntVar(6).Add(CType("Z", Object), CType("INNERTEXT", String))
@@ -91,7 +91,7 @@ Partial Class UL_LnApplnReg_View
         ColnEntVar(13).Add(CType(Session("evBrDefLangId"), Object), CType("INNERTEXT", String))
         ColnEntVar(13).Add(CType("evBrDefLangId", String), CType("NAME", String))
         ColnEntVar(14) = New Collection()
-        ColnEntVar(14).Add(CType(FnRetPageHdnVal(HdnPageQryStrVal.Value, 4), Object), CType("INNERTEXT", String))
+        ColnEntVar(14).Add(CType(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR), Object), CType("INNERTEXT", String))
         ColnEntVar(14).Add(CType("evAccessRights", String), CType("NAME", String))
         ColnEntVar(15) = New Collection()
         ColnEntVar(15).Add(CType(Session("evDateTime"), Object), CType("INNERTEXT", String))
@@ -136,7 +136,7 @@ Partial Class UL_LnApplnReg_View
         Try
             '*** Get sub Menu Link
             dsMt = New DataSet
-            dsMt = ObjOmMgr.FnGetUpMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Session("evUsrId") + System.DateTime.Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Session("evUsrId"), Session("evJobRole"))
+            dsMt = ObjOmMgr.FnGetUpMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + Session("evUsrId") + System.DateTime.Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Session("evUsrId"), Session("evJobRole"))
             If dsMt.Tables.Count > 0 AndAlso dsMt.Tables(0).Rows.Count > 0 Then
                 '*** Resolve Current Page URL with query string
                 dsMtRow = dsMt.Tables(0).Rows(0)
@@ -150,8 +150,8 @@ Partial Class UL_LnApplnReg_View
                 If LinkType = "M" Then
                     strArgsNew = strArgs
                 Else
-                    strArgsNew = strArgs + "?ACR=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, 4) & "&MID=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, 1) & _
-                                 "&SCR=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "&MPT=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+                    strArgsNew = strArgs + "?ACR=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR) & "&MID=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID) & _
+                                 "&SCR=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "&MPT=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
                 End If
                 HdnPageQryStrVal.Value = strTemp
                 '*** Echo Button onclick procedure
@@ -178,7 +178,7 @@ Partial Class UL_LnApplnReg_View
         Try
             '*** Get sub Menu Link
             dsMt = New DataSet
-            dsMt = ObjOmMgr.FnGetTopMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Session("evUsrId") + System.DateTime.Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Session("evUsrId"), Session("evJobRole"))
+            dsMt = ObjOmMgr.FnGetTopMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + Session("evUsrId") + System.DateTime.Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Session("evUsrId"), Session("evJobRole"))
             If dsMt.Tables.Count > 0 Then
                 '*** Resolve Current Page URL with query string
                 dsMtRow = dsMt.Tables(0).Rows(0)
@@ -193,8 +193,8 @@ Partial Class UL_LnApplnReg_View
                     strArgsNew = strArgs
 
                 Else
-                    strArgsNew = strArgs + "?ACR=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, 4) & "&MID=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, 1) & _
-                                 "&SCR=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "&MPT=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+                    strArgsNew = strArgs + "?ACR=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR) & "&MID=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID) & _
+                                 "&SCR=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "&MPT=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
                 End If
                 HdnPageQryStrVal.Value = strTemp
                 dsMtRow = Nothing
@@ -208,7 +208,7 @@ Partial Class UL_LnApplnReg_View
     Private Sub AsgnEntColintoStorage()
         Try
             Dim strScrId As String
-            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If Session(strScrId + "EntColl") Is Nothing Then
                 Session.Add(strScrId + "EntColl", ColnEntVar)
             Else
@@ -221,7 +221,7 @@ Partial Class UL_LnApplnReg_View
     Private Sub GetEntColFrmStorage()
         Try
             Dim strScrId As String
-            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If Session(strScrId + "EntColl") IsNot Nothing Then
                 ColnEntVar = CType(Session(strScrId + "EntColl"), Collection())
             Else
@@ -234,7 +234,7 @@ Partial Class UL_LnApplnReg_View
     Private Sub AsgnDsfldsintoSession()
         Try
             Dim strScrId As String
-            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If Session(strScrId + "Dsflds") Is Nothing Then
                 Session.Add(strScrId + "Dsflds", dsFlds)
             Else
@@ -247,7 +247,7 @@ Partial Class UL_LnApplnReg_View
     Private Sub GetDsfldsFrmSession()
         Try
             Dim strScrId As String
-            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If Session(strScrId + "Dsflds") IsNot Nothing Then
                 dsFlds = CType(Session(strScrId + "Dsflds"), DataSet)
             End If
@@ -272,9 +272,9 @@ Partial Class UL_LnApplnReg_View
     End Sub
     Private Sub ProcAsgnEntValues()
         Try
-            HdnMenuID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            HdnScreenID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            tdMenuPath.InnerText = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+            HdnMenuID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
+            HdnScreenID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
+            tdMenuPath.InnerText = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
             tdBankName.InnerText = Session("evBnkName") & "-" & Session("evBrName")
             LBLCmpName.Text = CType(Session("evCmpName"), String)
             tdPrdDesc.InnerText = Session("evPrdDesc")

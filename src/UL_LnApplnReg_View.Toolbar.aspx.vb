@@ -26,12 +26,12 @@ Partial Class UL_LnApplnReg_View
             Dim StrScrId As String
             Dim StrMenuPath As String
             Dim StrAccRts As String
-            StrMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            StrMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
             ' Parts 2 to 4 of the hidden field give the screen id, MPT and ACR. These values, with
             ' part 1, are reused unchanged in every redirect query string below.
-            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            StrMenuPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
-            StrAccRts = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
+            StrMenuPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
+            StrAccRts = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
             ' An action letter not listed here changes nothing, apart from the storage calls after
             ' the Select.
             Select Case Action
@@ -39,7 +39,7 @@ Partial Class UL_LnApplnReg_View
                     If blnFrmShowMsg = False Then
                         ' An audit row is written only when blnFrmShowMsg is False; a call passing
                         ' True runs the action without one. Every case follows this rule.
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Draft")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Draft")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         ' In view mode the action is not run on this page. The action letter is
@@ -67,7 +67,7 @@ Partial Class UL_LnApplnReg_View
                     End If
                 Case "V" 'View
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "View")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "View")
                     End If
                     ' View has no view-mode check. It always sets the tag to V and opens the main
                     ' page in place.
@@ -75,7 +75,7 @@ Partial Class UL_LnApplnReg_View
                     ProcMainPgOpenAction()
                 Case "D" 'Delete
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Delete")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Delete")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(StrScrId & "CALLED", "D")
@@ -94,7 +94,7 @@ Partial Class UL_LnApplnReg_View
                     End If
                 Case "N" 'Add
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Add")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Add")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(StrScrId & "CALLED", "N")
@@ -113,7 +113,7 @@ Partial Class UL_LnApplnReg_View
                     End If
                 Case "M" 'Modify
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Modify")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Modify")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(StrScrId & "CALLED", "M")
@@ -132,7 +132,7 @@ Partial Class UL_LnApplnReg_View
                     End If
                 Case "Z" 'Cancel
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Cancel")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Cancel")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(StrScrId & "CALLED", "Z")
@@ -162,7 +162,7 @@ Partial Class UL_LnApplnReg_View
                     If blnFrmShowMsg = False Then
                         ' The audit trail records this action as "Confirm", and the handler is
                         ' ProcConfirmAction.
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Confirm")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Confirm")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(StrScrId & "CALLED", "C")
@@ -181,7 +181,7 @@ Partial Class UL_LnApplnReg_View
                     End If
                 Case "A" 'Approval
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Approval")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Approval")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(StrScrId & "CALLED", "A")
@@ -200,7 +200,7 @@ Partial Class UL_LnApplnReg_View
                     End If
                 Case "R" 'Reject
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Reject")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Reject")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(StrScrId & "CALLED", "R")
@@ -219,7 +219,7 @@ Partial Class UL_LnApplnReg_View
                     End If
                 Case "L" 'Clear
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Clear")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Clear")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(StrScrId & "CALLED", "L")
@@ -241,7 +241,7 @@ Partial Class UL_LnApplnReg_View
 
                 Case "P" 'Print
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Print")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Print")
                     End If
                     ' Print never redirects, even in view mode. The tag is set back to the value
                     ' captured at the start, so printing leaves the current mode as it was.
@@ -250,7 +250,7 @@ Partial Class UL_LnApplnReg_View
                     FnChangeColValues("evOprtnTag", ViewState("PreTBAction"), False)
                 Case "H" 'History
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "History")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "History")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(StrScrId & "CALLED", "H")
@@ -271,7 +271,7 @@ Partial Class UL_LnApplnReg_View
                     If blnFrmShowMsg = False Then
                         ' The audit label "GetDraft" differs from the case letter's note; the
                         ' handler is ProcGetDraftAction.
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "GetDraft")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "GetDraft")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(StrScrId & "CALLED", "G")
@@ -291,7 +291,7 @@ Partial Class UL_LnApplnReg_View
                 Case "U" 'Get pending list
                     If blnFrmShowMsg = False Then
                         ' The audit label for the pending list is "GetUnauthorised".
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "GetUnauthorised")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "GetUnauthorised")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(StrScrId & "CALLED", "U")
@@ -310,7 +310,7 @@ Partial Class UL_LnApplnReg_View
                     End If
                 Case "E"
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Execute")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Execute")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(StrScrId & "CALLED", "E")

@@ -87,7 +87,7 @@ Partial Public Class UL_LnApplnReg_View
 
             ' The session key is the screen id followed by "PrntTlBarAXN". Clearing it stops
             ' the parent toolbar action from carrying over.
-            Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "PrntTlBarAXN") = Nothing
+            Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "PrntTlBarAXN") = Nothing
 
             ' The task group and task name are cleared together, so no task from the cancelled
             ' record stays active.
@@ -217,10 +217,10 @@ Partial Public Class UL_LnApplnReg_View
             Dim strMenuId, strScrId, strmpt, StrACR As String
             ' The hidden page value is read by position: 1 is the storage id, 2 the screen id,
             ' 3 mpt and 4 ACR. The same four values are passed to the next page.
-            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            strmpt = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
-            StrACR = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
+            strmpt = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
+            StrACR = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
             Dim ArrRetval
             'Chk for -1,else ShowMsgBox
             ArrRetval = FnRetValues()
@@ -364,7 +364,7 @@ Partial Public Class UL_LnApplnReg_View
         Dim XlstCaption As System.Xml.XmlNodeList
         Dim strMenuId As String
         Try
-            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
             For intCnt = 0 To DView.Count - 1
                 strXmlPath = "DETAIL/Table[PageCtlName='" & Mid(DView(intCnt)("Name"), strMenuId.Length + 2) & "']/PageCtlName"
                 xmlNode = xmlDoc.SelectSingleNode(strXmlPath)
@@ -396,11 +396,11 @@ Partial Public Class UL_LnApplnReg_View
             If Request.QueryString("MID") <> "" Then
                 StrMnuId = Request.QueryString("MID")
             Else
-                StrMnuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+                StrMnuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
             End If
             '1.Get Child Menu
             Dim dtNow As DateTime = Now
-            dstchildmnu = ObjOmMgr.FnGetChildMnuDetl(Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString(), StrToolTxt, Session("evUsrId"), StrMnuId, Session("evJobRole"))
+            dstchildmnu = ObjOmMgr.FnGetChildMnuDetl(Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString(), StrToolTxt, Session("evUsrId"), StrMnuId, Session("evJobRole"))
             dstchildmnu.DataSetName = "menubars"
             '2.Fill Ds in ChildMenu Normal Form
             If dstchildmnu.Tables.Count > 0 Then
@@ -478,7 +478,7 @@ Partial Public Class UL_LnApplnReg_View
     Private Sub ProcAsgnValToCaptn(ByRef xmlDoc As System.Xml.XmlDocument)
         Try
             Dim strMenuId As String
-            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
             ' Each caption is built from a default English text, the control name, and the
             ' resource read under the page id, an underscore and that name, such as the page
             ' id followed by "_LoanNo".

@@ -26,15 +26,15 @@ Partial Public Class UL_LnSarfaesi_Add
     Private Function FnGHUToolBarAction(ByVal Action As String, Optional ByVal blnFrmShowMsg As Boolean = False)
         Try
             'Declare Necessary Variables
-            Dim strMenuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            Dim strScreenId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            Dim strMenuPath As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
-            Dim strAccessRights As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            Dim strMenuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
+            Dim strScreenId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
+            Dim strMenuPath As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
+            Dim strAccessRights As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
 
             If ToolTxt.Value.Trim = "G" Then 'Get Draft
                 If blnFrmShowMsg = False Then
                     objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), _
-                                                         FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), _
+                                                         FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), _
                                                          Format(Now().Date, Global_asax.DateFormat), "GetDraft")
                 End If
                 If FnRtnColValue("evOprtnTag") = "V" Then
@@ -57,7 +57,7 @@ Partial Public Class UL_LnSarfaesi_Add
             ElseIf ToolTxt.Value.Trim = "H" Then 'History
                 If blnFrmShowMsg = False Then
                     objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), _
-                                                         FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), _
+                                                         FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), _
                                                          Format(Now().Date, Global_asax.DateFormat), "History")
                 End If
                 If FnRtnColValue("evOprtnTag") = "V" Then
@@ -79,7 +79,7 @@ Partial Public Class UL_LnSarfaesi_Add
             ElseIf ToolTxt.Value.Trim = "U" Then 'UnAuthorised
                 If blnFrmShowMsg = False Then
                     objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), _
-                                                         FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), _
+                                                         FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), _
                                                          Format(Now().Date, Global_asax.DateFormat), "GetUnauthorised")
                 End If
                 If FnRtnColValue("evOprtnTag") = "V" Then
@@ -125,7 +125,7 @@ Partial Public Class UL_LnSarfaesi_Add
             StrGetIt = Request.Form("txtGetIt").ToUpper
 
             colGetIt = New Collection
-            colGetIt = objUIFunctions.FnGetItCommon(StrGetIt, FnRetPageHdnVal(HdnPageQryStrVal.Value, 2), Session("evUsrId"), Session("evJobRole"))
+            colGetIt = objUIFunctions.FnGetItCommon(StrGetIt, FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR), Session("evUsrId"), Session("evJobRole"))
             'If Getit file does not contain data corresponding to the search item than...
             If IsNothing(colGetIt) Then : SetFocus("txtGetIt") : Exit Function : End If
 

@@ -40,7 +40,7 @@ Partial Public Class UL_LnSarfaesi_Add
             ' The session id serves as the key for both the menu check and the audit entry.
             Session("UNQID") = Session.SessionID
             Dim dtNow As DateTime = Now
-            StrMenu = objSecurity.FuncisMnuValid(CStr(Session("UNQID")), CStr(Session("evUsrId")), FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 1), Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, CStr(Session("evBrId")), CStr(Session("evJobRole")), StrErrMsg)
+            StrMenu = objSecurity.FuncisMnuValid(CStr(Session("UNQID")), CStr(Session("evUsrId")), FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, CStr(Session("evBrId")), CStr(Session("evJobRole")), StrErrMsg)
             ' Any result other than "-1" stops the normal load. The first time, it shows the
             ' message page with StrMenu(1) and marks IsFromPostBack. The next load with that mark
             ' calls ProcBtnUp instead.
@@ -105,7 +105,7 @@ Partial Public Class UL_LnSarfaesi_Add
                 objOMan.ScrXmlSchema = StrDetXmlSchema
                 Me.ViewState("StrDetXmlSchema") = StrDetXmlSchema
                 'Audit Log Entry
-                objAudTrl.FnCallFrmUIInsertAudit(CStr(Session("UNQID")), "Screen", CStr(Session("evUsrId")), FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "PageLoad")
+                objAudTrl.FnCallFrmUIInsertAudit(CStr(Session("UNQID")), "Screen", CStr(Session("evUsrId")), FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "PageLoad")
                 'Audit Log Entry over
                 FnFillcombo(CBOFMULFINANCE, "FRZ")
                 FnFillcombo(CBOFRAUD, "FRZ")
@@ -123,7 +123,7 @@ Partial Public Class UL_LnSarfaesi_Add
                     ElseIf (Session("BtnTriggered") = "BtnParent" Or Session("BtnTriggered") = "BtnUp") Then
                         Session.Remove("BtnTriggered")
                         Session.Remove("PrntIDs")
-                        Dim StrBtnTriggered As String = Session(FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 2) & "PrntTlBarAXN")
+                        Dim StrBtnTriggered As String = Session(FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "PrntTlBarAXN")
 
                         ' With no toolbar action saved for this prefix, the sub exits here. The
                         ' entity collection and dataset are then not written back to Session at
@@ -134,11 +134,11 @@ Partial Public Class UL_LnSarfaesi_Add
                         Call FnChangeColValues("evOprtnTag", StrBtnTriggered, False)
                         GetEntColFrmStorage()
                         GetDsfldsFrmSession()
-                        Session("Dsflds") = Session(FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 2) & "Dsflds")
+                        Session("Dsflds") = Session(FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "Dsflds")
                         Call FnExecuteTask(False)
                         FnRetriveFromDs()
 
-                        Me.ToolTxt.Value = (Session(FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 2) & "PrntTlBarAXN"))
+                        Me.ToolTxt.Value = (Session(FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "PrntTlBarAXN"))
                         'This is special case (No Rec Location, Means When Parent Screen Is Called via Get or Postkey. And then it triggers a child screen, and 
                         'When come back to parent screen the Current Values in Session are those of last record in ds not of the Current observed record in Screen
                         FnToolbarActions(ToolTxt.Value, True)
@@ -152,7 +152,7 @@ Partial Public Class UL_LnSarfaesi_Add
                 End If
                 ' An action pressed in V mode comes back here as its letter in CALLED (Get It's
                 ' hand-over puts the keys there): it runs on the viewed record.
-                Dim StrCalled As String = Session(FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 2) & "CALLED")
+                Dim StrCalled As String = Session(FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "CALLED")
                 If Len(StrCalled) = 1 Then
                     GetDsfldsFrmSession()
                     FnRetriveFromDs()
@@ -217,7 +217,7 @@ Partial Public Class UL_LnSarfaesi_Add
 
 
             Dim StrScript As String, StrIDPrefix As String
-            StrIDPrefix = FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 2)
+            StrIDPrefix = FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             ' Only on the first render, the parent's saved toolbar action and CALLED flag for this
             ' prefix are removed, so Page_Load reads them for one load only.
             If IsPostBack = False Then
@@ -360,7 +360,7 @@ Partial Public Class UL_LnSarfaesi_Add
                     Session("BtnTriggered") = "BtnUp"
                 End If
                 Me.ViewState("IsFromPostBack") = "False"
-                Dim strScreenId As String = FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 2)
+                Dim strScreenId As String = FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
                 ' The stored entity collection and dataset for this prefix are cleared so they are
                 ' not loaded again.
                 Session(strScreenId & "EntColl") = Nothing
@@ -784,10 +784,10 @@ Partial Public Class UL_LnSarfaesi_Add
             If Request.QueryString("MID") <> "" Then
                 strMenuId = Request.QueryString("MID")
             Else
-                strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+                strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
             End If
             Dim dtNow As DateTime = Now
-            TmStmp = Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString
+            TmStmp = Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString
             'pass type,date properties to gets the corresponding child menu details
             ODSGetChildren = ObjOmMgr.FnGetChildMnuDetl(TmStmp, StrToolTxt, Session("evUsrId"), strMenuId, Session("evJobRole"))
             ODSGetChildren.DataSetName = "menubars"
@@ -872,7 +872,7 @@ Partial Public Class UL_LnSarfaesi_Add
     Private Sub ProcAsgnValToCaptn(ByRef xmlDoc As XmlDocument)
         Dim strPGCaption, strMenuId As String
         Try
-            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
             strPGCaption = FnAsgnCaptn(xmlDoc, "", "PGCaption", objTdll.FNReadResource(strMenuId + "_PGCaption", strlang, "CAPTION"))
             ' An empty resource caption falls back to the product name.
             If strPGCaption = "" Then
@@ -919,10 +919,10 @@ Partial Public Class UL_LnSarfaesi_Add
             Me.ViewState("PreTBAction") = Microsoft.VisualBasic.Right(FnRtnColValue("evOprtnTag"), 1)
             ' The hidden value's positions map to query keys in a different order: 1 is MID, 2 is
             ' SCR, 3 is MPT and 4 is ACR. The redirect URLs below depend on that mapping.
-            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            strScreenId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            strMenuPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
-            strAccessRights = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
+            strScreenId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
+            strMenuPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
+            strAccessRights = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
 
             Select Case Action
                 Case "F"
@@ -931,7 +931,7 @@ Partial Public Class UL_LnSarfaesi_Add
                         ' the action later throws. Only the date part of Now is logged, formatted
                         ' with Global_asax.DateFormat. Calls made for short messages
                         ' (blnFrmShowMsg True) write no audit row.
-                        objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now().Date, Global_asax.DateFormat), "Draft")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now().Date, Global_asax.DateFormat), "Draft")
                     End If
                     ' The handoff keeps this order: the session flag and new tag are written
                     ' before storage is saved, so the entry page reads the new action. Session.Add
@@ -960,13 +960,13 @@ Partial Public Class UL_LnSarfaesi_Add
                 ' whatever the current tag is.
                 Case "V"
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now().Date, Global_asax.DateFormat), "View")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now().Date, Global_asax.DateFormat), "View")
                     End If
                     FnChangeColValues("evOprtnTag", Action)
                     ProcMainPgOpenAction()
                 Case "D"
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now().Date, Global_asax.DateFormat), "Delete")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now().Date, Global_asax.DateFormat), "Delete")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(strScreenId & "CALLED", "D")
@@ -984,7 +984,7 @@ Partial Public Class UL_LnSarfaesi_Add
                     End If
                 Case "N"
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now().Date, Global_asax.DateFormat), "Add")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now().Date, Global_asax.DateFormat), "Add")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(strScreenId & "CALLED", "N")
@@ -1002,7 +1002,7 @@ Partial Public Class UL_LnSarfaesi_Add
                     End If
                 Case "M"
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now().Date, Global_asax.DateFormat), "Modify")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now().Date, Global_asax.DateFormat), "Modify")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(strScreenId & "CALLED", "M")
@@ -1020,7 +1020,7 @@ Partial Public Class UL_LnSarfaesi_Add
                     End If
                 Case "Z"
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now().Date, Global_asax.DateFormat), "Cancel")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now().Date, Global_asax.DateFormat), "Cancel")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(strScreenId & "CALLED", "Z")
@@ -1051,7 +1051,7 @@ Partial Public Class UL_LnSarfaesi_Add
                     ProcCancelAction()
                 Case "C"
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now().Date, Global_asax.DateFormat), "Confirm")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now().Date, Global_asax.DateFormat), "Confirm")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(strScreenId & "CALLED", "C")
@@ -1071,7 +1071,7 @@ Partial Public Class UL_LnSarfaesi_Add
                     End If
                 Case "A"
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now().Date, Global_asax.DateFormat), "Approval")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now().Date, Global_asax.DateFormat), "Approval")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(strScreenId & "CALLED", "A")
@@ -1089,7 +1089,7 @@ Partial Public Class UL_LnSarfaesi_Add
                     End If
                 Case "R"
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now().Date, Global_asax.DateFormat), "Reject")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now().Date, Global_asax.DateFormat), "Reject")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(strScreenId & "CALLED", "R")
@@ -1107,7 +1107,7 @@ Partial Public Class UL_LnSarfaesi_Add
                     End If
                 Case "L"
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now().Date, Global_asax.DateFormat), "Clear")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now().Date, Global_asax.DateFormat), "Clear")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(strScreenId & "CALLED", "L")
@@ -1126,7 +1126,7 @@ Partial Public Class UL_LnSarfaesi_Add
                     End If
                 Case "P"
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now().Date, Global_asax.DateFormat), "Print")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now().Date, Global_asax.DateFormat), "Print")
                     End If
                     ' Print swaps the tag to "P" only while ProcPrintAction runs, then restores
                     ' the saved value. The screen stays in the mode it was in before printing.
@@ -1135,7 +1135,7 @@ Partial Public Class UL_LnSarfaesi_Add
                     FnChangeColValues("evOprtnTag", Me.ViewState("PreTBAction"))
                 Case "H"
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now().Date, Global_asax.DateFormat), "History")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now().Date, Global_asax.DateFormat), "History")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(strScreenId & "CALLED", "H")
@@ -1156,7 +1156,7 @@ Partial Public Class UL_LnSarfaesi_Add
                         ' The audit labels for G and U are "GetDraft" and "GetUnauthorised", and
                         ' for A it is "Approval". Reports that filter on these text values must
                         ' use these exact strings.
-                        objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now().Date, Global_asax.DateFormat), "GetDraft")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now().Date, Global_asax.DateFormat), "GetDraft")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(strScreenId & "CALLED", "G")
@@ -1174,7 +1174,7 @@ Partial Public Class UL_LnSarfaesi_Add
                     End If
                 Case "U"
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now().Date, Global_asax.DateFormat), "GetUnauthorised")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now().Date, Global_asax.DateFormat), "GetUnauthorised")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(strScreenId & "CALLED", "U")
@@ -1192,7 +1192,7 @@ Partial Public Class UL_LnSarfaesi_Add
                     End If
                 Case "E"
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now().Date, Global_asax.DateFormat), "Execute")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now().Date, Global_asax.DateFormat), "Execute")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(strScreenId & "CALLED", "E")
@@ -1233,8 +1233,8 @@ Partial Public Class UL_LnSarfaesi_Add
             Dim strPgLocation, ChildPageState, strMenuLinkName, strMenuID, strMenuType As String
             dsTopMenu = New DataSet
             ' The first argument joins the screen id, user id and current time of day.
-            dsTopMenu = ObjOmMgr.FnGetTopMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Session("evUsrId") + Now.TimeOfDay.ToString, _
-                            FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Session("evUsrId"), Session("evJobRole"))
+            dsTopMenu = ObjOmMgr.FnGetTopMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + Session("evUsrId") + Now.TimeOfDay.ToString, _
+                            FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Session("evUsrId"), Session("evJobRole"))
 
             If dsTopMenu.Tables.Count > 0 Then
                 ' When the first table has no rows, Rows(0) throws and the Catch rethrows it.
@@ -1253,7 +1253,7 @@ Partial Public Class UL_LnSarfaesi_Add
                 If strMenuType = "M" Then
                     strPgLocation = strMenuLinkName
                 Else
-                    strPgLocation = strMenuLinkName + "?ACR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 4) & "&MID=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 1) & "&SCR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "&MPT=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+                    strPgLocation = strMenuLinkName + "?ACR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR) & "&MID=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID) & "&SCR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "&MPT=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
                 End If
 
                 HdnPageQryStrVal.Value = ChildPageState
@@ -1280,7 +1280,7 @@ Partial Public Class UL_LnSarfaesi_Add
     Private Sub AsgnEntColintoStorage()
         Try
             Dim strScreenId As String
-            strScreenId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            strScreenId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
 
             If Session(strScreenId + "EntColl") Is Nothing Then
                 Session.Add(strScreenId + "EntColl", ColnEntVar)
@@ -1298,7 +1298,7 @@ Partial Public Class UL_LnSarfaesi_Add
     Private Sub GetEntColFrmStorage()
         Try
             Dim strScreenId As String
-            strScreenId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            strScreenId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
 
             If Session(strScreenId + "EntColl") IsNot Nothing Then
                 ColnEntVar = Session(strScreenId + "EntColl")
@@ -1313,7 +1313,7 @@ Partial Public Class UL_LnSarfaesi_Add
     Private Sub AsgnDsfldsintoSession()
         Try
             Dim strScreenId As String
-            strScreenId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            strScreenId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
 
             If Session(strScreenId + "Dsflds") Is Nothing Then
                 Session.Add(strScreenId + "Dsflds", dsFlds)
@@ -1331,7 +1331,7 @@ Partial Public Class UL_LnSarfaesi_Add
     Private Sub GetDsfldsFrmSession()
         Try
             Dim strScreenId As String
-            strScreenId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            strScreenId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
 
             If Not Session(strScreenId + "Dsflds") Is Nothing Then
                 dsFlds = Session(strScreenId + "Dsflds")
@@ -1364,9 +1364,9 @@ Partial Public Class UL_LnSarfaesi_Add
 
     Private Sub ProcAsgnEntValues()
         Try
-            HdnMenuID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            HdnScreenID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            tdMenuPath.InnerText = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+            HdnMenuID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
+            HdnScreenID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
+            tdMenuPath.InnerText = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
 
 
             tdBankName.InnerText = Session("evBnkName") & "-" & Session("evBrName")
@@ -1637,7 +1637,7 @@ Partial Public Class UL_LnSarfaesi_Add
             ViewState("FocusToCtrl") = Nothing
             ' Removes this screen's stored parent toolbar action so it does not carry into the
             ' next record.
-            Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + "PrntTlBarAXN") = Nothing
+            Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + "PrntTlBarAXN") = Nothing
             ViewState("OMTaskGroup") = Nothing
             FnChangeColValues("evTaskName", "", False)
             FnClearCtls()
@@ -1742,10 +1742,10 @@ Partial Public Class UL_LnSarfaesi_Add
         Try
             Dim strMenuId, strScrID, strMenuPath, strACR As String
             Dim varUpdRes As Object
-            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            strScrID = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            strMenuPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
-            strACR = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
+            strScrID = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
+            strMenuPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
+            strACR = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
             varUpdRes = FnRetValues()
 
             If varUpdRes <> "-1" Then
@@ -1878,7 +1878,7 @@ Partial Public Class UL_LnSarfaesi_Add
 
             Dim xpath As String
             Dim idx As Integer
-            strScreenId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            strScreenId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             For idx = 0 To DView.Count - 1
                 ' Name carries the screen id plus one separator character before the control name,
                 ' and Mid is 1-based, so starting at length + 2 drops both. For example, screen id

@@ -157,7 +157,7 @@ Partial Public Class UL_LnSarfaesi_Add
             Dim strScreenId As String = ""
             ' The page name is item 2 of the hidden query-string value. An empty result gives a
             ' bare "CALLED" key shared by every page with the same problem.
-            strScreenId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            strScreenId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             ' Plain assignment starts the value over, so an earlier key for this page is replaced,
             ' not appended to.
             Session(strScreenId & "CALLED") = strScreenId & StrSeperator

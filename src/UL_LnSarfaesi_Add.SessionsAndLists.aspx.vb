@@ -27,28 +27,28 @@ Partial Public Class UL_LnSarfaesi_Add
             If Request.QueryString("MID") <> "" Then
                 HdnPageQryStrVal.Value = Request.QueryString("MID") & "|"
             Else
-                HdnPageQryStrVal.Value = FnRetPageHdnVal(HDNQryStr, 1) & "|"
+                HdnPageQryStrVal.Value = FnRetPageHdnVal(HDNQryStr, FnPageQryStrVal.MID) & "|"
             End If
             If Request.QueryString("SCR") <> "" Then
                 HdnPageQryStrVal.Value += Request.QueryString("SCR") & "|"
             Else
-                HdnPageQryStrVal.Value += FnRetPageHdnVal(HDNQryStr, 2) & "|"
+                HdnPageQryStrVal.Value += FnRetPageHdnVal(HDNQryStr, FnPageQryStrVal.SCR) & "|"
             End If
             If Request.QueryString("MPT") <> "" Then
                 HdnPageQryStrVal.Value += Request.QueryString("MPT") & "|"
             Else
-                HdnPageQryStrVal.Value += FnRetPageHdnVal(HDNQryStr, 3) & "|"
+                HdnPageQryStrVal.Value += FnRetPageHdnVal(HDNQryStr, FnPageQryStrVal.MPT) & "|"
             End If
             If Request.QueryString("ACR") <> "" Then
                 HdnPageQryStrVal.Value += Request.QueryString("ACR")
             Else
-                HdnPageQryStrVal.Value += FnRetPageHdnVal(HDNQryStr, 4)
+                HdnPageQryStrVal.Value += FnRetPageHdnVal(HDNQryStr, FnPageQryStrVal.ACR)
             End If
 
             ' HdnStrTag changes only when the fourth part is non-empty, so an earlier tag survives
             ' a request without ACR.
-            If FnRetPageHdnVal(HdnPageQryStrVal.Value, 4) <> "" Then
-                HdnStrTag.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            If FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR) <> "" Then
+                HdnStrTag.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
             End If
         Catch
             Throw
@@ -136,7 +136,7 @@ Partial Public Class UL_LnSarfaesi_Add
     ''' <remarks></remarks>
     Private Function FnGetItAction()
         Try
-            Dim strScreenId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            Dim strScreenId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             Dim strAction As String
             ' Both session entries, keyed by the SCR part of the hidden field, must exist, or
             ' nothing is restored. The operation tag is set before the key fields and toolbar are

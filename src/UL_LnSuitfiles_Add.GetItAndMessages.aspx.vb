@@ -34,13 +34,13 @@ Partial Public Class UL_LnSuitfiles_Add
 
     Private Function FnGHUToolBarAction(ByVal Action As String, Optional ByVal blnFrmShowMsg As Boolean = False)
         Try
-            Dim strMenuId As String = FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 1)
-            Dim strScreenId As String = FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 2)
-            Dim strMenuPath As String = FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 3)
-            Dim strAccessRights As String = FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 4)
+            Dim strMenuId As String = FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
+            Dim strScreenId As String = FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
+            Dim strMenuPath As String = FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
+            Dim strAccessRights As String = FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
             If Me.ToolTxt.Value.Trim() = "G" Then
                 If blnFrmShowMsg = False Then
-                    Me.objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "GetDraft")
+                    Me.objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "GetDraft")
                 End If
 
                 If FnRtnColValue("evOprtnTag") = "V" Then
@@ -62,7 +62,7 @@ Partial Public Class UL_LnSuitfiles_Add
                 End If
             ElseIf Me.ToolTxt.Value.Trim() = "H" Then
                 If blnFrmShowMsg = False Then
-                    Me.objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "History")
+                    Me.objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "History")
                 End If
 
                 If FnRtnColValue("evOprtnTag") = "V" Then
@@ -84,7 +84,7 @@ Partial Public Class UL_LnSuitfiles_Add
                 End If
             ElseIf Me.ToolTxt.Value.Trim() = "U" Then
                 If blnFrmShowMsg = False Then
-                    Me.objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "GetUnauthorised")
+                    Me.objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "GetUnauthorised")
                 End If
 
                 If FnRtnColValue("evOprtnTag") = "V" Then
@@ -120,7 +120,7 @@ Partial Public Class UL_LnSuitfiles_Add
         Try
             Dim StrKeyValGetIt As String = Request.Form("txtGetIt").ToUpper()
             Dim colGetIt As New Collection
-            colGetIt = objUIFunctions.FnGetItCommon(StrKeyValGetIt, FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 2), Session("evUsrId"), Session("evJobRole"))
+            colGetIt = objUIFunctions.FnGetItCommon(StrKeyValGetIt, FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, FnPageQryStrVal.SCR), Session("evUsrId"), Session("evJobRole"))
             If IsNothing(colGetIt) Then
                 Me.SetFocus("txtGetIt")
             Else

@@ -39,10 +39,10 @@ Partial Public Class UL_LnSuitfiles_Add
             If Request.QueryString("MID") <> "" Then
                 strMenuId = Request.QueryString("MID")
             Else
-                strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+                strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
             End If
             Dim dtNow As DateTime = Now
-            TmStmp = Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString
+            TmStmp = Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString
             'pass type,date properties to gets the corresponding child menu details
             ODSGetChildren = ObjOmMgr.FnGetChildMnuDetl(TmStmp, StrToolTxt, Session("evUsrId"), strMenuId, Session("evJobRole"))
             ODSGetChildren.DataSetName = "menubars"
@@ -127,7 +127,7 @@ Partial Public Class UL_LnSuitfiles_Add
     Private Sub ProcAsgnValToCaptn(ByRef xmlDoc As XmlDocument)
         Dim strPGCaption, strMenuId As String
         Try
-            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
             strPGCaption = FnAsgnCaptn(xmlDoc, "", "PGCaption", objTdll.FNReadResource(strMenuId + "_PGCaption", strlang, "CAPTION"))
             ' An empty resource caption falls back to the product name.
             If strPGCaption = "" Then

@@ -60,7 +60,7 @@ Partial Public Class UL_LnSuitfiles_Add
             ' The session id serves as the key for both the menu check and the audit entry.
             Session("UNQID") = Session.SessionID
             Dim dtNow As DateTime = Now
-            StrMenu = objSecurity.FuncisMnuValid(CStr(Session("UNQID")), CStr(Session("evUsrId")), FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 1), Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, CStr(Session("evBrId")), CStr(Session("evJobRole")), StrErrMsg)
+            StrMenu = objSecurity.FuncisMnuValid(CStr(Session("UNQID")), CStr(Session("evUsrId")), FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, CStr(Session("evBrId")), CStr(Session("evJobRole")), StrErrMsg)
             ' Any result other than "-1" stops the normal load. The first time, it shows the
             ' message page with StrMenu(1) and marks IsFromPostBack. The next load with that mark
             ' calls ProcBtnUp instead.
@@ -125,7 +125,7 @@ Partial Public Class UL_LnSuitfiles_Add
                 objOMan.ScrXmlSchema = StrDetXmlSchema
                 Me.ViewState("StrDetXmlSchema") = StrDetXmlSchema
                 'Audit Log Entry
-                objAudTrl.FnCallFrmUIInsertAudit(CStr(Session("UNQID")), "Screen", CStr(Session("evUsrId")), FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "PageLoad")
+                objAudTrl.FnCallFrmUIInsertAudit(CStr(Session("UNQID")), "Screen", CStr(Session("evUsrId")), FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "PageLoad")
                 'Audit Log Entry over
                 FnFillcombo(CBOFSARFAESIINITD, "FRZ")
                 FnFillcombo(CBOFMULFINANCE, "FRZ")
@@ -144,7 +144,7 @@ Partial Public Class UL_LnSuitfiles_Add
                     ElseIf (Session("BtnTriggered") = "BtnParent" Or Session("BtnTriggered") = "BtnUp") Then
                         Session.Remove("BtnTriggered")
                         Session.Remove("PrntIDs")
-                        Dim StrBtnTriggered As String = Session(FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 2) & "PrntTlBarAXN")
+                        Dim StrBtnTriggered As String = Session(FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "PrntTlBarAXN")
 
                         ' With no toolbar action saved for this prefix, the sub exits here. The
                         ' entity collection and dataset are then not written back to Session at
@@ -155,11 +155,11 @@ Partial Public Class UL_LnSuitfiles_Add
                         Call FnChangeColValues("evOprtnTag", StrBtnTriggered, False)
                         GetEntColFrmStorage()
                         GetDsfldsFrmSession()
-                        Session("Dsflds") = Session(FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 2) & "Dsflds")
+                        Session("Dsflds") = Session(FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "Dsflds")
                         Call FnExecuteTask(False)
                         FnRetriveFromDs()
 
-                        Me.ToolTxt.Value = (Session(FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 2) & "PrntTlBarAXN"))
+                        Me.ToolTxt.Value = (Session(FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "PrntTlBarAXN"))
                         'This is special case (No Rec Location, Means When Parent Screen Is Called via Get or Postkey. And then it triggers a child screen, and 
                         'When come back to parent screen the Current Values in Session are those of last record in ds not of the Current observed record in Screen
                         FnToolbarActions(ToolTxt.Value, True)
@@ -173,7 +173,7 @@ Partial Public Class UL_LnSuitfiles_Add
                 End If
                 ' An action pressed in V mode comes back here as its letter in CALLED (Get It's
                 ' hand-over puts the keys there): it runs on the viewed record.
-                Dim StrCalled As String = Session(FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 2) & "CALLED")
+                Dim StrCalled As String = Session(FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "CALLED")
                 If Len(StrCalled) = 1 Then
                     GetDsfldsFrmSession()
                     FnRetriveFromDs()
@@ -238,7 +238,7 @@ Partial Public Class UL_LnSuitfiles_Add
 
 
             Dim StrScript As String, StrIDPrefix As String
-            StrIDPrefix = FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 2)
+            StrIDPrefix = FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             ' Only on the first render, the parent's saved toolbar action and CALLED flag for this
             ' prefix are removed, so Page_Load reads them for one load only.
             If IsPostBack = False Then
@@ -381,7 +381,7 @@ Partial Public Class UL_LnSuitfiles_Add
                     Session("BtnTriggered") = "BtnUp"
                 End If
                 Me.ViewState("IsFromPostBack") = "False"
-                Dim strScreenId As String = FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 2)
+                Dim strScreenId As String = FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
                 ' The stored entity collection and dataset for this prefix are cleared so they are
                 ' not loaded again.
                 Session(strScreenId & "EntColl") = Nothing

@@ -193,7 +193,7 @@ Partial Public Class UL_LnSuitfiles_Add
     ''' </summary>
     Public Function ProcAsgnKeyFldValToSes()
         Try
-            Dim strScreenId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            Dim strScreenId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             ' The first step is a plain assignment, so a second call replaces the string instead
             ' of appending to the previous one.
             Session(strScreenId & "CALLED") = strScreenId & StrSeperator

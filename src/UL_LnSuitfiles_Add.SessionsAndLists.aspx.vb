@@ -26,29 +26,29 @@ Partial Public Class UL_LnSuitfiles_Add
                 ' follow that order, not the query string order.
                 HdnPageQryStrVal.Value = Request.QueryString("MID") & "|"
             Else
-                HdnPageQryStrVal.Value = FnRetPageHdnVal(strTmp, 1) & "|"
+                HdnPageQryStrVal.Value = FnRetPageHdnVal(strTmp, FnPageQryStrVal.MID) & "|"
             End If
             ' changes end here
             If Not Request.QueryString("SCR") = "" Then ' Changed for Logging Enhancement
                 HdnPageQryStrVal.Value &= Request.QueryString("SCR") & "|"
             Else
-                HdnPageQryStrVal.Value &= FnRetPageHdnVal(strTmp, 2) & "|"
+                HdnPageQryStrVal.Value &= FnRetPageHdnVal(strTmp, FnPageQryStrVal.SCR) & "|"
             End If
 
             If Not Request.QueryString("MPT") = "" Then ' Changed for Logging Enhancement
                 HdnPageQryStrVal.Value &= Request.QueryString("MPT") & "|"
             Else
-                HdnPageQryStrVal.Value &= FnRetPageHdnVal(strTmp, 3) & "|"
+                HdnPageQryStrVal.Value &= FnRetPageHdnVal(strTmp, FnPageQryStrVal.MPT) & "|"
             End If
 
             If Not Request.QueryString("ACR") = "" Then ' Changed for Logging Enhancement
                 HdnPageQryStrVal.Value &= Request.QueryString("ACR")
             Else
-                HdnPageQryStrVal.Value &= FnRetPageHdnVal(strTmp, 4)
+                HdnPageQryStrVal.Value &= FnRetPageHdnVal(strTmp, FnPageQryStrVal.ACR)
             End If
             '<End Of Parsing Pagequerystring>
-            If Not FnRetPageHdnVal(HdnPageQryStrVal.Value, 4) = "" Then ' Changed for Logging Enhancement
-                HdnStrTag.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            If Not FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR) = "" Then ' Changed for Logging Enhancement
+                HdnStrTag.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
 
             End If
         Catch
@@ -138,7 +138,7 @@ Partial Public Class UL_LnSuitfiles_Add
 #Region "FnGetItAction"
     Private Function FnGetItAction()
         Try
-            Dim strScrId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            Dim strScrId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
 
             ' Both session keys are prefixed with the screen id, the second part of
             ' HdnPageQryStrVal. The parent's toolbar action is applied before the key fields,

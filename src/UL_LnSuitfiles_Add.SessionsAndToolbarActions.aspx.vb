@@ -21,8 +21,8 @@ Partial Class UL_LnSuitfiles_Add
             Dim strPgLocation, ChildPageState, strMenuLinkName, strMenuID, strMenuType As String
             dsTopMenu = New DataSet
             ' The first argument joins the screen id, user id and current time of day.
-            dsTopMenu = ObjOmMgr.FnGetTopMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Session("evUsrId") + Now.TimeOfDay.ToString, _
-                            FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Session("evUsrId"), Session("evJobRole"))
+            dsTopMenu = ObjOmMgr.FnGetTopMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + Session("evUsrId") + Now.TimeOfDay.ToString, _
+                            FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Session("evUsrId"), Session("evJobRole"))
 
             If dsTopMenu.Tables.Count > 0 Then
                 ' When the first table has no rows, Rows(0) throws and the Catch rethrows it.
@@ -41,7 +41,7 @@ Partial Class UL_LnSuitfiles_Add
                 If strMenuType = "M" Then
                     strPgLocation = strMenuLinkName
                 Else
-                    strPgLocation = strMenuLinkName + "?ACR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 4) & "&MID=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 1) & "&SCR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "&MPT=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+                    strPgLocation = strMenuLinkName + "?ACR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR) & "&MID=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID) & "&SCR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "&MPT=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
                 End If
 
                 HdnPageQryStrVal.Value = ChildPageState
@@ -68,7 +68,7 @@ Partial Class UL_LnSuitfiles_Add
     Private Sub AsgnEntColintoStorage()
         Try
             Dim strScreenId As String
-            strScreenId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            strScreenId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
 
             If Session(strScreenId + "EntColl") Is Nothing Then
                 Session.Add(strScreenId + "EntColl", ColnEntVar)
@@ -86,7 +86,7 @@ Partial Class UL_LnSuitfiles_Add
     Private Sub GetEntColFrmStorage()
         Try
             Dim strScreenId As String
-            strScreenId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            strScreenId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
 
             If Session(strScreenId + "EntColl") IsNot Nothing Then
                 ColnEntVar = Session(strScreenId + "EntColl")
@@ -101,7 +101,7 @@ Partial Class UL_LnSuitfiles_Add
     Private Sub AsgnDsfldsintoSession()
         Try
             Dim strScreenId As String
-            strScreenId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            strScreenId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
 
             If Session(strScreenId + "Dsflds") Is Nothing Then
                 Session.Add(strScreenId + "Dsflds", dsFlds)
@@ -119,7 +119,7 @@ Partial Class UL_LnSuitfiles_Add
     Private Sub GetDsfldsFrmSession()
         Try
             Dim strScreenId As String
-            strScreenId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            strScreenId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
 
             If Not Session(strScreenId + "Dsflds") Is Nothing Then
                 dsFlds = Session(strScreenId + "Dsflds")
@@ -152,9 +152,9 @@ Partial Class UL_LnSuitfiles_Add
 
     Private Sub ProcAsgnEntValues()
         Try
-            HdnMenuID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            HdnScreenID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            tdMenuPath.InnerText = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+            HdnMenuID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
+            HdnScreenID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
+            tdMenuPath.InnerText = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
 
 
             tdBankName.InnerText = Session("evBnkName") & "-" & Session("evBrName")
@@ -425,7 +425,7 @@ Partial Class UL_LnSuitfiles_Add
             ViewState("FocusToCtrl") = Nothing
             ' Removes this screen's stored parent toolbar action so it does not carry into the
             ' next record.
-            Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + "PrntTlBarAXN") = Nothing
+            Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + "PrntTlBarAXN") = Nothing
             ViewState("OMTaskGroup") = Nothing
             FnChangeColValues("evTaskName", "", False)
             FnClearCtls()
@@ -530,10 +530,10 @@ Partial Class UL_LnSuitfiles_Add
         Try
             Dim strMenuId, strScrID, strMenuPath, strACR As String
             Dim varUpdRes As Object
-            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            strScrID = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            strMenuPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
-            strACR = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
+            strScrID = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
+            strMenuPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
+            strACR = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
             varUpdRes = FnRetValues()
 
             If varUpdRes <> "-1" Then
@@ -666,7 +666,7 @@ Partial Class UL_LnSuitfiles_Add
 
             Dim xpath As String
             Dim idx As Integer
-            strScreenId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            strScreenId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             For idx = 0 To DView.Count - 1
                 ' Name carries the screen id plus one separator character before the control name,
                 ' and Mid is 1-based, so starting at length + 2 drops both. For example, screen id

@@ -42,10 +42,10 @@ Partial Public Class UL_LnSuitfiles_Add
             Me.ViewState("PreTBAction") = Microsoft.VisualBasic.Right(FnRtnColValue("evOprtnTag"), 1)
             ' The hidden value's positions map to query keys in a different order: 1 is MID, 2 is
             ' SCR, 3 is MPT and 4 is ACR. The redirect URLs below depend on that mapping.
-            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            strScreenId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            strMenuPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
-            strAccessRights = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
+            strScreenId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
+            strMenuPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
+            strAccessRights = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
 
             Select Case Action
                 Case "F"
@@ -54,7 +54,7 @@ Partial Public Class UL_LnSuitfiles_Add
                         ' the action later throws. Only the date part of Now is logged, formatted
                         ' with Global_asax.DateFormat. Calls made for short messages
                         ' (blnFrmShowMsg True) write no audit row.
-                        objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now().Date, Global_asax.DateFormat), "Draft")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now().Date, Global_asax.DateFormat), "Draft")
                     End If
                     ' The handoff keeps this order: the session flag and new tag are written
                     ' before storage is saved, so the entry page reads the new action. Session.Add
@@ -83,13 +83,13 @@ Partial Public Class UL_LnSuitfiles_Add
                 ' whatever the current tag is.
                 Case "V"
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now().Date, Global_asax.DateFormat), "View")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now().Date, Global_asax.DateFormat), "View")
                     End If
                     FnChangeColValues("evOprtnTag", Action)
                     ProcMainPgOpenAction()
                 Case "D"
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now().Date, Global_asax.DateFormat), "Delete")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now().Date, Global_asax.DateFormat), "Delete")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(strScreenId & "CALLED", "D")
@@ -107,7 +107,7 @@ Partial Public Class UL_LnSuitfiles_Add
                     End If
                 Case "N"
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now().Date, Global_asax.DateFormat), "Add")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now().Date, Global_asax.DateFormat), "Add")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(strScreenId & "CALLED", "N")
@@ -125,7 +125,7 @@ Partial Public Class UL_LnSuitfiles_Add
                     End If
                 Case "M"
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now().Date, Global_asax.DateFormat), "Modify")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now().Date, Global_asax.DateFormat), "Modify")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(strScreenId & "CALLED", "M")
@@ -143,7 +143,7 @@ Partial Public Class UL_LnSuitfiles_Add
                     End If
                 Case "Z"
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now().Date, Global_asax.DateFormat), "Cancel")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now().Date, Global_asax.DateFormat), "Cancel")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(strScreenId & "CALLED", "Z")
@@ -174,7 +174,7 @@ Partial Public Class UL_LnSuitfiles_Add
                     ProcCancelAction()
                 Case "C"
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now().Date, Global_asax.DateFormat), "Confirm")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now().Date, Global_asax.DateFormat), "Confirm")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(strScreenId & "CALLED", "C")
@@ -194,7 +194,7 @@ Partial Public Class UL_LnSuitfiles_Add
                     End If
                 Case "A"
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now().Date, Global_asax.DateFormat), "Approval")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now().Date, Global_asax.DateFormat), "Approval")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(strScreenId & "CALLED", "A")
@@ -212,7 +212,7 @@ Partial Public Class UL_LnSuitfiles_Add
                     End If
                 Case "R"
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now().Date, Global_asax.DateFormat), "Reject")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now().Date, Global_asax.DateFormat), "Reject")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(strScreenId & "CALLED", "R")
@@ -230,7 +230,7 @@ Partial Public Class UL_LnSuitfiles_Add
                     End If
                 Case "L"
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now().Date, Global_asax.DateFormat), "Clear")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now().Date, Global_asax.DateFormat), "Clear")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(strScreenId & "CALLED", "L")
@@ -249,7 +249,7 @@ Partial Public Class UL_LnSuitfiles_Add
                     End If
                 Case "P"
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now().Date, Global_asax.DateFormat), "Print")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now().Date, Global_asax.DateFormat), "Print")
                     End If
                     ' Print swaps the tag to "P" only while ProcPrintAction runs, then restores
                     ' the saved value. The screen stays in the mode it was in before printing.
@@ -258,7 +258,7 @@ Partial Public Class UL_LnSuitfiles_Add
                     FnChangeColValues("evOprtnTag", Me.ViewState("PreTBAction"))
                 Case "H"
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now().Date, Global_asax.DateFormat), "History")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now().Date, Global_asax.DateFormat), "History")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(strScreenId & "CALLED", "H")
@@ -279,7 +279,7 @@ Partial Public Class UL_LnSuitfiles_Add
                         ' The audit labels for G and U are "GetDraft" and "GetUnauthorised", and
                         ' for A it is "Approval". Reports that filter on these text values must
                         ' use these exact strings.
-                        objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now().Date, Global_asax.DateFormat), "GetDraft")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now().Date, Global_asax.DateFormat), "GetDraft")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(strScreenId & "CALLED", "G")
@@ -297,7 +297,7 @@ Partial Public Class UL_LnSuitfiles_Add
                     End If
                 Case "U"
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now().Date, Global_asax.DateFormat), "GetUnauthorised")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now().Date, Global_asax.DateFormat), "GetUnauthorised")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(strScreenId & "CALLED", "U")
@@ -315,7 +315,7 @@ Partial Public Class UL_LnSuitfiles_Add
                     End If
                 Case "E"
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now().Date, Global_asax.DateFormat), "Execute")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session.Item("UNQID"), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now().Date, Global_asax.DateFormat), "Execute")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(strScreenId & "CALLED", "E")

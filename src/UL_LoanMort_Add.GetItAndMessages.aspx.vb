@@ -57,16 +57,16 @@ Partial Public Class UL_LoanMort_Add
             Dim StrScrId As String
             Dim StrMenuPath As String
             Dim StrMnuOptSetting As String
-            StrMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            StrMenuPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
-            StrMnuOptSetting = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            StrMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
+            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
+            StrMenuPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
+            StrMnuOptSetting = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
             ' Any ToolTxt value other than G, H or U does nothing.
             If ToolTxt.Value.Trim = "G" Then
                 ' The audit row is skipped when the call repeats a toolbar action after a message.
                 ' This avoids logging it twice.
                 If blnFrmShowMsg = False Then
-                    objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "GetDraft")
+                    objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "GetDraft")
                 End If
                 ' In view mode ("V") the action is not run here. The letter is kept in Session,
                 ' the tag is switched, settings are saved, and the add page is reopened with the
@@ -96,7 +96,7 @@ Partial Public Class UL_LoanMort_Add
 
             ElseIf ToolTxt.Value.Trim = "H" Then
                 If blnFrmShowMsg = False Then
-                    objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "History")
+                    objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "History")
                 End If
                 If FnRtnColValue("evOprtnTag") = "V" Then
                     Session.Add(StrScrId & "CALLED", "H")
@@ -116,7 +116,7 @@ Partial Public Class UL_LoanMort_Add
                 End If
             ElseIf ToolTxt.Value.Trim = "U" Then
                 If blnFrmShowMsg = False Then
-                    objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "GetUnauthorised")
+                    objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "GetUnauthorised")
                 End If
                 If FnRtnColValue("evOprtnTag") = "V" Then
                     Session.Add(StrScrId & "CALLED", "U")
@@ -154,7 +154,7 @@ Partial Public Class UL_LoanMort_Add
             ' The form must post txtGetIt. A missing field gives Nothing, and ToUpper then throws.
             StrScrId = Request.Form("txtGetIt").ToUpper()
             ClnMnuDtls = New Collection
-            ClnMnuDtls = objUIFunctions.FnGetItCommon(StrScrId, FnRetPageHdnVal(HdnPageQryStrVal.Value, 2), Session("evUsrId"), Session("evJobRole"))
+            ClnMnuDtls = objUIFunctions.FnGetItCommon(StrScrId, FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR), Session("evUsrId"), Session("evJobRole"))
             ' Nothing means no matching screen was found. Focus goes back to the input, and
             ' BtnTriggered is left unchanged.
             If IsNothing(ClnMnuDtls) Then

@@ -72,7 +72,7 @@ Partial Public Class UL_LoanMort_Add
 
             Session("UNQID") = Session.SessionID
             Dim dtNow As DateTime = Now
-            arrSc = objSecurity.FuncisMnuValid(CStr(Session("UNQID")), CStr(Session("evUsrId")), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, Session("evBrId"), Session("evJobRole"), StrErrMsg)
+            arrSc = objSecurity.FuncisMnuValid(CStr(Session("UNQID")), CStr(Session("evUsrId")), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, Session("evBrId"), Session("evJobRole"), StrErrMsg)
             ' FuncisMnuValid returns "-1" in the first element when access is allowed. Any
             ' other value is a refusal, and the second element holds the message to show.
             If arrSc(0) <> "-1" Then
@@ -137,7 +137,7 @@ Partial Public Class UL_LoanMort_Add
 
                 ' One audit record is written per first load of the screen. Postbacks do not
                 ' add another.
-                objAudTrl.FnCallFrmUIInsertAudit(CStr(Session("UNQID")), "Screen", CStr(Session("evUsrId")), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "PageLoad")
+                objAudTrl.FnCallFrmUIInsertAudit(CStr(Session("UNQID")), "Screen", CStr(Session("evUsrId")), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "PageLoad")
 
                 FnFillcombo(CBOMortBy, "MortBy")
                 FnFillcombo(CBOBorrower, "Borrower")
@@ -158,7 +158,7 @@ Partial Public Class UL_LoanMort_Add
                         Session.Remove("BtnTriggered")
                         Session.Remove("PrntIDs")
                         'Fire the event No Save
-                        Dim strEvent As String = CType(Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "PrntTlBarAXN"), String)
+                        Dim strEvent As String = CType(Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "PrntTlBarAXN"), String)
                         ' An empty stored parent action ends Page_Load here. The rest of
                         ' first-load setup and the storage calls at the end of the Try block
                         ' do not run for this request.
@@ -168,10 +168,10 @@ Partial Public Class UL_LoanMort_Add
                             FnChangeColValues("evOprtnTag", strEvent, False)
                             GetEntColFrmStorage()
                             GetDsfldsFrmSession()
-                            Session("Dsflds") = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "Dsflds")
+                            Session("Dsflds") = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "Dsflds")
                             FnExecuteTask(False)
                             FnRetriveFromDs()
-                            ToolTxt.Value = CType(Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "PrntTlBarAXN"), String)
+                            ToolTxt.Value = CType(Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "PrntTlBarAXN"), String)
                             FnToolbarActions(ToolTxt.Value, True)
                             ' Session("Dsflds") was loaded from the parent-prefixed key above,
                             ' and the two calls before this may have changed it. It is read
@@ -185,7 +185,7 @@ Partial Public Class UL_LoanMort_Add
                 End If
                 ' An action pressed in V mode comes back here as its letter in CALLED (Get It's
                 ' hand-over puts the keys there): it runs on the viewed record.
-                Dim strCalled As String = CType(Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "CALLED"), String)
+                Dim strCalled As String = CType(Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "CALLED"), String)
                 If Len(strCalled) = 1 Then
                     GetDsfldsFrmSession()
                     FnRetriveFromDs()
@@ -257,7 +257,7 @@ Partial Public Class UL_LoanMort_Add
     Private Sub Page_PreRender(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.PreRender
         Dim strScript, strScrId As String
         Try
-            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If Not Page.IsPostBack Then
                 ' These prefixed keys are cleared on first load only after Page_Load has read
                 ' PrntTlBarAXN. A parent action is therefore used by one load and then

@@ -149,7 +149,7 @@ Partial Public Class UL_LoanMort_Add : Inherits System.Web.UI.Page
         Try
             ' The screen id is field 2 of the hidden query-string value. It is both the key
             ' prefix and the first field of the string.
-            Dim StrScrId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            Dim StrScrId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             Session(StrScrId & "CALLED") = StrScrId & StrSeperator
             Session(StrScrId & "CALLED") += "E" & StrSeperator
             ' This copies the parent's stored toolbar action as it stands at this moment. A later

@@ -17,19 +17,19 @@ Partial Class UL_LoanMort_Add
             If Request.QueryString("MID") <> "" Then
                 HdnPageQryStrVal.Value = Request.QueryString("MID") & "|"
             Else
-                HdnPageQryStrVal.Value = FnRetPageHdnVal(StrTemp, 1) & "|"
+                HdnPageQryStrVal.Value = FnRetPageHdnVal(StrTemp, FnPageQryStrVal.MID) & "|"
             End If
 
             If Request.QueryString("SCR") <> "" Then
                 HdnPageQryStrVal.Value = HdnPageQryStrVal.Value + Request.QueryString("SCR") & "|"
             Else
-                HdnPageQryStrVal.Value = HdnPageQryStrVal.Value + FnRetPageHdnVal(StrTemp, 2) & "|"
+                HdnPageQryStrVal.Value = HdnPageQryStrVal.Value + FnRetPageHdnVal(StrTemp, FnPageQryStrVal.SCR) & "|"
             End If
             If Request.QueryString("MPT") <> "" Then
 
                 HdnPageQryStrVal.Value = HdnPageQryStrVal.Value + Request.QueryString("MPT") & "|"
             Else
-                HdnPageQryStrVal.Value = HdnPageQryStrVal.Value + FnRetPageHdnVal(StrTemp, 3) & "|"
+                HdnPageQryStrVal.Value = HdnPageQryStrVal.Value + FnRetPageHdnVal(StrTemp, FnPageQryStrVal.MPT) & "|"
             End If
 
             If Request.QueryString("ACR") <> "" Then
@@ -37,12 +37,12 @@ Partial Class UL_LoanMort_Add
                 ' The last part has no trailing "|".
                 HdnPageQryStrVal.Value = HdnPageQryStrVal.Value + Request.QueryString("ACR")
             Else
-                HdnPageQryStrVal.Value = HdnPageQryStrVal.Value + FnRetPageHdnVal(StrTemp, 4)
+                HdnPageQryStrVal.Value = HdnPageQryStrVal.Value + FnRetPageHdnVal(StrTemp, FnPageQryStrVal.ACR)
             End If
             ' HdnStrTag is overwritten only by a non-empty fourth part, so an earlier tag survives
             ' an empty one.
-            If FnRetPageHdnVal(HdnPageQryStrVal.Value, 4) <> "" Then
-                HdnStrTag.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            If FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR) <> "" Then
+                HdnStrTag.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
             End If
 
 
@@ -134,7 +134,7 @@ Partial Class UL_LoanMort_Add
         Dim StrScrID As String
         Try
 
-            StrScrID = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            StrScrID = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             'chk wehter the page is called from any other page
             If Not Session(StrScrID & "PrntTlBarAXN") Is Nothing Then
                 If Not Session(StrScrID & "CALLED") Is Nothing Then

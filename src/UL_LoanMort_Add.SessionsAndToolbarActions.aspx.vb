@@ -40,7 +40,7 @@ Partial Class UL_LoanMort_Add
         Try
             ' The first argument joins the screen id, the user id and the current time of day, so
             ' its value differs on every call.
-            dsTp = ObjOmMgr.FnGetUpMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Session("evUsrId") + (System.DateTime.Now.TimeOfDay.ToString), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Session.Item("evUsrId"), Session("evJobRole"))
+            dsTp = ObjOmMgr.FnGetUpMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + Session("evUsrId") + (System.DateTime.Now.TimeOfDay.ToString), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Session.Item("evUsrId"), Session("evJobRole"))
             If dsTp.Tables.Count > 0 AndAlso dsTp.Tables(0).Rows.Count > 0 Then
                 Dim DRTp As DataRow
                 ' Only the first row of the first table is read. Any further rows returned for the
@@ -62,7 +62,7 @@ Partial Class UL_LoanMort_Add
                 If StrMnuTyp = "M" Then
                     StrLink = StrBrLink
                 Else
-                    StrLink = StrBrLink + "?ACR=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, 4) + "&MID=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, 1) + "&SCR=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + "&MPT=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+                    StrLink = StrBrLink + "?ACR=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR) + "&MID=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID) + "&SCR=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + "&MPT=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
                 End If
                 ' This restores this page's own values. Without it, later postbacks would act on
                 ' the parent menu's ids and access rights.
@@ -90,7 +90,7 @@ Partial Class UL_LoanMort_Add
         Try
             ' This differs from ProcBtnUp only in the menu lookup used and in the script key
             ' registered.
-            dsTp = ObjOmMgr.FnGetTopMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Session("evUsrId") + (System.DateTime.Now.TimeOfDay.ToString), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Session.Item("evUsrId"), Session("evJobRole"))
+            dsTp = ObjOmMgr.FnGetTopMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + Session("evUsrId") + (System.DateTime.Now.TimeOfDay.ToString), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Session.Item("evUsrId"), Session("evJobRole"))
             If dsTp.Tables.Count > 0 Then
                 Dim DRTp As DataRow
                 DRTp = dsTp.Tables(0).Rows(0)
@@ -104,7 +104,7 @@ Partial Class UL_LoanMort_Add
                 If StrMnuTyp = "M" Then
                     StrLink = StrBrLink
                 Else
-                    StrLink = StrBrLink + "?ACR=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, 4) + "&MID=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, 1) + "&SCR=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + "&MPT=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+                    StrLink = StrBrLink + "?ACR=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR) + "&MID=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID) + "&SCR=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + "&MPT=" + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
                 End If
                 HdnPageQryStrVal.Value = StrTabToLoad
                 DRTp = Nothing
@@ -124,7 +124,7 @@ Partial Class UL_LoanMort_Add
             Dim strScrId As String
             ' Session entries are prefixed with the screen id (field 2), so different screens in
             ' one session keep separate copies.
-            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If Session(strScrId + "EntColl") Is Nothing Then
                 Session.Add(strScrId + "EntColl", ColnEntVar)
             Else
@@ -138,7 +138,7 @@ Partial Class UL_LoanMort_Add
         'in fnlngjscriptmsg in fnadmjscriptmsg(if place other than cbwin),after reloading brLink page
         Try
             Dim strScrId As String
-            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If Session(strScrId + "EntColl") IsNot Nothing Then
                 ColnEntVar = Session(strScrId + "EntColl")
             Else
@@ -155,7 +155,7 @@ Partial Class UL_LoanMort_Add
         'In refreshsession of same page
         Try
             Dim strScrId As String
-            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If Session(strScrId + "Dsflds") Is Nothing Then
                 Session.Add(strScrId + "Dsflds", dsFlds)
             Else
@@ -170,7 +170,7 @@ Partial Class UL_LoanMort_Add
         'In page preint,refreshsession of same page
         Try
             Dim strScrId As String
-            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If Session(strScrId + "Dsflds") IsNot Nothing Then
                 ' If nothing is stored, dsFlds is left as it is. There is no fallback here, unlike
                 ' GetEntColFrmStorage.
@@ -205,9 +205,9 @@ Partial Class UL_LoanMort_Add
     End Sub
     Private Sub ProcAsgnEntValues()
         Try
-            HdnMenuID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            HdnScreenID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            tdMenuPath.InnerText = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+            HdnMenuID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
+            HdnScreenID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
+            tdMenuPath.InnerText = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
             tdBankName.InnerText = Session.Item("evBnkName") & "-" & Session.Item("evBrName")
             LBLCmpName.Text = Session.Item("evCmpName")
             tdPrdDesc.InnerText = Session.Item("evPrdDesc")
@@ -414,7 +414,7 @@ Partial Class UL_LoanMort_Add
             FnChangeColValues("evModifiedBy", "", False) : FnChangeColValues("evModifiedDate", "", False) : Xml2.Visible = False
             ViewState("ClrKeyFlds") = True : ViewState("ClrNonKeyFlds") = True : ViewState("FocusToCtrl") = Nothing
             ' The pending parent toolbar action for this screen is dropped from the session.
-            Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + "PrntTlBarAXN") = Nothing : ViewState("OMTaskGroup") = Nothing 'for child cancel msg is returning back to page
+            Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + "PrntTlBarAXN") = Nothing : ViewState("OMTaskGroup") = Nothing 'for child cancel msg is returning back to page
             FnChangeColValues("evTaskName", "", False) : FnClearCtls() : FnClearDataset() : FnClearKeyCtls() : FnShowNonKeyFlds(False, True)
         Catch
             Throw
@@ -509,8 +509,8 @@ Partial Class UL_LoanMort_Add
         Try
             Dim StrMId, StrScrId, StrMPath, StrAcr As String : Dim ReValue As Object
 
-            StrMId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1) : StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            StrMPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3) : StrAcr = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            StrMId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID) : StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
+            StrMPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT) : StrAcr = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
             ReValue = FnRetValues() 'Pg2ndryCols=Start counter & col added and key&&lock flds flagged,chkd whthr creator
             If ReValue <> "-1" Then
                 ' On failure, the child menu is marked not to load.

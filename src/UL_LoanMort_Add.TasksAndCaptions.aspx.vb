@@ -111,7 +111,7 @@ Partial Public Class UL_LoanMort_Add
             Dim xmlNode As XmlNode
             Dim strFilter As String
 
-            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
             For IntOMCap = 0 To DView.Count - 1
                 strFilter = "DETAIL/Table[PageCtlName='" & _
                             Mid(DView(IntOMCap)("Name"), strMenuId.Length + 2) & "']/PageCtlName"
@@ -150,10 +150,10 @@ Partial Public Class UL_LoanMort_Add
             If Request.QueryString("MID") <> "" Then
                 strmenuId = Request.QueryString("MID")
             Else
-                strmenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+                strmenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
             End If
             Dim dtNow As DateTime = Now
-            DtSet = ObjOmMgr.FnGetChildMnuDetl(Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString, StrToolTxt, Session("evUsrId"), strmenuId, Session("evJobRole"))
+            DtSet = ObjOmMgr.FnGetChildMnuDetl(Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString, StrToolTxt, Session("evUsrId"), strmenuId, Session("evJobRole"))
             DtSet.DataSetName = "menubars"
 
             If DtSet.Tables.Count > 0 Then
@@ -247,7 +247,7 @@ Partial Public Class UL_LoanMort_Add
         Dim strPageid As String
 
         Try
-            strPageid = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            strPageid = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
 
             ' Resource keys are the page id, an underscore and the field key. An empty page
             ' caption falls back to the product name for this page id.

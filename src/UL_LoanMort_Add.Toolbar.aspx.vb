@@ -48,10 +48,10 @@ Partial Public Class UL_LoanMort_Add
             ' The first four parts of the hidden query-string value go into the redirect as MID,
             ' SCR, MPT and ACR, in that order. The first part is also the menu id sent to the
             ' audit trail.
-            Dim sMid As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            Dim sScr As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            Dim sMp As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
-            Dim sAcr As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            Dim sMid As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
+            Dim sScr As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
+            Dim sMp As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
+            Dim sAcr As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
 
             ' An unknown code matches no case and only reaches the storage calls after End Select.
             Select Case Action
@@ -59,7 +59,7 @@ Partial Public Class UL_LoanMort_Add
                 Case "F" 'Draft
                     ' Each audit row carries the date only, formatted with Global_asax.DateFormat,
                     ' not the time.
-                    If blnFrmShowMsg = False Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Draft")
+                    If blnFrmShowMsg = False Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Draft")
                     ' View mode hands the action to the add page instead of running it on this
                     ' page.
                     If FnRtnColValue("evOprtnTag") = "V" Then
@@ -90,13 +90,13 @@ Partial Public Class UL_LoanMort_Add
                     End If
 
                 Case "V" 'View
-                    If blnFrmShowMsg = False Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "View")
+                    If blnFrmShowMsg = False Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "View")
                     ' View runs on this page in every mode and never redirects.
                     FnChangeColValues("evOprtnTag", Action)
                     ProcMainPgOpenAction()
 
                 Case "D" 'Delete
-                    If blnFrmShowMsg = False Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Delete")
+                    If blnFrmShowMsg = False Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Delete")
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(sScr & "CALLED", "D")
 
@@ -117,7 +117,7 @@ Partial Public Class UL_LoanMort_Add
 
                 Case "N" 'New
                     ' The audit label for New is "Add", not "New".
-                    If blnFrmShowMsg = False Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Add")
+                    If blnFrmShowMsg = False Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Add")
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(sScr & "CALLED", "N")
 
@@ -138,7 +138,7 @@ Partial Public Class UL_LoanMort_Add
 
                 Case "M" 'Edit
                     ' The audit label for Edit is "Modify".
-                    If blnFrmShowMsg = False Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Modify")
+                    If blnFrmShowMsg = False Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Modify")
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(sScr & "CALLED", "M")
 
@@ -158,7 +158,7 @@ Partial Public Class UL_LoanMort_Add
                     End If
 
                 Case "Z" 'Cancel
-                    If blnFrmShowMsg = False Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Cancel")
+                    If blnFrmShowMsg = False Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Cancel")
                     ' Cancel differs from the other actions. A child page in view mode records the
                     ' code and changes the tag, but it does not redirect. It then falls through to
                     ' the child-page handling below.
@@ -193,7 +193,7 @@ Partial Public Class UL_LoanMort_Add
                     End If
 
                 Case "C" 'Confirm
-                    If blnFrmShowMsg = False Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Confirm")
+                    If blnFrmShowMsg = False Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Confirm")
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(sScr & "CALLED", "C")
 
@@ -213,7 +213,7 @@ Partial Public Class UL_LoanMort_Add
                     End If
 
                 Case "A" 'Approval
-                    If blnFrmShowMsg = False Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Approval")
+                    If blnFrmShowMsg = False Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Approval")
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(sScr & "CALLED", "A")
 
@@ -233,7 +233,7 @@ Partial Public Class UL_LoanMort_Add
                     End If
 
                 Case "R" 'Reject
-                    If blnFrmShowMsg = False Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Reject")
+                    If blnFrmShowMsg = False Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Reject")
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(sScr & "CALLED", "R")
 
@@ -253,7 +253,7 @@ Partial Public Class UL_LoanMort_Add
                     End If
 
                 Case "L" 'Clear
-                    If blnFrmShowMsg = False Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Clear")
+                    If blnFrmShowMsg = False Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Clear")
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(sScr & "CALLED", "L")
 
@@ -276,7 +276,7 @@ Partial Public Class UL_LoanMort_Add
 
                 ' Print has no view-mode redirect. It always runs on this page.
                 Case "P" 'Print
-                    If blnFrmShowMsg = False Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Print")
+                    If blnFrmShowMsg = False Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Print")
                     ' The tag is set to "P" only for the duration of ProcPrintAction.
                     FnChangeColValues("evOprtnTag", Action)
                     ProcPrintAction()
@@ -285,7 +285,7 @@ Partial Public Class UL_LoanMort_Add
                     FnChangeColValues("evOprtnTag", ViewState("PreTBAction"))
 
                 Case "H" 'History
-                    If blnFrmShowMsg = False Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "History")
+                    If blnFrmShowMsg = False Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "History")
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(sScr & "CALLED", "H")
 
@@ -305,7 +305,7 @@ Partial Public Class UL_LoanMort_Add
                     End If
 
                 Case "G" 'GetDraft
-                    If blnFrmShowMsg = False Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "GetDraft")
+                    If blnFrmShowMsg = False Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "GetDraft")
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(sScr & "CALLED", "G")
 
@@ -326,7 +326,7 @@ Partial Public Class UL_LoanMort_Add
 
                 Case "U" 'UnAuthorised
                     ' The audit label for this action is "GetUnauthorised".
-                    If blnFrmShowMsg = False Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "GetUnauthorised")
+                    If blnFrmShowMsg = False Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "GetUnauthorised")
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(sScr & "CALLED", "U")
 
@@ -346,7 +346,7 @@ Partial Public Class UL_LoanMort_Add
                     End If
 
                 Case "E"
-                    If blnFrmShowMsg = False Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Execute")
+                    If blnFrmShowMsg = False Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Execute")
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(sScr & "CALLED", "E")
 

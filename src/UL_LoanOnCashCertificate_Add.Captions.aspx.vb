@@ -23,7 +23,7 @@ Partial Public Class UL_LoanOnCashCertificate_Add
         Dim strTempCapt As String
         Try
             ' This must come first because every resource key below is built from strMenuId.
-            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
 
             ' The page title is the only caption given an empty default text. When the resolved
             ' caption comes back empty, the product name for the screen is shown instead.

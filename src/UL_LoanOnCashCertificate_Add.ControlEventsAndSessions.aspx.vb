@@ -196,11 +196,11 @@ Partial Public Class UL_LoanOnCashCertificate_Add
             ColnEntVar(3).Add("evLogTime", "NAME")
 
             ColnEntVar(4) = New Microsoft.VisualBasic.Collection()
-            ColnEntVar(4).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), "INNERTEXT")
+            ColnEntVar(4).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), "INNERTEXT")
             ColnEntVar(4).Add("evMnuId", "NAME")
 
             ColnEntVar(5) = New Microsoft.VisualBasic.Collection()
-            ColnEntVar(5).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2), "INNERTEXT")
+            ColnEntVar(5).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR), "INNERTEXT")
             ColnEntVar(5).Add("evScrId", "NAME")
 
             ColnEntVar(6) = New Microsoft.VisualBasic.Collection()
@@ -236,7 +236,7 @@ Partial Public Class UL_LoanOnCashCertificate_Add
             ColnEntVar(13).Add("evBrDefLangId", "NAME")
 
             ColnEntVar(14) = New Microsoft.VisualBasic.Collection()
-            ColnEntVar(14).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, 4), "INNERTEXT")
+            ColnEntVar(14).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR), "INNERTEXT")
             ColnEntVar(14).Add("evAccessRights", "NAME")
 
             ColnEntVar(15) = New Microsoft.VisualBasic.Collection()
@@ -288,8 +288,8 @@ Partial Public Class UL_LoanOnCashCertificate_Add
     Private Sub ProcBtnUp()
         Try
             Dim dsUpMnu As New DataSet
-            dsUpMnu = ObjOmMgr.FnGetUpMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Session.Item("evUsrId") _
-                                               + Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), _
+            dsUpMnu = ObjOmMgr.FnGetUpMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + Session.Item("evUsrId") _
+                                               + Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), _
                                                Session.Item("evUsrId"), Session.Item("evJobRole"))
             If dsUpMnu.Tables.Count > 0 AndAlso dsUpMnu.Tables(0).Rows.Count > 0 Then
                 Dim Row As DataRow
@@ -311,7 +311,7 @@ Partial Public Class UL_LoanOnCashCertificate_Add
                 If UpMnuType = "M" Then
                     UpFullStr = StrLink
                 Else
-                    UpFullStr = StrLink & "?ACR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 4) & "&MID=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 1) & "&SCR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "&MPT=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+                    UpFullStr = StrLink & "?ACR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR) & "&MID=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID) & "&SCR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "&MPT=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
                 End If
                 HdnPageQryStrVal.Value = TmpStr
                 Row = Nothing
@@ -331,8 +331,8 @@ Partial Public Class UL_LoanOnCashCertificate_Add
     Private Sub ProcBtnClose()
         Try
             Dim dsUpMnu As New DataSet
-            dsUpMnu = ObjOmMgr.FnGetTopMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Session.Item("evUsrId") _
-                                            + Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), _
+            dsUpMnu = ObjOmMgr.FnGetTopMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + Session.Item("evUsrId") _
+                                            + Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), _
                                             Session.Item("evUsrId"), Session.Item("evJobRole"))
             If dsUpMnu.Tables.Count > 0 AndAlso dsUpMnu.Tables(0).Rows.Count > 0 Then
                 Dim Row As DataRow
@@ -354,7 +354,7 @@ Partial Public Class UL_LoanOnCashCertificate_Add
                 If UpMnuType = "M" Then
                     UpFullStr = StrLink
                 Else
-                    UpFullStr = StrLink & "?ACR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 4) & "&MID=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 1) & "&SCR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "&MPT=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+                    UpFullStr = StrLink & "?ACR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR) & "&MID=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID) & "&SCR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "&MPT=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
                 End If
                 HdnPageQryStrVal.Value = TmpStr
                 Row = Nothing
@@ -373,7 +373,7 @@ Partial Public Class UL_LoanOnCashCertificate_Add
     Private Sub AsgnEntColintoStorage()
         Try
             Dim StrScrId As String
-            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If Session.Item(StrScrId & "EntColl") Is Nothing Then
                 Session.Add(StrScrId & "EntColl", ColnEntVar)
             Else
@@ -389,7 +389,7 @@ Partial Public Class UL_LoanOnCashCertificate_Add
     Private Sub GetEntColFrmStorage()
         Try
             Dim StrScrId As String
-            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If Not Session.Item(StrScrId & "EntColl") Is Nothing Then
                 ColnEntVar = Session.Item(StrScrId & "EntColl")
             Else
@@ -406,7 +406,7 @@ Partial Public Class UL_LoanOnCashCertificate_Add
     Private Sub AsgnDsfldsintoSession()
         Try
             Dim StrScrId As String
-            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If Session.Item(StrScrId + "Dsflds") Is Nothing Then
                 Session.Add(StrScrId + "Dsflds", dsFlds)
             Else
@@ -422,7 +422,7 @@ Partial Public Class UL_LoanOnCashCertificate_Add
     Private Sub GetDsfldsFrmSession()
         Try
             Dim StrScrId As String
-            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If Not Session.Item(StrScrId + "Dsflds") Is Nothing Then
                 dsFlds = Session.Item(StrScrId + "Dsflds")
             End If
@@ -463,11 +463,11 @@ Partial Public Class UL_LoanOnCashCertificate_Add
             'Page Level Hidden Variables
             '*******************************
 
-            HdnMenuID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            HdnScreenID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            HdnMenuID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
+            HdnScreenID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
 
             'Assigning the values to the user interface                
-            tdMenuPath.InnerText = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+            tdMenuPath.InnerText = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
             tdBankName.InnerText = Session.Item("evBnkName") & "-" & Session.Item("evBrName")
             LBLCmpName.Text = Session.Item("evCmpName")
             tdPrdDesc.InnerText = Session.Item("evPrdDesc")

@@ -35,17 +35,17 @@ Partial Public Class UL_LoanOnCashCertificate_Add
 
     Private Function FnGHUToolBarAction(ByVal Action As String, Optional ByVal blnFrmShowMsg As Boolean = False)
         Try
-            Dim StrMnuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            Dim StrScrId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            Dim StrMPath As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
-            Dim StrARight As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            Dim StrMnuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
+            Dim StrScrId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
+            Dim StrMPath As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
+            Dim StrARight As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
             ' The action comes from ToolTxt, not from the Action parameter. "G", "H" and "U" share
             ' one pattern, so a change to one branch usually belongs in all three.
             If ToolTxt.Value.Trim() = "G" Then                                                          'Get Draft action is performed
                 ' blnFrmShowMsg is True when the call repeats after a message box, so the audit
                 ' row is written only once per action.
                 If Not blnFrmShowMsg Then
-                    objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "GetDraft")
+                    objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "GetDraft")
                 End If
                 'To insert audit info.
                 If FnRtnColValue("evOprtnTag") = "V" Then
@@ -72,7 +72,7 @@ Partial Public Class UL_LoanOnCashCertificate_Add
 
             ElseIf ToolTxt.Value.Trim() = "H" Then                                                          'Get History action is performed
                 If Not blnFrmShowMsg Then
-                    objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "History")
+                    objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "History")
                 End If
                 'To insert audit info.
                 If FnRtnColValue("evOprtnTag") = "V" Then
@@ -94,7 +94,7 @@ Partial Public Class UL_LoanOnCashCertificate_Add
 
             ElseIf ToolTxt.Value.Trim() = "U" Then                                                          'Get UnAuthorised action is performed
                 If Not blnFrmShowMsg Then
-                    objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "GetUnauthorised")
+                    objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "GetUnauthorised")
                 End If
                 'To insert audit info.
                 If FnRtnColValue("evOprtnTag") = "V" Then
@@ -128,7 +128,7 @@ Partial Public Class UL_LoanOnCashCertificate_Add
             Dim ReturnColl As Collection
             ReturnColl = New Collection
 
-            ReturnColl = objUIFunctions.FnGetItCommon(StrTypedAcr, FnRetPageHdnVal(HdnPageQryStrVal.Value, 2), Session("evUsrId"), Session("evJobRole"))
+            ReturnColl = objUIFunctions.FnGetItCommon(StrTypedAcr, FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR), Session("evUsrId"), Session("evJobRole"))
             ' Nothing means the acronym was not accepted. Focus goes back to the box and no
             ' navigation happens.
             If IsNothing(ReturnColl) Then

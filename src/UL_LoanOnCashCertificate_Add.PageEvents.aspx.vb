@@ -48,7 +48,7 @@ Partial Public Class UL_LoanOnCashCertificate_Add
             Session("UNQID") = Session.SessionID
             'Validity Check for the screen starts here
             Dim dtNow As DateTime = Now
-            strMnuValidity = objSecurity.FuncisMnuValid(Session("UNQID"), Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString(), Session("evBrId"), Session("evJobRole"), StrErrMsg)
+            strMnuValidity = objSecurity.FuncisMnuValid(Session("UNQID"), Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString(), Session("evBrId"), Session("evJobRole"), StrErrMsg)
             ' "-1" means the menu is valid for this user, branch, role and time. Any other value
             ' makes element 1 the message to show.
             If strMnuValidity(0) <> "-1" Then
@@ -116,7 +116,7 @@ Partial Public Class UL_LoanOnCashCertificate_Add
                 objOMan.ScrXmlSchema = StrDetXmlSchema
                 ViewState("StrDetXmlSchema") = StrDetXmlSchema
 
-                objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "PageLoad")
+                objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "PageLoad")
 
                 FnFillcombo(CBOCyID, "CurrID")
                 FnFillcombo(CBOSplRateID, "SplRt")
@@ -143,7 +143,7 @@ Partial Public Class UL_LoanOnCashCertificate_Add
                         ' The parent's toolbar action was stored under this page's call id by
                         ' btnChildMnu before the child opened. With no stored action, the load
                         ' stops here, and the storage calls at the end of Page_Load are skipped.
-                        Dim strOprtnTag As String = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "PrntTlBarAXN")
+                        Dim strOprtnTag As String = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "PrntTlBarAXN")
                         If strOprtnTag = "" Then
                             Exit Sub
                         End If
@@ -153,21 +153,21 @@ Partial Public Class UL_LoanOnCashCertificate_Add
                         ' The dataset saved under the call id is used while FnToolbarActions runs.
                         ' It is then taken back into dsFlds and the temporary Session("Dsflds")
                         ' entry is dropped.
-                        Session("Dsflds") = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "Dsflds")
+                        Session("Dsflds") = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "Dsflds")
                         FnExecuteTask(False)
                         FnRetriveFromDs()
-                        ToolTxt.Value = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "PrntTlBarAXN")
+                        ToolTxt.Value = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "PrntTlBarAXN")
                         FnToolbarActions(ToolTxt.Value, True)
                         dsFlds = Session("Dsflds")
                         Session.Remove("Dsflds")
                         FnRetriveFromDs()
                     End If
-                ElseIf Len(Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "CALLED")) = 1 Then
+                ElseIf Len(Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "CALLED")) = 1 Then
                     ' The action pressed after V on the view page: the record is shown and the
                     ' action runs here.
-                    ToolTxt.Value = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "CALLED")
+                    ToolTxt.Value = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "CALLED")
                     dsFlds.Clear()
-                    dsFlds.ReadXml(New IO.StringReader(Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "Dsflds").GetXml()), XmlReadMode.IgnoreSchema)
+                    dsFlds.ReadXml(New IO.StringReader(Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "Dsflds").GetXml()), XmlReadMode.IgnoreSchema)
                     FnRetriveFromDs()
                     If InStr("GHU", ToolTxt.Value) > 0 Then FnGHUToolBarAction(ToolTxt.Value, True) Else FnToolbarActions(ToolTxt.Value, True)
                 End If
@@ -231,7 +231,7 @@ Partial Public Class UL_LoanOnCashCertificate_Add
             Dim StrStartupScrpt As String
             Dim strCallID As String
 
-            strCallID = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            strCallID = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If Not IsPostBack Then
                 ' The parent action and CALLED markers are needed only for the first load after
                 ' returning from a child. They are removed once that load has used them.
@@ -382,7 +382,7 @@ Partial Public Class UL_LoanOnCashCertificate_Add
 
                     ViewState("IsFromPostBack") = "False"
                     Dim StrchildID As String
-                    StrchildID = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+                    StrchildID = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
                     ' Clear this call id's saved entity collection and dataset so the next page
                     ' open does not reuse them.
                     Session(StrchildID & "EntColl") = Nothing
@@ -499,9 +499,9 @@ Partial Public Class UL_LoanOnCashCertificate_Add
             Dim StrstartupScript As String
             ' Save the current toolbar action and the "menu|call id" pair so the page can restore
             ' its state when the child page returns.
-            Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "PrntTlBarAXN") = ToolTxt.Value.Trim
+            Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "PrntTlBarAXN") = ToolTxt.Value.Trim
 
-            Session("PrntIDs") = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1) & "|" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            Session("PrntIDs") = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID) & "|" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
 
             ProcAsgnKeyFldValToSes()
             FnAssignToDataset()

@@ -206,7 +206,7 @@ Partial Public Class UL_LoanOnCashCertificate_Add
             Dim StrParentKey As String = ""
             ' The session slot is named after this key plus "CALLED", so each parent key has its
             ' own entry.
-            StrParentKey = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            StrParentKey = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
 
             ' Plain assignment first, so a repeated call replaces the earlier string instead of
             ' appending to it.

@@ -28,26 +28,26 @@ Partial Public Class UL_LoanOnCashCertificate_Add
                 ' SCR=LOC, MPT=2 and ACR=7 give "5|LOC|2|7".
                 HdnPageQryStrVal.Value = Request.QueryString("MID") & "|"
             Else
-                HdnPageQryStrVal.Value = FnRetPageHdnVal(loStrOldQryStrVal, 1) & "|"
+                HdnPageQryStrVal.Value = FnRetPageHdnVal(loStrOldQryStrVal, FnPageQryStrVal.MID) & "|"
             End If
             If Request.QueryString("SCR") <> "" Then
                 HdnPageQryStrVal.Value += Request.QueryString("SCR") & "|"
             Else
-                HdnPageQryStrVal.Value += FnRetPageHdnVal(loStrOldQryStrVal, 2) & "|"
+                HdnPageQryStrVal.Value += FnRetPageHdnVal(loStrOldQryStrVal, FnPageQryStrVal.SCR) & "|"
             End If
             If Request.QueryString("MPT") <> "" Then
                 HdnPageQryStrVal.Value += Request.QueryString("MPT") & "|"
             Else
-                HdnPageQryStrVal.Value += FnRetPageHdnVal(loStrOldQryStrVal, 3) & "|"
+                HdnPageQryStrVal.Value += FnRetPageHdnVal(loStrOldQryStrVal, FnPageQryStrVal.MPT) & "|"
             End If
             If Request.QueryString("ACR") <> "" Then
                 HdnPageQryStrVal.Value += Request.QueryString("ACR")
             Else
-                HdnPageQryStrVal.Value += FnRetPageHdnVal(loStrOldQryStrVal, 4)
+                HdnPageQryStrVal.Value += FnRetPageHdnVal(loStrOldQryStrVal, FnPageQryStrVal.ACR)
             End If
             ' HdnStrTag changes only when the fourth key is non-empty; otherwise it keeps its
             ' earlier value.
-            If FnRetPageHdnVal(HdnPageQryStrVal.Value, 4) <> "" Then HdnStrTag.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            If FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR) <> "" Then HdnStrTag.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
         Catch
             Throw
         End Try
@@ -126,7 +126,7 @@ Partial Public Class UL_LoanOnCashCertificate_Add
     Private Function FnGetItAction()
         Try
             Dim lostrScrKey As String
-            lostrScrKey = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            lostrScrKey = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             ' Both session entries are keyed by the screen key, the second field of
             ' HdnPageQryStrVal. The action is replayed only when both entries exist.
             If Session(lostrScrKey & "PrntTlBarAXN") IsNot Nothing Then

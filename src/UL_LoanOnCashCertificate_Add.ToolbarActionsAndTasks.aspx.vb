@@ -370,7 +370,7 @@ Partial Public Class UL_LoanOnCashCertificate_Add
             ViewState("FocusToCtrl") = Nothing
             ' The parent toolbar action is stored in session under the full screen id plus
             ' "PrntTlBarAXN". For screen "S1" the key is "S1PrntTlBarAXN".
-            Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + "PrntTlBarAXN") = Nothing
+            Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + "PrntTlBarAXN") = Nothing
             ViewState("OMTaskGroup") = Nothing
             FnChangeColValues("evTaskName", "", False)
             FnClearCtls()
@@ -549,10 +549,10 @@ Partial Public Class UL_LoanOnCashCertificate_Add
             Dim StrAcr As String
             Dim ObjTmp As Object
 
-            StrMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            StrMptId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
-            StrAcr = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            StrMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
+            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
+            StrMptId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
+            StrAcr = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
             ObjTmp = FnRetValues()
             If ObjTmp <> "-1" Then
                 FnShowMsgPage(ToolTxt.Value.Trim, False)
@@ -736,7 +736,7 @@ Partial Public Class UL_LoanOnCashCertificate_Add
     '=====================================================================================================
     Private Sub ProcAsgnCaptn(ByRef xmlDoc As XmlDocument, ByVal DView As DataView)
         Try
-            Dim strMenuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            Dim strMenuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
             Dim ctr As Integer
             Dim NodeList As XmlNodeList
             Dim Node As XmlNode
@@ -784,7 +784,7 @@ Partial Public Class UL_LoanOnCashCertificate_Add
             If Request.QueryString("MID") <> "" Then
                 StrMenuId = Request.QueryString("MID")
             Else
-                StrMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+                StrMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
             End If
 
             CurDate = Now
@@ -792,7 +792,7 @@ Partial Public Class UL_LoanOnCashCertificate_Add
             ' Serial passed to FnGetChildMnuDetl, built from user id, full screen id, date, two
             ' spaces and time of day. With user "U01" and screen "S1" it reads "U01S1" + date + "
             ' 10:15:30.1234567"; TimeSpan.ToString adds the fraction only when it is not zero.
-            StrSlno = Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Format(CurDate.Date, Global_asax.DateFormat) + "  " + CurTime.ToString
+            StrSlno = Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + Format(CurDate.Date, Global_asax.DateFormat) + "  " + CurTime.ToString
             ' The menu depends on the user's job role in session, so the same screen can show
             ' different children per role.
             ds = ObjOmMgr.FnGetChildMnuDetl(StrSlno, StrToolTxt, Session("evUsrId"), StrMenuId, Session("evJobRole"))

@@ -121,7 +121,7 @@ Partial Public Class UL_LoanOnCashCertificate_View
                     Session("BtnTriggered") = "BtnUp"
                 End If
                 ViewState("IsFromPostBack") = "False"
-                Dim strScrCode As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+                Dim strScrCode As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
                 Session(strScrCode & "EntColl") = Nothing
                 Session(strScrCode & "Dsflds") = Nothing
             Else
@@ -215,8 +215,8 @@ Partial Public Class UL_LoanOnCashCertificate_View
     Private Sub btnChildMnu_ServerClick(sender As Object, e As System.EventArgs) Handles btnChildMnu.ServerClick
 
         Try
-            Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "PrntTlBarAXN") = ToolTxt.Value.Trim
-            Session("PrntIDs") = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1) & "|" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "PrntTlBarAXN") = ToolTxt.Value.Trim
+            Session("PrntIDs") = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID) & "|" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
 
             ProcAsgnKeyFldValToSes()
             FnAssignToDataset()
@@ -351,10 +351,10 @@ Partial Public Class UL_LoanOnCashCertificate_View
             ColnEntVar(3).Add(Session("evLogTime"), "INNERTEXT")
             ColnEntVar(3).Add("evLogTime", "NAME")
             ColnEntVar(4) = New Collection
-            ColnEntVar(4).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), "INNERTEXT")
+            ColnEntVar(4).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), "INNERTEXT")
             ColnEntVar(4).Add("evMnuId", "NAME")
             ColnEntVar(5) = New Collection
-            ColnEntVar(5).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2), "INNERTEXT")
+            ColnEntVar(5).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR), "INNERTEXT")
             ColnEntVar(5).Add("evScrId", "NAME")
             ColnEntVar(6) = New Collection
             ColnEntVar(6).Add("Z", "INNERTEXT")
@@ -385,7 +385,7 @@ Partial Public Class UL_LoanOnCashCertificate_View
             ColnEntVar(13).Add("evBrDefLangId", "NAME")
 
             ColnEntVar(14) = New Collection
-            ColnEntVar(14).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, 4), "INNERTEXT")
+            ColnEntVar(14).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR), "INNERTEXT")
             ColnEntVar(14).Add("evAccessRights", "NAME")
 
             ColnEntVar(15) = New Collection

@@ -22,12 +22,12 @@ Partial Class UL_LoanOnCashCertificate_View
     Private Function FnGHUToolBarAction(ByVal Action As String, Optional ByVal blnFrmShowMsg As Boolean = False)
         Dim StrMnuId, StrScrId, StrMptId, StrAcr As String
         Try
-            StrMnuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            StrMptId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
-            StrAcr = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            StrMnuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
+            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
+            StrMptId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
+            StrAcr = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
             If ToolTxt.Value.Trim() = "G" Then
-                If blnFrmShowMsg <> True Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "GetDraft")
+                If blnFrmShowMsg <> True Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "GetDraft")
                 If FnRtnColValue("evOprtnTag") = "V" Then
                     Session.Add(StrScrId & "CALLED", "G")
                     FnChangeColValues("evOprtnTag", "G")
@@ -45,7 +45,7 @@ Partial Class UL_LoanOnCashCertificate_View
                     AsgnDsfldsintoSession()
                 End If
             ElseIf ToolTxt.Value.Trim() = "H" Then
-                If blnFrmShowMsg <> True Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "History")
+                If blnFrmShowMsg <> True Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "History")
                 If FnRtnColValue("evOprtnTag") = "V" Then
                     Session.Add(StrScrId & "CALLED", "H")
                     FnChangeColValues("evOprtnTag", "H")
@@ -65,7 +65,7 @@ Partial Class UL_LoanOnCashCertificate_View
             ElseIf ToolTxt.Value.Trim() = "U" Then
 
 
-                If blnFrmShowMsg <> True Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "GetUnauthorised")
+                If blnFrmShowMsg <> True Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "GetUnauthorised")
                 If FnRtnColValue("evOprtnTag") = "V" Then
                     Session.Add(StrScrId & "CALLED", "U")
                     FnChangeColValues("evOprtnTag", "U")
@@ -97,7 +97,7 @@ Partial Class UL_LoanOnCashCertificate_View
             strItemName = Request.Form("txtGetIt").ToUpper
 
             column = New Collection
-            column = objUIFunctions.FnGetItCommon(strItemName, FnRetPageHdnVal(HdnPageQryStrVal.Value, 2), Session("evUsrId"), Session("evJobRole"))
+            column = objUIFunctions.FnGetItCommon(strItemName, FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR), Session("evUsrId"), Session("evJobRole"))
 
             If IsNothing(column) Then
                 SetFocus("txtGetIt")

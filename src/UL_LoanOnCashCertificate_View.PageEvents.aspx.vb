@@ -60,7 +60,7 @@ Partial Public Class UL_LoanOnCashCertificate_View
             Session("UNQID") = Session.SessionID
             Dim StrAppRes() As String
             'Check Whether The Screen Is Accessed Through The Dash Board
-            StrAppRes = objSecurity.FuncisMnuValid(CStr(Session("UNQID")), Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now().Date(), Global_asax.DateFormat) + "  " + Now().TimeOfDay.ToString(), Session("evBrId"), Session("evJobRole"), StrErrMsg)
+            StrAppRes = objSecurity.FuncisMnuValid(CStr(Session("UNQID")), Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now().Date(), Global_asax.DateFormat) + "  " + Now().TimeOfDay.ToString(), Session("evBrId"), Session("evJobRole"), StrErrMsg)
             ' Any value but "-1" in StrAppRes(0) means the menu check failed. The first failure
             ' shows StrAppRes(1) on the message page and sets IsFromPostBack; once that flag is in
             ' view state, later failures call ProcBtnUp instead.
@@ -153,7 +153,7 @@ Partial Public Class UL_LoanOnCashCertificate_View
                 ViewState.Item("StrDetXmlSchema") = StrDetXmlSchema
 
                 'Initialize the audit trail.
-                objAudTrl.FnCallFrmUIInsertAudit(CStr(Session("UNQID")), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now().Date(), Global_asax.DateFormat), "PageLoad")
+                objAudTrl.FnCallFrmUIInsertAudit(CStr(Session("UNQID")), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now().Date(), Global_asax.DateFormat), "PageLoad")
 
                 'Populate The Combo Boxes
                 FnFillcombo(CBOSplRateID, "SplRt")
@@ -176,7 +176,7 @@ Partial Public Class UL_LoanOnCashCertificate_View
                         Session.Remove("BtnTriggered")
                         Session.Remove("PrntIDs")
                         Dim strUpTskLst As String
-                        strUpTskLst = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "PrntTlBarAXN")
+                        strUpTskLst = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "PrntTlBarAXN")
                         ' An empty parent toolbar action ends Page_Load here, so the entity
                         ' collection and dataset are not saved back to storage or session on this
                         ' request.
@@ -188,10 +188,10 @@ Partial Public Class UL_LoanOnCashCertificate_View
                         FnChangeColValues("evOprtnTag", strUpTskLst, False)
                         GetEntColFrmStorage()
                         GetDsfldsFrmSession()
-                        Session("Dsflds") = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "Dsflds")
+                        Session("Dsflds") = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "Dsflds")
                         FnExecuteTask(False)
                         FnRetriveFromDs()
-                        ToolTxt.Value = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "PrntTlBarAXN")
+                        ToolTxt.Value = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "PrntTlBarAXN")
                         FnToolbarActions(ToolTxt.Value, True)
                         ' dsFlds is replaced with the dataset put in Session("Dsflds") above, the
                         ' session copy is dropped, and the controls are filled again from it.
@@ -265,7 +265,7 @@ Partial Public Class UL_LoanOnCashCertificate_View
     Private Sub Page_PreRender(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.PreRender
         Try
             Dim strPageId As String
-            strPageId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            strPageId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             'This Code Will Remove The BtnUp Session And Any Other Selected Rows Id's Saved.
             If IsPostBack = False Then
                 ' These page-keyed entries are removed only on the first load, after Page_Load has

@@ -151,7 +151,7 @@ Partial Public Class UL_LoanOnCashCertificate_View
     ''' </summary>
     Public Function ProcAsgnKeyFldValToSes()
         Try
-            Dim StrScrId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            Dim StrScrId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             ' This is a plain assignment, so an older value under this key is replaced, not
             ' appended to.
             Session(StrScrId & "CALLED") = StrScrId + StrSeperator

@@ -23,25 +23,25 @@ Partial Public Class UL_LoanOnCashCertificate_View
             If Request.QueryString("MID") <> "" Then
                 HdnPageQryStrVal.Value = Request.QueryString("MID") & "|"
             Else
-                HdnPageQryStrVal.Value = FnRetPageHdnVal(StrHdnPageQryStrVal, 1) & "|"
+                HdnPageQryStrVal.Value = FnRetPageHdnVal(StrHdnPageQryStrVal, FnPageQryStrVal.MID) & "|"
             End If
             If Request.QueryString("SCR") <> "" Then
                 HdnPageQryStrVal.Value &= Request.QueryString("SCR") & "|"
             Else
-                HdnPageQryStrVal.Value &= FnRetPageHdnVal(StrHdnPageQryStrVal, 2) & "|"
+                HdnPageQryStrVal.Value &= FnRetPageHdnVal(StrHdnPageQryStrVal, FnPageQryStrVal.SCR) & "|"
             End If
             If Request.QueryString("MPT") <> "" Then
                 HdnPageQryStrVal.Value &= Request.QueryString("MPT") & "|"
             Else
-                HdnPageQryStrVal.Value &= FnRetPageHdnVal(StrHdnPageQryStrVal, 3) & "|"
+                HdnPageQryStrVal.Value &= FnRetPageHdnVal(StrHdnPageQryStrVal, FnPageQryStrVal.MPT) & "|"
             End If
             If Request.QueryString("ACR") <> "" Then
                 HdnPageQryStrVal.Value &= Request.QueryString("ACR")
             Else
-                HdnPageQryStrVal.Value &= FnRetPageHdnVal(StrHdnPageQryStrVal, 4)
+                HdnPageQryStrVal.Value &= FnRetPageHdnVal(StrHdnPageQryStrVal, FnPageQryStrVal.ACR)
             End If
-            If FnRetPageHdnVal(HdnPageQryStrVal.Value, 4) <> "" Then
-                HdnStrTag.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            If FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR) <> "" Then
+                HdnStrTag.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
             End If
 
         Catch
@@ -107,7 +107,7 @@ Partial Public Class UL_LoanOnCashCertificate_View
     Private Function FnGetItAction()
         Try
             Dim StrCalledFrmSession As String
-            StrCalledFrmSession = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            StrCalledFrmSession = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If Not Session(StrCalledFrmSession & "PrntTlBarAXN") Is Nothing Then
                 If Not Session(StrCalledFrmSession & "CALLED") Is Nothing Then
                     FnChangeColValues("evOprtnTag", Session(StrCalledFrmSession & "PrntTlBarAXN"), False)

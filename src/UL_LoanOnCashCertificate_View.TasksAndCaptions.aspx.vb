@@ -66,7 +66,7 @@ Partial Public Class UL_LoanOnCashCertificate_View
 
             ' Resource keys are the menu id from field 1 of the hidden value, then "_" and
             ' the control name, e.g. the menu id followed by "_BrID".
-            Dim strMenuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            Dim strMenuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
             '---->DETAIL CAPTIONS
             LTXTPGCaption.Text = FnAsgnCaptn(xmlDoc, "Loan On Cash Certificate", "PGCaption", objTdll.FNReadResource(strMenuId & "_PGCaption", strlang, "CAPTION"))
             ' Each label passes an English default, the control name and the resource text read in
@@ -118,7 +118,7 @@ Partial Public Class UL_LoanOnCashCertificate_View
     Private Sub ProcAsgnCaptn(ByRef xmlDoc As XmlDocument, ByVal DView As DataView)
         Try
             Dim XMLNote As XmlNodeList
-            Dim strMenuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            Dim strMenuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
             Dim Xpath As String
             Dim Node As XmlNode
             Dim i As Integer
@@ -155,13 +155,13 @@ Partial Public Class UL_LoanOnCashCertificate_View
             If Request.QueryString("MID") <> "" Then
                 StrPageId = Request.QueryString("MID")
             Else
-                StrPageId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+                StrPageId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
             End If
 
             ' The first argument joins the user id, field 2 of the hidden value, today's date in
             ' the application date format, two spaces and the time of day.
             Dim dtNow As DateTime = Now
-            dsMenu = ObjOmMgr.FnGetChildMnuDetl(Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString, StrToolTxt, Session("evUsrId"), StrPageId, Session("evJobRole"))
+            dsMenu = ObjOmMgr.FnGetChildMnuDetl(Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString, StrToolTxt, Session("evUsrId"), StrPageId, Session("evJobRole"))
 
             'ADD DATA RELATIONS FOR ALL TABLES
             dsMenu.DataSetName = "menubars"

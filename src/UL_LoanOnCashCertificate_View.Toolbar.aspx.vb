@@ -31,10 +31,10 @@ Partial Public Class UL_LoanOnCashCertificate_View
             ' Positions 1 to 4 of the hidden query-string value hold the menu, screen, menu
             ' path and ACR values. They are copied into every redirect below, so their order
             ' must match the query string built there.
-            strMnuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            strMptId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
-            strACR = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            strMnuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
+            strMptId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
+            strACR = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
             ' Each case follows the same order. It writes an audit row, then, if the screen is in
             ' view mode ("V"), records the action, sets the tag, stores the fields and redirects
             ' to the entry page. Otherwise it sets the tag and runs this page's handler for the
@@ -45,7 +45,7 @@ Partial Public Class UL_LoanOnCashCertificate_View
                         ' Skipped when blnFrmShowMsg is True, so a call that comes from a message
                         ' display writes no audit row. Only the date part of Now is formatted, so
                         ' rows carry no time of day.
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Draft")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Draft")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
 
@@ -77,7 +77,7 @@ Partial Public Class UL_LoanOnCashCertificate_View
                     End If
                 Case "V" 'View
                     If Not blnFrmShowMsg Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "View")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "View")
                     End If
                     ' View has no redirect branch; it always sets the tag and runs
                     ' ProcMainPgOpenAction, even when the screen is already in view mode.
@@ -86,7 +86,7 @@ Partial Public Class UL_LoanOnCashCertificate_View
 
                 Case "D" 'Delete
                     If Not blnFrmShowMsg Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Delete")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Delete")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
 
@@ -108,7 +108,7 @@ Partial Public Class UL_LoanOnCashCertificate_View
                     End If
                 Case "N" 'New
                     If Not blnFrmShowMsg Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Add")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Add")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
 
@@ -130,7 +130,7 @@ Partial Public Class UL_LoanOnCashCertificate_View
                     End If
                 Case "M" 'Modify
                     If Not blnFrmShowMsg Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Modify")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Modify")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(strScrId & "CALLED", "M")
@@ -151,7 +151,7 @@ Partial Public Class UL_LoanOnCashCertificate_View
                     End If
                 Case "Z" 'Cancel
                     If Not blnFrmShowMsg Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Cancel")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Cancel")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
 
@@ -185,7 +185,7 @@ Partial Public Class UL_LoanOnCashCertificate_View
 
                 Case "C" 'Confirm/Submit
                     If Not blnFrmShowMsg Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Confirm")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Confirm")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
 
@@ -210,7 +210,7 @@ Partial Public Class UL_LoanOnCashCertificate_View
 
                 Case "A" 'Approve/Authorise
                     If Not blnFrmShowMsg Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Approval")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Approval")
                     End If
 
                     If FnRtnColValue("evOprtnTag") = "V" Then
@@ -234,7 +234,7 @@ Partial Public Class UL_LoanOnCashCertificate_View
 
                 Case "R" 'Reject
                     If Not blnFrmShowMsg Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Reject")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Reject")
                     End If
 
                     If FnRtnColValue("evOprtnTag") = "V" Then
@@ -258,7 +258,7 @@ Partial Public Class UL_LoanOnCashCertificate_View
 
                 Case "L" 'Clear
                     If Not blnFrmShowMsg Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Clear")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Clear")
                     End If
 
                     If FnRtnColValue("evOprtnTag") = "V" Then
@@ -282,7 +282,7 @@ Partial Public Class UL_LoanOnCashCertificate_View
                     End If
                 Case "P" 'Print
                     If Not blnFrmShowMsg Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Print")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Print")
                     End If
                     FnChangeColValues("evOprtnTag", Action) 'Flag indicates End of QueryMode
                     ProcPrintAction()
@@ -292,7 +292,7 @@ Partial Public Class UL_LoanOnCashCertificate_View
                     FnChangeColValues("evOprtnTag", Me.ViewState("PreTBAction"))
                 Case "H" 'History
                     If Not blnFrmShowMsg Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "History")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "History")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
 
@@ -317,7 +317,7 @@ Partial Public Class UL_LoanOnCashCertificate_View
                     End If
                 Case "G" 'Draft History
                     If Not blnFrmShowMsg Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "GetDraft")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "GetDraft")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
 
@@ -340,7 +340,7 @@ Partial Public Class UL_LoanOnCashCertificate_View
                     End If
                 Case "U" 'Get Unauthrised
                     If Not blnFrmShowMsg Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "GetUnauthorised")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "GetUnauthorised")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
 
@@ -366,7 +366,7 @@ Partial Public Class UL_LoanOnCashCertificate_View
 
                 Case "E" 'Execute
                     If Not blnFrmShowMsg Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Execute")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Execute")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
 

@@ -36,14 +36,14 @@ Partial Public Class UL_PDCScreen_NEW_EMP
 
             ' HdnPageQryStrVal holds "MnuId|ScreenId|MenuPath|AccessRights", as FnGetIt builds it,
             ' so positions 1 to 4 give menu id, screen id, menu path and access rights.
-            Dim StrMnuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            Dim StrScrId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            Dim StrMnuPth As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
-            Dim StrAccsRgt As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            Dim StrMnuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
+            Dim StrScrId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
+            Dim StrMnuPth As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
+            Dim StrAccsRgt As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
             If ToolTxt.Value.Trim = "G" Then
                 ' When blnFrmShowMsg is True, no audit row is written for this action.
                 If Not (blnFrmShowMsg) Then
-                    objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format((Now.Date), Global_asax.DateFormat), "GetDraft")
+                    objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format((Now.Date), Global_asax.DateFormat), "GetDraft")
                 End If
                 ' In "V" mode the action is not filled in place; the mode is stored and the add
                 ' page is opened instead.
@@ -73,7 +73,7 @@ Partial Public Class UL_PDCScreen_NEW_EMP
                 End If
             ElseIf ToolTxt.Value.Trim = "H" Then
                 If Not (blnFrmShowMsg) Then
-                    objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format((Now.Date), Global_asax.DateFormat), "History")
+                    objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format((Now.Date), Global_asax.DateFormat), "History")
                 End If
                 If FnRtnColValue("evOprtnTag") = "V" Then
                     Session.Add(StrScrId & "CALLED", "H")
@@ -93,7 +93,7 @@ Partial Public Class UL_PDCScreen_NEW_EMP
                 End If
             ElseIf ToolTxt.Value.Trim = "U" Then
                 If Not (blnFrmShowMsg) Then
-                    objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format((Now.Date), Global_asax.DateFormat), "GetUnauthorised")
+                    objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format((Now.Date), Global_asax.DateFormat), "GetUnauthorised")
                 End If
                 If FnRtnColValue("evOprtnTag") = "V" Then
                     Session.Add(StrScrId & "CALLED", "U")
@@ -191,7 +191,7 @@ Partial Public Class UL_PDCScreen_NEW_EMP
             Dim StrPagetoCall As String = Request.Form("txtGetIt").ToUpper
             Dim CollPageInfo As New Collection
 
-            CollPageInfo = objUIFunctions.FnGetItCommon(StrPagetoCall, FnRetPageHdnVal(HdnPageQryStrVal.Value, 2), Session("evUsrId"), Session("evJobRole"))
+            CollPageInfo = objUIFunctions.FnGetItCommon(StrPagetoCall, FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR), Session("evUsrId"), Session("evJobRole"))
             ' Nothing means the typed screen could not be resolved; focus goes back to the box and
             ' the page stays as it is.
             If IsNothing(CollPageInfo) Then

@@ -104,7 +104,7 @@ Partial Public Class UL_PDCScreen_NEW_EMP
             Dim strarrMnuValidity() As String
             ' UNQID is set to the session id just above so the menu check and the audit entry
             ' share it. The time argument is the formatted date, two spaces, then the time of day.
-            strarrMnuValidity = objSecurity.FuncisMnuValid(Session("UNQID"), Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat) & "  " & Now().TimeOfDay.ToString, Session("evBrId"), Session("evJobRole"), StrErrMsg)
+            strarrMnuValidity = objSecurity.FuncisMnuValid(Session("UNQID"), Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat) & "  " & Now().TimeOfDay.ToString, Session("evBrId"), Session("evJobRole"), StrErrMsg)
 
             ' Any value other than "-1" fails the menu check. The first failure shows the message
             ' from element 1 and marks IsFromPostBack. A later request that arrives with that mark
@@ -174,7 +174,7 @@ Partial Public Class UL_PDCScreen_NEW_EMP
                 objOMan.ScrXmlSchema = StrDetXmlSchema
                 ViewState("StrDetXmlSchema") = StrDetXmlSchema
                 '---------- Audit trail --------'
-                objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "PageLoad")
+                objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "PageLoad")
                 '---------- Audit trail --------'
                 Dim strFiledDateFormat As String
 
@@ -198,7 +198,7 @@ Partial Public Class UL_PDCScreen_NEW_EMP
                         Session.Remove("BtnTriggered")
                         Session.Remove("PrntIDs")
                         Dim StrOprtnTag As String
-                        StrOprtnTag = Session.Item(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + "PrntTlBarAXN")
+                        StrOprtnTag = Session.Item(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + "PrntTlBarAXN")
 
                         ' When the parent page left no toolbar action under this page's name,
                         ' loading stops here. This also skips writing the entity variables and
@@ -213,10 +213,10 @@ Partial Public Class UL_PDCScreen_NEW_EMP
                         ' The parent's stored field data is staged under the plain Dsflds key for
                         ' the task and toolbar calls. It is then read back into dsFlds and
                         ' removed, so the staging key does not outlive this request.
-                        Session("Dsflds") = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + "Dsflds")
+                        Session("Dsflds") = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + "Dsflds")
                         FnExecuteTask(False)
                         FnRetriveFromDs()
-                        ToolTxt.Value = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + "PrntTlBarAXN")
+                        ToolTxt.Value = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + "PrntTlBarAXN")
                         FnToolbarActions(ToolTxt.Value, True)
                         dsFlds = CType(Session.Item("Dsflds"), DataSet)
                         Session.Remove("Dsflds")
@@ -225,7 +225,7 @@ Partial Public Class UL_PDCScreen_NEW_EMP
                 End If
                 ' An action pressed in V mode comes back here as its letter in CALLED (Get It's
                 ' hand-over puts the keys there): it runs on the viewed record.
-                Dim StrCalled As String = Session.Item(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + "CALLED")
+                Dim StrCalled As String = Session.Item(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + "CALLED")
                 If Len(StrCalled) = 1 Then
                     GetDsfldsFrmSession()
                     FnRetriveFromDs()
@@ -287,7 +287,7 @@ Partial Public Class UL_PDCScreen_NEW_EMP
         Try
 
             Dim strScreenId, StrScript As String
-            strScreenId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            strScreenId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
 
             If Not IsPostBack Then
 
@@ -467,7 +467,7 @@ Partial Public Class UL_PDCScreen_NEW_EMP
                 ViewState("IsFromPostBack") = "False"
 
                 Dim strScreenId As String
-                strScreenId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+                strScreenId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
                 Session(strScreenId + "EntColl") = Nothing
                 Session(strScreenId + "Dsflds") = Nothing
 

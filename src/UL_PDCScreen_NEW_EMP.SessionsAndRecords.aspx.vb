@@ -93,27 +93,27 @@ Partial Public Class UL_PDCScreen_NEW_EMP
             If Not Request.QueryString("MID") = "" Then
                 HdnPageQryStrVal.Value = Request.QueryString("MID") & "|"
             Else
-                HdnPageQryStrVal.Value = FnRetPageHdnVal(StrPrevVal, 1) & "|"
+                HdnPageQryStrVal.Value = FnRetPageHdnVal(StrPrevVal, FnPageQryStrVal.MID) & "|"
             End If
             If Not Request.QueryString("SCR") = "" Then
                 HdnPageQryStrVal.Value = HdnPageQryStrVal.Value & Request.QueryString("SCR") & "|"
             Else
-                HdnPageQryStrVal.Value = HdnPageQryStrVal.Value & FnRetPageHdnVal(StrPrevVal, 2) & "|"
+                HdnPageQryStrVal.Value = HdnPageQryStrVal.Value & FnRetPageHdnVal(StrPrevVal, FnPageQryStrVal.SCR) & "|"
             End If
             If Not Request.QueryString("MPT") = "" Then
                 HdnPageQryStrVal.Value = HdnPageQryStrVal.Value & Request.QueryString("MPT") & "|"
             Else
-                HdnPageQryStrVal.Value = HdnPageQryStrVal.Value & FnRetPageHdnVal(StrPrevVal, 3) & "|"
+                HdnPageQryStrVal.Value = HdnPageQryStrVal.Value & FnRetPageHdnVal(StrPrevVal, FnPageQryStrVal.MPT) & "|"
             End If
             If Not Request.QueryString("ACR") = "" Then
                 HdnPageQryStrVal.Value = HdnPageQryStrVal.Value & Request.QueryString("ACR")
             Else
-                HdnPageQryStrVal.Value = HdnPageQryStrVal.Value & FnRetPageHdnVal(StrPrevVal, 4)
+                HdnPageQryStrVal.Value = HdnPageQryStrVal.Value & FnRetPageHdnVal(StrPrevVal, FnPageQryStrVal.ACR)
             End If
             ' The rights tag is overwritten only when the fourth part is non-empty, so an empty
             ' rights value leaves the earlier tag in place.
-            If Not FnRetPageHdnVal(HdnPageQryStrVal.Value, 4) = "" Then
-                HdnStrTag.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            If Not FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR) = "" Then
+                HdnStrTag.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
             End If
         Catch ex As Exception
             Throw
@@ -171,7 +171,7 @@ Partial Public Class UL_PDCScreen_NEW_EMP
     Private Function FnGetItAction()
         Try
             Dim strScreenId As String
-            strScreenId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            strScreenId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             ' Session keys are prefixed with the screen part of the hidden value, so each screen
             ' keeps its own parent action and called key string. Both must be present before
             ' anything is applied.

@@ -33,7 +33,7 @@ Partial Public Class UL_PDCScreen_NEW_EMP
             ViewState("PreTBAction") = Right(FnRtnColValue("evOprtnTag"), 1)
             ' Positions 1 to 4 of the hidden query-string value give the menu id, screen id,
             ' method position and ACR. These are sent back on every redirect below.
-            Dim StrMnuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2), StrMthPos = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3), StrAcr = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            Dim StrMnuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR), StrMthPos = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT), StrAcr = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
             Dim StrAction As String = Action
             ' An action letter with no matching Case does nothing here except the storage calls
             ' after the Select.
@@ -42,7 +42,7 @@ Partial Public Class UL_PDCScreen_NEW_EMP
                     If Not blnFrmShowMsg Then
                         ' An audit row is written only when blnFrmShowMsg is False. The same check
                         ' guards the audit call in every branch.
-                        objAudTrl.FnCallFrmUIInsertAudit(CStr(Session.Item("UNQID")), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Draft")
+                        objAudTrl.FnCallFrmUIInsertAudit(CStr(Session.Item("UNQID")), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Draft")
                     End If
                     ' In view mode the command is not run on this page. The called letter and the
                     ' new tag are stored, entity columns and dataset fields are saved, and the
@@ -72,7 +72,7 @@ Partial Public Class UL_PDCScreen_NEW_EMP
                 ' before rebinding both grids.
                 Case "V"    ' View Mode
                     If Not blnFrmShowMsg Then
-                        objAudTrl.FnCallFrmUIInsertAudit(CStr(Session.Item("UNQID")), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "View")
+                        objAudTrl.FnCallFrmUIInsertAudit(CStr(Session.Item("UNQID")), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "View")
                     End If
                     FnChangeColValues("evOprtnTag", Action, False)
                     ProcMainPgOpenAction()
@@ -80,7 +80,7 @@ Partial Public Class UL_PDCScreen_NEW_EMP
                     FnGridView1()
                 Case "D"    ' Delete
                     If Not blnFrmShowMsg Then
-                        objAudTrl.FnCallFrmUIInsertAudit(CStr(Session.Item("UNQID")), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Delete")
+                        objAudTrl.FnCallFrmUIInsertAudit(CStr(Session.Item("UNQID")), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Delete")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(StrScrId & "CALLED", "D")
@@ -102,7 +102,7 @@ Partial Public Class UL_PDCScreen_NEW_EMP
                     End If
                 Case "N"    ' Add
                     If Not blnFrmShowMsg Then
-                        objAudTrl.FnCallFrmUIInsertAudit(CStr(Session.Item("UNQID")), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Add")
+                        objAudTrl.FnCallFrmUIInsertAudit(CStr(Session.Item("UNQID")), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Add")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(StrScrId & "CALLED", "N")
@@ -124,7 +124,7 @@ Partial Public Class UL_PDCScreen_NEW_EMP
                     ' about to be redirected.
                     FnGridProperty(2)
                     If Not blnFrmShowMsg Then
-                        objAudTrl.FnCallFrmUIInsertAudit(CStr(Session.Item("UNQID")), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Modify")
+                        objAudTrl.FnCallFrmUIInsertAudit(CStr(Session.Item("UNQID")), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Modify")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(StrScrId & "CALLED", "M")
@@ -147,7 +147,7 @@ Partial Public Class UL_PDCScreen_NEW_EMP
                 Case "Z"    ' Cancel
                     FnGridProperty(3)
                     If Not blnFrmShowMsg Then
-                        objAudTrl.FnCallFrmUIInsertAudit(CStr(Session.Item("UNQID")), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Cancel")
+                        objAudTrl.FnCallFrmUIInsertAudit(CStr(Session.Item("UNQID")), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Cancel")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(StrScrId & "CALLED", "Z")
@@ -173,7 +173,7 @@ Partial Public Class UL_PDCScreen_NEW_EMP
                     ' check, so this also happens on the redirect path.
                     FnGridUpdate()
                     If Not blnFrmShowMsg Then
-                        objAudTrl.FnCallFrmUIInsertAudit(CStr(Session.Item("UNQID")), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Confirm")
+                        objAudTrl.FnCallFrmUIInsertAudit(CStr(Session.Item("UNQID")), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Confirm")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(StrScrId & "CALLED", "C")
@@ -191,7 +191,7 @@ Partial Public Class UL_PDCScreen_NEW_EMP
                     End If
                 Case "A"    ' Approval
                     If Not blnFrmShowMsg Then
-                        objAudTrl.FnCallFrmUIInsertAudit(CStr(Session.Item("UNQID")), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Approval")
+                        objAudTrl.FnCallFrmUIInsertAudit(CStr(Session.Item("UNQID")), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Approval")
                     End If
 
                     If FnRtnColValue("evOprtnTag") = "V" Then
@@ -213,7 +213,7 @@ Partial Public Class UL_PDCScreen_NEW_EMP
 
                 Case "R"    'Reject
                     If Not blnFrmShowMsg Then
-                        objAudTrl.FnCallFrmUIInsertAudit(CStr(Session.Item("UNQID")), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Reject")
+                        objAudTrl.FnCallFrmUIInsertAudit(CStr(Session.Item("UNQID")), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Reject")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(StrScrId & "CALLED", "R")
@@ -235,7 +235,7 @@ Partial Public Class UL_PDCScreen_NEW_EMP
 
                     'Clear
                     If Not blnFrmShowMsg Then
-                        objAudTrl.FnCallFrmUIInsertAudit(CStr(Session.Item("UNQID")), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Clear")
+                        objAudTrl.FnCallFrmUIInsertAudit(CStr(Session.Item("UNQID")), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Clear")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(StrScrId & "CALLED", "L")
@@ -256,14 +256,14 @@ Partial Public Class UL_PDCScreen_NEW_EMP
                 ' of ProcPrintAction.
                 Case "P"    ' Print
                     If Not blnFrmShowMsg Then
-                        objAudTrl.FnCallFrmUIInsertAudit(CStr(Session.Item("UNQID")), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Print")
+                        objAudTrl.FnCallFrmUIInsertAudit(CStr(Session.Item("UNQID")), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Print")
                     End If
                     FnChangeColValues("evOprtnTag", Action, False)
                     ProcPrintAction()
                     FnChangeColValues("evOprtnTag", ViewState("PreTBAction"), False)
                 Case "H"    ' History
                     If Not blnFrmShowMsg Then
-                        objAudTrl.FnCallFrmUIInsertAudit(CStr(Session.Item("UNQID")), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "History")
+                        objAudTrl.FnCallFrmUIInsertAudit(CStr(Session.Item("UNQID")), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "History")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(StrScrId & "CALLED", "H")
@@ -282,7 +282,7 @@ Partial Public Class UL_PDCScreen_NEW_EMP
 
                 Case "G"   ' GetDraft 
                     If Not blnFrmShowMsg Then
-                        objAudTrl.FnCallFrmUIInsertAudit(CStr(Session.Item("UNQID")), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "GetDraft")
+                        objAudTrl.FnCallFrmUIInsertAudit(CStr(Session.Item("UNQID")), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "GetDraft")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(StrScrId & "CALLED", "G")
@@ -301,7 +301,7 @@ Partial Public Class UL_PDCScreen_NEW_EMP
 
                 Case "U"    'GetUnAuthorised
                     If Not blnFrmShowMsg Then
-                        objAudTrl.FnCallFrmUIInsertAudit(CStr(Session.Item("UNQID")), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "GetUnauthorised")
+                        objAudTrl.FnCallFrmUIInsertAudit(CStr(Session.Item("UNQID")), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "GetUnauthorised")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(StrScrId & "CALLED", "U")
@@ -321,7 +321,7 @@ Partial Public Class UL_PDCScreen_NEW_EMP
                     End If
                 Case "E"    'Execute
                     If Not blnFrmShowMsg Then
-                        objAudTrl.FnCallFrmUIInsertAudit(CStr(Session.Item("UNQID")), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Execute")
+                        objAudTrl.FnCallFrmUIInsertAudit(CStr(Session.Item("UNQID")), "Screen", Session.Item("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Execute")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(StrScrId & "CALLED", "E")

@@ -72,7 +72,7 @@ Partial Public Class UL_PDCScreen_NEW_EMP
             ViewState("FocusToCtrl") = Nothing
             ' The parent toolbar action is stored in Session under the page key (hidden value 2),
             ' so it is dropped for this page only.
-            Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "PrntTlBarAXN") = Nothing
+            Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "PrntTlBarAXN") = Nothing
             ViewState("OMTaskGroup") = Nothing
             FnChangeColValues("evTaskName", "", False)
             FnClearCtls()
@@ -176,10 +176,10 @@ Partial Public Class UL_PDCScreen_NEW_EMP
             Dim strMenuPath As String
             Dim strAccessRights As String
             Dim ValReturned As Object
-            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            strScreenId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            strMenuPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
-            strAccessRights = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
+            strScreenId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
+            strMenuPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
+            strAccessRights = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
             ValReturned = FnRetValues()
             If ValReturned <> "-1" Then
                 FnShowMsgPage(ToolTxt.Value.Trim, False)
@@ -302,7 +302,7 @@ Partial Public Class UL_PDCScreen_NEW_EMP
 
     End Sub
     Private Sub ProcAsgnCaptn(ByRef xmlDoc As XmlDocument, ByVal DView As DataView)
-        Dim strMenuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+        Dim strMenuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
         Try
             Dim XmlNdLst As XmlNodeList
             Dim XmlNd As XmlNode
@@ -337,12 +337,12 @@ Partial Public Class UL_PDCScreen_NEW_EMP
             If Request.QueryString("MID") <> "" Then
                 strMenuId = Request.QueryString("MID")
             Else
-                strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+                strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
             End If
             ' The first argument joins the user id, the page key, today's date, two spaces and the
             ' time of day. It differs on every call.
             Dim dtNow As DateTime = Now
-            objDs = ObjOmMgr.FnGetChildMnuDetl(Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString, StrToolTxt, Session("evUsrId"), strMenuId, Session("evJobRole"))
+            objDs = ObjOmMgr.FnGetChildMnuDetl(Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString, StrToolTxt, Session("evUsrId"), strMenuId, Session("evJobRole"))
             objDs.DataSetName = "menubars"
             If objDs.Tables.Count > 0 Then
                 objDs.Tables(0).TableName = "menus"
@@ -420,7 +420,7 @@ Partial Public Class UL_PDCScreen_NEW_EMP
     Private Sub ProcAsgnValToCaptn(ByRef xmlDoc As XmlDocument)
         Try
             Dim strMenuId As String
-            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
             ' Each caption receives a default text, the control key and a resource looked up by
             ' page key, "_" and the control key. Page key "P" reads "P_ChequeNo".
             Me.LTXTPGCaption.Text = FnAsgnCaptn(xmlDoc, "PDC Batch Process", "PGCaption", objTdll.FNReadResource(strMenuId & "_PGCaption", strlang, "CAPTION"))

@@ -38,12 +38,12 @@ Partial Public Class UL_PDCScreen_NEW_EMP
 
             'Menu Id
             ColnEntVar(4) = New Collection
-            ColnEntVar(4).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), "INNERTEXT")
+            ColnEntVar(4).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), "INNERTEXT")
             ColnEntVar(4).Add("evMnuId", "NAME")
 
             'Screen Id
             ColnEntVar(5) = New Collection
-            ColnEntVar(5).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2), "INNERTEXT")
+            ColnEntVar(5).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR), "INNERTEXT")
             ColnEntVar(5).Add("evScrId", "NAME")
 
             'Operation Tag
@@ -88,7 +88,7 @@ Partial Public Class UL_PDCScreen_NEW_EMP
 
             'Access Rights
             ColnEntVar(14) = New Collection
-            ColnEntVar(14).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, 4), "INNERTEXT")
+            ColnEntVar(14).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR), "INNERTEXT")
             ColnEntVar(14).Add("evAccessRights", "NAME")
 
             'Date Time
@@ -152,8 +152,8 @@ Partial Public Class UL_PDCScreen_NEW_EMP
         Dim dsDetl As New DataSet, StrScrtyp As String, StrLnk As String, _
             StrLocLink As String, StrBtnJS As String, StrQryStr As String
         Try
-            dsDetl = ObjOmMgr.FnGetUpMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Session("evUsrId") + Now.TimeOfDay.ToString, _
-                                FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Session("evUsrId"), Session("evJobRole"))
+            dsDetl = ObjOmMgr.FnGetUpMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + Session("evUsrId") + Now.TimeOfDay.ToString, _
+                                FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Session("evUsrId"), Session("evJobRole"))
 
             If dsDetl.Tables.Count > 0 Then
                 With dsDetl.Tables(0).Rows(0)
@@ -168,7 +168,7 @@ Partial Public Class UL_PDCScreen_NEW_EMP
                     If StrScrtyp = "M" Then
                         StrBtnJS = StrLocLink
                     Else
-                        StrBtnJS = StrLocLink & "?ACR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 4) & "&MID=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 1) & "&SCR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "&MPT=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+                        StrBtnJS = StrLocLink & "?ACR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR) & "&MID=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID) & "&SCR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "&MPT=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
                     End If
 
                     HdnPageQryStrVal.Value = StrQryStr 'Retaining The Original Query String Value
@@ -191,8 +191,8 @@ Partial Public Class UL_PDCScreen_NEW_EMP
             StrLocLink As String, StrQryStr As String, StrBtnJS As String
         Try
             'Function will return dsdeatils having MenuId SCreenId, NavigUrl & AccessRights Details 
-            dsDetl = ObjOmMgr.FnGetTopMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Session("evUsrId") + Now.TimeOfDay.ToString, _
-                            FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Session("evUsrId"), Session("evJobRole"))
+            dsDetl = ObjOmMgr.FnGetTopMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + Session("evUsrId") + Now.TimeOfDay.ToString, _
+                            FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Session("evUsrId"), Session("evJobRole"))
             'For that Selected MenuId & ScrId combination.
             If dsDetl.Tables.Count > 0 Then
                 'Dataset will return only one row
@@ -208,7 +208,7 @@ Partial Public Class UL_PDCScreen_NEW_EMP
                     If StrScrtyp = "M" Then
                         StrBtnJS = StrLocLink
                     Else
-                        StrBtnJS = StrLocLink & "?ACR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 4) & "&MID=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 1) & "&SCR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "&MPT=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+                        StrBtnJS = StrLocLink & "?ACR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR) & "&MID=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID) & "&SCR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "&MPT=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
                     End If
 
                     HdnPageQryStrVal.Value = StrQryStr 'Retaining The Original Query String Value
@@ -228,7 +228,7 @@ Partial Public Class UL_PDCScreen_NEW_EMP
     Private Sub AsgnEntColintoStorage()
         Dim strScrId As String
         Try
-            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If Session(strScrId & "EntColl") Is Nothing Then
                 Session.Add(strScrId & "EntColl", ColnEntVar)
             Else
@@ -242,7 +242,7 @@ Partial Public Class UL_PDCScreen_NEW_EMP
     Private Sub GetEntColFrmStorage()
         Dim strScrId As String
         Try
-            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If Session(strScrId & "EntColl") IsNot Nothing Then
                 ColnEntVar = CType(Session(strScrId & "EntColl"), Collection())
             Else
@@ -256,7 +256,7 @@ Partial Public Class UL_PDCScreen_NEW_EMP
     Private Sub AsgnDsfldsintoSession()
         Dim strScrId As String
         Try
-            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If Session(strScrId & "Dsflds") Is Nothing Then
                 Session.Add(strScrId & "Dsflds", dsFlds)
             Else
@@ -270,7 +270,7 @@ Partial Public Class UL_PDCScreen_NEW_EMP
     Private Sub GetDsfldsFrmSession()
         Dim strScrId As String
         Try
-            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            strScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If Session(strScrId & "Dsflds") IsNot Nothing Then
                 dsFlds = DirectCast(Session(strScrId & "Dsflds"), DataSet)
             End If
@@ -304,9 +304,9 @@ Partial Public Class UL_PDCScreen_NEW_EMP
 #Region "Asssigning Enter Variable Values"
     Private Sub ProcAsgnEntValues()
         Try
-            HdnMenuID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            HdnScreenID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            tdMenuPath.InnerText = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+            HdnMenuID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
+            HdnScreenID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
+            tdMenuPath.InnerText = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
             tdBankName.InnerText = Session("evBnkName") & "-" & Session("evBrName")
             LBLCmpName.Text = CStr(Session("evCmpName"))
             tdPrdDesc.InnerText = CStr(Session("evPrdDesc"))

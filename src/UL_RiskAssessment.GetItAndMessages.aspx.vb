@@ -35,15 +35,15 @@ Partial Public Class UL_RiskAssessment
     ''' </summary>
     Private Function FnGHUToolBarAction(ByVal Action As String, Optional ByVal blnFrmShowMsg As Boolean = False)
         Try
-            Dim MnuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            Dim ScrId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            Dim MPT As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
-            Dim ACR As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            Dim MnuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
+            Dim ScrId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
+            Dim MPT As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
+            Dim ACR As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
             Select Case ToolTxt.Value.Trim()
                 Case "G"
                     ' Calls coming from message handling write no audit row.
                     If Not blnFrmShowMsg Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "GetDraft")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "GetDraft")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(ScrId & "CALLED", "G")
@@ -62,7 +62,7 @@ Partial Public Class UL_RiskAssessment
                     End If
                 Case "H"
                     If Not blnFrmShowMsg Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "History")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "History")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(ScrId & "CALLED", "H")
@@ -79,7 +79,7 @@ Partial Public Class UL_RiskAssessment
                     End If
                 Case "U"
                     If Not blnFrmShowMsg Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "GetUnauthorised")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "GetUnauthorised")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(ScrId & "CALLED", "U")
@@ -111,7 +111,7 @@ Partial Public Class UL_RiskAssessment
         Try
             Dim strGetIt As String = Request.Form.Item("txtGetIt").ToUpper
             Dim ColMnuIdDets As New Collection        ''MNUID,SCRID,MNUPATH,
-            ColMnuIdDets = objUIFunctions.FnGetItCommon(strGetIt, FnRetPageHdnVal(HdnPageQryStrVal.Value, 2), Session("evUsrId"), Session("evJobRole"))
+            ColMnuIdDets = objUIFunctions.FnGetItCommon(strGetIt, FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR), Session("evUsrId"), Session("evJobRole"))
             If IsNothing(ColMnuIdDets) Then SetFocus("txtGetIt") : Exit Function
 
             Session("BtnTriggered") = "btnGetIt"

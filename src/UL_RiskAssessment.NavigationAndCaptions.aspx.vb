@@ -34,12 +34,12 @@ Partial Public Class UL_RiskAssessment
             If Not Request.QueryString("MID") = "" Then
                 StrCurMnuId = Request.QueryString("MID")
             Else
-                StrCurMnuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+                StrCurMnuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
             End If
 
             ' The first argument joins the user id, the second hidden-field value, today's date in
             ' the application format, two spaces and the time of day.
-            ObjDtSet = ObjOmMgr.FnGetChildMnuDetl(Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Format(Now.Date, Global_asax.DateFormat) _
+            ObjDtSet = ObjOmMgr.FnGetChildMnuDetl(Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + Format(Now.Date, Global_asax.DateFormat) _
             + "  " + Now.TimeOfDay.ToString, StrToolTxt, Session("evUsrId"), StrCurMnuId, Session("evJobRole"))
 
             ObjDtSet.DataSetName = "menubars"
@@ -123,7 +123,7 @@ Partial Public Class UL_RiskAssessment
     Private Sub ProcAsgnValToCaptn(ByRef xmlDoc As XmlDocument)
         Try
             Dim strMenuId As String
-            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
 
         Catch
             Throw

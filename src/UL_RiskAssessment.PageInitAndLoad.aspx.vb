@@ -71,7 +71,7 @@ Partial Public Class UL_RiskAssessment
             Session("UNQID") = Session.SessionID
 
             Dim dtNow As DateTime = Now
-            objMnuEvt = objSecurity.FuncisMnuValid(Session("UNQID"), Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString(), Session("evBrId"), Session("evJobRole"), StrErrMsg)
+            objMnuEvt = objSecurity.FuncisMnuValid(Session("UNQID"), Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString(), Session("evBrId"), Session("evJobRole"), StrErrMsg)
 
             ' Only "-1" in the first element means the menu right is valid; otherwise the second
             ' element holds the message.
@@ -139,7 +139,7 @@ Partial Public Class UL_RiskAssessment
                 ViewState("StrDetXmlSchema") = StrDetXmlSchema
 
                 'Insert Audit Data From UI
-                objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "PageLoad")
+                objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "PageLoad")
                 FnCtlSpecTasks("CBOStatus")
 
                 If Left(FnRtnColValue("evOprtnTag"), 1) = "V" Then
@@ -161,20 +161,20 @@ Partial Public Class UL_RiskAssessment
                         ' Parent keys are prefixed by the second value of the query string hidden
                         ' field; when no toolbar state is stored the load stops here and skips the
                         ' storage writes at the end.
-                        StrParentToolTxt = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "PrntTlBarAXN")
+                        StrParentToolTxt = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "PrntTlBarAXN")
                         If StrParentToolTxt = "" Then Exit Sub
                         FnChangeColValues("evOprtnTag", StrParentToolTxt, False)
                         GetEntColFrmStorage()
                         GetDsfldsFrmSession()
 
                         'this assignment triggers OnObCallBackVB subroutine
-                        Session("Dsflds") = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "Dsflds")
+                        Session("Dsflds") = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "Dsflds")
 
                         FnExecuteTask(False)
                         FnRetriveFromDs()
 
                         'set the new optag in tlbar txt
-                        ToolTxt.Value = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "PrntTlBarAXN")
+                        ToolTxt.Value = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "PrntTlBarAXN")
                         FnToolbarActions(ToolTxt.Value, True)
                         ' The dataset placed in Session("Dsflds") above is read back and then
                         ' removed, so it is not left in the session.
@@ -182,10 +182,10 @@ Partial Public Class UL_RiskAssessment
                         Session.Remove("Dsflds")
                         FnRetriveFromDs()
                     End If
-                ElseIf Len(Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "CALLED")) = 1 Then
+                ElseIf Len(Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "CALLED")) = 1 Then
                     GetDsfldsFrmSession()
                     FnRetriveFromDs()
-                    ToolTxt.Value = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "CALLED")
+                    ToolTxt.Value = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "CALLED")
                     If InStr("GHU", ToolTxt.Value) > 0 Then FnGHUToolBarAction(ToolTxt.Value, True) Else FnToolbarActions(ToolTxt.Value, True)
                 End If
 

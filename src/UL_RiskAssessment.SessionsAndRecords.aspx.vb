@@ -26,26 +26,26 @@ Partial Public Class UL_RiskAssessment
                 ' and SCR=RA with MPT and ACR absent keeps the earlier third and fourth fields.
                 HdnPageQryStrVal.Value = Request.QueryString("MID") + "|"
             Else
-                HdnPageQryStrVal.Value = FnRetPageHdnVal(StrTemp, 1) + "|"
+                HdnPageQryStrVal.Value = FnRetPageHdnVal(StrTemp, FnPageQryStrVal.MID) + "|"
             End If
             If Request.QueryString("SCR") <> "" Then
                 HdnPageQryStrVal.Value += Request.QueryString("SCR") + "|"
             Else
-                HdnPageQryStrVal.Value += FnRetPageHdnVal(StrTemp, 2) + "|"
+                HdnPageQryStrVal.Value += FnRetPageHdnVal(StrTemp, FnPageQryStrVal.SCR) + "|"
             End If
             If Request.QueryString("MPT") <> "" Then
                 HdnPageQryStrVal.Value += Request.QueryString("MPT") + "|"
             Else
-                HdnPageQryStrVal.Value += FnRetPageHdnVal(StrTemp, 3) + "|"
+                HdnPageQryStrVal.Value += FnRetPageHdnVal(StrTemp, FnPageQryStrVal.MPT) + "|"
             End If
             If Request.QueryString("ACR") <> "" Then
                 HdnPageQryStrVal.Value += Request.QueryString("ACR")
             Else
-                HdnPageQryStrVal.Value += FnRetPageHdnVal(StrTemp, 4)
+                HdnPageQryStrVal.Value += FnRetPageHdnVal(StrTemp, FnPageQryStrVal.ACR)
             End If
             ' HdnStrTag keeps its earlier value when the fourth field is empty.
-            If FnRetPageHdnVal(HdnPageQryStrVal.Value, 4) <> "" Then
-                HdnStrTag.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            If FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR) <> "" Then
+                HdnStrTag.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
             End If
 
         Catch
@@ -140,7 +140,7 @@ Partial Public Class UL_RiskAssessment
             Dim StrScrId As String
             ' The session keys are prefixed with the SCR field, which keeps each screen's entries
             ' apart. Both entries must exist before anything is restored.
-            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If Session(StrScrId + "PrntTlBarAXN") IsNot Nothing Then
                 If Session(StrScrId + "CALLED") IsNot Nothing Then
                     FnChangeColValues("evOprtnTag", CStr(Session(StrScrId + "PrntTlBarAXN")), False)

@@ -15,14 +15,14 @@ Partial Public Class UL_SecuredLoan_Add
 
         Try
 
-            Dim StrMenuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            Dim StrScreenId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            Dim StrMenuPath As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
-            Dim strAccessRights As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            Dim StrMenuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
+            Dim StrScreenId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
+            Dim StrMenuPath As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
+            Dim strAccessRights As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
 
             If ToolTxt.Value.Trim = "G" Then
 
-                If blnFrmShowMsg = False Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "GetDraft")
+                If blnFrmShowMsg = False Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "GetDraft")
 
                 If FnRtnColValue("evOprtnTag") = "V" Then
 
@@ -45,7 +45,7 @@ Partial Public Class UL_SecuredLoan_Add
 
             ElseIf ToolTxt.Value.Trim = "H" Then
 
-                If blnFrmShowMsg = False Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "History")
+                If blnFrmShowMsg = False Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "History")
 
                 If FnRtnColValue("evOprtnTag") = "V" Then
                     Session.Add(StrScreenId & "CALLED", "H")
@@ -67,7 +67,7 @@ Partial Public Class UL_SecuredLoan_Add
 
             ElseIf ToolTxt.Value.Trim = "U" Then
 
-                If blnFrmShowMsg = False Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "GetUnauthorised")
+                If blnFrmShowMsg = False Then objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "GetUnauthorised")
 
                 If FnRtnColValue("evOprtnTag") = "V" Then
                     Session.Add(StrScreenId & "CALLED", "U")
@@ -105,7 +105,7 @@ Partial Public Class UL_SecuredLoan_Add
             StrScreenContent = Request.Form.Item("txtGetIt").ToUpper
 
             Dim htRow As New Collection
-            htRow = objUIFunctions.FnGetItCommon(StrScreenContent, FnRetPageHdnVal(HdnPageQryStrVal.Value, 2), Session("evUsrId"), Session("evJobRole"))
+            htRow = objUIFunctions.FnGetItCommon(StrScreenContent, FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR), Session("evUsrId"), Session("evJobRole"))
 
             If IsNothing(htRow) Then
                 SetFocus("txtGetIt")

@@ -60,7 +60,7 @@ Partial Public Class UL_SecuredLoan_Add
             ' This must be set before the menu check and the audit call, which both pass UNQID.
             Session("UNQID") = Session.SessionID
             Dim ValidPage() As String
-            ValidPage = objSecurity.FuncisMnuValid(CStr(Session("UNQID")), CStr(Session("evUsrId")), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat) & "  " & Now().TimeOfDay.ToString, Session("evBrId"), Session("evJobRole"), StrErrMsg)
+            ValidPage = objSecurity.FuncisMnuValid(CStr(Session("UNQID")), CStr(Session("evUsrId")), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat) & "  " & Now().TimeOfDay.ToString, Session("evBrId"), Session("evJobRole"), StrErrMsg)
             ' "-1" means the menu check passed. On the first failure the flag is set and the
             ' message page is shown; a later request that fails again with the flag set goes to
             ' ProcBtnUp instead.
@@ -125,7 +125,7 @@ Partial Public Class UL_SecuredLoan_Add
                 Me.ViewState("StrDetXmlSchema") = StrDetXmlSchema
 
                 'Audit Trail Insertion
-                objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "PageLoad")
+                objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "PageLoad")
 
                 FnFillcombo(CBOSanctnAuth, "SANAUTH")
                 FnFillcombo(CBOCyID, "CurrID")
@@ -158,18 +158,18 @@ Partial Public Class UL_SecuredLoan_Add
                         Session.Remove("BtnTriggered")
                         'IF a BtnUp or BtnParent triggered then take back to parent screen
                         Session.Remove("PrntIDs")
-                        Dim OpNewTp As String = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + "PrntTlBarAXN")
+                        Dim OpNewTp As String = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + "PrntTlBarAXN")
                         If OpNewTp = "" Then Exit Sub
                         FnChangeColValues("evOprtnTag", OpNewTp, False)
 
                         GetEntColFrmStorage()
 
                         GetDsfldsFrmSession()   'Retrive the dsFLds dataset from its version stored in session variable
-                        Session("Dsflds") = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + "Dsflds")
+                        Session("Dsflds") = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + "Dsflds")
                         FnExecuteTask(False)
                         FnRetriveFromDs()    'retrieve data from dataset into entity column values
 
-                        ToolTxt.Value = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + "PrntTlBarAXN")
+                        ToolTxt.Value = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + "PrntTlBarAXN")
                         FnToolbarActions(ToolTxt.Value, True)
                         dsFlds = Session("Dsflds")
                         Session.Remove("Dsflds")
@@ -177,12 +177,12 @@ Partial Public Class UL_SecuredLoan_Add
                         FnRetriveFromDs()    'retrieve data from dataset into entity column values
 
                     End If
-                ElseIf Len(Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "CALLED")) = 1 Then
+                ElseIf Len(Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "CALLED")) = 1 Then
                     ' The action pressed after V on the view page: the record is shown and the
                     ' action runs here.
-                    ToolTxt.Value = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "CALLED")
+                    ToolTxt.Value = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "CALLED")
                     dsFlds.Clear()
-                    dsFlds.ReadXml(New IO.StringReader(Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "Dsflds").GetXml()), XmlReadMode.IgnoreSchema)
+                    dsFlds.ReadXml(New IO.StringReader(Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "Dsflds").GetXml()), XmlReadMode.IgnoreSchema)
                     FnRetriveFromDs()
                     If InStr("GHU", ToolTxt.Value) > 0 Then FnGHUToolBarAction(ToolTxt.Value, True) Else FnToolbarActions(ToolTxt.Value, True)
                 End If
@@ -246,7 +246,7 @@ Partial Public Class UL_SecuredLoan_Add
         Try
 
 
-            Dim StrScrId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            Dim StrScrId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If Not IsPostBack Then
                 If Not Session(StrScrId & "PrntTlBarAXN") Is Nothing Then Session.Remove(StrScrId & "PrntTlBarAXN")
                 If Not Session(StrScrId & "CALLED") Is Nothing Then Session.Remove(StrScrId & "CALLED")

@@ -136,7 +136,7 @@ Partial Class UL_SecuredLoan_Add
         Try
             Dim StrScrId As String
             'Step 1 : Set the Form Key Field value
-            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             ' The value is six fields joined by StrSeperator: key field name, "E", the parent
             ' toolbar action kept in session, branch, product and account, with no trailing
             ' separator. With "|" as separator it reads like "name|E|action|001|HL|12345".

@@ -29,7 +29,7 @@ Partial Class UL_SecuredLoan_Add
 
             ' The first argument joins screen id, user id and the time of day, so it differs
             ' between calls even for the same user and screen.
-            ds = ObjOmMgr.FnGetUpMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Session("evUsrId") + Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Session("evUsrId"), Session("evJobRole"))
+            ds = ObjOmMgr.FnGetUpMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + Session("evUsrId") + Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Session("evUsrId"), Session("evJobRole"))
 
             If ds.Tables.Count > 0 Then
                 Dim DRv As DataRow
@@ -56,7 +56,7 @@ Partial Class UL_SecuredLoan_Add
                     ' Uses the same ACR, MID, SCR and MPT keys that ProcMainPgOpenAction builds.
                     ' Position 4 (access rights) goes to ACR, and positions 1 to 3 go to MID, SCR
                     ' and MPT.
-                    LinkRef = Link & "?ACR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 4) & "&MID=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 1) & "&SCR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "&MPT=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+                    LinkRef = Link & "?ACR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR) & "&MID=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID) & "&SCR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "&MPT=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
                 End If
 
                 ' Put this page's own menu and screen values back; later actions on this page read
@@ -89,7 +89,7 @@ Partial Class UL_SecuredLoan_Add
             Dim OpenScrTxt As String
             Dim TempStr As String
 
-            ds = ObjOmMgr.FnGetTopMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Session("evUsrId") + Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Session("evUsrId"), Session("evJobRole"))
+            ds = ObjOmMgr.FnGetTopMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + Session("evUsrId") + Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Session("evUsrId"), Session("evJobRole"))
 
             If ds.Tables.Count > 0 Then
                 Dim DRv As DataRow
@@ -107,7 +107,7 @@ Partial Class UL_SecuredLoan_Add
                 If MnuType = "M" Then
                     LinkRef = Link
                 Else
-                    LinkRef = Link & "?ACR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 4) & "&MID=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 1) & "&SCR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "&MPT=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+                    LinkRef = Link & "?ACR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR) & "&MID=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID) & "&SCR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "&MPT=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
                 End If
                 HdnPageQryStrVal.Value = TempStr
                 DRv = Nothing
@@ -125,7 +125,7 @@ Partial Class UL_SecuredLoan_Add
     Private Sub AsgnEntColintoStorage()
         Try
             Dim curPageId As String
-            curPageId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            curPageId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             ' Keys are prefixed with the screen id so that screens open in the same session keep
             ' separate entity collections.
             If Session(curPageId + "EntColl") Is Nothing Then
@@ -141,7 +141,7 @@ Partial Class UL_SecuredLoan_Add
     Private Sub GetEntColFrmStorage()
         Try
             Dim curPageId As String
-            curPageId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            curPageId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If Session(curPageId + "EntColl") IsNot Nothing Then
                 ColnEntVar = Session(curPageId + "EntColl")
             Else
@@ -157,7 +157,7 @@ Partial Class UL_SecuredLoan_Add
     Private Sub AsgnDsfldsintoSession()
         Try
             Dim curPageId As String
-            curPageId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            curPageId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If Session(curPageId + "Dsflds") Is Nothing Then
                 Session.Add(curPageId + "Dsflds", dsFlds)
             Else
@@ -171,7 +171,7 @@ Partial Class UL_SecuredLoan_Add
     Private Sub GetDsfldsFrmSession()
         Try
             Dim curPageId As String
-            curPageId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            curPageId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             ' Unlike the entity collection, dsFlds is left unchanged when nothing is stored.
             If Session(curPageId + "Dsflds") IsNot Nothing Then
                 dsFlds = Session(curPageId + "Dsflds")
@@ -209,10 +209,10 @@ Partial Class UL_SecuredLoan_Add
     Private Sub ProcAsgnEntValues()
         Try
 
-            HdnMenuID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            HdnScreenID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            HdnMenuID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
+            HdnScreenID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             'Path
-            tdMenuPath.InnerText = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+            tdMenuPath.InnerText = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
 
             'Bank Label
             tdBankName.InnerText = Session("evBnkName") & "-" & Session("evBrName")
@@ -490,7 +490,7 @@ Partial Class UL_SecuredLoan_Add
             ViewState("ClrNonKeyFlds") = True
             ViewState("FocusToCtrl") = Nothing
             ' Drops the parent toolbar action stored for this screen.
-            Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + "PrntTlBarAXN") = Nothing
+            Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + "PrntTlBarAXN") = Nothing
             ViewState("OMTaskGroup") = Nothing
             FnChangeColValues("evTaskName", "", False)
             FnClearCtls()
@@ -610,10 +610,10 @@ Partial Class UL_SecuredLoan_Add
             Dim MPathRef As String
             Dim RtVal As Object
 
-            MenuRef = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            ScrRef = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            MPathRef = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
-            AXsRef = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            MenuRef = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
+            ScrRef = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
+            MPathRef = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
+            AXsRef = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
             RtVal = FnRetValues()
             If RtVal <> "-1" Then
                 FnShowMsgPage(ToolTxt.Value.Trim, False)

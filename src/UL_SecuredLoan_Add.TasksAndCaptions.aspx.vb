@@ -131,7 +131,7 @@ Partial Public Class UL_SecuredLoan_Add
 #Region " Procedure to Assign Caption "
 
     Private Sub ProcAsgnCaptn(ByRef xmlDoc As XmlDocument, ByVal DView As DataView)
-        Dim strMenuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+        Dim strMenuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
         Try
             Dim node As XmlNode
             Dim lStrCtlCaptn As XmlNodeList
@@ -177,14 +177,14 @@ Partial Public Class UL_SecuredLoan_Add
             If Request.QueryString("MID") <> "" Then
                 strMnuId = Request.QueryString("MID")
             Else
-                strMnuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+                strMnuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
             End If
             ' The first argument joins the user id, the hidden page value at index 2, today's date
             ' in Global_asax.DateFormat, two spaces and the time of day. For example, user "U1",
             ' value "P" and 10:15:30 give "U1P", then the date, then "  10:15:30", with fractional
             ' seconds added when they are not zero.
             Dim dtNow As DateTime = Now
-            dsChildTable = ObjOmMgr.FnGetChildMnuDetl(Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString, StrToolTxt, Session("evUsrId"), strMnuId, Session("evJobRole"))
+            dsChildTable = ObjOmMgr.FnGetChildMnuDetl(Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString, StrToolTxt, Session("evUsrId"), strMnuId, Session("evJobRole"))
             ' DataSetName becomes the root element and the table name becomes the row element in
             ' GetXml, so these names shape the menu XML.
             dsChildTable.DataSetName = "menubars"
@@ -286,7 +286,7 @@ Partial Public Class UL_SecuredLoan_Add
             ' The product code prefixes every resource key, so code "SL" reads "SL_BrID" for the
             ' branch caption. In each call below the third argument matches the resource key
             ' suffix; when adding a field, keep the two in step.
-            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
 
             ' An empty default is passed here, and an empty result falls back to the product name
             ' from the data layer.

@@ -51,10 +51,10 @@ Partial Class UL_SecuredLoan_Add
             ViewState("PreTBAction") = Right(FnRtnColValue("evOprtnTag"), 1)
             ' Positions 1 to 4 of the hidden page value go out as MID, SCR, MPT and ACR in the
             ' redirect query string. Position 1 is also the screen id written to each audit entry.
-            Dim StrMenuId As String = FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 1)
-            Dim StrScreenId As String = FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 2)
-            Dim StrMenuPath As String = FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 3)
-            Dim StrAccessRights As String = FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 4)
+            Dim StrMenuId As String = FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
+            Dim StrScreenId As String = FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
+            Dim StrMenuPath As String = FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
+            Dim StrAccessRights As String = FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
 
             Select Case Action
                 Case "F" ''Draft
@@ -64,7 +64,7 @@ Partial Class UL_SecuredLoan_Add
                         ' The audit records the date only, with no time of day, formatted with the
                         ' application-wide date format.
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), _
-                        "Screen", Session("evUsrId"), FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Draft")
+                        "Screen", Session("evUsrId"), FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Draft")
                     End If
 
                     ' In view mode the action is not performed on this page. The tag is set to the
@@ -99,7 +99,7 @@ Partial Class UL_SecuredLoan_Add
                 Case "V" ''View
                     If blnFrmShowMsg = False Then
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), _
-                        "Screen", Session("evUsrId"), FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "View")
+                        "Screen", Session("evUsrId"), FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "View")
                     End If
                     ' View never redirects. It always sets the tag to V and reopens the main page.
                     FnChangeColValues("evOprtnTag", Action, False)
@@ -108,7 +108,7 @@ Partial Class UL_SecuredLoan_Add
                 Case "D" ''Delete
                     If blnFrmShowMsg = False Then
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), _
-                        "Screen", Session("evUsrId"), FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Delete")
+                        "Screen", Session("evUsrId"), FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Delete")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(StrScreenId & "CALLED", "D")
@@ -130,7 +130,7 @@ Partial Class UL_SecuredLoan_Add
                         ' The New action is audited under the label Add, not New. Search the audit
                         ' trail for Add.
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), _
-                        "Screen", Session("evUsrId"), FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Add")
+                        "Screen", Session("evUsrId"), FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Add")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(StrScreenId & "CALLED", "N")
@@ -150,7 +150,7 @@ Partial Class UL_SecuredLoan_Add
                 Case "M" ''Modify
                     If blnFrmShowMsg = False Then
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), _
-                        "Screen", Session("evUsrId"), FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Modify")
+                        "Screen", Session("evUsrId"), FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Modify")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(StrScreenId & "CALLED", "M")
@@ -171,7 +171,7 @@ Partial Class UL_SecuredLoan_Add
 
                     If blnFrmShowMsg = False Then
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), _
-                        "Screen", Session("evUsrId"), FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Cancel")
+                        "Screen", Session("evUsrId"), FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Cancel")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(StrScreenId & "CALLED", "Z")
@@ -201,7 +201,7 @@ Partial Class UL_SecuredLoan_Add
                 Case "C" ''Confirm
                     If blnFrmShowMsg = False Then
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), _
-                        "Screen", Session("evUsrId"), FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Confirm")
+                        "Screen", Session("evUsrId"), FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Confirm")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(StrScreenId & "CALLED", "C")
@@ -221,7 +221,7 @@ Partial Class UL_SecuredLoan_Add
                 Case "A" ''Approval
                     If blnFrmShowMsg = False Then
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), _
-                        "Screen", Session("evUsrId"), FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Approval")
+                        "Screen", Session("evUsrId"), FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Approval")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(StrScreenId & "CALLED", "A")
@@ -241,7 +241,7 @@ Partial Class UL_SecuredLoan_Add
                 Case "R" ''Reject
                     If blnFrmShowMsg = False Then
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), _
-                        "Screen", Session("evUsrId"), FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Reject")
+                        "Screen", Session("evUsrId"), FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Reject")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(StrScreenId & "CALLED", "R")
@@ -260,7 +260,7 @@ Partial Class UL_SecuredLoan_Add
                 Case "L" ''Clear
                     If blnFrmShowMsg = False Then
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), _
-                        "Screen", Session("evUsrId"), FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Clear")
+                        "Screen", Session("evUsrId"), FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Clear")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(StrScreenId & "CALLED", "L")
@@ -280,7 +280,7 @@ Partial Class UL_SecuredLoan_Add
                 Case "P" ''Print
                     If blnFrmShowMsg = False Then
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), _
-                        "Screen", Session("evUsrId"), FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Print")
+                        "Screen", Session("evUsrId"), FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Print")
                     End If
                     FnChangeColValues("evOprtnTag", Action, False)
                     ProcPrintAction()
@@ -290,7 +290,7 @@ Partial Class UL_SecuredLoan_Add
                 Case "H" ''History
                     If blnFrmShowMsg = False Then
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), _
-                        "Screen", Session("evUsrId"), FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "History")
+                        "Screen", Session("evUsrId"), FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "History")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(StrScreenId & "CALLED", "H")
@@ -312,7 +312,7 @@ Partial Class UL_SecuredLoan_Add
                 Case "G" '' For The Draft Window
                     If blnFrmShowMsg = False Then
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), _
-                       "Screen", Session("evUsrId"), FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "GetDraft")
+                       "Screen", Session("evUsrId"), FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "GetDraft")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(StrScreenId & "CALLED", "G")
@@ -335,7 +335,7 @@ Partial Class UL_SecuredLoan_Add
                 Case "U" '' For Unauthorize Grid Open 
                     If blnFrmShowMsg = False Then
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), _
-                        "Screen", Session("evUsrId"), FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "GetUnauthorised")
+                        "Screen", Session("evUsrId"), FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "GetUnauthorised")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(StrScreenId & "CALLED", "U")
@@ -355,7 +355,7 @@ Partial Class UL_SecuredLoan_Add
                 Case "E" '' Execute 
                     If blnFrmShowMsg = False Then
                         objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), _
-                        "Screen", Session("evUsrId"), FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Execute")
+                        "Screen", Session("evUsrId"), FnRetPageHdnVal(Me.HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Execute")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(StrScreenId & "CALLED", "E")

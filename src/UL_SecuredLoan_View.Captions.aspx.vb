@@ -32,7 +32,7 @@ Partial Public Class UL_SecuredLoan_View
             ' Takes part 1 of the hidden field's value as FnRetPageHdnVal splits it.
             ' HdnPageQryStrVal must already carry that value when this runs, or every key below
             ' gets the wrong prefix.
-            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
 
             ' The key string appears twice on each line: once as the caption key and once inside
             ' the resource key. Both copies must be changed together, or that caption gets its

@@ -145,11 +145,11 @@ Partial Public Class UL_SecuredLoan_View
             ColnEntVar(3).Add("evLogTime", "NAME")
 
             ColnEntVar(4) = New Collection
-            ColnEntVar(4).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), "INNERTEXT")
+            ColnEntVar(4).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), "INNERTEXT")
             ColnEntVar(4).Add("evMnuId", "NAME")
 
             ColnEntVar(5) = New Collection
-            ColnEntVar(5).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2), "INNERTEXT")
+            ColnEntVar(5).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR), "INNERTEXT")
             ColnEntVar(5).Add("evScrId", "NAME")
 
             ColnEntVar(6) = New Collection
@@ -185,7 +185,7 @@ Partial Public Class UL_SecuredLoan_View
             ColnEntVar(13).Add("evBrDefLangId", "NAME")
 
             ColnEntVar(14) = New Collection
-            ColnEntVar(14).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, 4), "INNERTEXT")
+            ColnEntVar(14).Add(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR), "INNERTEXT")
             ColnEntVar(14).Add("evAccessRights", "NAME")
 
             ColnEntVar(15) = New Collection
@@ -231,7 +231,7 @@ Partial Public Class UL_SecuredLoan_View
     Private Sub ProcBtnUp()
         Try
             Dim dsGetMenu As New DataSet
-            dsGetMenu = ObjOmMgr.FnGetUpMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Session("evUsrId") + Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Session("evUsrId"), Session("evJobRole"))
+            dsGetMenu = ObjOmMgr.FnGetUpMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + Session("evUsrId") + Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Session("evUsrId"), Session("evJobRole"))
             If dsGetMenu.Tables.Count > 0 AndAlso dsGetMenu.Tables(0).Rows.Count > 0 Then
                 Dim dtrGetMenu As DataRow
                 Dim StrScriptBlock As String
@@ -250,7 +250,7 @@ Partial Public Class UL_SecuredLoan_View
                 If strMnuTyp = "M" Then
                     strNavUrl = strLnk
                 Else
-                    strNavUrl = strLnk & "?ACR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 4) & "&MID=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 1) & "&SCR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "&MPT=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+                    strNavUrl = strLnk & "?ACR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR) & "&MID=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID) & "&SCR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "&MPT=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
                 End If
                 HdnPageQryStrVal.Value = strHdnPgeQyStr
                 dtrGetMenu = Nothing
@@ -265,7 +265,7 @@ Partial Public Class UL_SecuredLoan_View
     Private Sub ProcBtnClose()
         Try
             Dim dsGetMenu As New DataSet
-            dsGetMenu = ObjOmMgr.FnGetTopMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Session("evUsrId") + Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Session("evUsrId"), Session("evJobRole"))
+            dsGetMenu = ObjOmMgr.FnGetTopMenuDetl(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + Session("evUsrId") + Now.TimeOfDay.ToString, FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Session("evUsrId"), Session("evJobRole"))
             If dsGetMenu.Tables.Count > 0 Then
                 Dim dtrGetMenu As DataRow
                 Dim StrScriptBlock As String
@@ -284,7 +284,7 @@ Partial Public Class UL_SecuredLoan_View
                 If strMnuTyp = "M" Then
                     strNavUrl = strLnk
                 Else
-                    strNavUrl = strLnk & "?ACR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 4) & "&MID=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 1) & "&SCR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "&MPT=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+                    strNavUrl = strLnk & "?ACR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR) & "&MID=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID) & "&SCR=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "&MPT=" & FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
                 End If
                 HdnPageQryStrVal.Value = strHdnPgeQyStr
                 dtrGetMenu = Nothing
@@ -301,7 +301,7 @@ Partial Public Class UL_SecuredLoan_View
 
         Try
             Dim StrScrId As String
-            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If Session(StrScrId + "EntColl") Is Nothing Then
                 Session.Add(StrScrId + "EntColl", ColnEntVar)
             Else
@@ -317,7 +317,7 @@ Partial Public Class UL_SecuredLoan_View
 
         Try
             Dim StrScrId As String
-            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If Not (Session(StrScrId + "EntColl") Is Nothing) Then
                 ColnEntVar = CType(Session(StrScrId + "EntColl"), Collection())
             Else
@@ -333,7 +333,7 @@ Partial Public Class UL_SecuredLoan_View
 
         Try
             Dim StrScrId As String
-            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If Session(StrScrId + "Dsflds") Is Nothing Then
                 Session.Add(StrScrId + "Dsflds", dsFlds)
             Else
@@ -349,7 +349,7 @@ Partial Public Class UL_SecuredLoan_View
 
         Try
             Dim StrScrId As String
-            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If Not (Session(StrScrId + "Dsflds") Is Nothing) Then
                 dsFlds = CType(Session(StrScrId + "Dsflds"), DataSet)
             End If
@@ -382,9 +382,9 @@ Partial Public Class UL_SecuredLoan_View
         ' This procedure is to assign session values to page level controls 
 
         Try
-            HdnMenuID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            HdnScreenID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            tdMenuPath.InnerText = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
+            HdnMenuID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
+            HdnScreenID.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
+            tdMenuPath.InnerText = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
             tdBankName.InnerText = Session("evBnkName") & "-" & Session("evBrName")
             LBLCmpName.Text = Session("evCmpName")
             tdPrdDesc.InnerText = Session("evPrdDesc")

@@ -30,16 +30,16 @@ Partial Class UL_SecuredLoan_View
     Private Function FnGHUToolBarAction(ByVal Action As String, Optional ByVal blnFrmShowMsg As Boolean = False)
 
         Try
-            Dim strPreviousMenuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            Dim strPreviousScreenId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            Dim strPreviousMenuPath As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
-            Dim strPreviousAccRight As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            Dim strPreviousMenuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
+            Dim strPreviousScreenId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
+            Dim strPreviousMenuPath As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
+            Dim strPreviousAccRight As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
             If ToolTxt.Value.Trim = "G" Then
                 ' The audit row is skipped when this is re-entered from a message prompt, so each
                 ' toolbar request is logged once.
                 If Not blnFrmShowMsg Then
                     'Insert Into auditrial 
-                    objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "GetDraft")
+                    objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "GetDraft")
                 End If
                 ' From View mode the chosen action is handed to the add page by redirect. In any
                 ' other mode it runs in place on this page.
@@ -69,7 +69,7 @@ Partial Class UL_SecuredLoan_View
             ElseIf ToolTxt.Value.Trim = "H" Then
                 If Not blnFrmShowMsg Then
                     'Insert Into auditrial 
-                    objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "History")
+                    objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "History")
                 End If
                 If FnRtnColValue("evOprtnTag") = "V" Then
                     Session.Add(strPreviousScreenId + "CALLED", "H")
@@ -91,7 +91,7 @@ Partial Class UL_SecuredLoan_View
             ElseIf ToolTxt.Value.Trim = "U" Then
                 If Not blnFrmShowMsg Then
                     'Insert Into auditrial 
-                    objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "GetUnauthorised")
+                    objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "GetUnauthorised")
                 End If
                 If FnRtnColValue("evOprtnTag") = "V" Then
                     Session.Add(strPreviousScreenId + "CALLED", "U")
@@ -134,7 +134,7 @@ Partial Class UL_SecuredLoan_View
             Dim ScreenID As String = Request.Form("txtGetIt").ToUpper
             Dim colScreenDtls As New Collection
             'Get the details 
-            colScreenDtls = objUIFunctions.FnGetItCommon(ScreenID, FnRetPageHdnVal(HdnPageQryStrVal.Value, 2), Session("evUsrId"), Session("evJobRole"))
+            colScreenDtls = objUIFunctions.FnGetItCommon(ScreenID, FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR), Session("evUsrId"), Session("evJobRole"))
 
             ' ' colScreenDtls("HasValues") value -1 if record was found and 0 if not/invalid input
             If IsNothing(colScreenDtls) Then SetFocus("txtGetIt") : Exit Function

@@ -50,7 +50,7 @@ Partial Public Class UL_SecuredLoan_View
 
             'Check whether the User is Right to perform a particular action
             Dim dtNow As DateTime = Now
-            UsrMnuAuth = objSecurity.FuncisMnuValid(Session("UNQID"), Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), _
+            UsrMnuAuth = objSecurity.FuncisMnuValid(Session("UNQID"), Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), _
                                                     Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, Session("evBrId"), _
                                                     Session("evJobRole"), StrErrMsg)
 
@@ -123,7 +123,7 @@ Partial Public Class UL_SecuredLoan_View
 
                 Me.ViewState("StrDetXmlSchema") = StrDetXmlSchema
 
-                objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), _
+                objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), _
                                               Format(Now.Date, Global_asax.DateFormat), "PageLoad")
 
                 FnFillcombo(CBOSanctnAuth, "SANAUTH")
@@ -146,7 +146,7 @@ Partial Public Class UL_SecuredLoan_View
                         Session.Remove("PrntIDs")
                         ' This is the toolbar action stored by btnChildMnu before the child page
                         ' opened; PreRender removes it after this first load.
-                        StrButtonAxn = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "PrntTlBarAXN")
+                        StrButtonAxn = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "PrntTlBarAXN")
                         ' With no stored action, the method exits here and skips saving the entity
                         ' collection and dataset to session at the end of Page_Load.
                         If StrButtonAxn = "" Then
@@ -155,10 +155,10 @@ Partial Public Class UL_SecuredLoan_View
                         FnChangeColValues("evOprtnTag", StrButtonAxn, False)
                         GetEntColFrmStorage()
                         GetDsfldsFrmSession()
-                        Session("Dsflds") = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "Dsflds")
+                        Session("Dsflds") = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "Dsflds")
                         FnExecuteTask(False)
                         FnRetriveFromDs()
-                        ToolTxt.Value = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "PrntTlBarAXN")
+                        ToolTxt.Value = Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "PrntTlBarAXN")
                         FnToolbarActions(ToolTxt.Value, True)
                         ' The dataset copied into Session("Dsflds") before the replay is restored
                         ' afterwards, so the replayed toolbar action does not replace the stored
@@ -229,7 +229,7 @@ Partial Public Class UL_SecuredLoan_View
         Try
             Dim MsgStr As String
             Dim StrScrId As String
-            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             If Not IsPostBack Then
                 ' Removed only after the first load has read them, so a return from a child page
                 ' is replayed once.
@@ -376,7 +376,7 @@ Partial Public Class UL_SecuredLoan_View
                         Session("BtnTriggered") = "BtnUp"
                     End If
                     Me.ViewState("IsFromPostBack") = "False"
-                    StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+                    StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
                     Session(StrScrId & "EntColl") = Nothing
                     Session(StrScrId & "Dsflds") = Nothing
                     Exit Sub
@@ -478,11 +478,11 @@ Partial Public Class UL_SecuredLoan_View
         Try
             ' The current toolbar action is kept under this page's key so that returning from the
             ' child page can replay it.
-            Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "PrntTlBarAXN") = ToolTxt.Value.Trim
+            Session(FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "PrntTlBarAXN") = ToolTxt.Value.Trim
             ' PrntIDs holds the two page values joined by "|", for example "12|UL_SecuredLoan"
             ' style pairs of menu id and page key.
-            Session("PrntIDs") = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1) & "|" & _
-                                   FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            Session("PrntIDs") = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID) & "|" & _
+                                   FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             ProcAsgnKeyFldValToSes()
             FnAssignToDataset()
             FnAsgnSessionVar()

@@ -157,7 +157,7 @@ Partial Public Class UL_SecuredLoan_View
         Try
             ' The page id taken from the hidden query string value prefixes the session key, so
             ' each page id keeps its own "CALLED" entry.
-            Dim StrPgId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            Dim StrPgId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
             ' The entry is one delimited string: page id, "E", title bar action, branch, product,
             ' then account. A page reading it back depends on this field order. With <sep>
             ' standing for StrSeperator, it reads "pg<sep>E<sep>act<sep>br<sep>prd<sep>acct", with

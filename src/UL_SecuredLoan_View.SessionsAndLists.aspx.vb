@@ -28,30 +28,30 @@ Partial Public Class UL_SecuredLoan_View
             If Request.QueryString("MID") <> "" Then
                 HdnPageQryStrVal.Value = Request.QueryString("MID") & "|"
             Else
-                HdnPageQryStrVal.Value = FnRetPageHdnVal(StrFrmHidVal, 1) & "|"
+                HdnPageQryStrVal.Value = FnRetPageHdnVal(StrFrmHidVal, FnPageQryStrVal.MID) & "|"
             End If
 
             If Request.QueryString("SCR") <> "" Then
                 HdnPageQryStrVal.Value += Request.QueryString("SCR") & "|"
             Else
-                HdnPageQryStrVal.Value += FnRetPageHdnVal(StrFrmHidVal, 2) & "|"
+                HdnPageQryStrVal.Value += FnRetPageHdnVal(StrFrmHidVal, FnPageQryStrVal.SCR) & "|"
             End If
 
             If Request.QueryString("MPT") <> "" Then
                 HdnPageQryStrVal.Value += Request.QueryString("MPT") & "|"
             Else
 
-                HdnPageQryStrVal.Value += FnRetPageHdnVal(StrFrmHidVal, 3) & "|"
+                HdnPageQryStrVal.Value += FnRetPageHdnVal(StrFrmHidVal, FnPageQryStrVal.MPT) & "|"
             End If
 
             If Request.QueryString("ACR") <> "" Then
                 HdnPageQryStrVal.Value += Request.QueryString("ACR")
             Else
-                HdnPageQryStrVal.Value += FnRetPageHdnVal(StrFrmHidVal, 4)
+                HdnPageQryStrVal.Value += FnRetPageHdnVal(StrFrmHidVal, FnPageQryStrVal.ACR)
             End If
 
-            If FnRetPageHdnVal(HdnPageQryStrVal.Value, 4) <> "" Then
-                HdnStrTag.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            If FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR) <> "" Then
+                HdnStrTag.Value = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
             End If
 
         Catch
@@ -123,7 +123,7 @@ Partial Public Class UL_SecuredLoan_View
     Private Function FnGetItAction()
         Try
             Dim StrScrId As String
-            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
+            StrScrId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
 
             If Not Session(StrScrId & "PrntTlBarAXN") Is Nothing Then
                 If Not Session(StrScrId & "CALLED") Is Nothing Then

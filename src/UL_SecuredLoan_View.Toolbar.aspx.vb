@@ -23,10 +23,10 @@ Partial Public Class UL_SecuredLoan_View
             Dim strMenuId, strScreenId, strMenuPath, strAcr As String
             ' Parts 1 to 4 of the hidden query-string value become MID, SCR, MPT and ACR in the
             ' hand-over URLs below. Part 1 is also the screen name recorded in every audit entry.
-            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            strScreenId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            strMenuPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
-            strAcr = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            strMenuId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
+            strScreenId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
+            strMenuPath = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
+            strAcr = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
 
             ' An Action that matches no case does nothing here and goes straight to the storage
             ' calls after End Select.
@@ -35,7 +35,7 @@ Partial Public Class UL_SecuredLoan_View
                     If blnFrmShowMsg = False Then
                         ' The audit entry is written before the tag changes or any redirect
                         ' happens, so it is recorded even if the action later throws.
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Draft")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Draft")
                     End If
                     ' In view mode the action is not run on this page. The tag is switched and the
                     ' screen state is stored, then control passes to the entry page, which picks
@@ -69,14 +69,14 @@ Partial Public Class UL_SecuredLoan_View
                 ' main page here.
                 Case "V"
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "View")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "View")
                     End If
                     FnChangeColValues("evOprtnTag", Action)
                     ProcMainPgOpenAction()
 
                 Case "D"
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Delete")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Delete")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(strScreenId & "CALLED", Action)
@@ -95,7 +95,7 @@ Partial Public Class UL_SecuredLoan_View
 
                 Case "N"
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Add")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Add")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(strScreenId & "CALLED", Action)
@@ -114,7 +114,7 @@ Partial Public Class UL_SecuredLoan_View
 
                 Case "M"
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Modify")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Modify")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(strScreenId & "CALLED", Action)
@@ -133,7 +133,7 @@ Partial Public Class UL_SecuredLoan_View
 
                 Case "Z"
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Cancel")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Cancel")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(strScreenId & "CALLED", Action)
@@ -163,7 +163,7 @@ Partial Public Class UL_SecuredLoan_View
 
                 Case "C"
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Confirm")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Confirm")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(strScreenId & "CALLED", Action)
@@ -182,7 +182,7 @@ Partial Public Class UL_SecuredLoan_View
 
                 Case "A"
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Approval")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Approval")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(strScreenId & "CALLED", Action)
@@ -201,7 +201,7 @@ Partial Public Class UL_SecuredLoan_View
 
                 Case "R"
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Reject")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Reject")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(strScreenId & "CALLED", Action)
@@ -220,7 +220,7 @@ Partial Public Class UL_SecuredLoan_View
 
                 Case "L"
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Clear")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Clear")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(strScreenId & "CALLED", Action)
@@ -240,7 +240,7 @@ Partial Public Class UL_SecuredLoan_View
 
                 Case "P"
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Print")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Print")
                     End If
                     ' Print sets the tag only while ProcPrintAction runs, then puts back the value
                     ' saved at the start. If ProcPrintAction throws, the tag is left as "P".
@@ -253,7 +253,7 @@ Partial Public Class UL_SecuredLoan_View
 
                 Case "H"
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "History")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "History")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(strScreenId & "CALLED", Action)
@@ -272,7 +272,7 @@ Partial Public Class UL_SecuredLoan_View
 
                 Case "G"
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "GetDraft")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "GetDraft")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(strScreenId & "CALLED", Action)
@@ -291,7 +291,7 @@ Partial Public Class UL_SecuredLoan_View
 
                 Case "U"
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "GetUnauthorised")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "GetUnauthorised")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(strScreenId & "CALLED", Action)
@@ -310,7 +310,7 @@ Partial Public Class UL_SecuredLoan_View
 
                 Case "E"
                     If blnFrmShowMsg = False Then
-                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, 1), Format(Now.Date, Global_asax.DateFormat), "Execute")
+                        objAudTrl.FnCallFrmUIInsertAudit(Session("UNQID"), "Screen", Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat), "Execute")
                     End If
                     If FnRtnColValue("evOprtnTag") = "V" Then
                         Session.Add(strScreenId & "CALLED", Action)

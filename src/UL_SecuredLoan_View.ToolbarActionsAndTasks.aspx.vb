@@ -238,7 +238,7 @@ Partial Public Class UL_SecuredLoan_View : Inherits System.Web.UI.Page
             Me.ViewState("FocusToCtrl") = Nothing
 
             'CLEARS PREVIOUS ACTION VALUE
-            Session(Me.FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) & "PrntTlBarAXN") = Nothing
+            Session(Me.FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) & "PrntTlBarAXN") = Nothing
             'CLEARS TASKS FROM OM (ON CANCEL)
             Me.ViewState("OMTaskGroup") = Nothing
 
@@ -351,10 +351,10 @@ Partial Public Class UL_SecuredLoan_View : Inherits System.Web.UI.Page
             'ON A TOOLBAR ITEM CLICK ON THE MAIN PAGE
             Dim StrMId, StrScr, StrMpt, StrAcr As String, RtnValue
             ' Positions 1 to 4 of HdnPageQryStrVal are sent on as MID, SCR, MPT and ACR.
-            StrMId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
-            StrScr = FnRetPageHdnVal(HdnPageQryStrVal.Value, 2)
-            StrMpt = FnRetPageHdnVal(HdnPageQryStrVal.Value, 3)
-            StrAcr = FnRetPageHdnVal(HdnPageQryStrVal.Value, 4)
+            StrMId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
+            StrScr = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR)
+            StrMpt = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MPT)
+            StrAcr = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.ACR)
 
             RtnValue = FnRetValues()
             If RtnValue <> "-1" Then
@@ -498,7 +498,7 @@ Partial Public Class UL_SecuredLoan_View : Inherits System.Web.UI.Page
     End Sub
 
     Private Sub ProcAsgnCaptn(ByRef xmlDoc As XmlDocument, ByVal DView As DataView)
-        Dim strMenuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+        Dim strMenuId As String = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
         Dim XmlNdL As XmlNode
         Dim introwcount As Integer
         Dim StrXPath As String
@@ -535,14 +535,14 @@ Partial Public Class UL_SecuredLoan_View : Inherits System.Web.UI.Page
             If Request.QueryString("MID") <> "" Then
                 StrMId = Request.QueryString("MID")
             Else
-                StrMId = FnRetPageHdnVal(HdnPageQryStrVal.Value, 1)
+                StrMId = FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID)
             End If
             With ObjOmMgr
                 dtmCurDateTime = Date.Now
                 ' The first argument joins the user id, the screen value from position 2 of
                 ' HdnPageQryStrVal, today's date in Global_asax.DateFormat, two spaces and the
                 ' current time of day, so it differs on each call.
-                dsChildMenu = .FnGetChildMnuDetl(Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, 2) + Format(dtmCurDateTime.Date, Global_asax.DateFormat) + "  " + Date.Now.TimeOfDay.ToString, StrToolTxt, Session("evUsrId"), StrMId, Session("evJobRole"))
+                dsChildMenu = .FnGetChildMnuDetl(Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + Format(dtmCurDateTime.Date, Global_asax.DateFormat) + "  " + Date.Now.TimeOfDay.ToString, StrToolTxt, Session("evUsrId"), StrMId, Session("evJobRole"))
             End With
             ' This name becomes the root element of the XML given to Xml2.
             dsChildMenu.DataSetName = "menubars"
