@@ -161,7 +161,7 @@ Public Class Screens08Tests
     End Sub
 #End Region
 
-    ' The maker-checker and draft actions of each record page of this issue
+    ' The maker-checker and draft actions of each record page of this group
     <Theory, InlineData(PayUrl, "TXTDestAcctNo", "111", "222"), InlineData(SchUrl, "TXTRevID", "R1", "R2"), InlineData(ErtUrl, "CBOPurpose", "ROI Change", "EMI Change")>
     Public Sub RecordWaitsForApprovalKeepsItsHistoryAndItsDraft(ByVal url As String, ByVal field As String, ByVal first As String, ByVal second As String)
         Act(Act(New Browser().Get(url), "N", AcctID), "C", AcctID, field, first)

@@ -1,4 +1,4 @@
-' The collateral, security value, insurance and mortgage screens (issue 9), run over HTTP as a
+' The collateral, security value, insurance and mortgage screens, run over HTTP as a
 ' user runs them: the toolbar sets ToolTxt and clicks btnToolHidden; an event posts the control.
 Public Class Screens09Tests
     Private Const cColl As String = "/UL_ColtRltDetls_Add.aspx?MID=LON03&SCR=SCR03&MPT=Loans/ColtRltDetls&ACR=NMVDFCARGHUEPL"

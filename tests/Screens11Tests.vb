@@ -1,4 +1,4 @@
-' The recovery and post-dated cheque screens (issue 11): SARFAESI action, suits filed and the
+' The recovery and post-dated cheque screens: SARFAESI action, suits filed and the
 ' post-dated cheques of a loan account, run over HTTP as a user runs them: the toolbar sets ToolTxt
 ' and clicks btnToolHidden; an event posts its control. Each test opens its own loan account on
 ' the secured-loan screen first, as the recovery screens need.
