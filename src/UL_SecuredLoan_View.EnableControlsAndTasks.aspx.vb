@@ -340,7 +340,8 @@ Partial Public Class UL_SecuredLoan_View
 
             ' Stamps the outgoing message with the date in Global_asax.DateFormat, two spaces,
             ' then the time of day, such as "14:05:09.1234567".
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now().TimeOfDay.ToString(), False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString(), False)
 
             ' Element 1 of the returned array is loaded back into dsFlds, and element 0 becomes
             ' the function result. The business layer must therefore return at least two strings.
@@ -368,7 +369,8 @@ Partial Public Class UL_SecuredLoan_View
             FnAssignToDataset()
             Dim ServerRtndXMls() As String
 
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now().TimeOfDay.ToString(), False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString(), False)
 
             ServerRtndXMls = objOMan.FnSetToDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
             objXmlMsg.FuncGetXMLString(ServerRtndXMls(1), ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema)
@@ -386,7 +388,8 @@ Partial Public Class UL_SecuredLoan_View
             FnAssignToDataset()
             Dim ServerRtndXMls() As String
 
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now().TimeOfDay.ToString(), False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString(), False)
 
             ' Sends the control and event names along with the message, and otherwise follows the
             ' same steps as the save round trip.
@@ -406,7 +409,8 @@ Partial Public Class UL_SecuredLoan_View
 
             Dim ServerRtndXMls() As String
 
-            FnChangeColValues("evDateTime", Format(Now.Date, Global_asax.DateFormat) & "  " & Now().TimeOfDay.ToString(), False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString(), False)
             ' Unlike the other round trips, this one does not call FnAssignToDataset first, so
             ' dsFlds is sent exactly as it stands.
             ServerRtndXMls = objOMan.FnInitPage(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
