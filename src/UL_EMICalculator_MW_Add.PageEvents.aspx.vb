@@ -122,10 +122,11 @@ Partial Public Class UL_EMICalculator_MW_Add
                     Call ProcViewPgOpenAction()
                 End If
                 Dim AryResult() As String
+                Dim dtNow As DateTime = Now
                 AryResult = objSecurity.FuncisMnuValid(CStr(Session("UNQID")),
                                                        CStr(Session("evUsrId")),
                                                        FnRetPageHdnVal(HdnPageQryStrVal.value, FnPageQryStrVal.MID),
-                                                       Format(Now().Date, Global_asax.DateFormat) & "  " & Now.TimeOfDay.ToString,
+                                                       Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString,
                                                        CStr(Session("evBrId")),
                                                        CStr(Session("evJobRole")),
                                                        StrErrMsg)
