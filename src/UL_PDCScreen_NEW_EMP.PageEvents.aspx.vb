@@ -104,7 +104,8 @@ Partial Public Class UL_PDCScreen_NEW_EMP
             Dim strarrMnuValidity() As String
             ' UNQID is set to the session id just above so the menu check and the audit entry
             ' share it. The time argument is the formatted date, two spaces, then the time of day.
-            strarrMnuValidity = objSecurity.FuncisMnuValid(Session("UNQID"), Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat) & "  " & Now().TimeOfDay.ToString, Session("evBrId"), Session("evJobRole"), StrErrMsg)
+            Dim dtNow As DateTime = Now
+            strarrMnuValidity = objSecurity.FuncisMnuValid(Session("UNQID"), Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, Session("evBrId"), Session("evJobRole"), StrErrMsg)
 
             ' Any value other than "-1" fails the menu check. The first failure shows the message
             ' from element 1 and marks IsFromPostBack. A later request that arrives with that mark
