@@ -84,7 +84,8 @@ Partial Public Class UL_ColtRltDetls_Add
                 IsChildPage = CBool(ViewState("IsChildPage"))
             End If
             Session("UNQID") = Session.SessionID
-            Dim arrValidateMnu() As String = objSecurity.FuncisMnuValid(CType(Session("UNQID"), String), CStr(Session("evUsrId")), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat) & "  " & Now().TimeOfDay.ToString, CStr(Session("evBrId")), CStr(Session("evJobRole")), StrErrMsg)
+            Dim dtNow As DateTime = Now
+            Dim arrValidateMnu() As String = objSecurity.FuncisMnuValid(CType(Session("UNQID"), String), CStr(Session("evUsrId")), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, CStr(Session("evBrId")), CStr(Session("evJobRole")), StrErrMsg)
             ' Any first element other than "-1" means the menu check did not pass. The first time,
             ' its message is shown; on the next load, IsFromPostBack is already "True" and
             ' ProcBtnUp runs instead.
