@@ -48,7 +48,8 @@ Partial Public Class UL_AcctPayOutsDetl_View
             Session("UNQID") = Session.SessionID
             '   The menu with which this page is linked is checked for validity using FuncisMnuValid function
             '   It returns an error string ,if any, otherwise succeeds with -1
-            Dim strErr() As String = objSecurity.FuncisMnuValid(Session("UNQID"), Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date(), Global_asax.DateFormat) & "  " & Now().TimeOfDay.ToString, Session("evBrId"), Session("evJobRole"), StrErrMsg)
+            Dim dtNow As DateTime = Now
+            Dim strErr() As String = objSecurity.FuncisMnuValid(Session("UNQID"), Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(dtNow.Date(), Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, Session("evBrId"), Session("evJobRole"), StrErrMsg)
             ' "-1" in the first element means the menu is valid. Otherwise the second element
             ' holds the message.
             If strErr(0) <> "-1" Then
