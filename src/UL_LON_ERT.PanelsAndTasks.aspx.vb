@@ -123,7 +123,8 @@ Partial Public Class UL_LON_ERT
         Try
             FnAssignToDataset()
             Dim strResult() As String ' Array Is used To hold multiple return values from Middle tier.
-            FnChangeColValues("evDateTime", Format(Now().Date, Global_asax.DateFormat) + "  " + Now().TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString, False)
             strResult = objOMan.FnSetToDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
 
             ' Read the return values from Middle tier.
@@ -140,7 +141,8 @@ Partial Public Class UL_LON_ERT
         Try
             FnAssignToDataset()
             Dim strResult() As String ' Array Is used To hold multiple return values from Middle tier.
-            FnChangeColValues("evDateTime", Format(Now().Date, Global_asax.DateFormat) + "  " + Now().TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString, False)
             ' The control and event names let the business tier choose which handler to run.
             strResult = objOMan.FnCallFrmUIEvent(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), CtlName, EventName, blnAllowOverride)
             objXmlMsg.FuncGetXMLString(strResult(1), ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema)
@@ -155,7 +157,8 @@ Partial Public Class UL_LON_ERT
         Try
             ' Unlike the other calls, no FnAssignToDataset runs first, so the values already held
             ' in the dataset are sent as they are.
-            FnChangeColValues("evDateTime", Format(Now().Date, Global_asax.DateFormat) + "  " + Now().TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString, False)
             Dim strResult() As String ' Array Is used To hold multiple return values from Middle tier.
             strResult = objOMan.FnInitPage(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
             objXmlMsg.FuncGetXMLString(strResult(1), ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema)
