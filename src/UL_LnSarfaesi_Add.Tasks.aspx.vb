@@ -20,7 +20,8 @@ Partial Class UL_LnSarfaesi_Add
             ' The stamp is the date in Global_asax.DateFormat, then two spaces, then the time of
             ' day as TimeSpan text such as "14:05:09.1234567". It is set just before the XML is
             ' built, so each call carries its own time.
-            Call FnChangeColValues("evDateTime", Format(Now().Date, Global_asax.DateFormat) & "  " & Now().TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            Call FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             strError = objOMan.FnSetToDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
             ' Element 1 of the reply is loaded back into ColnEntVar and dsFlds, replacing the
             ' entered values. The reply must hold at least two elements or the indexing here
@@ -45,7 +46,8 @@ Partial Class UL_LnSarfaesi_Add
         Dim strError() As String
         Try
             Call FnAssignToDataset()
-            Call FnChangeColValues("evDateTime", Format(Now().Date, Global_asax.DateFormat) & "  " & Now().TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            Call FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             strError = objOMan.FnSetToDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
             objXmlMsg.FuncGetXMLString((strError(1)), ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema)
             FnPrintValues = strError(0)
@@ -58,7 +60,8 @@ Partial Class UL_LnSarfaesi_Add
     Public Function FnUIEventRtnFuncs(ByVal CtlName As String, ByVal EventName As String) As String
         Try
             Call FnAssignToDataset()
-            Call FnChangeColValues("evDateTime", Format(Now().Date, Global_asax.DateFormat) & "  " & Now().TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            Call FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             Dim StrError() As String
             ' The control and event names go to the business layer together with the field XML,
             ' and the reply decides which values and tasks come back.
@@ -77,7 +80,8 @@ Partial Class UL_LnSarfaesi_Add
     ''' </summary>
     Public Function FnPageInitFuncs() As String
         Try
-            Call FnChangeColValues("evDateTime", Format(Now().Date, Global_asax.DateFormat) & "  " & Now().TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            Call FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, False)
             Dim StrError() As String
             StrError = objOMan.FnInitPage(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
             objXmlMsg.FuncGetXMLString((StrError(1)), ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema)
