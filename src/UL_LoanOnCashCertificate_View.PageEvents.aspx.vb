@@ -60,7 +60,8 @@ Partial Public Class UL_LoanOnCashCertificate_View
             Session("UNQID") = Session.SessionID
             Dim StrAppRes() As String
             'Check Whether The Screen Is Accessed Through The Dash Board
-            StrAppRes = objSecurity.FuncisMnuValid(CStr(Session("UNQID")), Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now().Date(), Global_asax.DateFormat) + "  " + Now().TimeOfDay.ToString(), Session("evBrId"), Session("evJobRole"), StrErrMsg)
+            Dim dtNow As DateTime = Now
+            StrAppRes = objSecurity.FuncisMnuValid(CStr(Session("UNQID")), Session("evUsrId"), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(dtNow.Date(), Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString(), Session("evBrId"), Session("evJobRole"), StrErrMsg)
             ' Any value but "-1" in StrAppRes(0) means the menu check failed. The first failure
             ' shows StrAppRes(1) on the message page and sets IsFromPostBack; once that flag is in
             ' view state, later failures call ProcBtnUp instead.
