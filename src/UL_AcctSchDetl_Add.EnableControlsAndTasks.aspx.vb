@@ -450,7 +450,8 @@ Partial Public Class UL_AcctSchDetl_Add
         Try
             FnAssignToDataset()
             Dim strResult() As String
-            FnChangeColValues("evDateTime", Format(Now().Date, Global_asax.DateFormat) + "  " + Now().TimeOfDay.ToString, False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString, False)
             strResult = objOMan.FnSetToDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
             objXmlMsg.FuncGetXMLString(strResult(1), ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema)
             FnPrintValues = strResult(0)
