@@ -653,7 +653,8 @@ Partial Public Class UL_LON_SecTDS
             FnAssignToDataset()
             ' evDateTime is the date in Global_asax.DateFormat, then two spaces, then
             ' TimeOfDay.ToString(), such as "14:05:09.1234567".
-            FnChangeColValues("evDateTime", Format(Now().Date, Global_asax.DateFormat) & "  " & Now().TimeOfDay.ToString(), False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString(), False)
             ' FnSetToDB must return at least two elements. Element 1 is the reply XML that is
             ' parsed here, and element 0 is the string this function returns. Fewer than two
             ' elements makes GetValue throw.
@@ -674,7 +675,8 @@ Partial Public Class UL_LON_SecTDS
     Function FnPrintValues()
         Try
             FnAssignToDataset()
-            FnChangeColValues("evDateTime", Format(Now().Date, Global_asax.DateFormat) & "  " & Now().TimeOfDay.ToString(), False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString(), False)
             Dim arMsg() As String = objOMan.FnSetToDB(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), blnAllowOverride)
             objXmlMsg.FuncGetXMLString(CType(arMsg.GetValue(1), String), ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema)
             FnPrintValues = CType(arMsg.GetValue(0), String)
@@ -692,7 +694,8 @@ Partial Public Class UL_LON_SecTDS
     Function FnUIEventRtnFuncs(ByVal CtlName As String, ByVal EventName As String) As String
         Try
             FnAssignToDataset()
-            FnChangeColValues("evDateTime", Format(Now().Date, Global_asax.DateFormat) & "  " & Now().TimeOfDay.ToString(), False)
+            Dim dtNow As DateTime = Now
+            FnChangeColValues("evDateTime", Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString(), False)
             Dim arMsg() As String = objOMan.FnCallFrmUIEvent(objXmlMsg.FuncSetXMLString(ColnEntVar, dsFlds, StrErrMsg), CtlName, EventName, blnAllowOverride)
             objXmlMsg.FuncGetXMLString(CType(arMsg.GetValue(1), String), ColnEntVar, dsFlds, StrRtnErrMsg, StrDetXmlSchema)
             FnUIEventRtnFuncs = CType(arMsg.GetValue(0), String)

@@ -309,7 +309,8 @@ Partial Public Class UL_LON_SecTDS
             End If
             ' The first argument joins the user id, screen code, formatted date, two spaces and
             ' time of day.
-            Dset = ObjOmMgr.FnGetChildMnuDetl(Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + Format(Now().Date(), Global_asax.DateFormat) + "  " + Now().TimeOfDay.ToString, _
+            Dim dtNow As DateTime = Now
+            Dset = ObjOmMgr.FnGetChildMnuDetl(Session("evUsrId") + FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.SCR) + Format(dtNow.Date(), Global_asax.DateFormat) + "  " + dtNow.TimeOfDay.ToString, _
                                         StrToolTxt, Session("evUsrId"), StrMnuId, Session("evJobRole"))
             Dset.DataSetName = "menubars"
             If Dset.Tables.Count > 0 Then
