@@ -60,7 +60,8 @@ Partial Public Class UL_SecuredLoan_Add
             ' This must be set before the menu check and the audit call, which both pass UNQID.
             Session("UNQID") = Session.SessionID
             Dim ValidPage() As String
-            ValidPage = objSecurity.FuncisMnuValid(CStr(Session("UNQID")), CStr(Session("evUsrId")), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(Now.Date, Global_asax.DateFormat) & "  " & Now().TimeOfDay.ToString, Session("evBrId"), Session("evJobRole"), StrErrMsg)
+            Dim dtNow As DateTime = Now
+            ValidPage = objSecurity.FuncisMnuValid(CStr(Session("UNQID")), CStr(Session("evUsrId")), FnRetPageHdnVal(HdnPageQryStrVal.Value, FnPageQryStrVal.MID), Format(dtNow.Date, Global_asax.DateFormat) & "  " & dtNow.TimeOfDay.ToString, Session("evBrId"), Session("evJobRole"), StrErrMsg)
             ' "-1" means the menu check passed. On the first failure the flag is set and the
             ' message page is shown; a later request that fails again with the flag set goes to
             ' ProcBtnUp instead.
