@@ -146,9 +146,9 @@ Partial Class UL_SecuredLoan_Add
             Session(StrScrId & "CALLED") = StrScrId & StrSeperator
             Session(StrScrId & "CALLED") += "E" & StrSeperator
             Session(StrScrId & "CALLED") += Session(StrScrId & "PrntTlBarAXN") + StrSeperator
-            Session(StrScrId & "CALLED") += Me.TXTBrID.Text.ToString & StrSeperator
-            Session(StrScrId & "CALLED") += LBLPrdID.Text.ToString & StrSeperator
-            Session(StrScrId & "CALLED") += Me.TXTAcctID.Text.ToString
+            Session(StrScrId & "CALLED") += Me.TXTBrID.Text & StrSeperator
+            Session(StrScrId & "CALLED") += LBLPrdID.Text & StrSeperator
+            Session(StrScrId & "CALLED") += Me.TXTAcctID.Text
 
         Catch
             Throw
@@ -358,74 +358,74 @@ Partial Class UL_SecuredLoan_Add
                 dsFlds.Tables("LON_tInstEnt").Rows.Add(dRowFlds_DETAIL_LON_tInstEnt)
             End If
             With dsFlds.Tables("LON_tInstEnt").Rows(0)
-                .Item("DBrID") = Me.DTXTBrID.Text.ToString
-                .Item("BrID") = Me.TXTBrID.Text.ToString
-                .Item("DPrdID") = Me.DLBLPrdID.Text.ToString
-                .Item("PrdID") = LBLPrdID.Text.ToString
-                .Item("DAcctID") = Me.DTXTAcctID.Text.ToString
-                .Item("AcctID") = Me.TXTAcctID.Text.ToString
-                .Item("AlterAcctID") = Me.TXTAlterAcctID.Text.ToString
-                .Item("BrID_FK") = Me.HDNBrID_FK.Value.ToString
-                .Item("PrdID_FK") = Me.HDNPrdID_FK.Value.ToString
-                .Item("CusID_FK") = Me.HDNCusID_FK.Value.ToString
-                .Item("OprBrID") = Me.HDNOprBrID.Value.ToString
-                .Item("TenureYears") = Me.HDNTenureYears.Value.ToString
-                .Item("Title") = Me.HDNTitle.Value.ToString
-                .Item("Initial") = Me.HDNInitial.Value.ToString
-                .Item("MemFName") = Me.HDNMemFName.Value.ToString
-                .Item("MemMName") = Me.HDNMemMName.Value.ToString
-                .Item("ProcessingDt") = Me.HDNProcessingDt.Value.ToString
-                .Item("DCusBrID") = Me.DTXTCusBrID.Text.ToString
-                .Item("CusBrID") = Me.TXTCusBrID.Text.ToString
-                .Item("DCusID") = Me.DTXTCusID.Text.ToString
-                .Item("CusID") = Me.TXTCusID.Text.ToString
+                .Item("DBrID") = Me.DTXTBrID.Text
+                .Item("BrID") = Me.TXTBrID.Text
+                .Item("DPrdID") = Me.DLBLPrdID.Text
+                .Item("PrdID") = LBLPrdID.Text
+                .Item("DAcctID") = Me.DTXTAcctID.Text
+                .Item("AcctID") = Me.TXTAcctID.Text
+                .Item("AlterAcctID") = Me.TXTAlterAcctID.Text
+                .Item("BrID_FK") = Me.HDNBrID_FK.Value
+                .Item("PrdID_FK") = Me.HDNPrdID_FK.Value
+                .Item("CusID_FK") = Me.HDNCusID_FK.Value
+                .Item("OprBrID") = Me.HDNOprBrID.Value
+                .Item("TenureYears") = Me.HDNTenureYears.Value
+                .Item("Title") = Me.HDNTitle.Value
+                .Item("Initial") = Me.HDNInitial.Value
+                .Item("MemFName") = Me.HDNMemFName.Value
+                .Item("MemMName") = Me.HDNMemMName.Value
+                .Item("ProcessingDt") = Me.HDNProcessingDt.Value
+                .Item("DCusBrID") = Me.DTXTCusBrID.Text
+                .Item("CusBrID") = Me.TXTCusBrID.Text
+                .Item("DCusID") = Me.DTXTCusID.Text
+                .Item("CusID") = Me.TXTCusID.Text
                 ' Labels are not posted back by the browser. Their text is what server code last
                 ' set and view state kept, while the HDN hidden fields come back with the posted
                 ' form.
-                .Item("MemLName") = LBLMemLName.Text.ToString
+                .Item("MemLName") = LBLMemLName.Text
                 .Item("AcctLevelAdd") = Me.FnRtnBlnValue(CHKAcctLevelAdd)
-                .Item("PurpofLn") = Me.TXTPurpofLn.Text.ToString
-                .Item("DAppRegNo") = Me.DTXTAppRegNo.Text.ToString
-                .Item("AppRegNo") = Me.TXTAppRegNo.Text.ToString
-                .Item("DSectorCode") = Me.DTXTSectorCode.Text.ToString
-                .Item("SectorCode") = Me.TXTSectorCode.Text.ToString
+                .Item("PurpofLn") = Me.TXTPurpofLn.Text
+                .Item("DAppRegNo") = Me.DTXTAppRegNo.Text
+                .Item("AppRegNo") = Me.TXTAppRegNo.Text
+                .Item("DSectorCode") = Me.DTXTSectorCode.Text
+                .Item("SectorCode") = Me.TXTSectorCode.Text
                 .Item("AppliedAmt") = TTCAppliedAmt.NumericValue
                 .Item("TotEligibleAmt") = TTCTotEligibleAmt.NumericValue
                 .Item("SanctionAmt") = TTCSanctionAmt.NumericValue
                 .Item("LnAmt") = TTCLnAmt.NumericValue
-                .Item("SanctionDt") = Me.TTDSanctionDt.Text.ToString
-                .Item("OpeningDt") = Me.TTDOpeningDt.Text.ToString
+                .Item("SanctionDt") = Me.TTDSanctionDt.Text
+                .Item("OpeningDt") = Me.TTDOpeningDt.Text
                 .Item("TenureMonths") = TTNTenureMonths.NumericValue
                 .Item("TenureDays") = TTNTenureDays.NumericValue
-                .Item("ExpiryDt") = LBLExpiryDt.Text.ToString
-                .Item("ValueDt") = Me.TTDValueDt.Text.ToString
-                .Item("DEmpDgnCd") = Me.DTXTEmpDgnCd.Text.ToString
-                .Item("EmpDgnCd") = Me.TXTEmpDgnCd.Text.ToString
-                .Item("DSanctionBy") = Me.DTXTSanctionBy.Text.ToString
-                .Item("SanctionBy") = Me.TXTSanctionBy.Text.ToString
+                .Item("ExpiryDt") = LBLExpiryDt.Text
+                .Item("ValueDt") = Me.TTDValueDt.Text
+                .Item("DEmpDgnCd") = Me.DTXTEmpDgnCd.Text
+                .Item("EmpDgnCd") = Me.TXTEmpDgnCd.Text
+                .Item("DSanctionBy") = Me.DTXTSanctionBy.Text
+                .Item("SanctionBy") = Me.TXTSanctionBy.Text
                 ' SelectedItem is Nothing when a list has no items. CBOSanctnAuth, CBOCyID,
                 ' CBOSplRateID, CBOIntVariance, the three recovery lists below and CBOMortBy must
                 ' each hold at least one item, or this method throws NullReferenceException before
                 ' anything is sent.
                 .Item("SanctnAuth") = Me.CBOSanctnAuth.SelectedItem.Value.ToString
-                .Item("LSONO") = Me.TXTLSONO.Text.ToString
+                .Item("LSONO") = Me.TXTLSONO.Text
                 .Item("CyID") = Me.CBOCyID.SelectedItem.Value.ToString
                 .Item("SplRateID") = Me.CBOSplRateID.SelectedItem.Value.ToString
                 .Item("IntVariance") = Me.CBOIntVariance.SelectedItem.Value.ToString
                 .Item("IntVarRate") = TTNIntVarRate.NumericValue
                 .Item("MoratoriumMonth") = TTNMoratoriumMonth.NumericValue
                 .Item("BalanceDays") = TTNBalanceDays.NumericValue
-                .Item("RepayStDt") = Me.TTDRepayStDt.Text.ToString
+                .Item("RepayStDt") = Me.TTDRepayStDt.Text
                 ' Remarks is the only field passed through objEncoder, so the stored value is the
                 ' encoded form rather than the text as typed.
-                .Item("Remarks") = objEncoder.Encode(MULRemarks.Text.ToString)
-                .Item("ttsfplintamt") = Me.ttsfplintamt.Text.ToString
-                .Item("TTSFSFDDT") = Me.TTSFSFDDT.Text.ToString
+                .Item("Remarks") = objEncoder.Encode(MULRemarks.Text)
+                .Item("ttsfplintamt") = Me.ttsfplintamt.Text
+                .Item("TTSFSFDDT") = Me.TTSFSFDDT.Text
                 .Item("CBOFSARFAESIINITD") = Me.CBOFSARFAESIINITD.SelectedItem.Value.ToString
-                .Item("TTDAOFNOTICEISSEDT") = Me.TTDAOFNOTICEISSEDT.Text.ToString
-                .Item("TTDAOFPOSSIONDT") = Me.TTDAOFPOSSIONDT.Text.ToString
-                .Item("TTDAOFSALEDT") = Me.TTDAOFSALEDT.Text.ToString
-                .Item("ttsfVALOFPROPERTY") = Me.ttsfVALOFPROPERTY.Text.ToString
+                .Item("TTDAOFNOTICEISSEDT") = Me.TTDAOFNOTICEISSEDT.Text
+                .Item("TTDAOFPOSSIONDT") = Me.TTDAOFPOSSIONDT.Text
+                .Item("TTDAOFSALEDT") = Me.TTDAOFSALEDT.Text
+                .Item("ttsfVALOFPROPERTY") = Me.ttsfVALOFPROPERTY.Text
                 .Item("CBOFMULFINANCE") = Me.CBOFMULFINANCE.SelectedItem.Value.ToString
                 .Item("CBOFRAUD") = Me.CBOFRAUD.SelectedItem.Value.ToString
             End With
@@ -434,54 +434,54 @@ Partial Class UL_SecuredLoan_Add
                 dsFlds.Tables("TBLCONTROL").Rows.Add(dRowFlds_DETAIL_TBLCONTROL)
             End If
             With dsFlds.Tables("TBLCONTROL").Rows(0)
-                .Item("DefaulterList") = Me.LBLDefaulterList.Text.ToString
-                .Item("AddressHdn") = Me.HDNAddressHdn.Value.ToString
-                .Item("AcctCharge") = Me.HDNAcctCharge.Value.ToString
-                .Item("HdnRepaySch") = Me.HDNHdnRepaySch.Value.ToString
-                .Item("IntParam") = Me.HDNIntParam.Value.ToString
-                .Item("BusnsDate") = Me.HDNBusnsDate.Value.ToString
-                .Item("ROI") = Me.HDNROI.Value.ToString
-                .Item("IntVarTmp") = Me.HDNIntVarTmp.Value.ToString
-                .Item("IntVarTemp") = Me.HDNIntVarTemp.Value.ToString
-                .Item("RepayTemp") = Me.HDNRepayTemp.Value.ToString
-                .Item("MnuID") = Me.HDNMnuID.Value.ToString
-                .Item("ScrMVal") = Me.HDNScrMVal.Value.ToString
-                .Item("AddressRdOnly") = Me.HDNAddressRdOnly.Value.ToString
-                .Item("GroupID") = Me.HDNGroupID.Value.ToString
-                .Item("InstallmentAmount") = Me.LBLInstallmentAmount.Text.ToString
-                .Item("FirstMonInst") = Me.LBLFirstMonInst.Text.ToString
-                .Item("RestMonthInst") = Me.LBLRestMonthInst.Text.ToString
-                .Item("DODeedDt") = Me.TTDDODeedDt.Text.ToString
-                .Item("DOCDt") = Me.TTDDOCDt.Text.ToString
-                .Item("DOMDt") = Me.TTDDOMDt.Text.ToString
-                .Item("EcumFrmDt") = Me.TTDEcumFrmDt.Text.ToString
-                .Item("EcumToDt") = Me.TTDEcumToDt.Text.ToString
-                .Item("FurEcumFrmDt") = Me.TTDFurEcumFrmDt.Text.ToString
-                .Item("FurEcumToDt") = Me.TTDFurEcumToDt.Text.ToString
-                .Item("Pincode") = Me.TXTPincode.Text.ToString
-                .Item("DocType") = Me.TXTDocType.Text.ToString
-                .Item("SubReg") = Me.TXTSubReg.Text.ToString
+                .Item("DefaulterList") = Me.LBLDefaulterList.Text
+                .Item("AddressHdn") = Me.HDNAddressHdn.Value
+                .Item("AcctCharge") = Me.HDNAcctCharge.Value
+                .Item("HdnRepaySch") = Me.HDNHdnRepaySch.Value
+                .Item("IntParam") = Me.HDNIntParam.Value
+                .Item("BusnsDate") = Me.HDNBusnsDate.Value
+                .Item("ROI") = Me.HDNROI.Value
+                .Item("IntVarTmp") = Me.HDNIntVarTmp.Value
+                .Item("IntVarTemp") = Me.HDNIntVarTemp.Value
+                .Item("RepayTemp") = Me.HDNRepayTemp.Value
+                .Item("MnuID") = Me.HDNMnuID.Value
+                .Item("ScrMVal") = Me.HDNScrMVal.Value
+                .Item("AddressRdOnly") = Me.HDNAddressRdOnly.Value
+                .Item("GroupID") = Me.HDNGroupID.Value
+                .Item("InstallmentAmount") = Me.LBLInstallmentAmount.Text
+                .Item("FirstMonInst") = Me.LBLFirstMonInst.Text
+                .Item("RestMonthInst") = Me.LBLRestMonthInst.Text
+                .Item("DODeedDt") = Me.TTDDODeedDt.Text
+                .Item("DOCDt") = Me.TTDDOCDt.Text
+                .Item("DOMDt") = Me.TTDDOMDt.Text
+                .Item("EcumFrmDt") = Me.TTDEcumFrmDt.Text
+                .Item("EcumToDt") = Me.TTDEcumToDt.Text
+                .Item("FurEcumFrmDt") = Me.TTDFurEcumFrmDt.Text
+                .Item("FurEcumToDt") = Me.TTDFurEcumToDt.Text
+                .Item("Pincode") = Me.TXTPincode.Text
+                .Item("DocType") = Me.TXTDocType.Text
+                .Item("SubReg") = Me.TXTSubReg.Text
                 ' DocNum is read as a number but stored in a String column, so the record holds
                 ' its text form.
                 .Item("DocNum") = TTNDocNum.NumericValue
                 .Item("MortBy") = Me.CBOMortBy.SelectedItem.Value.ToString
-                .Item("District") = Me.TXTDistrict.Text.ToString
-                .Item("Taluka") = Me.TXTTaluka.Text.ToString
-                .Item("SecId") = Me.TXTSecId.Text.ToString
-                .Item("PropId") = Me.TXTPropId.Text.ToString
-                .Item("SecVal") = Me.TXTSecVal.Text.ToString
+                .Item("District") = Me.TXTDistrict.Text
+                .Item("Taluka") = Me.TXTTaluka.Text
+                .Item("SecId") = Me.TXTSecId.Text
+                .Item("PropId") = Me.TXTPropId.Text
+                .Item("SecVal") = Me.TXTSecVal.Text
             End With
             If dsFlds.Tables("CUS_tCusMst").Rows.Count <= 0 Then
                 dRowFlds_DETAIL_CUS_tCusMst = dsFlds.Tables("CUS_tCusMst").NewRow
                 dsFlds.Tables("CUS_tCusMst").Rows.Add(dRowFlds_DETAIL_CUS_tCusMst)
             End If
             With dsFlds.Tables("CUS_tCusMst").Rows(0)
-                .Item("MemFatHusFName") = Me.HDNMemFatHusFName.Value.ToString
-                .Item("MemFatHusMName") = Me.HDNMemFatHusMName.Value.ToString
-                .Item("MemId") = Me.LBLMemId.Text.ToString
-                .Item("SurType") = LBLSurType.Text.ToString
-                .Item("MemFatHusLName") = Me.LBLMemFatHusLName.Text.ToString
-                .Item("DOB") = Me.LBLDOB.Text.ToString
+                .Item("MemFatHusFName") = Me.HDNMemFatHusFName.Value
+                .Item("MemFatHusMName") = Me.HDNMemFatHusMName.Value
+                .Item("MemId") = Me.LBLMemId.Text
+                .Item("SurType") = LBLSurType.Text
+                .Item("MemFatHusLName") = Me.LBLMemFatHusLName.Text
+                .Item("DOB") = Me.LBLDOB.Text
                 .Item("WhetherRepatriate") = Me.FnRtnBlnValue(CHKWhetherRepatriate)
             End With
             If dsFlds.Tables("SAM_tAddDetl").Rows.Count <= 0 Then
@@ -504,10 +504,10 @@ Partial Class UL_SecuredLoan_Add
                 dsFlds.Tables("TBLCONTROLDEF").Rows.Add(dRowFlds_DETAIL_TBLCONTROLDEF)
             End If
             With dsFlds.Tables("TBLCONTROLDEF").Rows(0)
-                .Item("HDU_PK_ID") = Me.HDN_HDU_PK_ID.Value.ToString
-                .Item("URL") = Me.HDN_URL.Value.ToString
-                .Item("DynTlBrChange") = Me.HdnDynTlBrChange.Value.ToString
-                .Item("DisableAll") = Me.HDNDisableAll.Value.ToString
+                .Item("HDU_PK_ID") = Me.HDN_HDU_PK_ID.Value
+                .Item("URL") = Me.HDN_URL.Value
+                .Item("DynTlBrChange") = Me.HdnDynTlBrChange.Value
+                .Item("DisableAll") = Me.HDNDisableAll.Value
             End With
             If dsFlds.Tables("TBLOMTASK").Rows.Count <= 0 Then
                 dRowFlds_DETAIL_TBLOMTASK = dsFlds.Tables("TBLOMTASK").NewRow
