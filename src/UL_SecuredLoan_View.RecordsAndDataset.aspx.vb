@@ -167,9 +167,9 @@ Partial Public Class UL_SecuredLoan_View
             ' The title bar action is read from another session entry under the same page id
             ' prefix.
             Session(StrPgId + "CALLED") += Session(StrPgId + "PrntTlBarAXN") + StrSeperator 'Adding title bar action
-            Session(StrPgId + "CALLED") += TXTBrID.Text.ToString + StrSeperator
-            Session(StrPgId + "CALLED") += LBLPrdID.Text.ToString + StrSeperator
-            Session(StrPgId + "CALLED") += TXTAcctID.Text.ToString
+            Session(StrPgId + "CALLED") += TXTBrID.Text + StrSeperator
+            Session(StrPgId + "CALLED") += LBLPrdID.Text + StrSeperator
+            Session(StrPgId + "CALLED") += TXTAcctID.Text
         Catch ex As Exception
             Throw
         End Try
@@ -349,62 +349,62 @@ Partial Public Class UL_SecuredLoan_View
                 dsFlds.Tables("LON_tInstEnt").Rows.Add(drNewRow)
             End If
             With dsFlds.Tables("LON_tInstEnt").Rows(0)
-                .Item("DBrID") = DTXTBrID.Text.ToString()
-                .Item("BrID") = TXTBrID.Text.ToString()
-                .Item("DPrdID") = DLBLPrdID.Text.ToString()
-                .Item("PrdID") = LBLPrdID.Text.ToString()
-                .Item("DAcctID") = DTXTAcctID.Text.ToString()
-                .Item("AcctID") = TXTAcctID.Text.ToString()
-                .Item("AlterAcctID") = VLBAlterAcctID.Text.ToString()
-                .Item("BrID_FK") = HDNBrID_FK.Value.ToString()
-                .Item("PrdID_FK") = HDNPrdID_FK.Value.ToString()
-                .Item("CusID_FK") = HDNCusID_FK.Value.ToString()
-                .Item("OprBrID") = HDNOprBrID.Value.ToString()
-                .Item("Title") = HDNTitle.Value.ToString()
-                .Item("Initial") = HDNInitial.Value.ToString()
-                .Item("MemFName") = HDNMemFName.Value.ToString()
-                .Item("MemMName") = HDNMemMName.Value.ToString()
-                .Item("TenureYears") = HDNTenureYears.Value.ToString()
-                .Item("ProcessingDt") = HDNProcessingDt.Value.ToString()
-                .Item("DCusBrID") = DVLBCusBrID.Text.ToString()
-                .Item("CusBrID") = VLBCusBrID.Text.ToString()
-                .Item("DCusID") = DVLBCusID.Text.ToString()
-                .Item("CusID") = VLBCusID.Text.ToString()
-                .Item("MemLName") = VLBMemLName.Text.ToString()
+                .Item("DBrID") = DTXTBrID.Text
+                .Item("BrID") = TXTBrID.Text
+                .Item("DPrdID") = DLBLPrdID.Text
+                .Item("PrdID") = LBLPrdID.Text
+                .Item("DAcctID") = DTXTAcctID.Text
+                .Item("AcctID") = TXTAcctID.Text
+                .Item("AlterAcctID") = VLBAlterAcctID.Text
+                .Item("BrID_FK") = HDNBrID_FK.Value
+                .Item("PrdID_FK") = HDNPrdID_FK.Value
+                .Item("CusID_FK") = HDNCusID_FK.Value
+                .Item("OprBrID") = HDNOprBrID.Value
+                .Item("Title") = HDNTitle.Value
+                .Item("Initial") = HDNInitial.Value
+                .Item("MemFName") = HDNMemFName.Value
+                .Item("MemMName") = HDNMemMName.Value
+                .Item("TenureYears") = HDNTenureYears.Value
+                .Item("ProcessingDt") = HDNProcessingDt.Value
+                .Item("DCusBrID") = DVLBCusBrID.Text
+                .Item("CusBrID") = VLBCusBrID.Text
+                .Item("DCusID") = DVLBCusID.Text
+                .Item("CusID") = VLBCusID.Text
+                .Item("MemLName") = VLBMemLName.Text
                 .Item("AcctLevelAdd") = FnRtnBlnValue(CHKAcctLevelAdd)
-                .Item("PurpofLn") = VLBPurpofLn.Text.ToString()
-                .Item("DAppRegNo") = DVLBAppRegNo.Text.ToString()
-                .Item("AppRegNo") = VLBAppRegNo.Text.ToString()
-                .Item("DSectorCode") = DVLBSectorCode.Text.ToString()
-                .Item("SectorCode") = VLBSectorCode.Text.ToString()
-                .Item("AppliedAmt") = VLBAppliedAmt.Text.ToString()
-                .Item("TotEligibleAmt") = VLBTotEligibleAmt.Text.ToString()
-                .Item("SanctionAmt") = VLBSanctionAmt.Text.ToString()
-                .Item("LnAmt") = VLBLnAmt.Text.ToString()
-                .Item("SanctionDt") = VLBSanctionDt.Text.ToString()
-                .Item("OpeningDt") = VLBOpeningDt.Text.ToString()
-                .Item("TenureMonths") = VLBTenureMonths.Text.ToString()
-                .Item("TenureDays") = VLBTenureDays.Text.ToString()
-                .Item("ExpiryDt") = VLBExpiryDt.Text.ToString()
-                .Item("ValueDt") = VLBValueDt.Text.ToString()
-                .Item("DEmpDgnCd") = DVLBEmpDgnCd.Text.ToString()
-                .Item("EmpDgnCd") = VLBEmpDgnCd.Text.ToString()
-                .Item("DSanctionBy") = DVLBSanctionBy.Text.ToString()
-                .Item("SanctionBy") = VLBSanctionBy.Text.ToString()
+                .Item("PurpofLn") = VLBPurpofLn.Text
+                .Item("DAppRegNo") = DVLBAppRegNo.Text
+                .Item("AppRegNo") = VLBAppRegNo.Text
+                .Item("DSectorCode") = DVLBSectorCode.Text
+                .Item("SectorCode") = VLBSectorCode.Text
+                .Item("AppliedAmt") = VLBAppliedAmt.Text
+                .Item("TotEligibleAmt") = VLBTotEligibleAmt.Text
+                .Item("SanctionAmt") = VLBSanctionAmt.Text
+                .Item("LnAmt") = VLBLnAmt.Text
+                .Item("SanctionDt") = VLBSanctionDt.Text
+                .Item("OpeningDt") = VLBOpeningDt.Text
+                .Item("TenureMonths") = VLBTenureMonths.Text
+                .Item("TenureDays") = VLBTenureDays.Text
+                .Item("ExpiryDt") = VLBExpiryDt.Text
+                .Item("ValueDt") = VLBValueDt.Text
+                .Item("DEmpDgnCd") = DVLBEmpDgnCd.Text
+                .Item("EmpDgnCd") = VLBEmpDgnCd.Text
+                .Item("DSanctionBy") = DVLBSanctionBy.Text
+                .Item("SanctionBy") = VLBSanctionBy.Text
                 ' SelectedItem is Nothing when the list has no items, which would throw here. The
                 ' same holds for CBOSplRateID and CBOIntVariance.
                 .Item("SanctnAuth") = CBOSanctnAuth.SelectedItem.Value.ToString()
-                .Item("LSONO") = TXTLSONO.Text.ToString()
-                .Item("CyID") = VLBCyID.Text.ToString()
+                .Item("LSONO") = TXTLSONO.Text
+                .Item("CyID") = VLBCyID.Text
                 .Item("SplRateID") = CBOSplRateID.SelectedItem.Value.ToString()
                 .Item("IntVariance") = CBOIntVariance.SelectedItem.Value.ToString()
-                .Item("IntVarRate") = VLBIntVarRate.Text.ToString()
-                .Item("MoratoriumMonth") = VLBMoratoriumMonth.Text.ToString()
-                .Item("BalanceDays") = VLBBalanceDays.Text.ToString()
-                .Item("RepayStDt") = VLBRepayStDt.Text.ToString()
+                .Item("IntVarRate") = VLBIntVarRate.Text
+                .Item("MoratoriumMonth") = VLBMoratoriumMonth.Text
+                .Item("BalanceDays") = VLBBalanceDays.Text
+                .Item("RepayStDt") = VLBRepayStDt.Text
                 ' Remarks is the only field passed through objEncoder. Every other field is copied
                 ' as it stands.
-                .Item("Remarks") = objEncoder.Encode(MULRemarks.Text.ToString())
+                .Item("Remarks") = objEncoder.Encode(MULRemarks.Text)
             End With
             If dsFlds.Tables("TBLCONTROL").Rows.Count <= 0 Then
                 Dim drNewRow As DataRow
@@ -412,20 +412,20 @@ Partial Public Class UL_SecuredLoan_View
                 dsFlds.Tables("TBLCONTROL").Rows.Add(drNewRow)
             End If
             With dsFlds.Tables("TBLCONTROL").Rows(0)
-                .Item("DefaulterList") = HDNDefaulterList.Value.ToString()
-                .Item("AddressHdn") = HDNAddressHdn.Value.ToString()
-                .Item("AcctCharge") = HDNAcctCharge.Value.ToString()
-                .Item("HdnRepaySch") = HDNHdnRepaySch.Value.ToString()
-                .Item("IntParam") = HDNIntParam.Value.ToString()
-                .Item("ROI") = HDNROI.Value.ToString()
-                .Item("RepayTemp") = HDNRepayTemp.Value.ToString()
-                .Item("MnuID") = HDNMnuID.Value.ToString()
-                .Item("ScrMVal") = HDNScrMVal.Value.ToString()
-                .Item("AddressRdOnly") = HDNAddressRdOnly.Value.ToString()
-                .Item("GroupID") = HDNGroupID.Value.ToString()
-                .Item("InstallmentAmount") = VLBInstallmentAmount.Text.ToString()
-                .Item("FirstMonInst") = VLBFirstMonInst.Text.ToString()
-                .Item("RestMonthInst") = VLBRestMonthInst.Text.ToString()
+                .Item("DefaulterList") = HDNDefaulterList.Value
+                .Item("AddressHdn") = HDNAddressHdn.Value
+                .Item("AcctCharge") = HDNAcctCharge.Value
+                .Item("HdnRepaySch") = HDNHdnRepaySch.Value
+                .Item("IntParam") = HDNIntParam.Value
+                .Item("ROI") = HDNROI.Value
+                .Item("RepayTemp") = HDNRepayTemp.Value
+                .Item("MnuID") = HDNMnuID.Value
+                .Item("ScrMVal") = HDNScrMVal.Value
+                .Item("AddressRdOnly") = HDNAddressRdOnly.Value
+                .Item("GroupID") = HDNGroupID.Value
+                .Item("InstallmentAmount") = VLBInstallmentAmount.Text
+                .Item("FirstMonInst") = VLBFirstMonInst.Text
+                .Item("RestMonthInst") = VLBRestMonthInst.Text
             End With
             If dsFlds.Tables("CUS_tCusMst").Rows.Count <= 0 Then
                 Dim drNewRow As DataRow
@@ -433,12 +433,12 @@ Partial Public Class UL_SecuredLoan_View
                 dsFlds.Tables("CUS_tCusMst").Rows.Add(drNewRow)
             End If
             With dsFlds.Tables("CUS_tCusMst").Rows(0)
-                .Item("MemFatHusFName") = HDNMemFatHusFName.Value.ToString()
-                .Item("MemFatHusMName") = HDNMemFatHusMName.Value.ToString()
-                .Item("MemId") = VLBMemId.Text.ToString()
-                .Item("SurType") = VLBSurType.Text.ToString()
-                .Item("MemFatHusLName") = VLBMemFatHusLName.Text.ToString()
-                .Item("DOB") = VLBDOB.Text.ToString()
+                .Item("MemFatHusFName") = HDNMemFatHusFName.Value
+                .Item("MemFatHusMName") = HDNMemFatHusMName.Value
+                .Item("MemId") = VLBMemId.Text
+                .Item("SurType") = VLBSurType.Text
+                .Item("MemFatHusLName") = VLBMemFatHusLName.Text
+                .Item("DOB") = VLBDOB.Text
                 .Item("WhetherRepatriate") = FnRtnBlnValue(CHKWhetherRepatriate)
             End With
             ' This row is created even though no field is copied into it, so SAM_tAddDetl always
@@ -466,10 +466,10 @@ Partial Public Class UL_SecuredLoan_View
                 dsFlds.Tables("TBLCONTROLDEF").Rows.Add(drNewRow)
             End If
             With dsFlds.Tables("TBLCONTROLDEF").Rows(0)
-                .Item("HDU_PK_ID") = HDN_HDU_PK_ID.Value.ToString()
-                .Item("URL") = HDN_URL.Value.ToString()
-                .Item("DynTlBrChange") = HdnDynTlBrChange.Value.ToString()
-                .Item("DisableAll") = HDNDisableAll.Value.ToString()
+                .Item("HDU_PK_ID") = HDN_HDU_PK_ID.Value
+                .Item("URL") = HDN_URL.Value
+                .Item("DynTlBrChange") = HdnDynTlBrChange.Value
+                .Item("DisableAll") = HDNDisableAll.Value
             End With
             ' The row is ensured before ProcClearOMTaskDS runs, so that call always finds at least
             ' one TBLOMTASK row.

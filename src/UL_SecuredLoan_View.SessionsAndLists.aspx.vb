@@ -524,9 +524,9 @@ Partial Public Class UL_SecuredLoan_View
 
     Public Function FnAsgnSessionVar()
         Try
-            Session("BrID_LON") = TXTBrID.Text.ToString
-            Session("PrdID_LON") = LBLPrdID.Text.ToString
-            Session("AcctID_LON") = TXTAcctID.Text.ToString
+            Session("BrID_LON") = TXTBrID.Text
+            Session("PrdID_LON") = LBLPrdID.Text
+            Session("AcctID_LON") = TXTAcctID.Text
             If ViewState("OprtnTagTemp") <> Nothing Then
                 If Left(ViewState("OprtnTagTemp"), 1) = "G" Then
                     Session("ParentPgAction") = "N"
