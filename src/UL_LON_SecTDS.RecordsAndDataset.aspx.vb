@@ -158,10 +158,10 @@ Partial Class UL_LON_SecTDS
             Session(StrScrId & "CALLED") += "E" & strSeperator
             'Assign Called ParentToolBarAXN Value
             Session(StrScrId & "CALLED") += Session(StrScrId & "PrntTlBarAXN") + strSeperator
-            Session(StrScrId & "CALLED") += TXTBrID.Text.ToString & strSeperator
-            Session(StrScrId & "CALLED") += LBLPrdID.Text.ToString + strSeperator
+            Session(StrScrId & "CALLED") += TXTBrID.Text & strSeperator
+            Session(StrScrId & "CALLED") += LBLPrdID.Text + strSeperator
             ' This is the last field, so no separator follows it.
-            Session(StrScrId & "CALLED") += TXTAcctid.Text.ToString
+            Session(StrScrId & "CALLED") += TXTAcctid.Text
         Catch
             Throw
         End Try
@@ -392,69 +392,69 @@ Partial Class UL_LON_SecTDS
             End If
 
             With dsFlds.Tables("LON_tInstEnt").Rows(0)
-                .Item("BrID") = TXTBrID.Text.ToString()
-                .Item("PrdID") = LBLPrdID.Text.ToString()
-                .Item("AcctID") = TXTAcctid.Text.ToString()
-                .Item("Landline") = TxtLandline.Text.ToString()
-                .Item("Mobile") = TxtMobile.Text.ToString()
-                .Item("Email") = TXTEmail.Text.ToString()
-                .Item("FAX") = TxtFax.Text.ToString()
-                .Item("PAN") = TxtPAN.Text.ToString()
-                .Item("TenureYears") = HDNTenureYears.Value.ToString()
-                .Item("Title") = HDNTitle.Value.ToString()
-                .Item("Initial") = HDNInitial.Value.ToString()
-                .Item("MemFName") = HDNMemFName.Value.ToString()
-                .Item("MemMName") = HDNMemMName.Value.ToString()
-                .Item("ProcessingDt") = HDNProcessingDt.Value.ToString()
-                .Item("DCusBrID") = DTXTCusBrID.Text.ToString()
-                .Item("CusBrID") = TXTCusBrID.Text.ToString()
-                .Item("DCusID") = DTXTCusID.Text.ToString()
-                .Item("CusID") = TXTCusID.Text.ToString()
-                .Item("MemLName") = LBLMemLName.Text.ToString()
+                .Item("BrID") = TXTBrID.Text
+                .Item("PrdID") = LBLPrdID.Text
+                .Item("AcctID") = TXTAcctid.Text
+                .Item("Landline") = TxtLandline.Text
+                .Item("Mobile") = TxtMobile.Text
+                .Item("Email") = TXTEmail.Text
+                .Item("FAX") = TxtFax.Text
+                .Item("PAN") = TxtPAN.Text
+                .Item("TenureYears") = HDNTenureYears.Value
+                .Item("Title") = HDNTitle.Value
+                .Item("Initial") = HDNInitial.Value
+                .Item("MemFName") = HDNMemFName.Value
+                .Item("MemMName") = HDNMemMName.Value
+                .Item("ProcessingDt") = HDNProcessingDt.Value
+                .Item("DCusBrID") = DTXTCusBrID.Text
+                .Item("CusBrID") = TXTCusBrID.Text
+                .Item("DCusID") = DTXTCusID.Text
+                .Item("CusID") = TXTCusID.Text
+                .Item("MemLName") = LBLMemLName.Text
                 .Item("AcctLevelAdd") = FnRtnBlnValue(CHKAcctLevelAdd)
-                .Item("PurpofLn") = TXTPurpofLn.Text.ToString()
-                .Item("DAppRegNo") = DTXTAppRegNo.Text.ToString()
-                .Item("AppRegNo") = TXTAppRegNo.Text.ToString()
-                .Item("DSectorCode") = DTXTSectorCode.Text.ToString()
-                .Item("SectorCode") = TXTSectorCode.Text.ToString()
+                .Item("PurpofLn") = TXTPurpofLn.Text
+                .Item("DAppRegNo") = DTXTAppRegNo.Text
+                .Item("AppRegNo") = TXTAppRegNo.Text
+                .Item("DSectorCode") = DTXTSectorCode.Text
+                .Item("SectorCode") = TXTSectorCode.Text
                 ' NumericValue goes into a System.Double column. The DataRow converts it on
                 ' assignment, so a value that cannot become a Double throws here.
                 .Item("AppliedAmt") = TTCAppliedAmt.NumericValue
                 .Item("TotEligibleAmt") = TTCTotEligibleAmt.NumericValue
                 .Item("SanctionAmt") = TTCSanctionAmt.NumericValue
                 .Item("LnAmt") = TTCLnAmt.NumericValue
-                .Item("SanctionDt") = TTDSanctionDt.Text.ToString()
-                .Item("OpeningDt") = TTDOpeningDt.Text.ToString()
+                .Item("SanctionDt") = TTDSanctionDt.Text
+                .Item("OpeningDt") = TTDOpeningDt.Text
                 .Item("TenureMonths") = TTNTenureMonths.NumericValue
                 .Item("TenureDays") = TTNTenureDays.NumericValue
-                .Item("ExpiryDt") = LBLExpiryDt.Text.ToString()
-                .Item("ValueDt") = TTDValueDt.Text.ToString()
-                .Item("DEmpDgnCd") = DTXTEmpDgnCd.Text.ToString()
-                .Item("EmpDgnCd") = TXTEmpDgnCd.Text.ToString()
-                .Item("DSanctionBy") = DTXTSanctionBy.Text.ToString()
-                .Item("SanctionBy") = TXTSanctionBy.Text.ToString()
+                .Item("ExpiryDt") = LBLExpiryDt.Text
+                .Item("ValueDt") = TTDValueDt.Text
+                .Item("DEmpDgnCd") = DTXTEmpDgnCd.Text
+                .Item("EmpDgnCd") = TXTEmpDgnCd.Text
+                .Item("DSanctionBy") = DTXTSanctionBy.Text
+                .Item("SanctionBy") = TXTSanctionBy.Text
                 ' SelectedItem is Nothing when a list has no selected item. Every CBO control read
                 ' in this method must have a selection, or this line and the ones like it throw
                 ' NullReferenceException, which the Catch rethrows.
                 .Item("SanctnAuth") = CBOSanctnAuth.SelectedItem.Value.ToString()
-                .Item("LSONO") = TXTLSONO.Text.ToString()
+                .Item("LSONO") = TXTLSONO.Text
                 .Item("CyID") = CBOCyID.SelectedItem.Value.ToString()
                 .Item("SplRateID") = CBOSplRateID.SelectedItem.Value.ToString()
                 .Item("IntVariance") = CBOIntVariance.SelectedItem.Value.ToString()
                 .Item("IntVarRate") = TTNIntVarRate.NumericValue
                 .Item("MoratoriumMonth") = TTNMoratoriumMonth.NumericValue
                 .Item("BalanceDays") = TTNBalanceDays.NumericValue
-                .Item("RepayStDt") = TTDRepayStDt.Text.ToString()
+                .Item("RepayStDt") = TTDRepayStDt.Text
                 ' Remarks is the only field passed through objEncoder. The other fields go into
                 ' the row as read from the controls.
-                .Item("Remarks") = objEncoder.Encode(MULRemarks.Text.ToString())
-                .Item("ttsfplintamt") = ttsfplintamt.Text.ToString()
-                .Item("TTSFSFDDT") = TTSFSFDDT.Text.ToString()
+                .Item("Remarks") = objEncoder.Encode(MULRemarks.Text)
+                .Item("ttsfplintamt") = ttsfplintamt.Text
+                .Item("TTSFSFDDT") = TTSFSFDDT.Text
                 .Item("CBOFSARFAESIINITD") = CBOFSARFAESIINITD.SelectedItem.Value.ToString()
-                .Item("TTDAOFNOTICEISSEDT") = TTDAOFNOTICEISSEDT.Text.ToString()
-                .Item("TTDAOFPOSSIONDT") = TTDAOFPOSSIONDT.Text.ToString()
-                .Item("TTDAOFSALEDT") = TTDAOFSALEDT.Text.ToString()
-                .Item("ttsfVALOFPROPERTY") = ttsfVALOFPROPERTY.Text.ToString()
+                .Item("TTDAOFNOTICEISSEDT") = TTDAOFNOTICEISSEDT.Text
+                .Item("TTDAOFPOSSIONDT") = TTDAOFPOSSIONDT.Text
+                .Item("TTDAOFSALEDT") = TTDAOFSALEDT.Text
+                .Item("ttsfVALOFPROPERTY") = ttsfVALOFPROPERTY.Text
                 .Item("CBOFMULFINANCE") = CBOFMULFINANCE.SelectedItem.Value.ToString()
                 .Item("CBOFRAUD") = CBOFRAUD.SelectedItem.Value.ToString()
             End With
@@ -467,43 +467,43 @@ Partial Class UL_LON_SecTDS
             ' TBLCONTROL columns not assigned below keep their earlier value. These are
             ' InterestParameter, InterestRate, RepaymentCalc and RepaymentSch.
             With dsFlds.Tables("TBLCONTROL").Rows(0)
-                .Item("DefaulterList") = LBLDefaulterList.Text.ToString()
-                .Item("AddressHdn") = HDNAddressHdn.Value.ToString()
-                .Item("AcctCharge") = HDNAcctCharge.Value.ToString()
-                .Item("HdnRepaySch") = HDNHdnRepaySch.Value.ToString()
-                .Item("IntParam") = HDNIntParam.Value.ToString()
-                .Item("BusnsDate") = HDNBusnsDate.Value.ToString()
-                .Item("ROI") = HDNROI.Value.ToString()
-                .Item("IntVarTmp") = HDNIntVarTmp.Value.ToString()
-                .Item("IntVarTemp") = HDNIntVarTemp.Value.ToString()
-                .Item("RepayTemp") = HDNRepayTemp.Value.ToString()
-                .Item("MnuID") = HDNMnuID.Value.ToString()
-                .Item("ScrMVal") = HDNScrMVal.Value.ToString()
-                .Item("AddressRdOnly") = HDNAddressRdOnly.Value.ToString()
-                .Item("GroupID") = HDNGroupID.Value.ToString()
+                .Item("DefaulterList") = LBLDefaulterList.Text
+                .Item("AddressHdn") = HDNAddressHdn.Value
+                .Item("AcctCharge") = HDNAcctCharge.Value
+                .Item("HdnRepaySch") = HDNHdnRepaySch.Value
+                .Item("IntParam") = HDNIntParam.Value
+                .Item("BusnsDate") = HDNBusnsDate.Value
+                .Item("ROI") = HDNROI.Value
+                .Item("IntVarTmp") = HDNIntVarTmp.Value
+                .Item("IntVarTemp") = HDNIntVarTemp.Value
+                .Item("RepayTemp") = HDNRepayTemp.Value
+                .Item("MnuID") = HDNMnuID.Value
+                .Item("ScrMVal") = HDNScrMVal.Value
+                .Item("AddressRdOnly") = HDNAddressRdOnly.Value
+                .Item("GroupID") = HDNGroupID.Value
 
-                .Item("InstallmentAmount") = LBLInstallmentAmount.Text.ToString()
-                .Item("FirstMonInst") = LBLFirstMonInst.Text.ToString()
-                .Item("RestMonthInst") = LBLRestMonthInst.Text.ToString()
+                .Item("InstallmentAmount") = LBLInstallmentAmount.Text
+                .Item("FirstMonInst") = LBLFirstMonInst.Text
+                .Item("RestMonthInst") = LBLRestMonthInst.Text
 
-                .Item("DODeedDt") = TTDDODeedDt.Text.ToString()
-                .Item("DOCDt") = TTDDOCDt.Text.ToString()
-                .Item("DOMDt") = TTDDOMDt.Text.ToString()
-                .Item("EcumFrmDt") = TTDEcumFrmDt.Text.ToString()
-                .Item("EcumToDt") = TTDEcumToDt.Text.ToString()
-                .Item("FurEcumFrmDt") = TTDFurEcumFrmDt.Text.ToString()
-                .Item("FurEcumToDt") = TTDFurEcumToDt.Text.ToString()
-                .Item("Pincode") = TXTPincode.Text.ToString()
-                .Item("DocType") = TXTDocType.Text.ToString()
-                .Item("SubReg") = TXTSubReg.Text.ToString()
+                .Item("DODeedDt") = TTDDODeedDt.Text
+                .Item("DOCDt") = TTDDOCDt.Text
+                .Item("DOMDt") = TTDDOMDt.Text
+                .Item("EcumFrmDt") = TTDEcumFrmDt.Text
+                .Item("EcumToDt") = TTDEcumToDt.Text
+                .Item("FurEcumFrmDt") = TTDFurEcumFrmDt.Text
+                .Item("FurEcumToDt") = TTDFurEcumToDt.Text
+                .Item("Pincode") = TXTPincode.Text
+                .Item("DocType") = TXTDocType.Text
+                .Item("SubReg") = TXTSubReg.Text
                 ' DocNum is a String column, so the numeric value is stored as text.
                 .Item("DocNum") = TTNDocNum.NumericValue
                 .Item("MortBy") = CBOMortBy.SelectedItem.Value.ToString()
-                .Item("District") = TXTDistrict.Text.ToString()
-                .Item("Taluka") = TXTTaluka.Text.ToString()
-                .Item("SecId") = TXTSecId.Text.ToString()
-                .Item("PropId") = TXTPropId.Text.ToString()
-                .Item("SecVal") = TXTSecVal.Text.ToString()
+                .Item("District") = TXTDistrict.Text
+                .Item("Taluka") = TXTTaluka.Text
+                .Item("SecId") = TXTSecId.Text
+                .Item("PropId") = TXTPropId.Text
+                .Item("SecVal") = TXTSecVal.Text
 
             End With
 
@@ -513,12 +513,12 @@ Partial Class UL_LON_SecTDS
             End If
 
             With dsFlds.Tables("CUS_tCusMst").Rows(0)
-                .Item("MemFatHusFName") = HDNMemFatHusFName.Value.ToString()
-                .Item("MemFatHusMName") = HDNMemFatHusMName.Value.ToString()
-                .Item("MemId") = LBLMemId.Text.ToString()
-                .Item("SurType") = LBLSurType.Text.ToString()
-                .Item("MemFatHusLName") = LBLMemFatHusLName.Text.ToString()
-                .Item("DOB") = LBLDOB.Text.ToString()
+                .Item("MemFatHusFName") = HDNMemFatHusFName.Value
+                .Item("MemFatHusMName") = HDNMemFatHusMName.Value
+                .Item("MemId") = LBLMemId.Text
+                .Item("SurType") = LBLSurType.Text
+                .Item("MemFatHusLName") = LBLMemFatHusLName.Text
+                .Item("DOB") = LBLDOB.Text
                 .Item("WhetherRepatriate") = FnRtnBlnValue(CHKWhetherRepatriate)
             End With
 
@@ -547,10 +547,10 @@ Partial Class UL_LON_SecTDS
             End If
 
             With dsFlds.Tables("TBLCONTROLDEF").Rows(0)
-                .Item("HDU_PK_ID") = HDN_HDU_PK_ID.Value.ToString()
-                .Item("URL") = HDN_URL.Value.ToString()
-                .Item("DynTlBrChange") = HdnDynTlBrChange.Value.ToString()
-                .Item("DisableAll") = HDNDisableAll.Value.ToString()
+                .Item("HDU_PK_ID") = HDN_HDU_PK_ID.Value
+                .Item("URL") = HDN_URL.Value
+                .Item("DynTlBrChange") = HdnDynTlBrChange.Value
+                .Item("DisableAll") = HDNDisableAll.Value
             End With
 
 

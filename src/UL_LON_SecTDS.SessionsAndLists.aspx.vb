@@ -571,9 +571,9 @@ Partial Public Class UL_LON_SecTDS
     Public Function FnAsgnSessionVar()
         Dim BlnStat As Boolean
         Try
-            Session("BrID_LON") = TXTBrID.Text.ToString
-            Session("PrdID_LON") = LBLPrdID.Text.ToString
-            Session("AcctID_LON") = TXTAcctid.Text.ToString
+            Session("BrID_LON") = TXTBrID.Text
+            Session("PrdID_LON") = LBLPrdID.Text
+            Session("AcctID_LON") = TXTAcctid.Text
             If ViewState("OprtnTagTemp") <> Nothing Then
                 ' An operation tag starting with "G" is passed to child pages as "N". Any other
                 ' tag passes its first character, so "M1" gives "M". An empty OprtnTagTemp counts
