@@ -266,18 +266,18 @@ Partial Class UL_ColtRltDetls_Add
             With dsFlds.Tables("LON_tCollatAcctLink").Rows(0)
                 ' D-prefixed columns take values from DTXT controls, and the plain columns from
                 ' TXT controls. Both values are kept side by side.
-                .Item("DBrID") = DTXTBrID.Text.ToString()
-                .Item("BrID") = TXTBrID.Text.ToString()
-                .Item("DPrdID") = DTXTPrdID.Text.ToString()
-                .Item("PrdID") = TXTPrdID.Text.ToString()
-                .Item("DAcctID") = DTXTAcctID.Text.ToString()
-                .Item("AcctID") = TXTAcctID.Text.ToString()
+                .Item("DBrID") = DTXTBrID.Text
+                .Item("BrID") = TXTBrID.Text
+                .Item("DPrdID") = DTXTPrdID.Text
+                .Item("PrdID") = TXTPrdID.Text
+                .Item("DAcctID") = DTXTAcctID.Text
+                .Item("AcctID") = TXTAcctID.Text
                 ' The _FK values come from hidden fields, so they carry whatever the page last put
                 ' there rather than anything typed in this form.
-                .Item("BrID_FK") = HDNBrID_FK.Value.ToString()
-                .Item("AcctID_FK") = HDNAcctID_FK.Value.ToString()
-                .Item("PrdID_FK") = HDNPrdID_FK.Value.ToString()
-                .Item("Coll_ID_LON_tCollatAcctLink") = HDNColl_ID_LON_tCollatAcctLink.Value.ToString()
+                .Item("BrID_FK") = HDNBrID_FK.Value
+                .Item("AcctID_FK") = HDNAcctID_FK.Value
+                .Item("PrdID_FK") = HDNPrdID_FK.Value
+                .Item("Coll_ID_LON_tCollatAcctLink") = HDNColl_ID_LON_tCollatAcctLink.Value
             End With
             If dsFlds.Tables("TBLCONTROL").Rows.Count <= 0 Then
                 drCurrent = dsFlds.Tables("TBLCONTROL").NewRow()
@@ -294,36 +294,36 @@ Partial Class UL_ColtRltDetls_Add
                 ' is kept as text. The same applies to InsurReq, IncomeEarned, UndividedShare,
                 ' RtOfDupKey, RtOfRCBook and Tradable.
                 .Item("CollExt") = FnRtnBlnValue(CHKCollExt)
-                .Item("MarginHdn") = HDNMarginHdn.Value.ToString()
-                .Item("BusnsDate") = HDNBusnsDate.Value.ToString()
-                .Item("OprBrID") = HDNOprBrID.Value.ToString()
+                .Item("MarginHdn") = HDNMarginHdn.Value
+                .Item("BusnsDate") = HDNBusnsDate.Value
+                .Item("OprBrID") = HDNOprBrID.Value
                 .Item("CollatDoc_GrdXml") = GRDCollatDoc.GetGridXml
                 .Item("CollatDoc_TotXml") = GRDCollatDoc.GetTotXml
                 .Item("CollatDoc_DelRows") = GRDCollatDoc.GetDelRows
                 .Item("CollatDoc_GridRecCnt") = GRDCollatDoc.GetRecCnt
-                .Item("HdnColtDocuments") = HDNHdnColtDocuments.Value.ToString()
-                .Item("SeqNo") = HDNSeqNo.Value.ToString()
+                .Item("HdnColtDocuments") = HDNHdnColtDocuments.Value
+                .Item("SeqNo") = HDNSeqNo.Value
             End With
             If dsFlds.Tables("LON_tCollatDetl").Rows.Count <= 0 Then
                 drCurrent = dsFlds.Tables("LON_tCollatDetl").NewRow()
                 dsFlds.Tables("LON_tCollatDetl").Rows.Add(drCurrent)
             End If
             With dsFlds.Tables("LON_tCollatDetl").Rows(0)
-                .Item("DSecCode") = DTXTSecCode.Text.ToString()
-                .Item("SecCode") = TXTSecCode.Text.ToString()
+                .Item("DSecCode") = DTXTSecCode.Text
+                .Item("SecCode") = TXTSecCode.Text
                 ' Only LON_tCollatDetl takes its Coll_ID from a visible text box. Each other
                 ' detail table fills its own suffixed Coll_ID column from a hidden field.
-                .Item("Coll_ID") = TXTColl_ID.Text.ToString()
-                .Item("ColDetail") = TXTColDetail.Text.ToString()
-                .Item("CollType") = HDNCollType.Value.ToString()
+                .Item("Coll_ID") = TXTColl_ID.Text
+                .Item("ColDetail") = TXTColDetail.Text
+                .Item("CollType") = HDNCollType.Value
                 ' Multiline fields (Descr, InsurDesc, LegalOpinion, DocDetails) are stored as
                 ' objEncoder.Encode returns them, not as typed. Single-line boxes are stored raw.
                 ' Anything reading these columns gets the encoded form.
-                .Item("Descr") = objEncoder.Encode(MULDescr.Text.ToString())
+                .Item("Descr") = objEncoder.Encode(MULDescr.Text)
                 ' Dates are stored as the control's text with no parsing, because every date
                 ' column is String. The stored format is whatever the TTD control holds, and an
                 ' empty box stores an empty string.
-                .Item("CollDate") = TTDCollDate.Text.ToString()
+                .Item("CollDate") = TTDCollDate.Text
                 ' Each NumericValue goes into a Double column, and the DataRow converts it on
                 ' assignment. A value the column cannot convert raises an exception here, and the
                 ' Catch rethrows it.
@@ -335,18 +335,18 @@ Partial Class UL_ColtRltDetls_Add
                 ' item when this runs. The same holds for Status, UnitSqfeet_Meter, IncomePeriod,
                 ' New_or_Old, Type and SalesPeriod.
                 .Item("SecOwnedBy") = CBOSecOwnedBy.SelectedItem.Value.ToString()
-                .Item("DSecOwnerBrID") = DTXTSecOwnerBrID.Text.ToString()
-                .Item("SecOwnerBrID") = TXTSecOwnerBrID.Text.ToString()
-                .Item("SecOwnerCusID") = TXTSecOwnerCusID.Text.ToString()
+                .Item("DSecOwnerBrID") = DTXTSecOwnerBrID.Text
+                .Item("SecOwnerBrID") = TXTSecOwnerBrID.Text
+                .Item("SecOwnerCusID") = TXTSecOwnerCusID.Text
                 .Item("InsurReq") = FnRtnBlnValue(CHKInsurReq)
-                .Item("InsurNo") = TXTInsurNo.Text.ToString()
+                .Item("InsurNo") = TXTInsurNo.Text
                 .Item("Status") = CBOStatus.SelectedItem.Value.ToString()
-                .Item("InsurFrm") = TTDInsurFrm.Text.ToString()
-                .Item("InsurTo") = TTDInsurTo.Text.ToString()
+                .Item("InsurFrm") = TTDInsurFrm.Text
+                .Item("InsurTo") = TTDInsurTo.Text
                 .Item("InsurAmt") = TTCInsurAmt.NumericValue
                 .Item("InsurPremAmt") = TTCInsurPremAmt.NumericValue
-                .Item("InsurCoName") = TXTInsurCoName.Text.ToString()
-                .Item("InsurDesc") = objEncoder.Encode(MULInsurDesc.Text.ToString())
+                .Item("InsurCoName") = TXTInsurCoName.Text
+                .Item("InsurDesc") = objEncoder.Encode(MULInsurDesc.Text)
             End With
             If dsFlds.Tables("LON_tCollatProp").Rows.Count <= 0 Then
                 drCurrent = dsFlds.Tables("LON_tCollatProp").NewRow()
@@ -355,15 +355,15 @@ Partial Class UL_ColtRltDetls_Add
             With dsFlds.Tables("LON_tCollatProp").Rows(0)
                 ' The suffix keeps this column name identical to its control,
                 ' HDNColl_ID_LON_tCollatProp. The other detail tables follow the same pattern.
-                .Item("Coll_ID_LON_tCollatProp") = HDNColl_ID_LON_tCollatProp.Value.ToString()
-                .Item("DAssetType") = DTXTAssetType.Text.ToString()
-                .Item("AssetType") = TXTAssetType.Text.ToString()
-                .Item("Location") = TXTLocation.Text.ToString()
+                .Item("Coll_ID_LON_tCollatProp") = HDNColl_ID_LON_tCollatProp.Value
+                .Item("DAssetType") = DTXTAssetType.Text
+                .Item("AssetType") = TXTAssetType.Text
+                .Item("Location") = TXTLocation.Text
                 .Item("UnitSqfeet_Meter") = CBOUnitSqfeet_Meter.SelectedItem.Value.ToString()
                 .Item("Area") = TTNArea.NumericValue
-                .Item("LegalOpinion") = objEncoder.Encode(MULLegalOpinion.Text.ToString())
-                .Item("DAuditorName") = DTXTAuditorName.Text.ToString()
-                .Item("AuditorName") = TXTAuditorName.Text.ToString()
+                .Item("LegalOpinion") = objEncoder.Encode(MULLegalOpinion.Text)
+                .Item("DAuditorName") = DTXTAuditorName.Text
+                .Item("AuditorName") = TXTAuditorName.Text
                 .Item("IncomeEarned") = FnRtnBlnValue(CHKIncomeEarned)
                 .Item("IncomePeriod") = CBOIncomePeriod.SelectedItem.Value.ToString()
                 .Item("Income") = TTCIncome.NumericValue
@@ -374,36 +374,36 @@ Partial Class UL_ColtRltDetls_Add
                 dsFlds.Tables("LON_tCollatAMDetl").Rows.Add(drCurrent)
             End If
             With dsFlds.Tables("LON_tCollatAMDetl").Rows(0)
-                .Item("Coll_ID_LON_tCollatAMDetl") = HDNColl_ID_LON_tCollatAMDetl.Value.ToString()
-                .Item("RegnNo") = TXTRegnNo.Text.ToString()
-                .Item("VehicleType") = TXTVehicleType.Text.ToString()
+                .Item("Coll_ID_LON_tCollatAMDetl") = HDNColl_ID_LON_tCollatAMDetl.Value
+                .Item("RegnNo") = TXTRegnNo.Text
+                .Item("VehicleType") = TXTVehicleType.Text
                 .Item("ModelYear") = TTNModelYear.NumericValue
-                .Item("ModelType") = TXTModelType.Text.ToString()
+                .Item("ModelType") = TXTModelType.Text
                 .Item("New_or_Old") = CBONew_or_Old.SelectedItem.Value.ToString()
-                .Item("Date_Of_Purchase") = TTDDate_Of_Purchase.Text.ToString()
+                .Item("Date_Of_Purchase") = TTDDate_Of_Purchase.Text
                 .Item("EngineNo") = TTNEngineNo.NumericValue
                 .Item("ChassisNo") = TTNChassisNo.NumericValue
                 .Item("RtOfDupKey") = FnRtnBlnValue(CHKRtOfDupKey)
                 .Item("RtOfRCBook") = FnRtnBlnValue(CHKRtOfRCBook)
-                .Item("RCBookNo") = TXTRCBookNo.Text.ToString()
+                .Item("RCBookNo") = TXTRCBookNo.Text
                 .Item("NoOfPrevOwners") = TTNNoOfPrevOwners.NumericValue
-                .Item("ManufactureBy") = TXTManufactureBy.Text.ToString()
-                .Item("ManufactureDate") = TTDManufactureDate.Text.ToString()
+                .Item("ManufactureBy") = TXTManufactureBy.Text
+                .Item("ManufactureDate") = TTDManufactureDate.Text
             End With
             If dsFlds.Tables("LON_tCollatPSDetl").Rows.Count <= 0 Then
                 drCurrent = dsFlds.Tables("LON_tCollatPSDetl").NewRow()
                 dsFlds.Tables("LON_tCollatPSDetl").Rows.Add(drCurrent)
             End If
             With dsFlds.Tables("LON_tCollatPSDetl").Rows(0)
-                .Item("Coll_ID_LON_tCollatPSDetl") = HDNColl_ID_LON_tCollatPSDetl.Value.ToString()
+                .Item("Coll_ID_LON_tCollatPSDetl") = HDNColl_ID_LON_tCollatPSDetl.Value
                 .Item("Type") = CBOType.SelectedItem.Value.ToString()
-                .Item("DocNo") = TXTDocNo.Text.ToString()
+                .Item("DocNo") = TXTDocNo.Text
                 .Item("No_Of_Units") = TTNNo_Of_Units.NumericValue
                 .Item("Value_per_Unit") = TTCValue_per_Unit.NumericValue
-                .Item("PurchaseDate") = TTDPurchaseDate.Text.ToString()
-                .Item("AssNotedDate") = TTDAssNotedDate.Text.ToString()
+                .Item("PurchaseDate") = TTDPurchaseDate.Text
+                .Item("AssNotedDate") = TTDAssNotedDate.Text
                 .Item("Tradable") = FnRtnBlnValue(CHKTradable)
-                .Item("DueDate") = TTDDueDate.Text.ToString()
+                .Item("DueDate") = TTDDueDate.Text
                 .Item("FaceValue") = TTCFaceValue.NumericValue
                 .Item("SurrenderValue") = TTCSurrenderValue.NumericValue
             End With
@@ -414,56 +414,56 @@ Partial Class UL_ColtRltDetls_Add
             With dsFlds.Tables("LON_tConsArtDetl").Rows(0)
                 ' DArticleType is the text of DTTNArticleType. ArticleType is the numeric value of
                 ' TTNArticleType and lands in a Double column.
-                .Item("DArticleType") = DTTNArticleType.Text.ToString()
+                .Item("DArticleType") = DTTNArticleType.Text
                 .Item("ArticleType") = TTNArticleType.NumericValue
-                .Item("MakerName") = TXTMakerName.Text.ToString()
-                .Item("Model") = TXTModel.Text.ToString()
-                .Item("ArticleDesc") = TXTArticleDesc.Text.ToString()
-                .Item("PurchaseDate_LON_tConsArtDetl") = TTDPurchaseDate_LON_tConsArtDetl.Text.ToString()
+                .Item("MakerName") = TXTMakerName.Text
+                .Item("Model") = TXTModel.Text
+                .Item("ArticleDesc") = TXTArticleDesc.Text
+                .Item("PurchaseDate_LON_tConsArtDetl") = TTDPurchaseDate_LON_tConsArtDetl.Text
                 .Item("ArticleValue") = TTCArticleValue.NumericValue
-                .Item("Coll_ID_LON_tConsArtDetl") = HDNColl_ID_LON_tConsArtDetl.Value.ToString()
+                .Item("Coll_ID_LON_tConsArtDetl") = HDNColl_ID_LON_tConsArtDetl.Value
             End With
             If dsFlds.Tables("LON_tStkTrdDetl").Rows.Count <= 0 Then
                 drCurrent = dsFlds.Tables("LON_tStkTrdDetl").NewRow()
                 dsFlds.Tables("LON_tStkTrdDetl").Rows.Add(drCurrent)
             End If
             With dsFlds.Tables("LON_tStkTrdDetl").Rows(0)
-                .Item("ValuationDate") = TTDValuationDate.Text.ToString()
+                .Item("ValuationDate") = TTDValuationDate.Text
                 .Item("ValueOfStock") = TTCValueOfStock.NumericValue
                 .Item("Quantity") = TTNQuantity.NumericValue
                 .Item("SalesPeriod") = CBOSalesPeriod.SelectedItem.Value.ToString()
                 .Item("SalesTrnOver") = TTCSalesTrnOver.NumericValue
-                .Item("HypothecationDetl") = TXTHypothecationDetl.Text.ToString()
-                .Item("Coll_ID_LON_tStkTrdDetl") = HDNColl_ID_LON_tStkTrdDetl.Value.ToString()
+                .Item("HypothecationDetl") = TXTHypothecationDetl.Text
+                .Item("Coll_ID_LON_tStkTrdDetl") = HDNColl_ID_LON_tStkTrdDetl.Value
             End With
             If dsFlds.Tables("LON_tFurnMchDetl").Rows.Count <= 0 Then
                 drCurrent = dsFlds.Tables("LON_tFurnMchDetl").NewRow()
                 dsFlds.Tables("LON_tFurnMchDetl").Rows.Add(drCurrent)
             End If
             With dsFlds.Tables("LON_tFurnMchDetl").Rows(0)
-                .Item("ValueDate") = TTDValueDate.Text.ToString()
-                .Item("ItemDesc") = TXTItemDesc.Text.ToString()
+                .Item("ValueDate") = TTDValueDate.Text
+                .Item("ItemDesc") = TXTItemDesc.Text
                 .Item("Quantity_LON_tFurnMchDetl") = TTNQuantity_LON_tFurnMchDetl.NumericValue
                 .Item("TotValue") = TTCTotValue.NumericValue
-                .Item("Coll_ID_LON_tFurnMchDetl") = HDNColl_ID_LON_tFurnMchDetl.Value.ToString()
+                .Item("Coll_ID_LON_tFurnMchDetl") = HDNColl_ID_LON_tFurnMchDetl.Value
             End With
             If dsFlds.Tables("LON_tCollatDocuments").Rows.Count <= 0 Then
                 drCurrent = dsFlds.Tables("LON_tCollatDocuments").NewRow()
                 dsFlds.Tables("LON_tCollatDocuments").Rows.Add(drCurrent)
             End If
             With dsFlds.Tables("LON_tCollatDocuments").Rows(0)
-                .Item("Coll_ID_LON_tCollatDocuments") = HDNColl_ID_LON_tCollatDocuments.Value.ToString()
-                .Item("Date_Title_Deeds") = TTDDate_Title_Deeds.Text.ToString()
-                .Item("Doc_In") = TXTDoc_In.Text.ToString()
-                .Item("DocDt") = TTDDocDt.Text.ToString()
-                .Item("ElecFilePath") = TXTElecFilePath.Text.ToString()
-                .Item("ElecFileName") = TXTElecFileName.Text.ToString()
-                .Item("DocLocation") = TXTDocLocation.Text.ToString()
-                .Item("DocName") = TXTDocName.Text.ToString()
-                .Item("DocDueDt") = TTDDocDueDt.Text.ToString()
-                .Item("DocDetails") = objEncoder.Encode(MULDocDetails.Text.ToString())
-                .Item("EncumFrmDt") = TTDEncumFrmDt.Text.ToString()
-                .Item("EncumToDt") = TTDEncumToDt.Text.ToString()
+                .Item("Coll_ID_LON_tCollatDocuments") = HDNColl_ID_LON_tCollatDocuments.Value
+                .Item("Date_Title_Deeds") = TTDDate_Title_Deeds.Text
+                .Item("Doc_In") = TXTDoc_In.Text
+                .Item("DocDt") = TTDDocDt.Text
+                .Item("ElecFilePath") = TXTElecFilePath.Text
+                .Item("ElecFileName") = TXTElecFileName.Text
+                .Item("DocLocation") = TXTDocLocation.Text
+                .Item("DocName") = TXTDocName.Text
+                .Item("DocDueDt") = TTDDocDueDt.Text
+                .Item("DocDetails") = objEncoder.Encode(MULDocDetails.Text)
+                .Item("EncumFrmDt") = TTDEncumFrmDt.Text
+                .Item("EncumToDt") = TTDEncumToDt.Text
             End With
             If dsFlds.Tables("TBLCONTROLDEF").Rows.Count <= 0 Then
                 drCurrent = dsFlds.Tables("TBLCONTROLDEF").NewRow()
@@ -471,7 +471,7 @@ Partial Class UL_ColtRltDetls_Add
             End If
             With dsFlds.Tables("TBLCONTROLDEF").Rows(0)
                 ' HDU_PK_ID is the only column of TBLCONTROLDEF and comes from a hidden field.
-                .Item("HDU_PK_ID") = HDN_HDU_PK_ID.Value.ToString()
+                .Item("HDU_PK_ID") = HDN_HDU_PK_ID.Value
             End With
             If dsFlds.Tables("TBLOMTASK").Rows.Count <= 0 Then
                 drCurrent = dsFlds.Tables("TBLOMTASK").NewRow()
