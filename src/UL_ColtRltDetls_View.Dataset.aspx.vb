@@ -334,16 +334,16 @@ Partial Public Class UL_ColtRltDetls_View
             ' values and the collateral id come from hidden fields, so they reflect whatever the
             ' page last placed there.
             With dsFlds.Tables("LON_tCollatAcctLink").Rows(0)
-                .Item("DBrID") = DTXTBrID.Text.ToString()
-                .Item("BrID") = TXTBrID.Text.ToString()
-                .Item("DPrdID") = DTXTPrdID.Text.ToString()
-                .Item("PrdID") = TXTPrdID.Text.ToString()
-                .Item("DAcctID") = DTXTAcctID.Text.ToString()
-                .Item("AcctID") = TXTAcctID.Text.ToString()
-                .Item("BrID_FK") = HDNBrID_FK.Value.ToString()
-                .Item("AcctID_FK") = HDNAcctID_FK.Value.ToString()
-                .Item("PrdID_FK") = HDNPrdID_FK.Value.ToString()
-                .Item("Coll_ID_LON_tCollatAcctLink") = HDNColl_ID_LON_tCollatAcctLink.Value.ToString
+                .Item("DBrID") = DTXTBrID.Text
+                .Item("BrID") = TXTBrID.Text
+                .Item("DPrdID") = DTXTPrdID.Text
+                .Item("PrdID") = TXTPrdID.Text
+                .Item("DAcctID") = DTXTAcctID.Text
+                .Item("AcctID") = TXTAcctID.Text
+                .Item("BrID_FK") = HDNBrID_FK.Value
+                .Item("AcctID_FK") = HDNAcctID_FK.Value
+                .Item("PrdID_FK") = HDNPrdID_FK.Value
+                .Item("Coll_ID_LON_tCollatAcctLink") = HDNColl_ID_LON_tCollatAcctLink.Value
             End With
             'TBLCONTROL
             If dsFlds.Tables("TBLCONTROL").Rows.Count <= 0 Then
@@ -363,14 +363,14 @@ Partial Public Class UL_ColtRltDetls_View
                 ' The checkbox state is converted by FnRtnBlnValue and stored in a string column,
                 ' the same as the other CHK fields in this method.
                 .Item("CollExt") = FnRtnBlnValue(CHKCollExt)
-                .Item("BusnsDate") = HDNBusnsDate.Value.ToString()
-                .Item("OprBrID") = HDNOprBrID.Value.ToString()
-                .Item("SeqNo") = HDNSeqNo.Value.ToString()
+                .Item("BusnsDate") = HDNBusnsDate.Value
+                .Item("OprBrID") = HDNOprBrID.Value
+                .Item("SeqNo") = HDNSeqNo.Value
                 .Item("CollatDoc_GrdXml") = GRDCollatDoc.GetGridXml()
                 .Item("CollatDoc_TotXml") = GRDCollatDoc.GetTotXml()
                 .Item("CollatDoc_DelRows") = GRDCollatDoc.GetDelRows()
                 .Item("CollatDoc_GridRecCnt") = GRDCollatDoc.GetRecCnt()
-                .Item("HdnColtDocuments") = HDNHdnColtDocuments.Value.ToString()
+                .Item("HdnColtDocuments") = HDNHdnColtDocuments.Value
             End With
             '//Start preparing tables in dataset
             'LON_tCollatDetl
@@ -382,33 +382,33 @@ Partial Public Class UL_ColtRltDetls_View
             With dsFlds.Tables("LON_tCollatDetl").Rows(0)
                 ' Most fields here come from VLB label text rather than input boxes. Whatever text
                 ' the label shows, including an empty string, is stored as is.
-                .Item("Coll_ID") = VLBColl_ID.Text.ToString()
-                .Item("ColDetail") = VLBColDetail.Text.ToString()
-                .Item("SecCode") = VLBSecCode.Text.ToString()
+                .Item("Coll_ID") = VLBColl_ID.Text
+                .Item("ColDetail") = VLBColDetail.Text
+                .Item("SecCode") = VLBSecCode.Text
                 ' CollType is taken from a hidden field, not a label, unlike the fields around it.
-                .Item("CollType") = HDNCollType.Value.ToString()
+                .Item("CollType") = HDNCollType.Value
                 ' Only the three multi-line fields (Descr, LegalOpinion, DocDetails) go through
                 ' objEncoder.Encode. Any code reading this dataset must treat those three
                 ' differently from the plain-text columns.
-                .Item("Descr") = objEncoder.Encode(MULDescr.Text.ToString())
-                .Item("CollDate") = VLBCollDate.Text.ToString()
-                .Item("SecWorth") = VLBSecWorth.Text.ToString()
-                .Item("Margin") = VLBMargin.Text.ToString()
-                .Item("PledgeToBank") = VLBPledgeToBank.Text.ToString()
-                .Item("PledgeToOthIns") = VLBPledgeToOthIns.Text.ToString()
-                .Item("SecOwnedBy") = VLBSecOwnedBy.Text.ToString()
-                .Item("DSecOwnerBrID") = DVLBSecOwnerBrID.Text.ToString()
-                .Item("SecOwnerBrID") = VLBSecOwnerBrID.Text.ToString()
-                .Item("SecOwnerCusID") = VLBSecOwnerCusID.Text.ToString()
+                .Item("Descr") = objEncoder.Encode(MULDescr.Text)
+                .Item("CollDate") = VLBCollDate.Text
+                .Item("SecWorth") = VLBSecWorth.Text
+                .Item("Margin") = VLBMargin.Text
+                .Item("PledgeToBank") = VLBPledgeToBank.Text
+                .Item("PledgeToOthIns") = VLBPledgeToOthIns.Text
+                .Item("SecOwnedBy") = VLBSecOwnedBy.Text
+                .Item("DSecOwnerBrID") = DVLBSecOwnerBrID.Text
+                .Item("SecOwnerBrID") = VLBSecOwnerBrID.Text
+                .Item("SecOwnerCusID") = VLBSecOwnerCusID.Text
                 .Item("InsurReq") = FnRtnBlnValue(CHKInsurReq)
-                .Item("InsurNo") = VLBInsurNo.Text.ToString()
-                .Item("Status") = VLBStatus.Text.ToString()
-                .Item("InsurFrm") = VLBInsurFrm.Text.ToString()
-                .Item("InsurTo") = VLBInsurTo.Text.ToString()
-                .Item("InsurAmt") = VLBInsurAmt.Text.ToString()
-                .Item("InsurPremAmt") = VLBInsurPremAmt.Text.ToString()
-                .Item("InsurCoName") = VLBInsurCoName.Text.ToString()
-                .Item("InsurDesc") = VLBInsurDesc.Text.ToString()
+                .Item("InsurNo") = VLBInsurNo.Text
+                .Item("Status") = VLBStatus.Text
+                .Item("InsurFrm") = VLBInsurFrm.Text
+                .Item("InsurTo") = VLBInsurTo.Text
+                .Item("InsurAmt") = VLBInsurAmt.Text
+                .Item("InsurPremAmt") = VLBInsurPremAmt.Text
+                .Item("InsurCoName") = VLBInsurCoName.Text
+                .Item("InsurDesc") = VLBInsurDesc.Text
             End With
             'LON_tCollatProp
             If dsFlds.Tables("LON_tCollatProp").Rows.Count <= 0 Then
@@ -419,19 +419,19 @@ Partial Public Class UL_ColtRltDetls_View
             With dsFlds.Tables("LON_tCollatProp").Rows(0)
                 ' Each detail table takes its Coll_ID from its own hidden field. Nothing here
                 ' checks that these match VLBColl_ID, so they can differ.
-                .Item("Coll_ID_LON_tCollatProp") = HDNColl_ID_LON_tCollatProp.Value.ToString
-                .Item("DAssetType") = DVLBAssetType.Text.ToString()
-                .Item("AssetType") = VLBAssetType.Text.ToString()
-                .Item("Location") = VLBLocation.Text.ToString()
-                .Item("UnitSqfeet_Meter") = VLBUnitSqfeet_Meter.Text.ToString()
-                .Item("Area") = VLBArea.Text.ToString()
+                .Item("Coll_ID_LON_tCollatProp") = HDNColl_ID_LON_tCollatProp.Value
+                .Item("DAssetType") = DVLBAssetType.Text
+                .Item("AssetType") = VLBAssetType.Text
+                .Item("Location") = VLBLocation.Text
+                .Item("UnitSqfeet_Meter") = VLBUnitSqfeet_Meter.Text
+                .Item("Area") = VLBArea.Text
                 ' This is the second of the three encoded multi-line fields.
-                .Item("LegalOpinion") = objEncoder.Encode(MULLegalOpinion.Text.ToString())
-                .Item("AuditorName") = VLBAuditorName.Text.ToString()
+                .Item("LegalOpinion") = objEncoder.Encode(MULLegalOpinion.Text)
+                .Item("AuditorName") = VLBAuditorName.Text
                 .Item("IncomeEarned") = FnRtnBlnValue(CHKIncomeEarned)
-                .Item("IncomePeriod") = VLBIncomePeriod.Text.ToString()
-                .Item("Income") = VLBIncome.Text.ToString()
-                .Item("UndividedShare") = VLBUndividedShare.Text.ToString()
+                .Item("IncomePeriod") = VLBIncomePeriod.Text
+                .Item("Income") = VLBIncome.Text
+                .Item("UndividedShare") = VLBUndividedShare.Text
             End With
             'LON_tCollatAMDetl
             If dsFlds.Tables("LON_tCollatAMDetl").Rows.Count <= 0 Then
@@ -440,22 +440,22 @@ Partial Public Class UL_ColtRltDetls_View
                 dsFlds.Tables("LON_tCollatAMDetl").Rows.Add(TRNORow)
             End If
             With dsFlds.Tables("LON_tCollatAMDetl").Rows(0)
-                .Item("Coll_ID_LON_tCollatAMDetl") = HDNColl_ID_LON_tCollatAMDetl.Value.ToString()
-                .Item("RegnNo") = VLBRegnNo.Text.ToString()
-                .Item("VehicleType") = VLBVehicleType.Text.ToString()
-                .Item("ModelYear") = VLBModelYear.Text.ToString()
-                .Item("ModelType") = VLBModelType.Text.ToString()
-                .Item("New_or_Old") = VLBNew_or_Old.Text.ToString()
-                .Item("Date_Of_Purchase") = VLBDate_Of_Purchase.Text.ToString()
-                .Item("EngineNo") = VLBEngineNo.Text.ToString()
-                .Item("ChassisNo") = VLBChassisNo.Text.ToString()
+                .Item("Coll_ID_LON_tCollatAMDetl") = HDNColl_ID_LON_tCollatAMDetl.Value
+                .Item("RegnNo") = VLBRegnNo.Text
+                .Item("VehicleType") = VLBVehicleType.Text
+                .Item("ModelYear") = VLBModelYear.Text
+                .Item("ModelType") = VLBModelType.Text
+                .Item("New_or_Old") = VLBNew_or_Old.Text
+                .Item("Date_Of_Purchase") = VLBDate_Of_Purchase.Text
+                .Item("EngineNo") = VLBEngineNo.Text
+                .Item("ChassisNo") = VLBChassisNo.Text
                 .Item("RtOfDupKey") = FnRtnBlnValue(CHKRtOfDupKey)
                 .Item("RtOfRCBook") = FnRtnBlnValue(CHKRtOfRCBook)
-                .Item("RCBookNo") = VLBRCBookNo.Text.ToString()
+                .Item("RCBookNo") = VLBRCBookNo.Text
                 ' The number of previous owners is stored as text with no numeric check.
-                .Item("NoOfPrevOwners") = VLBNoOfPrevOwners.Text.ToString()
-                .Item("ManufactureBy") = VLBManufactureBy.Text.ToString()
-                .Item("ManufactureDate") = VLBManufactureDate.Text.ToString()
+                .Item("NoOfPrevOwners") = VLBNoOfPrevOwners.Text
+                .Item("ManufactureBy") = VLBManufactureBy.Text
+                .Item("ManufactureDate") = VLBManufactureDate.Text
             End With
             'LON_tCollatPSDetl
             If dsFlds.Tables("LON_tCollatPSDetl").Rows.Count <= 0 Then
@@ -464,19 +464,19 @@ Partial Public Class UL_ColtRltDetls_View
                 dsFlds.Tables("LON_tCollatPSDetl").Rows.Add(TRNORow)
             End If
             With dsFlds.Tables("LON_tCollatPSDetl").Rows(0)
-                .Item("Coll_ID_LON_tCollatPSDetl") = HDNColl_ID_LON_tCollatPSDetl.Value.ToString()
-                .Item("Type") = VLBType.Text.ToString()
-                .Item("DocNo") = VLBDocNo.Text.ToString()
+                .Item("Coll_ID_LON_tCollatPSDetl") = HDNColl_ID_LON_tCollatPSDetl.Value
+                .Item("Type") = VLBType.Text
+                .Item("DocNo") = VLBDocNo.Text
                 ' Units and value per unit are stored as raw label text. Nothing is computed from
                 ' them here.
-                .Item("No_Of_Units") = VLBNo_Of_Units.Text.ToString()
-                .Item("Value_per_Unit") = VLBValue_per_Unit.Text.ToString()
-                .Item("PurchaseDate") = VLBPurchaseDate.Text.ToString()
-                .Item("AssNotedDate") = VLBAssNotedDate.Text.ToString()
+                .Item("No_Of_Units") = VLBNo_Of_Units.Text
+                .Item("Value_per_Unit") = VLBValue_per_Unit.Text
+                .Item("PurchaseDate") = VLBPurchaseDate.Text
+                .Item("AssNotedDate") = VLBAssNotedDate.Text
                 .Item("Tradable") = FnRtnBlnValue(CHKTradable)
-                .Item("DueDate") = VLBDueDate.Text.ToString()
-                .Item("FaceValue") = VLBFaceValue.Text.ToString()
-                .Item("SurrenderValue") = VLBSurrenderValue.Text.ToString()
+                .Item("DueDate") = VLBDueDate.Text
+                .Item("FaceValue") = VLBFaceValue.Text
+                .Item("SurrenderValue") = VLBSurrenderValue.Text
             End With
             'LON_tConsArtDetl - 8
             If dsFlds.Tables("LON_tConsArtDetl").Rows.Count <= 0 Then
@@ -485,14 +485,14 @@ Partial Public Class UL_ColtRltDetls_View
                 dsFlds.Tables("LON_tConsArtDetl").Rows.Add(GRDRow)
             End If
             With dsFlds.Tables("LON_tConsArtDetl").Rows(0)
-                .Item("DArticleType") = DVLBArticleType.Text.ToString()
-                .Item("ArticleType") = VLBArticleType.Text.ToString()
-                .Item("MakerName") = VLBMakerName.Text.ToString()
-                .Item("Model") = VLBModel.Text.ToString()
-                .Item("ArticleDesc") = VLBArticleDesc.Text.ToString()
-                .Item("PurchaseDate_LON_tConsArtDetl") = VLBPurchaseDate_LON_tConsArtDetl.Text.ToString()
-                .Item("ArticleValue") = VLBArticleValue.Text.ToString()
-                .Item("Coll_ID_LON_tConsArtDetl") = HDNColl_ID_LON_tConsArtDetl.Value.ToString()
+                .Item("DArticleType") = DVLBArticleType.Text
+                .Item("ArticleType") = VLBArticleType.Text
+                .Item("MakerName") = VLBMakerName.Text
+                .Item("Model") = VLBModel.Text
+                .Item("ArticleDesc") = VLBArticleDesc.Text
+                .Item("PurchaseDate_LON_tConsArtDetl") = VLBPurchaseDate_LON_tConsArtDetl.Text
+                .Item("ArticleValue") = VLBArticleValue.Text
+                .Item("Coll_ID_LON_tConsArtDetl") = HDNColl_ID_LON_tConsArtDetl.Value
             End With
             'LON_tStkTrdDetl - 7
             If dsFlds.Tables("LON_tStkTrdDetl").Rows.Count <= 0 Then
@@ -501,13 +501,13 @@ Partial Public Class UL_ColtRltDetls_View
                 dsFlds.Tables("LON_tStkTrdDetl").Rows.Add(TRNORow5)
             End If
             With dsFlds.Tables("LON_tStkTrdDetl").Rows(0)
-                .Item("ValuationDate") = VLBValuationDate.Text.ToString()
-                .Item("ValueOfStock") = VLBValueOfStock.Text.ToString()
-                .Item("Quantity") = VLBQuantity.Text.ToString()
-                .Item("SalesPeriod") = VLBSalesPeriod.Text.ToString()
-                .Item("SalesTrnOver") = VLBSalesTrnOver.Text.ToString()
-                .Item("HypothecationDetl") = VLBHypothecationDetl.Text.ToString()
-                .Item("Coll_ID_LON_tStkTrdDetl") = HDNColl_ID_LON_tStkTrdDetl.Value.ToString()
+                .Item("ValuationDate") = VLBValuationDate.Text
+                .Item("ValueOfStock") = VLBValueOfStock.Text
+                .Item("Quantity") = VLBQuantity.Text
+                .Item("SalesPeriod") = VLBSalesPeriod.Text
+                .Item("SalesTrnOver") = VLBSalesTrnOver.Text
+                .Item("HypothecationDetl") = VLBHypothecationDetl.Text
+                .Item("Coll_ID_LON_tStkTrdDetl") = HDNColl_ID_LON_tStkTrdDetl.Value
             End With
             'LON_tFurnMchDetl
             If dsFlds.Tables("LON_tFurnMchDetl").Rows.Count <= 0 Then
@@ -516,11 +516,11 @@ Partial Public Class UL_ColtRltDetls_View
                 dsFlds.Tables("LON_tFurnMchDetl").Rows.Add(TRNORow6)
             End If
             With dsFlds.Tables("LON_tFurnMchDetl").Rows(0)
-                .Item("ValueDate") = VLBValueDate.Text.ToString()
-                .Item("ItemDesc") = VLBItemDesc.Text.ToString()
-                .Item("Quantity_LON_tFurnMchDetl") = VLBQuantity_LON_tFurnMchDetl.Text.ToString()
-                .Item("TotValue") = VLBTotValue.Text.ToString()
-                .Item("Coll_ID_LON_tFurnMchDetl") = HDNColl_ID_LON_tFurnMchDetl.Value.ToString()
+                .Item("ValueDate") = VLBValueDate.Text
+                .Item("ItemDesc") = VLBItemDesc.Text
+                .Item("Quantity_LON_tFurnMchDetl") = VLBQuantity_LON_tFurnMchDetl.Text
+                .Item("TotValue") = VLBTotValue.Text
+                .Item("Coll_ID_LON_tFurnMchDetl") = HDNColl_ID_LON_tFurnMchDetl.Value
             End With
             'LON_tCollatDocuments
             If dsFlds.Tables("LON_tCollatDocuments").Rows.Count <= 0 Then
@@ -529,20 +529,20 @@ Partial Public Class UL_ColtRltDetls_View
                 dsFlds.Tables("LON_tCollatDocuments").Rows.Add(GRDRow7)
             End If
             With dsFlds.Tables("LON_tCollatDocuments").Rows(0)
-                .Item("Coll_ID_LON_tCollatDocuments") = HDNColl_ID_LON_tCollatDocuments.Value.ToString()
-                .Item("Date_Title_Deeds") = VLBDate_Title_Deeds.Text.ToString()
-                .Item("Doc_In") = VLBDoc_In.Text.ToString()
-                .Item("DocDt") = VLBDocDt.Text.ToString()
-                .Item("ElecFilePath") = VLBElecFilePath.Text.ToString()
-                .Item("ElecFileName") = VLBElecFileName.Text.ToString()
-                .Item("DocLocation") = VLBDocLocation.Text.ToString()
-                .Item("DocName") = VLBDocName.Text.ToString()
-                .Item("DocDueDt") = VLBDocDueDt.Text.ToString()
+                .Item("Coll_ID_LON_tCollatDocuments") = HDNColl_ID_LON_tCollatDocuments.Value
+                .Item("Date_Title_Deeds") = VLBDate_Title_Deeds.Text
+                .Item("Doc_In") = VLBDoc_In.Text
+                .Item("DocDt") = VLBDocDt.Text
+                .Item("ElecFilePath") = VLBElecFilePath.Text
+                .Item("ElecFileName") = VLBElecFileName.Text
+                .Item("DocLocation") = VLBDocLocation.Text
+                .Item("DocName") = VLBDocName.Text
+                .Item("DocDueDt") = VLBDocDueDt.Text
                 ' This is the third encoded multi-line field. The other document fields, including
                 ' the file path and file name, are stored unencoded.
-                .Item("DocDetails") = objEncoder.Encode(MULDocDetails.Text.ToString())
-                .Item("EncumFrmDt") = VLBEncumFrmDt.Text.ToString()
-                .Item("EncumToDt") = VLBEncumToDt.Text.ToString()
+                .Item("DocDetails") = objEncoder.Encode(MULDocDetails.Text)
+                .Item("EncumFrmDt") = VLBEncumFrmDt.Text
+                .Item("EncumToDt") = VLBEncumToDt.Text
             End With
 
             If dsFlds.Tables("TBLCONTROLDEF").Rows.Count <= 0 Then
@@ -552,7 +552,7 @@ Partial Public Class UL_ColtRltDetls_View
             End If
             With dsFlds.Tables("TBLCONTROLDEF").Rows(0)
                 ' Unlike the other tables, this one is filled from a single hidden field.
-                .Item("HDU_PK_ID") = HDN_HDU_PK_ID.Value.ToString
+                .Item("HDU_PK_ID") = HDN_HDU_PK_ID.Value
             End With
 
             ' This row is created but not filled. The guard runs before ProcClearOMTaskDS so that
