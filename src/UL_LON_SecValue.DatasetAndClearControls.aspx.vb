@@ -170,55 +170,55 @@ Partial Public Class UL_LON_SecValue
                 dsFlds.Tables("SAM_tERT").Rows.Add(wrkdr)
             End If
             With dsFlds.Tables("SAM_tERT").Rows(0)
-                .Item("DBrID") = DTXTBrID.Text.ToString()
-                .Item("BrID") = TXTBrID.Text.ToString()
-                .Item("DPrdID") = DTXTPrdID.Text.ToString()
-                .Item("PrdID") = TXTPrdID.Text.ToString()
-                .Item("DAcctID") = DTXTAcctID.Text.ToString()
-                .Item("AcctID") = TXTAcctID.Text.ToString()
-                .Item("Fileno") = TXTFileno.Text.ToString()
-                .Item("SancAmt") = TXTSancAmt.Text.ToString()
-                .Item("DisbAmt") = TXTDisbAmt.Text.ToString()
-                .Item("FDisb") = TXTFDisb.Text.ToString()
-                .Item("Lasdisb") = TXTLasdisb.Text.ToString()
-                .Item("Acctstat") = TxtAcctstat.Text.ToString()
-                .Item("Accstatnpa") = TXTAccstatnpa.Text.ToString()
+                .Item("DBrID") = DTXTBrID.Text
+                .Item("BrID") = TXTBrID.Text
+                .Item("DPrdID") = DTXTPrdID.Text
+                .Item("PrdID") = TXTPrdID.Text
+                .Item("DAcctID") = DTXTAcctID.Text
+                .Item("AcctID") = TXTAcctID.Text
+                .Item("Fileno") = TXTFileno.Text
+                .Item("SancAmt") = TXTSancAmt.Text
+                .Item("DisbAmt") = TXTDisbAmt.Text
+                .Item("FDisb") = TXTFDisb.Text
+                .Item("Lasdisb") = TXTLasdisb.Text
+                .Item("Acctstat") = TxtAcctstat.Text
+                .Item("Accstatnpa") = TXTAccstatnpa.Text
                 ' The D-prefixed security columns are filled from controls whose names do not
                 ' follow the column names (DCSEC from TTDTCSEC, DMSEC from TXTMSEC, DSSEC from
                 ' TXTSSEC). FnRetriveFromDs must map them back the same way.
-                .Item("DCSEC") = TTDTCSEC.Text.ToString()
-                .Item("DMSEC") = TXTMSEC.Text.ToString()
-                .Item("DSSEC") = TXTSSEC.Text.ToString()
-                .Item("SecID") = TXTSecID.Text.ToString()
-                .Item("PropID") = TXTPropID.Text.ToString()
+                .Item("DCSEC") = TTDTCSEC.Text
+                .Item("DMSEC") = TXTMSEC.Text
+                .Item("DSSEC") = TXTSSEC.Text
+                .Item("SecID") = TXTSecID.Text
+                .Item("PropID") = TXTPropID.Text
                 ' SelectedItem is Nothing when the drop-down has no items, so each list must be
                 ' populated before this runs or the line throws. What is stored is the item Value,
                 ' not its display text.
                 .Item("Satis") = CBOSATIS.SelectedItem.Value.ToString()
                 .Item("Cersai") = CBOCersai.SelectedItem.Value.ToString()
                 .Item("Property") = CBOProperty.SelectedItem.Value.ToString()
-                .Item("RezVal") = TXTRezVal.Text.ToString()
+                .Item("RezVal") = TXTRezVal.Text
                 ' Column lookup by name ignores case here, so BULK reaches the Bulk column, and
                 ' linkaccts reaches Linkaccts when reading back. A second column whose name
                 ' differs only in case would make these lookups case-sensitive and break both
                 ' lines.
-                .Item("BULK") = TXTTBulk.Text.ToString()
-                .Item("RezVal") = TXTRezVal.Text.ToString()
-                .Item("Linkaccts") = TXTlinkaccts.Text.ToString()
+                .Item("BULK") = TXTTBulk.Text
+                .Item("RezVal") = TXTRezVal.Text
+                .Item("Linkaccts") = TXTlinkaccts.Text
 
-                .Item("Longitude") = TXTLongitude.Text.ToString()
-                .Item("Latitude") = TXTLatitude.Text.ToString()
-                .Item("Marketval") = TXTMarketval.Text.ToString()
-                .Item("Asondate") = TTDateason.Text.ToString()
-                .Item("MarBui") = TXTMarBui.Text.ToString()
-                .Item("Totasec") = Txttotsec.Text.ToString()
+                .Item("Longitude") = TXTLongitude.Text
+                .Item("Latitude") = TXTLatitude.Text
+                .Item("Marketval") = TXTMarketval.Text
+                .Item("Asondate") = TTDateason.Text
+                .Item("MarBui") = TXTMarBui.Text
+                .Item("Totasec") = Txttotsec.Text
 
-                .Item("Updateby") = Txtupdated.Text.ToString()
-                .Item("Updateon") = Txtupdatedon.Text.ToString()
-                .Item("Lasupdate") = TXTLasupd.Text.ToString()
-                .Item("Lstappr") = Txtlstappr.Text.ToString()
+                .Item("Updateby") = Txtupdated.Text
+                .Item("Updateon") = Txtupdatedon.Text
+                .Item("Lasupdate") = TXTLasupd.Text
+                .Item("Lstappr") = Txtlstappr.Text
                 '''Add lblfilename on 19-10-2017
-                .Item("Attach") = lblfilename.Text.ToString()
+                .Item("Attach") = lblfilename.Text
 
                 .Item("CBOTypofProperty") = CBOTypofProperty.SelectedItem.Value.ToString()
                 .Item("CBOTypeOfTrans") = CBOTypeOfTrans.SelectedItem.Value.ToString()
@@ -227,9 +227,9 @@ Partial Public Class UL_LON_SecValue
                 .Item("CBOIndHouse") = CBOIndHouse.SelectedItem.Value.ToString()
                 .Item("CBOVacant") = CBOVacant.SelectedItem.Value.ToString()
 
-                .Item("TXTBuilderName") = TXTBuilderName.Text.ToString()
-                .Item("TXTProjectName") = TXTProjectName.Text.ToString()
-                .Item("TXTSpecify") = TXTSpecify.Text.ToString()
+                .Item("TXTBuilderName") = TXTBuilderName.Text
+                .Item("TXTProjectName") = TXTProjectName.Text
+                .Item("TXTSpecify") = TXTSpecify.Text
 
             End With
 
@@ -239,7 +239,7 @@ Partial Public Class UL_LON_SecValue
             End If
             With dsFlds.Tables("TBLCONTROL").Rows(0)
                 ' CType throws InvalidCastException if HDNOprBrID is not an HtmlInputHidden.
-                .Item("OprBrID") = HDNOprBrID.Value.ToString()
+                .Item("OprBrID") = HDNOprBrID.Value
             End With
 
             If dsFlds.Tables("TBLCONTROLDEF").Rows.Count <= 0 Then
@@ -247,9 +247,9 @@ Partial Public Class UL_LON_SecValue
                 dsFlds.Tables("TBLCONTROLDEF").Rows.Add(wrkdr)
             End If
             With dsFlds.Tables("TBLCONTROLDEF").Rows(0)
-                .Item("HDU_PK_ID") = HDN_HDU_PK_ID.Value.ToString()
-                .Item("URL") = HDN_URL.Value.ToString()
-                .Item("DynTlBrChange") = HdnDynTlBrChange.Value.ToString()
+                .Item("HDU_PK_ID") = HDN_HDU_PK_ID.Value
+                .Item("URL") = HDN_URL.Value
+                .Item("DynTlBrChange") = HdnDynTlBrChange.Value
             End With
 
 
