@@ -554,64 +554,64 @@ Partial Public Class UL_LON_Insurance
                 dsFlds.Tables("SAM_tERT").Rows.Add(wrkdr)
             End If
             With dsFlds.Tables("SAM_tERT").Rows(0)
-                .Item("DBrID") = DTXTBrID.Text.ToString()
-                .Item("BrID") = TXTBrID.Text.ToString()
-                .Item("DPrdID") = DTXTPrdID.Text.ToString()
-                .Item("PrdID") = TXTPrdID.Text.ToString()
-                .Item("DAcctID") = DTXTAcctID.Text.ToString()
-                .Item("AcctID") = TXTAcctID.Text.ToString()
-                .Item("cusid") = TXTcusid.Text.ToString()
-                .Item("Acctname") = TXTAcctname.Text.ToString()
-                .Item("Accstatus") = TxtAccstatus.Text.ToString()
-                .Item("Disbstat") = TXTDisbsta.Text.ToString()
-                .Item("Lontenure") = TXTLotenure.Text.ToString()
-                .Item("Expdate") = TXTLoexpdate.Text.ToString()
-                .Item("Insuexecby") = TXTInsuexeby.Text.ToString()
-                .Item("Comminu") = TXTCommni.Text.ToString()
-                .Item("Loanroi") = TXTLoanroi.Text.ToString()
-                .Item("Loanemi") = TXTLoanemi.Text.ToString()
+                .Item("DBrID") = DTXTBrID.Text
+                .Item("BrID") = TXTBrID.Text
+                .Item("DPrdID") = DTXTPrdID.Text
+                .Item("PrdID") = TXTPrdID.Text
+                .Item("DAcctID") = DTXTAcctID.Text
+                .Item("AcctID") = TXTAcctID.Text
+                .Item("cusid") = TXTcusid.Text
+                .Item("Acctname") = TXTAcctname.Text
+                .Item("Accstatus") = TxtAccstatus.Text
+                .Item("Disbstat") = TXTDisbsta.Text
+                .Item("Lontenure") = TXTLotenure.Text
+                .Item("Expdate") = TXTLoexpdate.Text
+                .Item("Insuexecby") = TXTInsuexeby.Text
+                .Item("Comminu") = TXTCommni.Text
+                .Item("Loanroi") = TXTLoanroi.Text
+                .Item("Loanemi") = TXTLoanemi.Text
                 .Item("Property") = CBOProperty.SelectedItem.Value.ToString()
-                .Item("Polino") = TXTPolino.Text.ToString()
+                .Item("Polino") = TXTPolino.Text
                 .Item("Policynatur") = CBOPolinature.SelectedItem.Value.ToString()
                 .Item("Policover") = CBOPolicycover.SelectedItem.Value.ToString()
                 .Item("Insurtype") = CBOInsur.SelectedItem.Value.ToString()
-                .Item("Polibene") = TXTPolicybene.Text.ToString()
-                .Item("policer") = TXTpolicerno.Text.ToString()
-                .Item("Policostdt") = TTDPocostdt.Text.ToString()
-                .Item("Policoendt") = TTDPocoendt.Text.ToString()
-                .Item("Poliprstdt") = TTDPoprstdt.Text.ToString()
-                .Item("Poliprendt") = TTDPoprendt.Text.ToString()
-                .Item("Lstprpaidt") = TTDLstprdt.Text.ToString()
-                .Item("Lstnxtdudt") = TTDNxtdudt.Text.ToString()
-                .Item("MarBui") = TXTMarBui.Text.ToString()
-                .Item("Preamt") = TXTPremamt.Text.ToString()
-                .Item("Gsttax") = TXTGsttax.Text.ToString()
-                .Item("Toprem") = TXTTopre.Text.ToString()
+                .Item("Polibene") = TXTPolicybene.Text
+                .Item("policer") = TXTpolicerno.Text
+                .Item("Policostdt") = TTDPocostdt.Text
+                .Item("Policoendt") = TTDPocoendt.Text
+                .Item("Poliprstdt") = TTDPoprstdt.Text
+                .Item("Poliprendt") = TTDPoprendt.Text
+                .Item("Lstprpaidt") = TTDLstprdt.Text
+                .Item("Lstnxtdudt") = TTDNxtdudt.Text
+                .Item("MarBui") = TXTMarBui.Text
+                .Item("Preamt") = TXTPremamt.Text
+                .Item("Gsttax") = TXTGsttax.Text
+                .Item("Toprem") = TXTTopre.Text
                 .Item("Prpayfr") = CBOPrpayfr.SelectedItem.Value.ToString()
-                .Item("Polinomi") = TXTPolinomi.Text.ToString()
-                .Item("Popapar") = TXTPopapar.Text.ToString()
-                .Item("Addicovdet") = TXTAddicov.Text.ToString()
-                .Item("Addrdetail") = TXTAddetail.Text.ToString()
-                .Item("Processedby") = TXTProcessedby.Text.ToString()
-                .Item("ID") = TXTId.Text.ToString()
-                .Item("contdet") = TXTCondet.Text.ToString()
-                .Item("Attach") = lblfilename.Text.ToString()
+                .Item("Polinomi") = TXTPolinomi.Text
+                .Item("Popapar") = TXTPopapar.Text
+                .Item("Addicovdet") = TXTAddicov.Text
+                .Item("Addrdetail") = TXTAddetail.Text
+                .Item("Processedby") = TXTProcessedby.Text
+                .Item("ID") = TXTId.Text
+                .Item("contdet") = TXTCondet.Text
+                .Item("Attach") = lblfilename.Text
             End With
             If dsFlds.Tables("TBLCONTROL").Rows.Count <= 0 Then
                 wrkdr = dsFlds.Tables("TBLCONTROL").NewRow()
                 dsFlds.Tables("TBLCONTROL").Rows.Add(wrkdr)
             End If
             With dsFlds.Tables("TBLCONTROL").Rows(0)
-                .Item("OprBrID") = HDNOprBrID.Value.ToString()
+                .Item("OprBrID") = HDNOprBrID.Value
             End With
             If dsFlds.Tables("TBLCONTROLDEF").Rows.Count <= 0 Then
                 wrkdr = dsFlds.Tables("TBLCONTROLDEF").NewRow()
                 dsFlds.Tables("TBLCONTROLDEF").Rows.Add(wrkdr)
             End If
             With dsFlds.Tables("TBLCONTROLDEF").Rows(0)
-                .Item("HDU_PK_ID") = HDN_HDU_PK_ID.Value.ToString()
-                .Item("URL") = HDN_URL.Value.ToString()
-                .Item("DynTlBrChange") = HdnDynTlBrChange.Value.ToString()
+                .Item("HDU_PK_ID") = HDN_HDU_PK_ID.Value
+                .Item("URL") = HDN_URL.Value
+                .Item("DynTlBrChange") = HdnDynTlBrChange.Value
             End With
             If dsFlds.Tables("TBLOMTASK").Rows.Count <= 0 Then
                 wrkdr = dsFlds.Tables("TBLOMTASK").NewRow()
