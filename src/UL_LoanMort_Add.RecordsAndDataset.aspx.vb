@@ -155,9 +155,9 @@ Partial Public Class UL_LoanMort_Add : Inherits System.Web.UI.Page
             ' This copies the parent's stored toolbar action as it stands at this moment. A later
             ' change to that session value does not reach this string.
             Session(StrScrId & "CALLED") += Session(StrScrId & "PrntTlBarAXN") + StrSeperator
-            Session(StrScrId & "CALLED") += TXTBrID.Text.ToString & StrSeperator
-            Session(StrScrId & "CALLED") += TXTPrdID.Text.ToString & StrSeperator
-            Session(StrScrId & "CALLED") += TXTAcctID.Text.ToString
+            Session(StrScrId & "CALLED") += TXTBrID.Text & StrSeperator
+            Session(StrScrId & "CALLED") += TXTPrdID.Text & StrSeperator
+            Session(StrScrId & "CALLED") += TXTAcctID.Text
 
 
         Catch Ex As Exception
@@ -290,18 +290,18 @@ Partial Public Class UL_LoanMort_Add : Inherits System.Web.UI.Page
                 dsFlds.Tables("LON_tInstEnt").Rows.Add(drInstEnt)
             End If
             With dsFlds.Tables("LON_tInstEnt").Rows(0)
-                .Item("DBrID") = DTXTBrID.Text.ToString
-                .Item("BrID") = TXTBrID.Text.ToString
-                .Item("DPrdID") = DTXTPrdID.Text.ToString
-                .Item("PrdID") = TXTPrdID.Text.ToString
-                .Item("DAcctID") = DTXTAcctID.Text.ToString
-                .Item("AcctID") = TXTAcctID.Text.ToString
-                .Item("BrID_FK") = HDNBrID_FK.Value.ToString
-                .Item("PrdID_FK") = HDNPrdID_FK.Value.ToString
-                .Item("CusID_FK") = TXTCusID.Text.ToString
+                .Item("DBrID") = DTXTBrID.Text
+                .Item("BrID") = TXTBrID.Text
+                .Item("DPrdID") = DTXTPrdID.Text
+                .Item("PrdID") = TXTPrdID.Text
+                .Item("DAcctID") = DTXTAcctID.Text
+                .Item("AcctID") = TXTAcctID.Text
+                .Item("BrID_FK") = HDNBrID_FK.Value
+                .Item("PrdID_FK") = HDNPrdID_FK.Value
+                .Item("CusID_FK") = TXTCusID.Text
                 .Item("AcctLevelAdd") = FnRtnBlnValue(CHKAcctLevelAdd)
-                .Item("OprBrID") = HDNOprBrID.Value.ToString
-                .Item("MnuId") = HdnMenuID.Value.ToString
+                .Item("OprBrID") = HDNOprBrID.Value
+                .Item("MnuId") = HdnMenuID.Value
             End With
 
             Dim drtlcntrl As DataRow
@@ -310,39 +310,39 @@ Partial Public Class UL_LoanMort_Add : Inherits System.Web.UI.Page
                 dsFlds.Tables("TBLCONTROL").Rows.Add(drtlcntrl)
             End If
             With dsFlds.Tables("TBLCONTROL").Rows(0)
-                .Item("DODeedDt") = TTDDODeedDt.Text.ToString
-                .Item("DOCDt") = TTDDOCDt.Text.ToString
-                .Item("DOMDt") = TTDDOMDt.Text.ToString
-                .Item("DOMDt1") = TTDDOMDt1.Text.ToString
-                .Item("DOMDt2") = TTDDOMDt2.Text.ToString
-                .Item("DOMDt3") = TTDDOMDt3.Text.ToString
-                .Item("EcumFrmDt") = TTDEcumFrmDt.Text.ToString
-                .Item("EcumToDt") = TTDEcumToDt.Text.ToString
-                .Item("FurEcumFrmDt") = TTDFurEcumFrmDt.Text.ToString
-                .Item("FurEcumToDt") = TTDFurEcumToDt.Text.ToString
-                .Item("Pincode") = TXTPincode.Text.ToString
-                .Item("DocType") = TXTDocType.Text.ToString
-                .Item("SubReg") = TXTSubReg.Text.ToString
+                .Item("DODeedDt") = TTDDODeedDt.Text
+                .Item("DOCDt") = TTDDOCDt.Text
+                .Item("DOMDt") = TTDDOMDt.Text
+                .Item("DOMDt1") = TTDDOMDt1.Text
+                .Item("DOMDt2") = TTDDOMDt2.Text
+                .Item("DOMDt3") = TTDDOMDt3.Text
+                .Item("EcumFrmDt") = TTDEcumFrmDt.Text
+                .Item("EcumToDt") = TTDEcumToDt.Text
+                .Item("FurEcumFrmDt") = TTDFurEcumFrmDt.Text
+                .Item("FurEcumToDt") = TTDFurEcumToDt.Text
+                .Item("Pincode") = TXTPincode.Text
+                .Item("DocType") = TXTDocType.Text
+                .Item("SubReg") = TXTSubReg.Text
                 ' This stores NumericValue, not the raw text. It is read back through Text in
                 ' FnRetriveFromDs.
                 .Item("DocNum") = TTNDocNum.NumericValue
                 ' The list must have a selected item. If it has none, SelectedItem is Nothing and
                 ' this line throws.
                 .Item("MortBy") = CBOMortBy.SelectedItem.Value.ToString
-                .Item("District") = TXTDistrict.Text.ToString
-                .Item("Taluka") = TXTTaluka.Text.ToString
-                .Item("Original") = TTDEPORIGI.Text.ToString
-                .Item("Perfect") = TTDTPERFECT.Text.ToString
+                .Item("District") = TXTDistrict.Text
+                .Item("Taluka") = TXTTaluka.Text
+                .Item("Original") = TTDEPORIGI.Text
+                .Item("Perfect") = TTDTPERFECT.Text
                 .Item("Borrower") = CBOBorrower.SelectedItem.Value.ToString
-                .Item("Docno") = TXTDOCNO.Text.ToString
-                .Item("DtDoc") = TTDTDOC.Text.ToString
-                .Item("Subregoff") = TXTSubregoffice.Text.ToString
-                .Item("Lstdt") = TTLSTDT.Text.ToString
-                .Item("ECFRMDT") = TTDECFRMDT.Text.ToString
-                .Item("ECTODT") = TTDECTODT.Text.ToString
-                .Item("RECPT") = TTDRECPT.Text.ToString
-                .Item("AddressHdn") = HDNAddressHdn.Value.ToString
-                .Item("AddressRdOnly") = HDNAddressRdOnly.Value.ToString
+                .Item("Docno") = TXTDOCNO.Text
+                .Item("DtDoc") = TTDTDOC.Text
+                .Item("Subregoff") = TXTSubregoffice.Text
+                .Item("Lstdt") = TTLSTDT.Text
+                .Item("ECFRMDT") = TTDECFRMDT.Text
+                .Item("ECTODT") = TTDECTODT.Text
+                .Item("RECPT") = TTDRECPT.Text
+                .Item("AddressHdn") = HDNAddressHdn.Value
+                .Item("AddressRdOnly") = HDNAddressRdOnly.Value
             End With
 
 
@@ -352,10 +352,10 @@ Partial Public Class UL_LoanMort_Add : Inherits System.Web.UI.Page
                 dsFlds.Tables("TBLCONTROLDEF").Rows.Add(drtblCtrlDef)
             End If
             With dsFlds.Tables("TBLCONTROLDEF").Rows(0)
-                .Item("HDU_PK_ID") = HDN_HDU_PK_ID.Value.ToString
-                .Item("URL") = HDN_URL.Value.ToString
-                .Item("DynTlBrChange") = HdnDynTlBrChange.Value.ToString
-                .Item("DisableAll") = HDNDisableAll.Value.ToString
+                .Item("HDU_PK_ID") = HDN_HDU_PK_ID.Value
+                .Item("URL") = HDN_URL.Value
+                .Item("DynTlBrChange") = HdnDynTlBrChange.Value
+                .Item("DisableAll") = HDNDisableAll.Value
             End With
 
             Dim drOMTask As DataRow

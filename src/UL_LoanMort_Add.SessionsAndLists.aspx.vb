@@ -481,9 +481,9 @@ Partial Class UL_LoanMort_Add
 
     Public Function FnAsgnSessionVar()
         Try
-            Session("BrID_LON") = TXTBrID.Text.ToString
-            Session("PrdID_LON") = TXTPrdID.Text.ToString
-            Session("AcctID_LON") = TXTAcctID.Text.ToString
+            Session("BrID_LON") = TXTBrID.Text
+            Session("PrdID_LON") = TXTPrdID.Text
+            Session("AcctID_LON") = TXTAcctID.Text
             ' The action letter comes from OprtnTagTemp when set, else from evOprtnTag, and "G" is
             ' passed on as "N".
             If Me.ViewState("OprtnTagTemp") <> Nothing Then
