@@ -163,7 +163,8 @@ Public Class LoansTests
         Press(cal, "C")
     End Sub
 
-    ' "=" shows the whole sum in the labels; the next digit starts a new calculation.
+    ' "=" shows the whole sum in the labels; the next digit starts a new calculation, an operator
+    ' goes on from the result.
     <Fact>
     Public Sub EqualsShowsTheSumAndTheNextDigitStartsAfresh()
         Dim cal As Form = Shown(New Global.Loans.FrmCal())
@@ -173,6 +174,7 @@ Public Class LoansTests
         Assert.Equal("4", Press(cal, "4"))
         Assert.Equal({"", ""}, {Ctl(cal, "No1Lab").Text, Ctl(cal, "EqLab").Text})
         Assert.Equal("5", Press(cal, "+", "1", "="))
+        Assert.Equal("30", Press(cal, "×", "6", "="))
     End Sub
 
     ' A function moves its number to the second label and names itself: log is base 10, ln natural.

@@ -277,6 +277,8 @@ Public Class FrmCal
         OpLab.Text = SOp
         ' Allows one decimal point in the new operand.
         Point = True
+        ' After "=", the operand typed next goes on from the result instead of starting afresh.
+        Equal = False
     End Sub
 
 
@@ -353,11 +355,11 @@ Public Class FrmCal
                 No1Lab.Text = ""
         End Select
         ' Clears the operands and sets Equal. The next digit then resets the whole state through
-        ' the Equal branch of the digit handlers, while an operator key starts from the -1 left in
-        ' Num1.
+        ' the Equal branch of the digit handlers, while an operator key starts from the result left
+        ' in Num1.
         Num3 = 0
         Num2 = 0
-        Num1 = -1
+        Num1 = Val(TxtRslt.Text)
         Equal = True
         Point = True
     End Sub
