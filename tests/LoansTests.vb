@@ -64,13 +64,16 @@ Public Class LoansTests
         Return Ctl(cal, "TxtRslt").Text
     End Function
 
-    ' Calculate with the designer defaults (120000 at 0.056, 5 years, 60 months, salary 6400).
+    ' Calculate with the designer defaults (120000 at 0.056, 5 years, 60 months, salary 6400), then
+    ' with every box emptied.
     <Fact>
     Public Sub FlatInterestFiguresInArabicAndEnglish()
         For Each f In BothForms()
             Tap(f, "ClaculatePic")
             Dim shown = {"MpyLab", "MallLab", "TotalLab", "PayPMLab", "SalaryLab", "FinishDateLab"}.Select(Function(n) Ctl(f, n).Text)
             Assert.Equal({"6720", "33600", "153600", "2560", "3840", "2008/12/12"}, shown)
+            Tap(f, "ClearAllImg", "ClaculatePic")
+            Assert.Equal("0", Ctl(f, "MallLab").Text)
         Next
     End Sub
 

@@ -56,15 +56,14 @@ Public Class frmEnglish
         FinishDateLab.Text = Val(DurTxt.Text) + Val(SYTxt.Text) & "/" & SMoTxt.Text & "/" & SDTxt.Text
 
         MonthsSinceStart = Mo - Val(SMoTxt.Text) + (Y - Val(SYTxt.Text)) * 12
-        ' These products convert the box text implicitly, not through Val. An empty or non-numeric
-        ' box therefore throws here instead of counting as zero.
-        MpyLab.Text = MounTxt.Text * PerTxt.Text
-        MallLab.Text = MpyLab.Text * DurTxt.Text
+        ' Val reads an empty or non-numeric box as zero.
+        MpyLab.Text = Val(MounTxt.Text) * Val(PerTxt.Text)
+        MallLab.Text = Val(MpyLab.Text) * Val(DurTxt.Text)
         TotalLab.Text = Val(MounTxt.Text) + Val(MallLab.Text)
         ' The total owed is spread over the months box, not over years times 12: 153600 / 60 =
         ' 2560. A month count of zero divides a Double by zero, which gives infinity rather than
         ' an error.
-        PayPMLab.Text = Format((Val(TotalLab.Text) / DurMTxt.Text), "##.##")
+        PayPMLab.Text = Format((Val(TotalLab.Text) / Val(DurMTxt.Text)), "##.##")
         MontitLab.Text = "Monthly Installment" & "(" & DurMTxt.Text & ")" & "months:"
 
         ' This reads back the formatted installment, so the rounded two-decimal value is what gets
