@@ -77,11 +77,18 @@ Public Class LoansTests
         Next
     End Sub
 
+    ' Typing in one box sets the other, and the box typed in keeps what was typed.
     <Fact>
     Public Sub YearsAndMonthsKeepEachOtherInStep()
         For Each f In BothForms()
+            Ctl(f, "DurMTxt").Focus()
+            Assert.True(Until(Function() Ctl(f, "DurMTxt").ForeColor = Drawing.Color.Red))
             Ctl(f, "DurMTxt").Text = "30"
-            Assert.Equal("2", Ctl(f, "DurTxt").Text)
+            Assert.Equal({"2", "30"}, {Ctl(f, "DurTxt").Text, Ctl(f, "DurMTxt").Text})
+            Ctl(f, "DurTxt").Focus()
+            Assert.True(Until(Function() Ctl(f, "DurTxt").ForeColor = Drawing.Color.Red))
+            Ctl(f, "DurTxt").Text = "2.5"
+            Assert.Equal({"2.5", "30"}, {Ctl(f, "DurTxt").Text, Ctl(f, "DurMTxt").Text})
             Ctl(f, "DurTxt").Text = "5"
             Assert.Equal("60", Ctl(f, "DurMTxt").Text)
         Next

@@ -73,13 +73,14 @@ Public Class frmEnglish
     End Sub
 
     ''' <summary>
-    ''' The years and months boxes drive each other. 5 years writes 60 months, and that box's
-    ''' handler writes Int(60 / 12) = 5 back. Text that CDbl cannot read, such as a lone ".", is
-    ''' passed over by the error handler and leaves the months unchanged.
+    ''' The years and months boxes drive each other. 5 years writes 60 months, and 30 months
+    ''' writes Int(30 / 12) = 2 years. The box that NowFlag names is the one being typed in, so
+    ''' the other box's handler does not write it back. Text that CDbl cannot read, such as a lone
+    ''' ".", is passed over by the error handler and leaves the months unchanged.
     ''' </summary>
     Private Sub DurTxt_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DurTxt.TextChanged
         On Error Resume Next
-        If DurTxt.Text = "" Then
+        If DurTxt.Text = "" Or NowFlag = "DurMTxt" Then
             Exit Sub
         End If
         DurMTxt.Text = CDbl(DurTxt.Text) * 12
@@ -90,7 +91,7 @@ Public Class frmEnglish
         ' Counts of 11 or less leave the years box alone. So typing "6" then "0" on the keypad
         ' changes the years only once the text reads 60. Int drops the remainder: 30 months gives
         ' 2 years.
-        If Val(DurMTxt.Text) > 11 Then
+        If Val(DurMTxt.Text) > 11 And NowFlag <> "DurTxt" Then
             DurTxt.Text = Int(CDbl(DurMTxt.Text) / 12)
         End If
     End Sub

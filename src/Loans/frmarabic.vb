@@ -72,21 +72,20 @@ Public Class frmarabic
         ' The text is converted for the multiplication. This keeps text that cannot be converted,
         ' such as a lone ".", from raising.
         On Error Resume Next
-        ' Empty text is skipped, so clearing the years leaves the months as they were.
-        If Me.DurTxt.Text <> "" Then
-            ' "5" years becomes "60" months. This write fires DurMTxt_TextChanged, which writes
-            ' back to this field.
+        ' Empty text is skipped, so clearing the years leaves the months as they were, and so is
+        ' the write back while the months box, named by NowFlag, is being typed in.
+        If Me.DurTxt.Text <> "" And NowFlag <> "DurMTxt" Then
+            ' "5" years becomes "60" months. This write fires DurMTxt_TextChanged, which leaves
+            ' this field alone while it is being typed in.
             Me.DurMTxt.Text = Me.DurTxt.Text * 12
         End If
         Resume Next
     End Sub
 
     Private Sub DurMTxt_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DurMTxt.TextChanged
-        ' Counts under 12 leave the year field untouched.
-        If Val(Me.DurMTxt.Text) > 11 Then
-            ' When the year text actually changes, DurTxt_TextChanged rewrites this field as years
-            ' * 12. A month count that is not a multiple of 12 can then drop to whole years, e.g.
-            ' 30 gives 2 years and then 24 months.
+        ' Counts under 12 leave the year field untouched, and so does typing in it.
+        If Val(Me.DurMTxt.Text) > 11 And NowFlag <> "DurTxt" Then
+            ' Int drops the remainder, e.g. 30 months gives 2 years and stays 30 months.
             Me.DurTxt.Text = Int(Me.DurMTxt.Text / 12)
         End If
     End Sub
