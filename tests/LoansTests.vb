@@ -185,6 +185,9 @@ Public Class LoansTests
         Assert.Equal({"", ""}, {Ctl(cal, "No1Lab").Text, Ctl(cal, "EqLab").Text})
         Assert.Equal("5", Press(cal, "+", "1", "="))
         Assert.Equal("30", Press(cal, "×", "6", "="))
+        ' operators in a row: each works out the one before; a second key replaces the first
+        Assert.Equal("35", Press(cal, "+", "3", "+", "2", "="))
+        Assert.Equal("70", Press(cal, "+", "×", "2", "="))
     End Sub
 
     ' A function moves its number to the second label and names itself: log is base 10, ln natural.

@@ -266,6 +266,11 @@ Public Class FrmCal
     ''' entry box is emptied for the next number.
     ''' </summary>
     Private Sub SecOp(ByVal SOp As String)
+        ' An operator still pending (Num1 = -1) is worked out first, so 5 + 3 + 2 goes on from 8;
+        ' with no right operand typed yet, the new operator takes its place.
+        If Num1 = -1 Then
+            If TxtRslt.Text = "" Then Num1 = Num3 Else Buteql_Click(Nothing, Nothing)
+        End If
         Num3 = Num1
         ' Every digit and point handler tests Num1 = -1 to send input into Num2 instead of
         ' Num1, so this value has to match that test.
