@@ -121,6 +121,7 @@ Partial Public Class UL_PDCScreen_NEW_EMP
 
     End Sub
     Private Sub BtnAddToGrd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnAddToGrd.Click
+        If blnStopPageActions Then Exit Sub
         Dim dsGrid As New System.Data.DataSet
         btnHidden.Attributes.Add("OnClick", "fnOnProcessStart();")
         Dim sRtnVal As String

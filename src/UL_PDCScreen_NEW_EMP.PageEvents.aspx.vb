@@ -344,6 +344,7 @@ Partial Public Class UL_PDCScreen_NEW_EMP
 
     Private Sub btnHidden_ServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHidden.ServerClick
         Try
+            If blnStopPageActions Then Exit Sub
             Dim strMsg As String
             Dim strFuncRes As Object
             btnHidden.Attributes.Add("OnServerClick", "fnOnProcessStart();")

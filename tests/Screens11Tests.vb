@@ -178,6 +178,10 @@ Public Class Screens11Tests
         Assert.Contains("Enter the cheque date as dd/MM/yyyy", AddCheque(p, "1", "TTDChequeDt", "31/02/2026").Html)
         Assert.Contains("Company NOCMP does not exist", AddCheque(p, "1", "TXTCMPID", "NOCMP").Html)
         Assert.Contains("Cheque 1 is already in the grid", AddCheque(AddCheque(p, "1"), "1").Html)
+        ' without rights on the menu, Add to Grid and the OM button stop as the toolbar does
+        Dim r As WebPage = New Browser().Get(cPDC.Replace("LON17", "LON99"))
+        Assert.Contains("fnOnProcessEnd();", AddCheque(r, "1").Html)
+        Assert.Contains("fnOnProcessEnd();", r.Post("btnHidden", "").Html)
     End Sub
 
     <Fact>
