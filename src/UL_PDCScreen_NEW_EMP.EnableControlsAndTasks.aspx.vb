@@ -730,8 +730,9 @@ Partial Public Class UL_PDCScreen_NEW_EMP
                 ' page count.
                 datagrid1.CurrentPageIndex = 0
                 ' The text is converted to a number for this check, so text that isn't numeric
-                ' throws. A value of 0 or less keeps the current page size.
-                If TextBox1.Text > 0 Then
+                ' throws. An empty box, as the last use leaves it, or a value of 0 or less keeps
+                ' the current page size.
+                If TextBox1.Text <> "" AndAlso TextBox1.Text > 0 Then
                     datagrid1.PageSize = TextBox1.Text
                 End If
                 TextBox1.Text = ""

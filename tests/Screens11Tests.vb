@@ -195,7 +195,10 @@ Public Class Screens11Tests
         Assert.Contains("<td>300006</td>", p.Html)
         p = p.Post("ToolTxt", "M", "Button1", "Page Size", "TextBox1", "4")
         Assert.Contains("Of 2", p.Html)
+        ' the box the last use left empty keeps the page size
+        p = p.Post("Button1", "Page Size")
         Assert.Contains("<td>300004</td>", p.Html)
+        Assert.DoesNotContain("<td>300005</td>", p.Html)
         p = p.Post("Button2", "Go to Page", "TextBox2", "1")
         Assert.Contains("<td>300005</td>", p.Html)
         Assert.DoesNotContain("<td>300004</td>", p.Html)
