@@ -811,10 +811,10 @@ Partial Public Class UL_PDCScreen_NEW_EMP
             Dim DR As DataRow
             Dim ds1 As DataSet
             ds1 = objTdll.FnXMLToDS(btnHidden.Value, "")
-            ' The clicked item is matched by the AcctID in cell 0, and only the first matching row
+            ' The clicked item is matched by the BRDID in cell 9, and only the first matching row
             ' is updated.
             For Each DR In ds1.Tables(0).Rows
-                If DR("AcctID").ToString() = e.Item.Cells(0).Text Then
+                If DR("BRDID").ToString() = e.Item.Cells(9).Text Then
                     DR("cmpid") = CType(e.Item.Cells(4).FindControl("LBLChequesubmission"), DropDownList).SelectedValue
                     DR("Cmpname") = CType(e.Item.Cells(4).FindControl("LBLChequesubmission"), DropDownList).SelectedItem
                     Exit For

@@ -186,10 +186,13 @@ Public Class Screens11Tests
 
     <Fact>
     Public Sub GridPageSizeGoToPageAndUpdate()
+        Db.Scalar("INSERT INTO SAM_tCmpMst VALUES ('002', 'OTHER') ON CONFLICT DO NOTHING")
         Dim p As WebPage = PDCAct(New Browser().Get(cPDC), "N")
         For i As Integer = 1 To 6
             p = AddCheque(p, "30000" & i)
         Next
+        ' Update of a row takes the company chosen on that row
+        Assert.Contains("<td>300002</td><td>01/02/2026</td><td>002</td>", p.Post("__EVENTTARGET", "datagrid1$ctl03$ctl00", "datagrid1$ctl03$LBLChequesubmission", "002").Html)
         Assert.DoesNotContain("<td>300006</td>", p.Html)
         p = p.Post("__EVENTTARGET", "datagrid1$ctl08$ctl01", "__EVENTARGUMENT", "")
         Assert.Contains("<td>300006</td>", p.Html)
