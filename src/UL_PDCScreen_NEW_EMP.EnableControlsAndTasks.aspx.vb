@@ -730,8 +730,9 @@ Partial Public Class UL_PDCScreen_NEW_EMP
                 ' page count.
                 datagrid1.CurrentPageIndex = 0
                 ' The text is converted to a number for this check, so text that isn't numeric
-                ' throws. A value of 0 or less keeps the current page size.
-                If TextBox1.Text > 0 Then
+                ' throws. An empty box, as the last use leaves it, or a value of 0 or less keeps
+                ' the current page size.
+                If TextBox1.Text <> "" AndAlso TextBox1.Text > 0 Then
                     datagrid1.PageSize = TextBox1.Text
                 End If
                 TextBox1.Text = ""
@@ -810,10 +811,10 @@ Partial Public Class UL_PDCScreen_NEW_EMP
             Dim DR As DataRow
             Dim ds1 As DataSet
             ds1 = objTdll.FnXMLToDS(btnHidden.Value, "")
-            ' The clicked item is matched by the AcctID in cell 0, and only the first matching row
+            ' The clicked item is matched by the BRDID in cell 9, and only the first matching row
             ' is updated.
             For Each DR In ds1.Tables(0).Rows
-                If DR("AcctID").ToString() = e.Item.Cells(0).Text Then
+                If DR("BRDID").ToString() = e.Item.Cells(9).Text Then
                     DR("cmpid") = CType(e.Item.Cells(4).FindControl("LBLChequesubmission"), DropDownList).SelectedValue
                     DR("Cmpname") = CType(e.Item.Cells(4).FindControl("LBLChequesubmission"), DropDownList).SelectedItem
                     Exit For

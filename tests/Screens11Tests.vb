@@ -178,20 +178,30 @@ Public Class Screens11Tests
         Assert.Contains("Enter the cheque date as dd/MM/yyyy", AddCheque(p, "1", "TTDChequeDt", "31/02/2026").Html)
         Assert.Contains("Company NOCMP does not exist", AddCheque(p, "1", "TXTCMPID", "NOCMP").Html)
         Assert.Contains("Cheque 1 is already in the grid", AddCheque(AddCheque(p, "1"), "1").Html)
+        ' without rights on the menu, Add to Grid and the OM button stop as the toolbar does
+        Dim r As WebPage = New Browser().Get(cPDC.Replace("LON17", "LON99"))
+        Assert.Contains("fnOnProcessEnd();", AddCheque(r, "1").Html)
+        Assert.Contains("fnOnProcessEnd();", r.Post("btnHidden", "").Html)
     End Sub
 
     <Fact>
     Public Sub GridPageSizeGoToPageAndUpdate()
+        Db.Scalar("INSERT INTO SAM_tCmpMst VALUES ('002', 'OTHER') ON CONFLICT DO NOTHING")
         Dim p As WebPage = PDCAct(New Browser().Get(cPDC), "N")
         For i As Integer = 1 To 6
             p = AddCheque(p, "30000" & i)
         Next
+        ' Update of a row takes the company chosen on that row
+        Assert.Contains("<td>300002</td><td>01/02/2026</td><td>002</td>", p.Post("__EVENTTARGET", "datagrid1$ctl03$ctl00", "datagrid1$ctl03$LBLChequesubmission", "002").Html)
         Assert.DoesNotContain("<td>300006</td>", p.Html)
         p = p.Post("__EVENTTARGET", "datagrid1$ctl08$ctl01", "__EVENTARGUMENT", "")
         Assert.Contains("<td>300006</td>", p.Html)
         p = p.Post("ToolTxt", "M", "Button1", "Page Size", "TextBox1", "4")
         Assert.Contains("Of 2", p.Html)
+        ' the box the last use left empty keeps the page size
+        p = p.Post("Button1", "Page Size")
         Assert.Contains("<td>300004</td>", p.Html)
+        Assert.DoesNotContain("<td>300005</td>", p.Html)
         p = p.Post("Button2", "Go to Page", "TextBox2", "1")
         Assert.Contains("<td>300005</td>", p.Html)
         Assert.DoesNotContain("<td>300004</td>", p.Html)
