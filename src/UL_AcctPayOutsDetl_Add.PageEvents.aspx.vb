@@ -234,6 +234,7 @@ Partial Class UL_AcctPayOutsDetl_Add
         End Try
     End Sub
     Private Sub btnHidden_ServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHidden.ServerClick
+        If blnStopPageActions Then Exit Sub
         Try
             '/* This is a dummy control which was kept hidden and in order to cause a post back from JavaScript functions - if required */
             ' "-1" means continue normally. Otherwise record btnHidden as the event source, show

@@ -309,6 +309,7 @@ Partial Public Class UL_AcctSchDetl_Add
     End Sub
 
     Private Sub btnHidden_ServerClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnHidden.ServerClick
+        If blnStopPageActions Then Exit Sub
         Try
             Dim ErrStatus As Object
             Dim strMsg As String

@@ -260,6 +260,7 @@ Partial Public Class UL_AcctSchDetl_View
 
 #Region "--- Internal User Events ---"
     Private Sub btnHidden_ServerClick(ByVal sender As Object, ByVal e As EventArgs) Handles btnHidden.ServerClick
+        If blnStopPageActions Then Exit Sub
         Try
             Dim strFunRtn As String
 

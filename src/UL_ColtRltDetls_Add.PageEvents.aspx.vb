@@ -330,6 +330,7 @@ Partial Public Class UL_ColtRltDetls_Add
     End Sub
 
     Private Sub btnHidden_ServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHidden.ServerClick
+        If blnStopPageActions Then Exit Sub
         Try
             Dim strOMJSCript As String
             btnHidden.Attributes.Add("OnServerClick", "fnOnProcessStart();")

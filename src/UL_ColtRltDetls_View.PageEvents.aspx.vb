@@ -241,6 +241,7 @@ Partial Public Class UL_ColtRltDetls_View
 
 #Region "btnHidden_ServerClick"
     Private Sub btnHidden_ServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHidden.ServerClick
+        If blnStopPageActions Then Exit Sub
         Try
             Dim StrFocusCtrl As String
             Dim returnerror As Object

@@ -148,6 +148,7 @@ Partial Public Class UL_InPrincipal
     End Sub
 
     Private Sub btnHidden_ServerClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnHidden.ServerClick
+        If blnStopPageActions Then Exit Sub
         Try
             Dim StrMsg As Object, StrArgSpecial As String
             btnHidden.Attributes.Add("OnServerClick", "fnOnProcessStart();")

@@ -294,6 +294,7 @@ Partial Public Class UL_JewelLoan_Add
         End Try
     End Sub
     Private Sub btnHidden_ServerClick(sender As Object, e As EventArgs) Handles btnHidden.ServerClick
+        If blnStopPageActions Then Exit Sub
         Try
             btnHidden.Attributes.Add("OnServerClick", "fnOnProcessStart();")
 

@@ -44,6 +44,7 @@ Partial Public Class UL_JewelLoan_View
 #End Region
 
     Private Sub btnHidden_ServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHidden.ServerClick
+        If blnStopPageActions Then Exit Sub
         Try
             btnHidden.Attributes.Add("OnServerClick", "fnOnProcessStart();")
             Dim RtnVal As Object = FnUIEventRtnFuncs("btnHidden", "ServerClick")

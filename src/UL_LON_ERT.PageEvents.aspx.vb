@@ -270,6 +270,7 @@ Partial Public Class UL_LON_ERT
         End Try
     End Sub
     Private Sub btnHidden_ServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHidden.ServerClick
+        If blnStopPageActions Then Exit Sub
         Try
 
             Dim FnCallStatus = FnUIEventRtnFuncs("btnHidden", "ServerClick")

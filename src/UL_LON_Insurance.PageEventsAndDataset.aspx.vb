@@ -304,6 +304,7 @@ Partial Public Class UL_LON_Insurance
 
     'This event will occur on the server hidden button's click
     Private Sub btnHidden_ServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHidden.ServerClick
+        If blnStopPageActions Then Exit Sub
         Try
             btnHidden.Attributes.Add("OnServerClick", "fnOnProcessStart();")
             Dim ObjReturn As Object

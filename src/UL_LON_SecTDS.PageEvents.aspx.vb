@@ -375,6 +375,7 @@ Partial Public Class UL_LON_SecTDS
     ''' from dsFlds, and the screen is not refilled.
     ''' </summary>
     Private Sub btnHidden_ServerClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnHidden.ServerClick
+        If blnStopPageActions Then Exit Sub
 
         Dim scriptstring As String
         Dim retVal As Object

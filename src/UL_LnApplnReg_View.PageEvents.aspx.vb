@@ -253,6 +253,7 @@ Partial Public Class UL_LnApplnReg_View
     End Sub
 
     Private Sub btnHidden_ServerClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnHidden.ServerClick
+        If blnStopPageActions Then Exit Sub
         Dim objRetFunc As Object
         Dim strAlertMsg As String
         Try

@@ -261,6 +261,7 @@ Partial Public Class UL_LnSarfaesi_Add
     End Sub
 
     Private Sub btnHidden_ServerClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnHidden.ServerClick
+        If blnStopPageActions Then Exit Sub
         'OM Events Processing
         Dim StrOut As Object
         Try

@@ -321,6 +321,7 @@ Partial Public Class UL_LoanMort_Add
     'Description:       This is the Server Click action for btnHidden Button.
     '************************************************************************************************
     Private Sub btnHidden_ServerClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnHidden.ServerClick
+        If blnStopPageActions Then Exit Sub
         Try
             btnHidden.Attributes.Add("OnServerClick", "fnOnProcessStart();")
             Dim RetFunc As Object

@@ -278,6 +278,7 @@ Partial Public Class UL_LoanOnCashCertificate_Add
     End Sub
 
     Private Sub btnHidden_ServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHidden.ServerClick
+        If blnStopPageActions Then Exit Sub
         Try
             btnHidden.Attributes.Add("OnServerClick", "fnOnProcessStart();")
             Dim BlnPageNeedtoReturn As Object

@@ -33,6 +33,7 @@ Partial Public Class UL_LoanOnCashCertificate_View
 
     '-----To Call OBJEvents============= Added for Retrieve
     Private Sub btnHidden_ServerClick(sender As Object, e As System.EventArgs) Handles btnHidden.ServerClick
+        If blnStopPageActions Then Exit Sub
 
         Try
             Dim strRetVal As Object

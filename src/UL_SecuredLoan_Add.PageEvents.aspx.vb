@@ -290,6 +290,7 @@ Partial Public Class UL_SecuredLoan_Add
     End Sub
 
     Private Sub btnHidden_ServerClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnHidden.ServerClick
+        If blnStopPageActions Then Exit Sub
         Try
             btnHidden.Attributes.Add("OnServerClick", "fnOnProcessStart();")
             Dim CaptnErr As Object

@@ -274,6 +274,7 @@ Partial Public Class UL_SecuredLoan_View
     End Sub
 
     Private Sub btnHidden_ServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHidden.ServerClick
+        If blnStopPageActions Then Exit Sub
         Try
             Dim EventRtn
             Dim HiddenScript As String

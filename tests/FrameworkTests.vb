@@ -81,6 +81,8 @@ Public Class FrameworkTests
         Assert.DoesNotContain("You have no rights", b.Get(cSecuredLoan).Html)
         Dim p As WebPage = b.Get(cSecuredLoan.Replace("LON19", "LON99"))
         Assert.Contains("FnDispMsg('<ERRMSG><Validations><MSGVALUE>You have no rights on the menu LON99</MSGVALUE>", p.Html)
+        ' the OM hidden button stops there too, as the toolbar does
+        Assert.Contains("fnOnProcessEnd();", p.Post("btnHidden", "").Html)
     End Sub
 
     ' Close (BtnClose) follows the screen's top menu: the secured loan menu has no parent, so itself.
