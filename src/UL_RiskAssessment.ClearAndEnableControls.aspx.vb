@@ -176,6 +176,8 @@ Partial Public Class UL_RiskAssessment
             TxtBorr1.Text = ""
             TxtRepay1.Text = ""
             Txtcheq1.Text = ""
+            Txttotal.Text = ""
+            TxtRisk.Text = ""
             ' ClearSelection drops the chosen option in each list. This does not undo text
             ' previously written through SelectedItem.Text.
             LCBOOCC1.ClearSelection()

@@ -249,6 +249,9 @@ Public Class Screens10Tests
         Dim page As WebPage = Act(s, New Browser().Get(s(0)), "M")
         Assert.Equal("6", page.Value("LCBOOCC1"))
         Assert.Equal("2", page.Value("LcboGood1"))
+        page = page.Post("ToolTxt", "Z", "btnToolHidden", "")
+        Assert.Equal("", page.Value("Txttotal"))
+        Assert.Equal("", page.Value("TxtRisk"))
     End Sub
 
     <Fact>
