@@ -394,8 +394,8 @@ Partial Public Class UL_RiskAssessment
                 dsFlds.Tables("BRS_tInstEnt").Rows.Add(RowBRS_tInstEnt)
             End If
             RowBRS_tInstEnt = dsFlds.Tables("BRS_tInstEnt").Rows(0)
-            ' In BRS_tInstEnt only the key, maximum-score, Total and Score columns are blanked.
-            ' The chosen-option columns (Occ, Pos, Age and the rest) keep their values.
+            ' In BRS_tInstEnt the key, maximum-score, Total, Score and chosen-option columns are
+            ' blanked.
             RowBRS_tInstEnt.Item("DBrID") = ""                                             ' AutoPopulated EndOfProcedure()
             RowBRS_tInstEnt.Item("BrID") = ""                                             ' AutoPopulated EndOfProcedure()
             RowBRS_tInstEnt.Item("DPrdID") = ""                                             ' AutoPopulated EndOfProcedure()
@@ -424,6 +424,26 @@ Partial Public Class UL_RiskAssessment
             RowBRS_tInstEnt.Item("MAXScoreCheq") = ""
             RowBRS_tInstEnt.Item("Total") = ""
             RowBRS_tInstEnt.Item("Score") = ""
+            RowBRS_tInstEnt.Item("Occ") = ""
+            RowBRS_tInstEnt.Item("Pos") = ""
+            RowBRS_tInstEnt.Item("Age") = ""
+            RowBRS_tInstEnt.Item("Edu") = ""
+            RowBRS_tInstEnt.Item("Ser") = ""
+            RowBRS_tInstEnt.Item("Incase") = ""
+            RowBRS_tInstEnt.Item("Bus") = ""
+            RowBRS_tInstEnt.Item("Bank") = ""
+            RowBRS_tInstEnt.Item("Cibil") = ""
+            RowBRS_tInstEnt.Item("IIR") = ""
+            RowBRS_tInstEnt.Item("Oth") = ""
+            RowBRS_tInstEnt.Item("net") = ""
+            RowBRS_tInstEnt.Item("LTV") = ""
+            RowBRS_tInstEnt.Item("Prime") = ""
+            RowBRS_tInstEnt.Item("Add") = ""
+            RowBRS_tInstEnt.Item("Mode") = ""
+            RowBRS_tInstEnt.Item("Borr") = ""
+            RowBRS_tInstEnt.Item("Pre") = ""
+            RowBRS_tInstEnt.Item("Repayment") = ""
+            RowBRS_tInstEnt.Item("Cheq") = ""
             RowBRS_tInstEnt = Nothing
 
 

@@ -252,6 +252,7 @@ Public Class Screens10Tests
         page = page.Post("ToolTxt", "Z", "btnToolHidden", "")
         Assert.Equal("", page.Value("Txttotal"))
         Assert.Equal("", page.Value("TxtRisk"))
+        Assert.Equal("", Act(s, New Browser().Get(s(0)), "V").Post("ToolTxt", "L", "btnToolHidden", "").Value("LCBOOCC1"))
     End Sub
 
     <Fact>
