@@ -87,12 +87,15 @@ Partial Public Class UL_RiskAssessment
             RowBRS_tInstEnt = Nothing
 
 
-            ' This ensures the TBLCONTROL row before the Lon_select block runs. The Lon_select
-            ' block reads its own table, so this guard only serves the TBLCONTROL read further
-            ' down.
+            ' TBLCONTROL and Lon_select each get a row here if they have none, before their reads
+            ' below.
             If dsFlds.Tables("TBLCONTROL").Rows.Count <= 0 Then
                 RowTBLCONTROL = dsFlds.Tables("TBLCONTROL").NewRow()
                 dsFlds.Tables("TBLCONTROL").Rows.Add(RowTBLCONTROL)
+            End If
+            If dsFlds.Tables("Lon_select").Rows.Count <= 0 Then
+                RowLon_select = dsFlds.Tables("Lon_select").NewRow()
+                dsFlds.Tables("Lon_select").Rows.Add(RowLon_select)
             End If
             RowLon_select = dsFlds.Tables("Lon_select").Rows(0)
             TXTOCCOLD1.Text = FnChkDBNull(RowLon_select.Item("OCCOLD"), "String")
@@ -460,8 +463,7 @@ Partial Public Class UL_RiskAssessment
             RowTBLCONTROL = Nothing
 
 
-            ' Unlike the read path, this adds a row to Lon_select when it is empty. A clear
-            ' followed by a read therefore always finds a Lon_select row.
+            ' Like the read path, this adds a row to Lon_select when it is empty.
             If dsFlds.Tables("Lon_select").Rows.Count <= 0 Then
                 RowLon_select = dsFlds.Tables("Lon_select").NewRow()
                 dsFlds.Tables("Lon_select").Rows.Add(RowLon_select)
