@@ -282,6 +282,8 @@ Partial Public Class UL_InPrincipal
             TxtBorr1.Text = ""
             TxtRepay1.Text = ""
             Txtcheq1.Text = ""
+            Txttotal.Text = ""
+            TxtRisk.Text = ""
             LCBOOCC1.ClearSelection()
             LCboPos1.ClearSelection()
             LCboAGE1.ClearSelection()

@@ -262,6 +262,9 @@ Public Class Screens10Tests
         Dim page As WebPage = Act(s, New Browser().Get(s(0)), "M")
         Assert.Equal("VEH", page.Value("CBOLoanPur"))
         Assert.Equal("Y", page.Value("TTDSSENP"))
+        page = page.Post("LCBOOCC1", "6").Post("ToolTxt", "Z", "btnToolHidden", "")
+        Assert.Equal("", page.Value("Txttotal"))
+        Assert.Equal("", page.Value("TxtRisk"))
     End Sub
 
     <Fact>
