@@ -87,12 +87,15 @@ Partial Public Class UL_RiskAssessment
             RowBRS_tInstEnt = Nothing
 
 
-            ' This ensures the TBLCONTROL row before the Lon_select block runs. The Lon_select
-            ' block reads its own table, so this guard only serves the TBLCONTROL read further
-            ' down.
+            ' TBLCONTROL and Lon_select each get a row here if they have none, before their reads
+            ' below.
             If dsFlds.Tables("TBLCONTROL").Rows.Count <= 0 Then
                 RowTBLCONTROL = dsFlds.Tables("TBLCONTROL").NewRow()
                 dsFlds.Tables("TBLCONTROL").Rows.Add(RowTBLCONTROL)
+            End If
+            If dsFlds.Tables("Lon_select").Rows.Count <= 0 Then
+                RowLon_select = dsFlds.Tables("Lon_select").NewRow()
+                dsFlds.Tables("Lon_select").Rows.Add(RowLon_select)
             End If
             RowLon_select = dsFlds.Tables("Lon_select").Rows(0)
             TXTOCCOLD1.Text = FnChkDBNull(RowLon_select.Item("OCCOLD"), "String")
@@ -176,6 +179,8 @@ Partial Public Class UL_RiskAssessment
             TxtBorr1.Text = ""
             TxtRepay1.Text = ""
             Txtcheq1.Text = ""
+            Txttotal.Text = ""
+            TxtRisk.Text = ""
             ' ClearSelection drops the chosen option in each list. This does not undo text
             ' previously written through SelectedItem.Text.
             LCBOOCC1.ClearSelection()
@@ -392,8 +397,8 @@ Partial Public Class UL_RiskAssessment
                 dsFlds.Tables("BRS_tInstEnt").Rows.Add(RowBRS_tInstEnt)
             End If
             RowBRS_tInstEnt = dsFlds.Tables("BRS_tInstEnt").Rows(0)
-            ' In BRS_tInstEnt only the key, maximum-score, Total and Score columns are blanked.
-            ' The chosen-option columns (Occ, Pos, Age and the rest) keep their values.
+            ' In BRS_tInstEnt the key, maximum-score, Total, Score and chosen-option columns are
+            ' blanked.
             RowBRS_tInstEnt.Item("DBrID") = ""                                             ' AutoPopulated EndOfProcedure()
             RowBRS_tInstEnt.Item("BrID") = ""                                             ' AutoPopulated EndOfProcedure()
             RowBRS_tInstEnt.Item("DPrdID") = ""                                             ' AutoPopulated EndOfProcedure()
@@ -422,6 +427,26 @@ Partial Public Class UL_RiskAssessment
             RowBRS_tInstEnt.Item("MAXScoreCheq") = ""
             RowBRS_tInstEnt.Item("Total") = ""
             RowBRS_tInstEnt.Item("Score") = ""
+            RowBRS_tInstEnt.Item("Occ") = ""
+            RowBRS_tInstEnt.Item("Pos") = ""
+            RowBRS_tInstEnt.Item("Age") = ""
+            RowBRS_tInstEnt.Item("Edu") = ""
+            RowBRS_tInstEnt.Item("Ser") = ""
+            RowBRS_tInstEnt.Item("Incase") = ""
+            RowBRS_tInstEnt.Item("Bus") = ""
+            RowBRS_tInstEnt.Item("Bank") = ""
+            RowBRS_tInstEnt.Item("Cibil") = ""
+            RowBRS_tInstEnt.Item("IIR") = ""
+            RowBRS_tInstEnt.Item("Oth") = ""
+            RowBRS_tInstEnt.Item("net") = ""
+            RowBRS_tInstEnt.Item("LTV") = ""
+            RowBRS_tInstEnt.Item("Prime") = ""
+            RowBRS_tInstEnt.Item("Add") = ""
+            RowBRS_tInstEnt.Item("Mode") = ""
+            RowBRS_tInstEnt.Item("Borr") = ""
+            RowBRS_tInstEnt.Item("Pre") = ""
+            RowBRS_tInstEnt.Item("Repayment") = ""
+            RowBRS_tInstEnt.Item("Cheq") = ""
             RowBRS_tInstEnt = Nothing
 
 
@@ -438,8 +463,7 @@ Partial Public Class UL_RiskAssessment
             RowTBLCONTROL = Nothing
 
 
-            ' Unlike the read path, this adds a row to Lon_select when it is empty. A clear
-            ' followed by a read therefore always finds a Lon_select row.
+            ' Like the read path, this adds a row to Lon_select when it is empty.
             If dsFlds.Tables("Lon_select").Rows.Count <= 0 Then
                 RowLon_select = dsFlds.Tables("Lon_select").NewRow()
                 dsFlds.Tables("Lon_select").Rows.Add(RowLon_select)

@@ -249,6 +249,10 @@ Public Class Screens10Tests
         Dim page As WebPage = Act(s, New Browser().Get(s(0)), "M")
         Assert.Equal("6", page.Value("LCBOOCC1"))
         Assert.Equal("2", page.Value("LcboGood1"))
+        page = page.Post("ToolTxt", "Z", "btnToolHidden", "")
+        Assert.Equal("", page.Value("Txttotal"))
+        Assert.Equal("", page.Value("TxtRisk"))
+        Assert.Equal("", Act(s, New Browser().Get(s(0)), "V").Post("ToolTxt", "L", "btnToolHidden", "").Value("LCBOOCC1"))
     End Sub
 
     <Fact>
@@ -258,6 +262,9 @@ Public Class Screens10Tests
         Dim page As WebPage = Act(s, New Browser().Get(s(0)), "M")
         Assert.Equal("VEH", page.Value("CBOLoanPur"))
         Assert.Equal("Y", page.Value("TTDSSENP"))
+        page = page.Post("LCBOOCC1", "6").Post("ToolTxt", "Z", "btnToolHidden", "")
+        Assert.Equal("", page.Value("Txttotal"))
+        Assert.Equal("", page.Value("TxtRisk"))
     End Sub
 
     <Fact>
